@@ -1,0 +1,127 @@
+Imports IXRERIA.UI.Buttons
+Imports IXRERIA.LANG.Language
+
+Public Class FrmXls
+
+    Public Sub New()
+        InitializeComponent()
+        ' The designer help file is replaced only when the configured path exists.
+        If System.IO.File.Exists(ModLang.HelpFilePath) Then HelpProvider1.HelpNamespace = ModLang.HelpFilePath
+    End Sub
+
+    Private Sub BtnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRefresh.Click
+        Dim frmXls As IXRERIA.MSExcel.frmSelectPiv_Func
+        Try
+            ' The menu hides before the modal dialog opens and is not shown again afterwards.
+            Me.Visible = False
+            frmXls = New IXRERIA.MSExcel.frmSelectPiv_Func
+            frmXls.ShowDialog()
+        Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            frmXls = Nothing
+        End Try
+    End Sub
+
+
+    Private Sub BtnRefreshFlatPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRefreshFlatPlan.Click
+        Dim FrmFlatPlan As IXRERIA.FLAT17.frmFlatPlan
+        Try
+            Me.Visible = False
+            FrmFlatPlan = New IXRERIA.FLAT17.frmFlatPlan
+            FrmFlatPlan.ShowDialog()
+        Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            FrmFlatPlan = Nothing
+            GC.Collect()
+        End Try
+    End Sub
+
+    Private Sub BtnZipXlsFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnZipXlsFile.Click
+        Dim xlsFileInDir As IXRERIA.XlsPivot.frmSelectFileToZip
+        Try
+            Me.Visible = False
+            xlsFileInDir = New IXRERIA.XlsPivot.frmSelectFileToZip
+            xlsFileInDir.ShowDialog()
+        Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            xlsFileInDir = Nothing
+            GC.Collect()
+        End Try
+    End Sub
+
+
+    Private Sub BtnConvertXlstoPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnConvertXlstoPDF.Click
+        Dim xl As IXRERIA.XlsPivot.frmExcelToPDFDetails
+        Try
+            Me.Visible = False
+            xl = New IXRERIA.XlsPivot.frmExcelToPDFDetails
+            xl.ShowDialog()
+        Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            xl = Nothing
+            GC.Collect()
+        End Try
+    End Sub
+
+    Private Sub BtnTikReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTikReports.Click
+        Dim RefreshTikReports As IXRERIA.FLAT17.frmReportTik
+        Try
+            Me.Visible = False
+            RefreshTikReports = New IXRERIA.FLAT17.frmReportTik
+            RefreshTikReports.ShowDialog()
+        Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            RefreshTikReports = Nothing
+            GC.Collect()
+        End Try
+    End Sub
+
+    Private Sub BtnMeasuresPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub btnFreezeTikHeaders_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFreezeTikHeaders.Click
+        ' This handler has no Try, so an error from the WPF window reaches the caller.
+        Me.Visible = False
+        Dim FreezingList As XLHeaderFreezer.FreezingList = New XLHeaderFreezer.FreezingList
+        FreezingList.WindowStartupLocation = System.Windows.WindowStartupLocation.CenterScreen
+        FreezingList.ShowDialog()
+    End Sub
+
+    Private Sub FrmXls_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' Only these two buttons take their text from the translation keyed by their Tag; the
+        ' others keep the designer text, so editing a Tag changes the lookup.
+        btnFreezeTikHeaders.Text = ModLang.TXT(CStr(btnFreezeTikHeaders.Tag), Nothing)
+        btnManageAddIns.Text = ModLang.TXT(CStr(btnManageAddIns.Tag), Nothing)
+    End Sub
+
+    Private Sub btnManageAddIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManageAddIns.Click
+        Try
+            ' The owner is captured before hiding so it can be re-activated afterwards, whether
+            ' the user confirmed or cancelled.
+            Dim parent As Form = Me.Owner
+            Me.Visible = False
+            If IXRERIA.Logs.Msg.MsgLogBox.MsgBox("Please check Excel closed otherwise data can be corrupted!", MsgBoxStyle.OkCancel) = System.Windows.Forms.DialogResult.OK Then
+                ' Excel is ended only after the user confirms with OK, and before the add-in
+                ' dialog opens.
+                IXRERIA.MelvoTix.Helper.KillExcel()
+                ' Makes the current principal a WindowsPrincipal built from the Windows account.
+                System.AppDomain.CurrentDomain.SetPrincipalPolicy(System.Security.Principal.PrincipalPolicy.WindowsPrincipal)
+                Dim AddIn As New IXRERIA.RegisterAddIn.RegAddin
+                AddIn.IsCloseAfterAction = False
+                AddIn.ShowDialog()
+            End If
+
+            If Not IsNothing(parent) Then parent.Activate()
+        Catch ex As Exception
+            ' Unlike the other handlers, errors here go only to debug output and are not shown to
+            ' the user.
+            System.Diagnostics.Debug.Print(ex.Message)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,55 @@
+Partial Public Class frmIndexes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ComboBoxItemUnchanged As Xceed.SmartUI.Controls.ToolBar.ComboBoxItem
+    Friend WithEvents ComboBoxEditCell1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Tool1 As Xceed.SmartUI.Controls.ToolBar.Tool
+    Friend WithEvents ToolLoadAccounts As Xceed.SmartUI.Controls.ToolBar.Tool
+    Friend WithEvents GroupByRow1 As Xceed.Grid.GroupByRow
+    Friend WithEvents SmartTabStrip1 As Xceed.SmartUI.Controls.TabStrip.SmartTabStrip
+    Friend WithEvents Tool2 As Xceed.SmartUI.Controls.ToolBar.Tool
+    Friend WithEvents TabAccounts As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents GridControlAcc As Xceed.Grid.GridControl
+    Friend WithEvents GridControlAct As Xceed.Grid.GridControl
+    Friend WithEvents TabActivities As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents GridControlObsNames As Xceed.Grid.GridControl
+    Friend WithEvents TabObsNames As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents GroupByRow4 As Xceed.Grid.GroupByRow
+    Friend WithEvents TabAccXs As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents GridControlAccXs As Xceed.Grid.GridControl
+    Friend WithEvents TabSG1s As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents TabSG2s As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents TabActXs As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents TabObs As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents GridControlSG1s As Xceed.Grid.GridControl
+    Friend WithEvents GroupByRow5 As Xceed.Grid.GroupByRow
+    Friend WithEvents GridControlSG2s As Xceed.Grid.GridControl
+    Friend WithEvents GroupByRow6 As Xceed.Grid.GroupByRow
+    Friend WithEvents GridControlSG3s As Xceed.Grid.GridControl
+    Friend WithEvents ColumnManagerRow7 As Xceed.Grid.ColumnManagerRow
+    Friend WithEvents GridControlActX As Xceed.Grid.GridControl
+    Friend WithEvents GroupByRow8 As Xceed.Grid.GroupByRow
+    Friend WithEvents GridControlObs As Xceed.Grid.GridControl
+    Friend WithEvents TabSG3s As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents ComboBoxToolFilterState As Xceed.SmartUI.Controls.ToolBar.ComboBoxTool
+    Friend WithEvents InsertionRowObsNames As Xceed.Grid.InsertionRow
+    Friend WithEvents InsertionRowObs As Xceed.Grid.InsertionRow
+    Friend WithEvents TaskAddAccount As Xceed.SmartUI.Controls.ExplorerTaskPane.Task
+    Friend WithEvents TaskAddSSG3 As Xceed.SmartUI.Controls.ExplorerTaskPane.Task
+    Friend WithEvents TaskRefresh As Xceed.SmartUI.Controls.ExplorerTaskPane.Task
+    Friend WithEvents TaskAddRow As Xceed.SmartUI.Controls.ExplorerTaskPane.Task
+    Friend WithEvents dataRowObs As Xceed.Grid.DataRow
+    Friend WithEvents dataRowAcc As Xceed.Grid.DataRow
+    Friend WithEvents dataRowObsName As Xceed.Grid.DataRow
+    Friend WithEvents dataRowAccXs As Xceed.Grid.DataRow
+    Friend WithEvents dataRowSG1 As Xceed.Grid.DataRow
+    Friend WithEvents dataRowSG2 As Xceed.Grid.DataRow
+    Friend WithEvents dataRowSG3 As Xceed.Grid.DataRow
+    Friend WithEvents dataRowActX As Xceed.Grid.DataRow
+    Friend WithEvents GroupByRowObs As Xceed.Grid.GroupByRow
+    Friend WithEvents ColumnManagerAct As Xceed.Grid.ColumnManagerRow
+    Friend WithEvents TabFirma As Xceed.SmartUI.Controls.TabStrip.Tab
+    Friend WithEvents TaskReorderRank As Xceed.SmartUI.Controls.ExplorerTaskPane.Task
+    Friend WithEvents txtFilter As System.Windows.Forms.TextBox
+    Friend WithEvents BtnFilter As System.Windows.Forms.Button
+End Class

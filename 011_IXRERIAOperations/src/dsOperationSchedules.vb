@@ -1,0 +1,2 @@
+Partial Class dsOperationSchedules
+End Class

@@ -1,0 +1,25 @@
+Namespace ComboBoxes
+Partial Class MultiLineCombo
+
+    Private components As System.ComponentModel.IContainer
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        '
+        'MultiLineCombo
+        '
+        Me.Name = "MultiLineCombo"
+        MyBase.DrawMode = DrawMode.OwnerDrawVariable
+        MyBase.ItemHeight = 16
+    End Sub
+
+End Class
+End Namespace
