@@ -15,6 +15,7 @@ namespace IXRERIA.LANG.Language
     /// "en" or "he" column. State is static and loaded lazily, so the first call that needs it
     /// reads the registry and the file.
     /// </summary>
+    [StandardModule]
     public static class ModLang
     {
         public const string sMelvoTixPathKeyC5CU = @"Software\IXRERIA\MelvoTix 17";
@@ -59,7 +60,7 @@ namespace IXRERIA.LANG.Language
                     var dsLinesAdd = new DataSet();
                     // The install folder comes from the InstallPath value under HKCU. If that
                     // value is absent, the name becomes just "\Lang.xml".
-                    xmlFilename = Conversions.ToString(get_ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, ModLang.Value));
+                    xmlFilename = Conversions.ToString(ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, ModLang.Value));
 
                     // Appends the file name with exactly one separator, e.g. "C:\App\" and
                     // "C:\App" both give "C:\App\Lang.xml".
@@ -173,7 +174,7 @@ namespace IXRERIA.LANG.Language
         public static void iniLanguage()
         {
             // Any code other than "he", including null or empty, picks the English help file.
-            CodeLang = Conversions.ToString(get_ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "CodeLanguage"));
+            CodeLang = Conversions.ToString(ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "CodeLanguage"));
             switch (CodeLang ?? "")
             {
                 case "he":
@@ -222,7 +223,7 @@ namespace IXRERIA.LANG.Language
                     // starting point.
                     if (newLangDataSet is null)
                     {
-                        logPath = Conversions.ToString(get_ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "LogPath"));
+                        logPath = Conversions.ToString(ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "LogPath"));
                         if (File.Exists(logPath + @"\" + @"Langnew.txt"))
                         {
                             // Changes the same xmlFilename field that ReadDataset uses.
@@ -260,7 +261,7 @@ namespace IXRERIA.LANG.Language
                             dvRow[2] = StrWrite;
                             dvRow.EndEdit();
                             dvRow = null;
-                            logPath = Conversions.ToString(get_ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "LogPath"));
+                            logPath = Conversions.ToString(ReadRegistry(Registry.CurrentUser, sMelvoTixPathKeyC5CU, "LogPath"));
                             // Rewrites the whole file on every new miss, without a schema, so
                             // ReadXml infers columns on the next load.
                             newLangDataSet.WriteXml(logPath + @"\" + @"Langnew.txt", XmlWriteMode.IgnoreSchema);
@@ -278,7 +279,7 @@ namespace IXRERIA.LANG.Language
             }
         }
 
-        public static object get_ReadRegistry(RegistryKey ParentKey, string SubKey, string ValueName)
+        public static object ReadRegistry(RegistryKey ParentKey, string SubKey, string ValueName)
         {
             object functionReturnValue;
             try

@@ -1,0 +1,17 @@
+#!/usr/bin/env bash
+# Starts one program of the suite under Mono: bash start.sh NAME [args]  (README lists the names)
+set -uo pipefail
+cd "$(dirname "$0")"
+name="${1:-}"; shift || true
+declare -A exe=(
+)
+declare -A servers=(
+)
+if [ -z "$name" ] || [ -z "${exe[$name]:-}" ]; then
+  echo "usage: bash start.sh NAME [args]; NAME is one of: ${!exe[*]}" >&2; exit 2
+fi
+for p in mono xvfb-run; do command -v $p >/dev/null 2>&1 || bash test.sh >/dev/null; done
+[ -f "${exe[$name]}" ] || dotnet build IXRERIA.sln -c Release -nologo -v q -clp:ErrorsOnly || exit 1
+export MONO_IOMAP=all
+if [ -n "${servers[$name]:-}" ]; then . ./stubs/servers.sh; start_servers; trap stop_servers EXIT; fi
+if [ -z "${DISPLAY:-}" ]; then xvfb-run -a mono "${exe[$name]}" "$@"; else mono "${exe[$name]}" "$@"; fi

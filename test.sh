@@ -1,0 +1,28 @@
+#!/usr/bin/env bash
+# Builds the solution and runs every test assembly under tests/ with xunit's console runner under Mono.
+set -uo pipefail
+cd "$(dirname "$0")"
+need=""
+command -v mono >/dev/null 2>&1 || need="$need mono-complete"
+command -v xvfb-run >/dev/null 2>&1 || need="$need xvfb"
+if [ -n "$need" ]; then
+  apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need >/dev/null || exit 1
+fi
+if ! dotnet build IXRERIA.sln -c Release -nologo -v q -clp:ErrorsOnly; then
+  echo "0 passed, 1 failed"; exit 1
+fi
+export MONO_IOMAP=all
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+. ./stubs/servers.sh 2>/dev/null && start_servers
+passed=0; failed=0
+for dll in tests/*/bin/Release/*.Tests.dll; do
+  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); echo "$out"
+  line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
+  if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
+  t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+  f=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); s=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+  passed=$((passed+t-f-s)); failed=$((failed+f+e))
+done
+type stop_servers >/dev/null 2>&1 && stop_servers
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]
