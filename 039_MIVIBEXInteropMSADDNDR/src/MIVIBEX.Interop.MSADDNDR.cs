@@ -22,7 +22,7 @@ namespace MIVIBEX.Interop.MSADDNDR
 		/// </summary>
 		public int m_dwCookie;
 
-		public void OnBeginShutdown(ref object[] custom)
+		public void OnBeginShutdown(ref System.Array custom)
 		{
 			if (m_OnBeginShutdownDelegate != null)
 			{
@@ -33,7 +33,7 @@ namespace MIVIBEX.Interop.MSADDNDR
 			}
 		}
 
-		public void OnStartupComplete(ref object[] custom)
+		public void OnStartupComplete(ref System.Array custom)
 		{
 			if (m_OnStartupCompleteDelegate != null)
 			{
@@ -42,7 +42,7 @@ namespace MIVIBEX.Interop.MSADDNDR
 			}
 		}
 
-		public void OnAddInsUpdate(ref object[] custom)
+		public void OnAddInsUpdate(ref System.Array custom)
 		{
 			if (m_OnAddInsUpdateDelegate != null)
 			{
@@ -51,7 +51,7 @@ namespace MIVIBEX.Interop.MSADDNDR
 			}
 		}
 
-		public void OnDisconnection(ext_DisconnectMode removeMode, ref object[] custom)
+		public void OnDisconnection(ext_DisconnectMode removeMode, ref System.Array custom)
 		{
 			if (m_OnDisconnectionDelegate != null)
 			{
@@ -64,7 +64,7 @@ namespace MIVIBEX.Interop.MSADDNDR
 		/// The application and add-in instance arrive as IDispatch objects, so members may need
 		/// late binding.
 		/// </summary>
-		public void OnConnection(object application, ext_ConnectMode connectMode, object addInInst, ref object[] custom)
+		public void OnConnection(object application, ext_ConnectMode connectMode, object addInInst, ref System.Array custom)
 		{
 			if (m_OnConnectionDelegate != null)
 			{
@@ -99,23 +99,23 @@ namespace MIVIBEX.Interop.MSADDNDR
 	{
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(1)]
-		void OnConnection([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref object[] custom);
+		void OnConnection([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref System.Array custom);
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(2)]
-		void OnDisconnection([In] ext_DisconnectMode RemoveMode, [In] ref object[] custom);
+		void OnDisconnection([In] ext_DisconnectMode RemoveMode, [In] ref System.Array custom);
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(3)]
-		void OnAddInsUpdate([In] ref object[] custom);
+		void OnAddInsUpdate([In] ref System.Array custom);
 
 		[DispId(4)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
-		void OnStartupComplete([In] ref object[] custom);
+		void OnStartupComplete([In] ref System.Array custom);
 
 		[DispId(5)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
-		void OnBeginShutdown([In] ref object[] custom);
+		void OnBeginShutdown([In] ref System.Array custom);
 	}
 	/// <summary>
 	/// Same GUID and DispIds as IDTExtensibility2; the sink helper implements this form.
@@ -127,43 +127,38 @@ namespace MIVIBEX.Interop.MSADDNDR
 	{
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(1)]
-		void OnConnection([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref object[] custom);
+		void OnConnection([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref System.Array custom);
 
 		[DispId(2)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
-		void OnDisconnection([In] ext_DisconnectMode RemoveMode, [In] ref object[] custom);
+		void OnDisconnection([In] ext_DisconnectMode RemoveMode, [In] ref System.Array custom);
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(3)]
-		void OnAddInsUpdate([In] ref object[] custom);
+		void OnAddInsUpdate([In] ref System.Array custom);
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(4)]
-		void OnStartupComplete([In] ref object[] custom);
+		void OnStartupComplete([In] ref System.Array custom);
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(5)]
-		void OnBeginShutdown([In] ref object[] custom);
+		void OnBeginShutdown([In] ref System.Array custom);
 	}
 	/// <summary>
 	/// ComVisible(false) keeps these handler types out of anything exported to COM; they are only
 	/// called from managed code.
 	/// </summary>
-	[TypeLibType((short)16)]
 	[ComVisible(false)]
-	public delegate void _IDTExtensibility2_OnAddInsUpdateEventHandler([In] ref object[] custom);
+	public delegate void _IDTExtensibility2_OnAddInsUpdateEventHandler([In] ref System.Array custom);
 	[ComVisible(false)]
-	[TypeLibType((short)16)]
-	public delegate void _IDTExtensibility2_OnBeginShutdownEventHandler([In] ref object[] custom);
+	public delegate void _IDTExtensibility2_OnBeginShutdownEventHandler([In] ref System.Array custom);
 	[ComVisible(false)]
-	[TypeLibType((short)16)]
-	public delegate void _IDTExtensibility2_OnConnectionEventHandler([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref object[] custom);
+	public delegate void _IDTExtensibility2_OnConnectionEventHandler([In][MarshalAs(UnmanagedType.IDispatch)] object Application, [In] ext_ConnectMode ConnectMode, [In][MarshalAs(UnmanagedType.IDispatch)] object AddInInst, [In] ref System.Array custom);
 	[ComVisible(false)]
-	[TypeLibType((short)16)]
-	public delegate void _IDTExtensibility2_OnDisconnectionEventHandler([In] ext_DisconnectMode RemoveMode, [In] ref object[] custom);
-	[TypeLibType((short)16)]
+	public delegate void _IDTExtensibility2_OnDisconnectionEventHandler([In] ext_DisconnectMode RemoveMode, [In] ref System.Array custom);
 	[ComVisible(false)]
-	public delegate void _IDTExtensibility2_OnStartupCompleteEventHandler([In] ref object[] custom);
+	public delegate void _IDTExtensibility2_OnStartupCompleteEventHandler([In] ref System.Array custom);
 	[GuidAttribute("289E9AF1-4973-11D1-AE81-00A0C90F26F4")]
 	public enum ext_ConnectMode
 	{

@@ -18,7 +18,7 @@ Partial Class UserControlGradient
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents HelpProv As HelpProvider
+    Public WithEvents HelpProv As HelpProvider
 
 
     'NOTE: The following procedure is required by the Windows Form Designer
