@@ -8,11 +8,13 @@ declare -A exe=(
 )
 declare -A servers=(
 )
+. ./stubs/servers.sh
+if [ "$name" = sqlserver ]; then seed_settings; run_sqlserver; fi
 if [ -z "$name" ] || [ -z "${exe[$name]:-}" ]; then
-  echo "usage: bash start.sh NAME [args]; NAME is one of: ${!exe[*]}" >&2; exit 2
+  echo "usage: bash start.sh NAME [args]; NAME is one of: sqlserver ${!exe[*]}" >&2; exit 2
 fi
-for p in mono xvfb-run; do command -v $p >/dev/null 2>&1 || bash test.sh >/dev/null; done
+{ command -v mono && command -v xvfb-run; } >/dev/null 2>&1 || bash test.sh >/dev/null
 [ -f "${exe[$name]}" ] || dotnet build IXRERIA.sln -c Release -nologo -v q -clp:ErrorsOnly || exit 1
 export MONO_IOMAP=all
-if [ -n "${servers[$name]:-}" ]; then . ./stubs/servers.sh; start_servers; trap stop_servers EXIT; fi
+if [ -n "${servers[$name]:-}" ]; then seed_settings; start_servers; trap stop_servers EXIT; fi
 if [ -z "${DISPLAY:-}" ]; then xvfb-run -a mono "${exe[$name]}" "$@"; else mono "${exe[$name]}" "$@"; fi

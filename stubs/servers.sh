@@ -1,0 +1,68 @@
+# Stand-in servers on 127.0.0.1 for the suite's programs and tests; sourced from the repository root by
+# test.sh and start.sh.
+#   SQL Server: stubs/SqlServer (TDS on 127.0.0.1:${IXRERIA_SQLSERVER_PORT:-1433}, SQL Server Browser on UDP 1434),
+#   statement log ${IXRERIA_SQLSERVER_LOG:-/tmp/ixreria-sqlserver.log}, its own output /tmp/ixreria-sqlserver.out.
+# start_servers: starts each stand-in in the background unless its port already answers, and waits for it.
+# stop_servers:  stops the stand-ins that start_servers started.
+# run_sqlserver: runs the SQL Server stand-in alone in the foreground (bash start.sh sqlserver).
+
+SQLSERVER_EXE=stubs/SqlServer/bin/Release/SqlServer.exe
+SQLSERVER_PORT=${IXRERIA_SQLSERVER_PORT:-1433}
+_sqlserver_pid=""
+
+_port_answers() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+
+_build_sqlserver() {
+  [ -f "$SQLSERVER_EXE" ] || dotnet build stubs/SqlServer/SqlServer.vbproj -c Release -nologo -v q -clp:ErrorsOnly >&2
+}
+
+start_servers() {
+  _port_answers "$SQLSERVER_PORT" && return 0
+  _build_sqlserver || return 1
+  mono "$SQLSERVER_EXE" "$SQLSERVER_PORT" >>/tmp/ixreria-sqlserver.out 2>&1 &
+  _sqlserver_pid=$!
+  for _ in $(seq 1 150); do
+    _port_answers "$SQLSERVER_PORT" && return 0
+    kill -0 "$_sqlserver_pid" 2>/dev/null || break
+    sleep 0.1
+  done
+  echo "SQL Server stand-in did not start on 127.0.0.1:$SQLSERVER_PORT (see /tmp/ixreria-sqlserver.out)" >&2
+  return 1
+}
+
+stop_servers() {
+  if [ -n "$_sqlserver_pid" ]; then
+    kill "$_sqlserver_pid" 2>/dev/null
+    wait "$_sqlserver_pid" 2>/dev/null
+    _sqlserver_pid=""
+  fi
+  return 0
+}
+
+run_sqlserver() {
+  _build_sqlserver || return 1
+  exec mono "$SQLSERVER_EXE" "$SQLSERVER_PORT"
+}
+
+# seed_settings: points the suite's own SQL Server settings (029's Registration, Mono's registry under
+# HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, for each value that is empty.
+seed_settings() {
+  python3 - "$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17/sqlserver/values.xml" "$SQLSERVER_PORT" <<'PY'
+import os, sys, xml.etree.ElementTree as ET
+path, port = sys.argv[1], sys.argv[2]
+server = "127.0.0.1" if port == "1433" else "127.0.0.1," + port
+want = {"DefaultServer": server, "DefaultDB": "MelvoTixDemo", "NTAuthentication": "False", "SSPIMode": "False",
+        "SSPI": "", "User": "sa", "SQLPwd": "stand-in",
+        "ConnectionString": "Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;"
+                            "Data Source=" + server + ";Pooling='True'"}
+os.makedirs(os.path.dirname(path), exist_ok=True)
+root = ET.parse(path).getroot() if os.path.exists(path) else ET.Element("values")
+have = {v.get("name"): (v.text or "") for v in root.findall("value")}
+for name, value in want.items():
+    if not have.get(name) and (name not in have or value):
+        for v in root.findall("value"):
+            if v.get("name") == name: root.remove(v)
+        e = ET.SubElement(root, "value", name=name, type="string"); e.text = value
+ET.ElementTree(root).write(path)
+PY
+}
