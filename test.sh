@@ -15,7 +15,8 @@ export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 . ./stubs/servers.sh 2>/dev/null && start_servers
 passed=0; failed=0
-for dll in tests/*/bin/Release/*.Tests.dll; do
+for proj in $(grep -oE 'tests[\\/][^"]+\.(vb|cs)proj' IXRERIA.sln | tr '\\' /); do
+  dll="$(dirname "$proj")/bin/Release/$(basename "${proj%.*}").dll"
   out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi

@@ -2,6 +2,7 @@
 # test.sh and start.sh.
 #   SQL Server: stubs/SqlServer (TDS on 127.0.0.1:${IXRERIA_SQLSERVER_PORT:-1433}, SQL Server Browser on UDP 1434),
 #   statement log ${IXRERIA_SQLSERVER_LOG:-/tmp/ixreria-sqlserver.log}, its own output /tmp/ixreria-sqlserver.out.
+#   SMTP: stubs/Smtp on 127.0.0.1:${IXRERIA_SMTP_PORT:-2525}, mail kept in ${IXRERIA_SMTP_DIR:-/tmp/ixreria-smtp}.
 # start_servers: starts each stand-in in the background unless its port already answers, and waits for it.
 # stop_servers:  stops the stand-ins that start_servers started.
 # run_sqlserver: runs the SQL Server stand-in alone in the foreground (bash start.sh sqlserver).
@@ -9,6 +10,9 @@
 SQLSERVER_EXE=stubs/SqlServer/bin/Release/SqlServer.exe
 SQLSERVER_PORT=${IXRERIA_SQLSERVER_PORT:-1433}
 _sqlserver_pid=""
+SMTP_EXE=stubs/Smtp/bin/Release/Smtp.exe
+SMTP_PORT=${IXRERIA_SMTP_PORT:-2525}
+_smtp_pid=""
 
 _port_answers() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 
@@ -17,6 +21,11 @@ _build_sqlserver() {
 }
 
 start_servers() {
+  if ! _port_answers "$SMTP_PORT"; then
+    [ -f "$SMTP_EXE" ] || dotnet build stubs/Smtp/Smtp.vbproj -c Release -nologo -v q -clp:ErrorsOnly >&2
+    mono "$SMTP_EXE" "$SMTP_PORT" "${IXRERIA_SMTP_DIR:-/tmp/ixreria-smtp}" >>/tmp/ixreria-smtp.out 2>&1 &
+    _smtp_pid=$!
+  fi
   _port_answers "$SQLSERVER_PORT" && return 0
   _build_sqlserver || return 1
   mono "$SQLSERVER_EXE" "$SQLSERVER_PORT" >>/tmp/ixreria-sqlserver.out 2>&1 &
@@ -31,6 +40,7 @@ start_servers() {
 }
 
 stop_servers() {
+  if [ -n "$_smtp_pid" ]; then kill "$_smtp_pid" 2>/dev/null; wait "$_smtp_pid" 2>/dev/null; _smtp_pid=""; fi
   if [ -n "$_sqlserver_pid" ]; then
     kill "$_sqlserver_pid" 2>/dev/null
     wait "$_sqlserver_pid" 2>/dev/null

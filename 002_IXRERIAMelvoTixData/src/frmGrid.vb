@@ -59,6 +59,8 @@ Public Class frmGrid
             ' Closing brackets are doubled so the name stays one quoted identifier; for example,
             ' a]b becomes [a]]b].
             Da = New System.Data.SqlClient.SqlDataAdapter("SELECT * FROM [" & sFill.Replace("]", "]]") & "]", Con)
+            ' The builder writes the UPDATE, INSERT and DELETE that cmdUpdate sends.
+            Dim Cb As New System.Data.SqlClient.SqlCommandBuilder(Da)
             ' Ds keeps each filled table under its own name, so cmdUpdate can find it again by the
             ' name in txtLocation.
             Da.Fill(Ds, sFill)
@@ -110,6 +112,8 @@ Public Class frmGrid
             If tblName.Length = 0 Then Return 'no table specified
             Con = New System.Data.SqlClient.SqlConnection(registration.SqlConstr(registration.TimeOut.[Short]))
             Da = New System.Data.SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, Con)
+            ' The builder writes the UPDATE, INSERT and DELETE that cmdUpdate sends.
+            Dim Cb As New System.Data.SqlClient.SqlCommandBuilder(Da)
             Da.Fill(Ds, tblName)
             With GridControl1
                 .DataSource = Ds.Tables(tblName)

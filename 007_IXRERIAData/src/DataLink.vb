@@ -190,6 +190,7 @@ Public Class DataLink
                         End If
                     End If
                     strServerDataSource = .DataSource
+                    strConToSQLDb = .ConnectionString
                 End With
 
             Else

@@ -768,7 +768,7 @@ Public Class frmDeleteSettings
     End Sub
 
     Private Sub BtnSelecttDataType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelecttDataType.Click
-        UpdateList(dvID_Cur, ListDataType, TxtDataTypeWch, "Data Type", "tblNumCurNames", "CurName", "ID_Cur", "tblDataNumeric", 0)
+        UpdateList(dvID_Cur, ListDataType, TxtDataTypeWch, "Data Type", "tblNumCurNames", "CurName", "tblDataNumeric", "ID_Cur", 0)
     End Sub
 
     Private Sub BtnClearMoneySet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClearMoneySet.Click

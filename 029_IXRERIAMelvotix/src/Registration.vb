@@ -598,7 +598,7 @@ Public Class Registration
     ''' server, database and login settings. Changes to those settings reach this string only
     ''' after WriteSqlConnection runs again.
     ''' </summary>
-    Public Shared Function SqlConstr(ByVal timeout As TimeOut) As String
+    Public Shared Function SqlConstr(Optional ByVal timeout As TimeOut = TimeOut.Normal) As String
         SqlConstr = ""
         Select Case timeout
             Case TimeOut.Short
@@ -671,7 +671,7 @@ Public Class Registration
         End Get
 
     End Property
-    Public Shared Function ConnectionString(ByVal timeOut As TimeOut) As String
+    Public Shared Function ConnectionString(Optional ByVal timeOut As TimeOut = TimeOut.Normal) As String
         Try
             Return ConnectionString(timeOut, "", "")
         Catch ex As Exception
@@ -1650,12 +1650,29 @@ Public Class Registration
     End Property
     ''' <summary>
     ''' Chooses which stored timeout (TimeOutShort, TimeOutMedium or TimeOutLong) is appended as
-    ''' Connect Timeout.
+    ''' Connect Timeout. The other names are the ones callers use for the same three.
     ''' </summary>
     Public Enum TimeOut
         [Short] = 0
         Medium = 1
         [Long] = 2
+        Normal = [Short]
+        Standard = [Short]
+        [Default] = [Short]
+        Fast = [Short]
+        ShortTime = [Short]
+        DBShort = [Short]
+        _System = [Short]
+        Extended = Medium
+        OneMinute = Medium
+        Md1Min = Medium
+        _30MIN = Medium
+        LongRunning = [Long]
+        LongTime = [Long]
+        longTimeout = [Long]
+        DBLong = [Long]
+        taskMaxTimeOut = [Long]
+        None = [Long]
     End Enum
 
 End Class

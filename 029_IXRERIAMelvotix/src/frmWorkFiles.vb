@@ -162,6 +162,25 @@ Public Class frmWorkFiles
     Private Sub GradientButtonSave_Click(sender As Object, e As EventArgs) Handles GradientButtonSave.Click
         SaveChanges()
     End Sub
+    ''' <summary>
+    ''' Stores the paths shown once the work, log and temp folders pass the write test; a server temp
+    ''' path that is the local temp folder is dropped first. Saved is set only when all is stored.
+    ''' </summary>
+    Private Sub SaveChanges()
+        Try
+            If Not (PathHasWriteRights(TextBoxWorkDir.Text) AndAlso PathHasWriteRights(TextBoxLogs.Text) AndAlso PathHasWriteRights(TextBoxTemps.Text)) Then Exit Sub
+            CancelServerDirIfSameLikeTempDir()
+            Registration.WorkPath = TextBoxWorkDir.Text
+            Registration.LogPath = TextBoxLogs.Text
+            Registration.TempPath = TextBoxTemps.Text
+            Registration.TempPathToServer = TextBoxTempServer.Text
+            Registration.TempPathFromServer = TextBoxPathseenfromServer.Text
+            Registration.UseBulkInsert = CheckBoxUseBulkInsert.Checked
+            Saved = True
+        Catch ex As Exception
+            MsgLogBox.MsgBox(ex)
+        End Try
+    End Sub
 
     Private Function PathHasWriteRights(Path As String) As Boolean
         Dim myFile As IO.StreamWriter = Nothing

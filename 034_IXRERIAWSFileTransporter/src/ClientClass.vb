@@ -249,7 +249,8 @@ Public Class WSFileClient
                 .ChunkSize = Me.ChunkSize
                 .LastChunkSent = e.Result.StartChunk
                 .FileSize = Me.FileSize
-                .ChunkData = New Byte(.ChunkSize - 1) {}
+                ' A resume that starts at the last chunk gets only the bytes left in the file.
+                .ChunkData = New Byte(Math.Min(.ChunkSize, .FileSize - .ChunkSize * .LastChunkSent) - 1) {}
             End With
             Dim PosOnStream As Integer = 0
             ' The upload resumes at the chunk boundary the server reports. For StartChunk 2 and
@@ -368,4 +369,8 @@ Public Enum State As Integer
     Dormant = 0
     Uploading = 1
     Paused = 2
+    ' The names that frmFileTransferor (035) uses for the same states.
+    None = Dormant
+    Sending = Uploading
+    Pausing = Paused
 End Enum

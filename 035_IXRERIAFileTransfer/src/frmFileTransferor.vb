@@ -157,7 +157,7 @@ Public Class frmFileTransferor
         AppDomain.CurrentDomain.SetPrincipalPolicy(PrincipalPolicy.WindowsPrincipal)
         LabelDestinationFileName.Text = My.Settings.LastDestinationFileName
         txtFileName.Text = My.Settings.LastFileUploaded
-        txtURL.Text = "https://service.example/webservices/filetransferer.asmx"
+        txtURL.Text = My.Settings.LastURL
         TextBoxUserID.Text = Environment.UserName
         TextBoxPassWord.Text = "PASSWORD_PLACEHOLDER"
         Dim l As Point = My.Settings.Location

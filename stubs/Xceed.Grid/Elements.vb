@@ -69,6 +69,9 @@ Namespace Xceed.Grid
         Public Property DataType As Type = GetType(Object)
         Public Property CellEditor As Object
         Public Property CellViewer As Object
+        Public Property CanBeGrouped As Boolean = True
+        Public Property FormatSpecifier As String = ""
+        Public Property FormatProvider As IFormatProvider
         ''' <summary>True when the values come from a field of the grid's data source.</summary>
         Public Overridable ReadOnly Property IsBound As Boolean
             Get
@@ -291,10 +294,12 @@ Namespace Xceed.Grid
         Public Property CanBeCurrent As Boolean = True
         Public Property CanBeSelected As Boolean = True
         Public Property AllowDrop As Boolean
-        Public Overridable ReadOnly Property IsSelected As Boolean
+        Public Overridable Property IsSelected As Boolean
             Get
                 Return False
             End Get
+            Set(ByVal value As Boolean)
+            End Set
         End Property
         Public Overridable Sub BringIntoView()
         End Sub
@@ -425,9 +430,18 @@ Namespace Xceed.Grid
             RaiseEvent KeyPress(row, e)
         End Sub
 
-        Public Overrides ReadOnly Property IsSelected As Boolean
+        Public Overrides Property IsSelected As Boolean
             Get
                 Return GridControl IsNot Nothing AndAlso GridControl.SelectedRows.Contains(Me)
+            End Get
+            Set(ByVal value As Boolean)
+                If GridControl IsNot Nothing Then GridControl.SelectRow(Me, value)
+            End Set
+        End Property
+
+        Public ReadOnly Property IsCurrent As Boolean
+            Get
+                Return GridControl IsNot Nothing AndAlso GridControl.CurrentRow Is Me
             End Get
         End Property
 

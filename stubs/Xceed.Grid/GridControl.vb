@@ -471,6 +471,8 @@ Namespace Xceed.Grid
                         dc.Tag = col
                         dc.SortMode = DataGridViewColumnSortMode.Programmatic
                         dc.ReadOnly = col.ReadOnly
+                        dc.DefaultCellStyle.Format = col.FormatSpecifier
+                        dc.DefaultCellStyle.FormatProvider = col.FormatProvider
                         If col.DataType IsNot Nothing AndAlso col.DataType IsNot GetType(Object) AndAlso combo Is Nothing Then dc.ValueType = col.DataType
                         m_view.Columns.Add(dc)
                     Next
@@ -547,6 +549,11 @@ Namespace Xceed.Grid
 
         Friend Sub LayoutChanged()
             If m_initCount = 0 Then RefreshRows()
+        End Sub
+
+        Friend Sub SelectRow(ByVal r As DataRow, ByVal selected As Boolean)
+            Dim vr As DataGridViewRow = Nothing
+            If m_viewRows.TryGetValue(r, vr) Then vr.Selected = selected
         End Sub
 
         Friend Sub ShowRow(ByVal r As DataRow)

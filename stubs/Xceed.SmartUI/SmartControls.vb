@@ -7,6 +7,7 @@ Namespace Xceed.SmartUI
     ''' <summary>Base of the SmartUI controls: the items, their images, the selected item.</summary>
     Public MustInherit Class SmartControl
         Inherits UserControl
+        Implements ISupportInitialize
         Private m_selected As SmartItem
         Private m_building As Boolean
 
@@ -19,6 +20,11 @@ Namespace Xceed.SmartUI
         Protected Sub New(ByVal container As IContainer)
             Me.New()
             If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
         Public ReadOnly Property Items As SmartItemCollection

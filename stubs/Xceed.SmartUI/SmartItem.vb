@@ -205,7 +205,7 @@ Namespace Xceed.SmartUI
         Public Shadows Function Add(ByVal text As String) As Integer
             Return Add(New SmartItem(text))
         End Function
-        Public Shadows Sub AddRange(ByVal items As SmartItem())
+        Public Shadows Sub AddRange(ByVal items As Object())
             For Each it As SmartItem In items
                 Adopt(it)
                 MyBase.Add(it)

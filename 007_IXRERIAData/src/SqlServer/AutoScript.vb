@@ -223,7 +223,7 @@ Public Class AutoScript
 
             ' Only the fourth dot-separated part is cut at its first non-digit. A name with fewer
             ' than four parts makes the indexing throw, and the Catch returns 0.
-            For B = 0 To strNumberTosearch(3).Length
+            For B = 0 To strNumberTosearch(3).Length - 1
                 If Not IsNumeric(strNumberTosearch(3)(B)) Then
                     strNumberTosearch(3) = Mid(strNumberTosearch(3), 1, B)
                     Exit For

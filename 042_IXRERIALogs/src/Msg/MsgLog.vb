@@ -23,6 +23,19 @@ Public Class LogFile
         UserDefined
         Scripts
         Addins
+        ' Destinations that callers name; SetDestiny keeps the current file name for them.
+        File
+        FileAndScreen
+        FileAndMsgBox
+        File_And_ConsoleIde
+        Project
+        All
+        Both
+        eFolder
+        eFile
+        SqlOnly
+        InfoEventOnly = 64
+        OutputDebug = 128
     End Enum
 
     Private _LogPath As String
@@ -457,7 +470,7 @@ Public Class MsgOut
                 End If
             End With
         Catch ex As Exception
-            MsgBox(ex.ToString)
+            Interaction.MsgBox(ex.ToString)
             Return MsgBoxResult.Abort
         End Try
 
@@ -486,11 +499,11 @@ Public Class MsgOut
                 Return TempDResults
             Catch ex As Exception
                 TempMsgBox = Nothing
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Catch ex As Exception
-            MsgBox(ex.ToString)
+            Interaction.MsgBox(ex.ToString)
             Return MsgBoxResult.Abort
         End Try
     End Function
@@ -504,17 +517,17 @@ Public Class MsgOut
                 Using TempMsgBox As New frmMsgBox
                     Try
                         TempMsgBox.LogFile = GetFullPath
-                        TempDResults = TempMsgBox.ShowDialog(Text, Nothing)
+                        TempDResults = TempMsgBox.ShowDialog(Text)
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
                         ' After this Catch, execution leaves the Using block without a Return, and
                         ' the function returns 0.
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else
@@ -531,15 +544,15 @@ Public Class MsgOut
                 Using TempMsgBox As New frmMsgBox
                     Try
                         TempMsgBox.LogFile = GetFullPath
-                        TempDResults = TempMsgBox.ShowDialog(Text, MsgBoxStyle, Nothing)
+                        TempDResults = TempMsgBox.ShowDialog(Text, MsgBoxStyle)
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else
@@ -558,11 +571,11 @@ Public Class MsgOut
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else
@@ -579,15 +592,15 @@ Public Class MsgOut
                 Using TempMsgBox As New frmMsgBox
                     Try
                         TempMsgBox.LogFile = GetFullPath
-                        TempDResults = TempMsgBox.ShowDialog(Exception, Nothing)
+                        TempDResults = TempMsgBox.ShowDialog(Exception)
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else
@@ -602,15 +615,15 @@ Public Class MsgOut
                 Using TempMsgBox As New frmMsgBox
                     Try
                         TempMsgBox.LogFile = GetFullPath
-                        TempDResults = TempMsgBox.ShowDialog(Exception, MsgBoxStyle, Nothing)
+                        TempDResults = TempMsgBox.ShowDialog(Exception, MsgBoxStyle)
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else
@@ -630,11 +643,11 @@ Public Class MsgOut
                         WriteLine("User Responded with : " & TempDResults.ToString)
                         Return TempDResults
                     Catch ex As Exception
-                        MsgBox(ex.ToString)
+                        Interaction.MsgBox(ex.ToString)
                     End Try
                 End Using
             Catch ex As Exception
-                MsgBox(ex.ToString)
+                Interaction.MsgBox(ex.ToString)
                 Return MsgBoxResult.Abort
             End Try
         Else

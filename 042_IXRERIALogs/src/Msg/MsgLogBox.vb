@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports Microsoft.Win32
-Imports IXRERIA.Logs.LogFile
+Imports IXRERIA.Logs.Msg.LogFile
 Namespace Msg
     ''' <summary>
     ''' Shared wrapper over a general writer and an error writer, with one error flag for the whole
@@ -68,13 +68,13 @@ Namespace Msg
             Return MsgOut.ShowLog
         End Function
         Public Shared Function MsgBox(ByVal Text As String) As DialogResult
-            Return OutMsg.MsgBox(Text)
+            Return OutMsg.ShowMsg(Text)
         End Function
         Public Shared Function MsgBox(ByVal Text As String, ByVal MsgBoxStyle As MsgBoxStyle) As DialogResult
-            Return OutMsg.MsgBox(Text, MsgBoxStyle)
+            Return OutMsg.ShowMsg(Text, MsgBoxStyle)
         End Function
         Public Shared Function MsgBox(ByVal Text As String, ByVal MsgBoxStyle As MsgBoxStyle, ByVal Title As String) As MsgBoxResult
-            Return OutMsg.MsgBox(Text, MsgBoxStyle, Title)
+            Return OutMsg.ShowMsg(Text, MsgBoxStyle, Title)
         End Function
         Public Shared Function MsgBox(ByVal Ex As Exception, Optional isStopWhenSilent As Boolean = False) As DialogResult
             Try
@@ -83,7 +83,7 @@ Namespace Msg
                 If Not ErrorFound OrElse isStopWhenSilent Then
                     ErrorFound = True
                     ErrMsg.WriteLine(Ex)
-                    Return OutMsg.MsgBox(Ex)
+                    Return OutMsg.ShowMsg(Ex)
                 Else
                     Return DialogResult.OK
                 End If
@@ -97,7 +97,7 @@ Namespace Msg
                 If Not ErrorFound OrElse isStopWhenSilent Then
                     ErrorFound = True
                     ErrMsg.WriteLine(Ex)
-                    Return OutMsg.MsgBox(Ex, MsgBoxStyle)
+                    Return OutMsg.ShowMsg(Ex, MsgBoxStyle)
                 Else
                     Return DialogResult.OK
                 End If
@@ -116,7 +116,7 @@ Namespace Msg
                 If Not ErrorFound OrElse isStopWhenSilent Then
                     ErrorFound = True
                     ErrMsg.WriteLine(Ex)
-                    Return OutMsg.MsgBox(Ex, MsgBoxStyle, Title)
+                    Return OutMsg.ShowMsg(Ex, MsgBoxStyle, Title)
                 Else
                     Return Microsoft.VisualBasic.MsgBoxResult.Ok
                 End If
