@@ -5,6 +5,7 @@ cd "$(dirname "$0")"
 need=""
 command -v mono >/dev/null 2>&1 || need="$need mono-complete"
 command -v xvfb-run >/dev/null 2>&1 || need="$need xvfb"
+command -v gcc >/dev/null 2>&1 || need="$need gcc"
 if [ -n "$need" ]; then
   apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need >/dev/null || exit 1
 fi

@@ -1,144 +1,109 @@
-' The typed DataSet DataSet1 of the data-import settings, used by 002, 006 and 008 and defined in none:
-' written again from the table mappings of their adapters (002 is the lowest of the three parts).
+' Stands in for the typed data set DataSet1 (DataSet1.xsd, which is lost) of the DI settings tables. Its tables
+' and column types are written again from the table mappings and parameters of the data adapters that fill it
+' (008 teldenoGlobal, teldenoWizzard5; 006 frmFunctionWizzard, FrmUINamesWizzard).
+' 002 is the lowest of the parts that use it (002, 006, 008).
 Namespace Global.IXRERIA.DI_Controls
-    <System.ComponentModel.DesignerCategory("code")>
-    Public Class DataSet1
-        Inherits DataSet
-        Public Sub New()
-            DataSetName = "DataSet1"
-            With Tables.Add("tblDI_Functions").Columns
-                .Add("FunctionUserName", GetType(String))
-                .Add("FunctionNesting", GetType(String))
-                .Add("FunctionName", GetType(String))
-                .Add("Prop1", GetType(String))
-                .Add("Prop2", GetType(String))
-                .Add("Prop3", GetType(String))
-            End With
-            With Tables.Add("VWtblDI_Functions").Columns
-                .Add("FunctionUserName", GetType(String))
-            End With
-            With Tables.Add("tblDI_DataFields").Columns
-                .Add("GlobalName", GetType(String))
-                .Add("SourceName", GetType(String))
-                .Add("DataLinkName", GetType(String))
-                .Add("ID_UI_Fields", GetType(Integer))
-                .Add("DataFieldName", GetType(String))
-                .Add("MergeRank", GetType(String))
-                .Add("Location", GetType(String))
-                .Add("Delimiter", GetType(String))
-                .Add("Lenght", GetType(String))
-                .Add("Text", GetType(String))
-                .Add("FunctionUserName", GetType(String))
-                .Add("Mandatory", GetType(String))
-            End With
-            With Tables.Add("tblDI_FldFunction").Columns
-                .Add("DataFieldName", GetType(String))
-                .Add("DestType", GetType(String))
-                .Add("FunctionUserName", GetType(String))
-            End With
-            With Tables.Add("tblDIDateTypes").Columns
-                .Add("ID_DateName", GetType(Integer))
-                .Add("DateName", GetType(String))
-            End With
-            With Tables.Add("tblNumType").Columns
-                .Add("ID_NumType", GetType(Integer))
-                .Add("NumTypeName", GetType(String))
-                .Add("NumTypeCode", GetType(String))
-            End With
-            With Tables.Add("tblNumGroupNames").Columns
-                .Add("ID_Group", GetType(Integer))
-                .Add("GroupName", GetType(String))
-                .Add("GroupCode", GetType(String))
-            End With
-            With Tables.Add("tblNumAcredit").Columns
-                .Add("ID_Acredit", GetType(Integer))
-                .Add("AcreditName", GetType(String))
-            End With
-            With Tables.Add("tblIDXActX").Columns
-                .Add("ID_ActX", GetType(Integer))
-                .Add("ActXName", GetType(String))
-            End With
-            With Tables.Add("tblIDXAccX").Columns
-                .Add("ID_AccX", GetType(Integer))
-                .Add("AccXName", GetType(String))
-            End With
-            With Tables.Add("tblDI_SourceName").Columns
-                .Add("GlobalName", GetType(String))
-                .Add("SourceName", GetType(String))
-                .Add("ID_SourceType", GetType(Integer))
-            End With
-            With Tables.Add("tblDI_Global").Columns
-                .Add("GlobalName", GetType(String))
-            End With
-            With Tables.Add("tblCrCCreateCube").Columns
-                .Add("SetName", GetType(String))
-                .Add("Description", GetType(String))
-            End With
-        End Sub
-        Public ReadOnly Property tblDI_Functions As DataTable
-            Get
-                Return Tables("tblDI_Functions")
-            End Get
-        End Property
-        Public ReadOnly Property VWtblDI_Functions As DataTable
-            Get
-                Return Tables("VWtblDI_Functions")
-            End Get
-        End Property
-        Public ReadOnly Property tblDI_DataFields As DataTable
-            Get
-                Return Tables("tblDI_DataFields")
-            End Get
-        End Property
-        Public ReadOnly Property tblDI_FldFunction As DataTable
-            Get
-                Return Tables("tblDI_FldFunction")
-            End Get
-        End Property
-        Public ReadOnly Property tblDIDateTypes As DataTable
-            Get
-                Return Tables("tblDIDateTypes")
-            End Get
-        End Property
-        Public ReadOnly Property tblNumType As DataTable
-            Get
-                Return Tables("tblNumType")
-            End Get
-        End Property
-        Public ReadOnly Property tblNumGroupNames As DataTable
-            Get
-                Return Tables("tblNumGroupNames")
-            End Get
-        End Property
-        Public ReadOnly Property tblNumAcredit As DataTable
-            Get
-                Return Tables("tblNumAcredit")
-            End Get
-        End Property
-        Public ReadOnly Property tblIDXActX As DataTable
-            Get
-                Return Tables("tblIDXActX")
-            End Get
-        End Property
-        Public ReadOnly Property tblIDXAccX As DataTable
-            Get
-                Return Tables("tblIDXAccX")
-            End Get
-        End Property
-        Public ReadOnly Property tblDI_SourceName As DataTable
-            Get
-                Return Tables("tblDI_SourceName")
-            End Get
-        End Property
-        Public ReadOnly Property tblDI_Global As DataTable
-            Get
-                Return Tables("tblDI_Global")
-            End Get
-        End Property
-        Public ReadOnly Property tblCrCCreateCube As DataTable
-            Get
-                Return Tables("tblCrCCreateCube")
-            End Get
-        End Property
-    End Class
+<System.ComponentModel.DesignerCategory("code"), Serializable()>
+Public Class DataSet1
+    Inherits DataSet
+
+    Private Shared ReadOnly Schema As String() = {
+        "tblDI_Global|GlobalName",
+        "tblDI_SourceName|GlobalName|SourceName|ID_SourceType:Int16",
+        "tblCrCCreateCube|SetName|Description",
+        "tblDI_DataFields|GlobalName|SourceName|DataLinkName|ID_UI_Fields|DataFieldName|MergeRank:Byte|Location:Int16|Delimiter|Lenght:Byte|Text|FunctionUserName|Mandatory:Boolean",
+        "tblDI_UIFields|ID_UI_Fields|ID_AccX:Byte|ID_ActX:Byte|ID_Acredit:Byte|ID_Date:Byte|ID_Group:Byte|ID_NumType:Byte|ID_Cur:Byte|ObsName|RateDate:DateTime",
+        "tblDI_FldFunction|DataFieldName|DestType:Byte|FunctionUserName",
+        "tblDI_Functions|FunctionUserName|FunctionNesting:Byte|FunctionName|Prop1|Prop2|Prop3",
+        "VWtblDI_Functions|FunctionUserName",
+        "tblDIDateTypes|ID_DateName:Byte|DateName",
+        "tblIDXAccX|ID_AccX:Byte|AccXName",
+        "tblIDXActX|ID_ActX:Int16|ActXName",
+        "tblNumAcredit|ID_Acredit:Byte|AcreditName",
+        "tblNumGroupNames|ID_Group:Byte|GroupName|GroupCode",
+        "tblNumType|ID_NumType:Byte|NumTypeName|NumTypeCode"}
+
+    Public Sub New()
+        DataSetName = "DataSet1"
+        For Each def As String In Schema
+            Dim parts As String() = def.Split("|"c)
+            Dim table As DataTable = Tables.Add(parts(0))
+            For Each col As String In parts.Skip(1)
+                Dim nameType As String() = col.Split(":"c)
+                table.Columns.Add(nameType(0), If(nameType.Length > 1, Type.GetType("System." & nameType(1)), GetType(String)))
+            Next
+        Next
+    End Sub
+
+    Public ReadOnly Property tblDI_Global As DataTable
+        Get
+            Return Tables("tblDI_Global")
+        End Get
+    End Property
+    Public ReadOnly Property tblDI_SourceName As DataTable
+        Get
+            Return Tables("tblDI_SourceName")
+        End Get
+    End Property
+    Public ReadOnly Property tblCrCCreateCube As DataTable
+        Get
+            Return Tables("tblCrCCreateCube")
+        End Get
+    End Property
+    Public ReadOnly Property tblDI_DataFields As DataTable
+        Get
+            Return Tables("tblDI_DataFields")
+        End Get
+    End Property
+    Public ReadOnly Property tblDI_UIFields As DataTable
+        Get
+            Return Tables("tblDI_UIFields")
+        End Get
+    End Property
+    Public ReadOnly Property tblDI_FldFunction As DataTable
+        Get
+            Return Tables("tblDI_FldFunction")
+        End Get
+    End Property
+    Public ReadOnly Property tblDI_Functions As DataTable
+        Get
+            Return Tables("tblDI_Functions")
+        End Get
+    End Property
+    Public ReadOnly Property VWtblDI_Functions As DataTable
+        Get
+            Return Tables("VWtblDI_Functions")
+        End Get
+    End Property
+    Public ReadOnly Property tblDIDateTypes As DataTable
+        Get
+            Return Tables("tblDIDateTypes")
+        End Get
+    End Property
+    Public ReadOnly Property tblIDXAccX As DataTable
+        Get
+            Return Tables("tblIDXAccX")
+        End Get
+    End Property
+    Public ReadOnly Property tblIDXActX As DataTable
+        Get
+            Return Tables("tblIDXActX")
+        End Get
+    End Property
+    Public ReadOnly Property tblNumAcredit As DataTable
+        Get
+            Return Tables("tblNumAcredit")
+        End Get
+    End Property
+    Public ReadOnly Property tblNumGroupNames As DataTable
+        Get
+            Return Tables("tblNumGroupNames")
+        End Get
+    End Property
+    Public ReadOnly Property tblNumType As DataTable
+        Get
+            Return Tables("tblNumType")
+        End Get
+    End Property
+End Class
 End Namespace

@@ -119,13 +119,13 @@ Public Class frmSqlEdit
                 ObjCmd = New OleDbCommand(Me.RichTextBox1.Text, ObjConn)
                 ObjConn.Open()
                 ObjRs = ObjCmd.ExecuteReader
-                Dim ss As Data.DataTable
+                Dim ss As System.Data.DataTable
 
                 Dim rowarra
-                Dim dr As Data.DataRow
+                Dim dr As System.Data.DataRow
                 Dim i, J, k As Integer
-                catDS = New Data.DataSet("Clients")
-                ss = New Data.DataTable("Data")
+                catDS = New System.Data.DataSet("Clients")
+                ss = New System.Data.DataTable("Data")
                 ' Add the columns to the table
                 For i = 0 To ObjRs.FieldCount - 1
                     Try
@@ -250,13 +250,13 @@ Public Class frmSqlEdit
                 ObjCmd = New Odbc.OdbcCommand(Me.RichTextBox1.Text, ObjConn)
 
                 ObjRs = ObjCmd.ExecuteReader
-                Dim ss As Data.DataTable
+                Dim ss As System.Data.DataTable
 
                 Dim rowarra
-                Dim dr As Data.DataRow
+                Dim dr As System.Data.DataRow
                 Dim i, J, k As Integer
-                catDS = New Data.DataSet("Clients")
-                ss = New Data.DataTable("Data")
+                catDS = New System.Data.DataSet("Clients")
+                ss = New System.Data.DataTable("Data")
                 ' Add the columns to the table
                 For i = 0 To ObjRs.FieldCount - 1
                     Try

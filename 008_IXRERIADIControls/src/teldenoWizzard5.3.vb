@@ -97,7 +97,7 @@ Partial Public Class teldenoWizzard5
                         .BtnEdit.Enabled = False
                     End If
                 End With
-                RaiseEvent btnEnableEvent(True)
+                RaiseEvent btnEnable(True)
 
             Catch ex As Exception
                 SqlConnection1.Close()
@@ -333,7 +333,7 @@ Partial Public Class teldenoWizzard5
         ComboBoxDelimiter.Enabled = val
 
         ' Raised with True whatever val is.
-        RaiseEvent btnEnableEvent(True)
+        RaiseEvent btnEnable(True)
 
     End Sub
 

@@ -8,9 +8,6 @@ Imports IXRERIA.DI.Mod_RecordSets.modFields
 Partial Public Class teldenoWizzard5
     Inherits IXRERIA.UI.UserControls.UserControlGradient
 
-    Public Property GlobalName As String
-    Public Property SourceName As String
-    Public Property DataLinkName As String
 
     Public Sub DeleteData()
         Dim result As MsgBoxResult = MsgBox("are you sure?", MsgBoxStyle.YesNo)

@@ -33,7 +33,6 @@ Partial Public Class teldenoWizzard5
 
 
    Public Delegate Sub btnEnableEventHandler(ByVal val As Boolean)
-   Public Event btnEnableEvent As btnEnableEventHandler
 
 
 
@@ -182,7 +181,7 @@ Partial Public Class teldenoWizzard5
             .BtnCancel.Enabled = True
          End With
 
-         RaiseEvent btnEnableEvent(False)
+         RaiseEvent btnEnable(False)
 
          ' Locks the tree so the selection cannot move away from the row being edited.
          Me.SmartTreeView1.Enabled = False
@@ -197,7 +196,7 @@ Partial Public Class teldenoWizzard5
          End If
       End Try
 
-      RaiseEvent btnEnableEvent(True)
+      RaiseEvent btnEnable(True)
 
    End Sub
 

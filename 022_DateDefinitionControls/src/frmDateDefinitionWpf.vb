@@ -208,7 +208,7 @@ Class frmDateDefinitionWpf
             Dim ss = String.Concat(myProcess.FileName, Chr(32), myProcess.Arguments)
             Dim batPath = String.Concat(IXRERIA.Melvotix.Registration.WorkPath, "\SetLinkedServersExcel.bat")
             IO.File.WriteAllText(batPath, ss.Replace("%", "%%"))
-            Shell(batPath, vbNormalFocus, False)
+            Interaction.Shell(batPath, vbNormalFocus, False)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally

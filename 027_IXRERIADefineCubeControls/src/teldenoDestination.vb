@@ -314,7 +314,7 @@ Partial Public Class teldenoDestination : Inherits UI.UserControls.UserControlGr
                         TxtCube.Text = TxtCube.Text.Replace("TIK", "")
 
                         TxtCube.Text = TxtCube.Text.Replace("TIK", "FNC")
-                        If StrComp(Right(TxtCube.Text, 3), "FNC", vbTextCompare) = 0 Then
+                        If StrComp(Strings.Right(TxtCube.Text, 3), "FNC", vbTextCompare) = 0 Then
                         Else
                             TxtCube.Text &= "FNC"
                         End If
@@ -323,7 +323,7 @@ Partial Public Class teldenoDestination : Inherits UI.UserControls.UserControlGr
                         CheckBoxAdvanced.Visible = True
                         TxtCube.Text = TxtCube.Text.Replace("FNC", "")
 
-                        If StrComp(Right(TxtCube.Text, 3), "TIK", vbTextCompare) = 0 Then
+                        If StrComp(Strings.Right(TxtCube.Text, 3), "TIK", vbTextCompare) = 0 Then
                         Else
                             TxtCube.Text &= "TIK"
                         End If

@@ -345,7 +345,7 @@ Namespace Xceed.SmartUI.Controls.ToolBar
 
     ''' <summary>A drop-down list of ComboBoxItems on a toolbar, shown as a ToolStripComboBox.</summary>
     Public Class ComboBoxTool
-        Inherits SmartItem
+        Inherits Tool
         Private m_selected As SmartItem
         Private m_combo As ToolStripComboBox
         Public Event SelectedItemChanged As EventHandler

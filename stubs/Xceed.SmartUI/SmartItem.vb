@@ -147,6 +147,21 @@ Namespace Xceed.SmartUI
             End Get
         End Property
 
+        ''' <summary>True when the item is the selected item of its control.</summary>
+        Public Property Selected As Boolean
+            Get
+                Return ParentSmartControl IsNot Nothing AndAlso ParentSmartControl.SelectedItem Is Me
+            End Get
+            Set(ByVal value As Boolean)
+                If ParentSmartControl Is Nothing Then Return
+                If value Then
+                    ParentSmartControl.SelectedItem = Me
+                ElseIf Selected Then
+                    ParentSmartControl.SelectedItem = Nothing
+                End If
+            End Set
+        End Property
+
         ''' <summary>Raises Click, as a click by the user does.</summary>
         Public Sub DoClick()
             OnClick(New SmartItemClickEventArgs(Me))

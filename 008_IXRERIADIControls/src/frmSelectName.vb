@@ -1,0 +1,21 @@
+' frmSelectName is missing from the first commit; written from its callers (FrmWizzard here, 006's
+' FrmUINamesWizzard and frmFunctionWizzard): a dialog that asks for a new name through teldenoInputBox and
+' returns it in strText with DialogResult OK.
+Public Class frmSelectName
+    Inherits IXRERIA.UI.Forms.frmGradient
+
+    Public strText As String
+    Private WithEvents InputBox1 As New teldenoInputBox With {.Dock = DockStyle.Fill}
+
+    Public Sub New(ByVal prompt As String)
+        Text = prompt
+        ClientSize = New Size(580, 90)
+        StartPosition = FormStartPosition.CenterParent
+        Controls.Add(InputBox1)
+    End Sub
+
+    Private Sub InputBox1_evOK() Handles InputBox1.evOK
+        strText = InputBox1.TxtValue
+        DialogResult = DialogResult.OK
+    End Sub
+End Class
