@@ -4,6 +4,7 @@ set -uo pipefail
 cd "$(dirname "$0")"
 name="${1:-}"; shift || true
 declare -A exe=(
+  [net]=033_IXRERIANet/src/bin/Release/IXRERIA.Net.exe
   [localcube]=030_LocalCubeFromText/src/bin/Release/LocalCubeFromText.exe
 )
 declare -A servers=(

@@ -83,12 +83,12 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
-        Public Property ServerQuavelor() As String
+        Public Property ServerBoca() As String
             Get
-                Return CType(Me("ServerQuavelor"),String)
+                Return CType(Me("ServerBoca"),String)
             End Get
             Set
-                Me("ServerQuavelor") = value
+                Me("ServerBoca") = value
             End Set
         End Property
         
@@ -120,9 +120,9 @@ Namespace My
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/webservices/VersionWebService.asmx")>  _
-        Public ReadOnly Property DalbeNix_mivibex2008_melvotix_co_il_VersionInfo() As String
+        Public ReadOnly Property MivibexNet_mivibex2008_melvotix_co_il_VersionInfo() As String
             Get
-                Return CType(Me("DalbeNix_mivibex2008_melvotix_co_il_VersionInfo"),String)
+                Return CType(Me("MivibexNet_mivibex2008_melvotix_co_il_VersionInfo"),String)
             End Get
         End Property
         
@@ -186,9 +186,9 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/webservices/VersionWebService.asmx")>  _
-        Public ReadOnly Property DalbeNix_mivibex2003_melvotix_co_il_VersionInfo() As String
+        Public ReadOnly Property MivibexNet_mivibex2003_melvotix_co_il_VersionInfo() As String
             Get
-                Return CType(Me("DalbeNix_mivibex2003_melvotix_co_il_VersionInfo"),String)
+                Return CType(Me("MivibexNet_mivibex2003_melvotix_co_il_VersionInfo"),String)
             End Get
         End Property
         
