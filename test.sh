@@ -14,11 +14,13 @@ if ! dotnet build IXRERIA.sln -c Release -nologo -v q -clp:ErrorsOnly; then
 fi
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+# The tests write settings to Mono's registry under $HOME: each run starts from an empty one.
+export HOME="$(mktemp -d)"
 . ./stubs/servers.sh 2>/dev/null && start_servers
 passed=0; failed=0
 for proj in $(grep -oE 'tests[\\/][^"]+\.(vb|cs)proj' IXRERIA.sln | tr '\\' /); do
   dll="$(dirname "$proj")/bin/Release/$(basename "${proj%.*}").dll"
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); echo "$out"
+  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')

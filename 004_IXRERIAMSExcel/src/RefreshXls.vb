@@ -317,8 +317,8 @@ Public Class RefreshXls
 
 
     Public Function AddRow(ByVal Name As String, ByVal File As String, ByVal WSheet As Array, Optional ByVal isAdvanced As Boolean = False) As Boolean
-        Dim row As Data.DataRow
-        Dim rows() As Data.DataRow
+        Dim row As DataRow
+        Dim rows() As DataRow
 
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
@@ -364,8 +364,8 @@ Public Class RefreshXls
     End Function
 
     Public Function copyRow(ByVal Name As String, ByVal oldName As String) As Boolean
-        Dim row As Data.DataRow
-        Dim rows() As Data.DataRow
+        Dim row As DataRow
+        Dim rows() As DataRow
 
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
@@ -502,8 +502,8 @@ Public Class RefreshXls
     End Function
 
     Public Function DeleteName(ByVal Name As String) As Boolean
-        Dim row As Data.DataRow
-        Dim rows() As Data.DataRow
+        Dim row As DataRow
+        Dim rows() As DataRow
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 .BeginInit()
@@ -533,8 +533,8 @@ Public Class RefreshXls
     End Function
 
     Public Function ReName(ByVal oldName As String, ByVal NewName As String) As Boolean
-        Dim row As Data.DataRow
-        Dim rows() As Data.DataRow
+        Dim row As DataRow
+        Dim rows() As DataRow
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 .BeginInit()
@@ -564,8 +564,8 @@ Public Class RefreshXls
     End Function
 
     Public Sub ReValueFunction(ByVal Name As String, ByVal File As String, ByVal Value As Boolean, ByVal linkMode As Boolean)
-        Dim row As Data.DataRow
-        Dim rows() As Data.DataRow
+        Dim row As DataRow
+        Dim rows() As DataRow
 
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
@@ -610,7 +610,7 @@ Public Class RefreshXls
         Try
             ' LogSilent is saved above and restored in Finally only under the same
             ' IsRecommendedAlarm condition.
-            If IsRecommendedAlarm Then LogSilent = True
+            If MsgLogBox.IsRecommendedAlarm Then LogSilent = True
             clExcel = New OpenExcel
             ' Reloads from the database first, so the refresh uses the current stored settings
             ' rather than local edits.
@@ -627,7 +627,7 @@ Public Class RefreshXls
             With Me.DsRefreshXls1.tblRefreshXlWSheetDetails
                 Dim u As Integer
                 Dim strCriteria As String
-                Dim rows() As Data.DataRow
+                Dim rows() As DataRow
                 For u = 0 To WSheet.Length - 1
                     fileName = CStr(WSheet(u))
                     Try
@@ -666,7 +666,7 @@ Public Class RefreshXls
             MsgBox(ex, False)
             Throw ex
         Finally
-            If IsRecommendedAlarm Then LogSilent = Alarm
+            If MsgLogBox.IsRecommendedAlarm Then LogSilent = Alarm
             RemoveHandler clExcel.StrInfo, AddressOf clExcel_StrInfo
             clExcel = Nothing
         End Try

@@ -300,7 +300,7 @@ Partial Public Class frmSelectPiv_Func
 			End If
 		End With
 
-		Dim dtb As Data.DataTable
+		Dim dtb As DataTable
 		' Each table's binding is ended so values still held by the binding reach the dataset
 		' before SaveSettings.
 		For Each dtb In RefXls.DsRefreshXls1.Tables

@@ -8,6 +8,9 @@ Imports Xceed.Grid.Editors
 Partial Public Class frmSelectPiv_Func
     Inherits IXRERIA.UI.Forms.frmGradient
 
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
     ''' <summary>
     ''' WithEvents lets handlers in the rest of this partial class attach to these controls through
     ''' Handles clauses.

@@ -139,7 +139,7 @@ Partial Public Class CreateTikIdx
             End If
 
             If xlWb Is Nothing Then
-                Throw New NullReferenceException(FileName & " failed to open", xlWb)
+                Throw New NullReferenceException(FileName & " failed to open", CObj(xlWb))
             End If
 
             xlWb.Activate()

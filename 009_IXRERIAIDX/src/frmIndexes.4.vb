@@ -15,7 +15,6 @@ Imports IXRERIA.LANG.Language
 Partial Public Class frmIndexes
   Inherits System.Windows.Forms.Form
 
-  Private Property CurrentGrid As Xceed.Grid.GridControl
 
 #Region "KeyEvents including Ctrl, F11,Del"
 

@@ -27,7 +27,6 @@ Imports IXRERIA.Logs.Msg
 Partial Public Class frmIndexes
     Inherits System.Windows.Forms.Form
 
-    Private Property CurrentGrid As Xceed.Grid.GridControl
 
 #Region "Grouping Lookups dgCC_Collapsing...Expanding "
 

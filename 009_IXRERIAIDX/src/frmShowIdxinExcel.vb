@@ -59,7 +59,7 @@ Public Class frmShowIdxinExcel
                 Dim Imi As New IXRERIA.IDX.ExportIDX
                 ' Replaces the designer-created dataset with the one returned for SQLDBName; the
                 ' list box still points at the old instance, so it is rebound below.
-                DsLocalSettings1 = Imi(SQLDBName)
+                DsLocalSettings1 = Imi.XmlData(SQLDBName)
                 ListBox1.DataSource = DsLocalSettings1
                 ' The path must stay on tblImExportIDX, because ButtonShow_Click casts each
                 ' selected item to that row type.

@@ -52,7 +52,7 @@ Partial Public Class frmSelect
                 End If
 
 
-                EP = New Measures.CreateMeasures.EditPivot(str, dvDestination(0)("Server"), dvDestination(0)("CubeName"))
+                EP = New Measures.CreateMeasures.EditPivot(str, dvDestination(0)("Server"), CStr(dvDestination(0)("CubeName")))
                 With EP
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         an = .ARRMEAS

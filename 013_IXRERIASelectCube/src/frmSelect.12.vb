@@ -9,7 +9,7 @@ Partial Public Class frmSelect
     ''' <summary>
     ''' Disposes managed resources and then suppresses finalization, since cleanup has already run.
     ''' </summary>
-    Public Shadows Sub Dispose()
+    Public Overloads Sub Dispose()
         Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub

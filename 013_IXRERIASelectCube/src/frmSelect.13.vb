@@ -130,7 +130,7 @@ Partial Public Class frmSelect
     ''' <summary>
     ''' Holds a date format id, its name and a code.
     ''' </summary>
-    Protected Structure StructDateFormat
+    Public Structure StructDateFormat
 #Disable Warning IDE0032 ' Usar campo respaldado automático
         Private Format_Id As Int32
 #Enable Warning IDE0032 ' Usar campo respaldado automático

@@ -390,7 +390,7 @@ Partial Public Class frmSelect
 #End Region
 
 #Region " Refresh Control"
-    Public Sub RefreshControl(ByVal Val As Boolean, ByVal dimMode As Boolean)
+    Public Sub RefreshControl(ByVal Val As Boolean, Optional ByVal dimMode As Boolean = False)
         If dimMode = True Then
             GroupDefinitions.Text = IXRERIA.LANG.Language.ModLang.TXT(dAct, Nothing)
         Else

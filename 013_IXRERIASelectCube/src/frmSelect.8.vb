@@ -13,7 +13,6 @@ Partial Public Class frmSelect
     Inherits System.Windows.Forms.Form
 
     Private WithEvents frmObs As frmIndexes
-    Public Property SetName As String
 
 #Region "Functions___________________________________________"
 

@@ -539,7 +539,7 @@ Public Class MailList
 
                 ' Sizes the target range from A1 to the array's full dimensions. Assigning Value2
                 ' then writes every cell in one call.
-                xlsRg = xlsWs("A1").Resize(str.GetLength(0), str.GetLength(1))
+                xlsRg = xlsWs.Range("A1").Resize(str.GetLength(0), str.GetLength(1))
                 xlsRg.Value2 = str
 
                 ' Lets Save run without Excel prompting the user.
@@ -600,8 +600,8 @@ Public Class MailList
                 xlsWs = xlsSs.ActiveSheet
                 ' End from A1 stops at the first blank cell. A blank header cell ends the columns,
                 ' and a blank cell in column A ends the rows.
-                Dim x As Integer = xlsWs("A1").End(Excel.XlDirection.xlToRight).Column
-                Dim y As Integer = xlsWs("A1").End(Excel.XlDirection.xlDown).Row
+                Dim x As Integer = xlsWs.Range("A1").End(Excel.XlDirection.xlToRight).Column
+                Dim y As Integer = xlsWs.Range("A1").End(Excel.XlDirection.xlDown).Row
 
                 ' Starts at row 2 to skip the header row written by the export. For a header in
                 ' A1:I1 and data through row 4, the range is A2:I4.

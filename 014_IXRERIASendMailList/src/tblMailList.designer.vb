@@ -6,7 +6,7 @@ Partial Public Class MailSettingsDataContext
 	
   #Region "Extensibility Method Declarations"
     
-    Partial Sub OnCreated()
+    Private Partial Sub OnCreated()
     End Sub
     
   #End Region
@@ -78,7 +78,7 @@ Partial Public Class tblMailDefinition
 	
     #Region "Extensibility Method Declarations"
     
-    Partial Sub OnCreated()
+    Private Partial Sub OnCreated()
     End Sub
     
     #End Region
@@ -260,7 +260,7 @@ Partial Public Class tblMailGroup
 	
     #Region "Extensibility Method Declarations"
     
-    Partial Sub OnCreated()
+    Private Partial Sub OnCreated()
     End Sub
     
     #End Region
@@ -356,7 +356,7 @@ Partial Public Class tblMailList
 	
     #Region "Extensibility Method Declarations"
     
-    Partial Sub OnCreated()
+    Private Partial Sub OnCreated()
     End Sub
     
     #End Region

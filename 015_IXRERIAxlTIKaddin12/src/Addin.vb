@@ -150,39 +150,39 @@ Public Class Addin
 
         Select Case control.Id
             Case Is = "OpenMelvotix17"
-                image = Image_Convert(My.Resources.Melvotix.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.Melvotix.ToBitmap)
             Case Is = "OpenTik"
-                image = Image_Convert(My.Resources.Tik.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.Tik.ToBitmap)
             Case Is = "Dimdexes"
-                image = Image_Convert(My.Resources.OpenIdx)
+                image = ImageAxHost.Image_Convert(My.Resources.OpenIdx)
             Case Is = "TikSettings1"
-                image = Image_Convert(My.Resources.Settings)
+                image = ImageAxHost.Image_Convert(My.Resources.Settings)
             Case Is = "TikFunctionWizzardMenu"
-                image = Image_Convert(My.Resources.bmp105)
+                image = ImageAxHost.Image_Convert(My.Resources.bmp105)
             Case Is = "TikNameMenu"
-                image = Image_Convert(My.Resources.bmp110)
+                image = ImageAxHost.Image_Convert(My.Resources.bmp110)
             Case Is = "RecalcAll"
-                image = Image_Convert(My.Resources.Recalc)
+                image = ImageAxHost.Image_Convert(My.Resources.Recalc)
             Case Is = "FixIndexes"
-                image = Image_Convert(My.Resources.Repair)
+                image = ImageAxHost.Image_Convert(My.Resources.Repair)
             Case Is = "AddNewIndexes"
-                image = Image_Convert(My.Resources.bmp104)
+                image = ImageAxHost.Image_Convert(My.Resources.bmp104)
             Case Is = "AddNewOBS"
-                image = Image_Convert(My.Resources.bmp102)
+                image = ImageAxHost.Image_Convert(My.Resources.bmp102)
             Case Is = "MelvoTixPlanMenu"
-                image = Image_Convert(My.Resources.icoPlan.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.icoPlan.ToBitmap)
             Case Is = "MelvoTixHelpMenu"
-                image = Image_Convert(My.Resources.icoHelp.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.icoHelp.ToBitmap)
             Case Is = "NewPivot"
-                image = Image_Convert(My.Resources.ico_table_new.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.ico_table_new.ToBitmap)
             Case Is = "RefreshPivot"
-                image = Image_Convert(My.Resources.ico_table_refresh.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.ico_table_refresh.ToBitmap)
             Case Is = "ChangeConnPivot"
-                image = Image_Convert(My.Resources.ico_table_connection.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.ico_table_connection.ToBitmap)
             Case Is = "AutoPowerPivotRefresh"
-                image = Image_Convert(My.Resources.ico_table_replace.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.ico_table_replace.ToBitmap)
             Case Is = "ClosexlApp"
-                image = Image_Convert(My.Resources.IcoExit.ToBitmap)
+                image = ImageAxHost.Image_Convert(My.Resources.IcoExit.ToBitmap)
         End Select
 
         Return image

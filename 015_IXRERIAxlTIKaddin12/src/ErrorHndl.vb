@@ -53,7 +53,7 @@ Module ErrorHndl
     End Sub
 
     'Display same runtime error text also in attatched text log file
-    Sub PrintToLog(ByVal Text As String, ByRef FileName As String, Optional ByRef bAppend As Boolean = False, Optional ByRef LineLen As Int16 = 80, Optional ByRef SQLMDXparse As Boolean = False)
+    Sub PrintToLog(ByVal Text As String, Optional ByRef FileName As String = "", Optional ByRef bAppend As Boolean = False, Optional ByRef LineLen As Int16 = 80, Optional ByRef SQLMDXparse As Boolean = False)
         Dim LineCharLimit As Int32 = 0
 
         ' Breaks query text at commas, semicolons, tabs and keywords. The match ignores case, so

@@ -22,7 +22,7 @@ Public Class MivibexIndexes
                     xlHost = Nothing
                     xlHost = value
                 Catch ex2 As Exception
-                    Msg.MsgLogBox.MsgBox(ex2, False)
+                    Logs.Msg.MsgLogBox.MsgBox(ex2, False)
                 End Try
             End Try
             ' Install path, settings and strings are reloaded every time the host is set.
@@ -159,7 +159,7 @@ L0:
             GC.Collect()
 
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 
@@ -181,7 +181,7 @@ L0:
                         xlHost = Nothing
                     End If
                 Catch ex As Exception
-                    Msg.MsgLogBox.MsgBox(ex, False)
+                    Logs.Msg.MsgLogBox.MsgBox(ex, False)
                 End Try
             End If
         End If

@@ -29,7 +29,7 @@ Module ModLanguage
         Dim DataSourceStr As String
 
         DataSourceStr = "MDBPath" & "\" & sDbName
-        DBStr = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        DBStr = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & DataSourceStr
         cn.Open(DBStr)
 
@@ -60,7 +60,7 @@ Module ModLanguage
     Sub SetDefLang(ByRef Index As Short)
         Dim DBStr As String
 
-        Dim conMDB As String = Win32ApiRegistration.get_RegStr("MDBPath")
+        Dim conMDB As String = Win32ApiRegistration.RegStr("MDBPath")
 
         If Not FileFuncs.FileExists(conMDB & "\" & sDbName) Then Exit Sub
 
@@ -69,7 +69,7 @@ Module ModLanguage
         Dim DataSourceStr As String
 
         DataSourceStr = conMDB & "\" & sDbName
-        DBStr = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        DBStr = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & DataSourceStr
         cn.Open(DBStr)
 

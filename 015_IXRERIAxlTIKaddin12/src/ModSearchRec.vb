@@ -41,7 +41,7 @@ Module ModSearchRec
         Dim conMDB As Connection
         Dim db As String
 
-        conMDBPath = Win32ApiRegistration.get_RegStr("MDBPath")
+        conMDBPath = Win32ApiRegistration.RegStr("MDBPath")
 
         conMDB = New ConnectionClass
         rsrd = New Recordset
@@ -50,7 +50,7 @@ Module ModSearchRec
             getFieldValue = "En"
             Exit Function
         End If
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & conMDBPath & "\" & myDB
         conMDB.Open(db)
         ' Cursor type 1 (keyset) with lock type 1 (read-only); the recordset is only read.
@@ -98,13 +98,13 @@ Module ModSearchRec
         Dim rsrd As Recordset
         Dim db As String
         Dim ArrVal As Object
-        conMDBPath = Win32ApiRegistration.get_RegStr("MDBPath")
+        conMDBPath = Win32ApiRegistration.RegStr("MDBPath")
         If Not FileFuncs.FileExists(conMDBPath & "\" & myDB) Then Exit Sub
         ReDim ArrVal(UBound(ArrUpd))
 
         conMDB = New ConnectionClass
         rsrd = New Recordset
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & conMDBPath & "\" & myDB
         conMDB.Open(db)
 
@@ -151,10 +151,10 @@ Module ModSearchRec
         Dim db As String
         conMDB = New ConnectionClass
         rsrd = New Recordset
-        conMDBPath = Win32ApiRegistration.get_RegStr("MDBPath")
+        conMDBPath = Win32ApiRegistration.RegStr("MDBPath")
         getFieldValueOneRec = ""
 
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & conMDBPath & "\" & myDB
         conMDB.Open(db)
 
@@ -184,11 +184,11 @@ Module ModSearchRec
     Public Sub updField(ByRef myDB As String, ByRef tbl As String, ByRef fieldSearch As String, _
             ByRef fieldUpd As String, ByRef valueUpd As Object, ByRef valueSearch As Short)
 
-        Dim conMDBPath As String = Win32ApiRegistration.get_RegStr("MDBPath")
+        Dim conMDBPath As String = Win32ApiRegistration.RegStr("MDBPath")
         Dim objConnection As Connection = New ConnectionClass()
         Dim db As String
         Dim cmd As Command = New CommandClass
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & ";Data Source=" & conMDBPath & "\" & myDB
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & ";Data Source=" & conMDBPath & "\" & myDB
         objConnection.Open(db)
         cmd.let_ActiveConnection(objConnection)
 
@@ -207,12 +207,12 @@ Module ModSearchRec
     ''' widen the match; without them only equal values go.
     ''' </summary>
     Public Sub DelRecords(ByRef myDB As String, ByRef tbl As String, ByRef fieldSearch As String, ByRef valueSearch As Object)
-        Dim conMDBPath As String = Win32ApiRegistration.get_RegStr("MDBPath")
+        Dim conMDBPath As String = Win32ApiRegistration.RegStr("MDBPath")
         Dim objConnection As Connection = New ConnectionClass
         Dim db As String
         Dim cmd As Command = New CommandClass
 
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
                 ";Data Source=" & conMDBPath & "\" & myDB
         objConnection.Open(db)
 
@@ -235,14 +235,14 @@ Module ModSearchRec
             ByRef fieldSearch2 As String, ByRef ValSearch As Object, ByRef fieldName As String, _
             ByRef seachFor As Object) As Object
 
-        Dim conMDBPath As String = Win32ApiRegistration.get_RegStr("MDBPath")
+        Dim conMDBPath As String = Win32ApiRegistration.RegStr("MDBPath")
         Dim conMDB As Connection = New ConnectionClass
         Dim rsrd As Recordset = New Recordset
         Dim db As String
 
         getFieldValue2 = False
 
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & conMDBPath & "\" & myDB
         conMDB.Open(db)
 
@@ -274,11 +274,11 @@ Module ModSearchRec
     Public Sub updField1(ByRef myDB As String, ByRef tbl As String, ByRef fieldSearch As String, _
     ByRef fieldUpd As String, ByRef valueUpd As Object, ByRef valueSearch As Object)
 
-        Dim conMDBPath As String = Win32ApiRegistration.get_RegStr("MDBPath")
+        Dim conMDBPath As String = Win32ApiRegistration.RegStr("MDBPath")
         Dim objConnection As Connection = New ConnectionClass
         Dim db As String
         Dim cmd As Command = New CommandClass
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
                 ";Data Source=" & conMDBPath & "\" & myDB
         objConnection.Open(db)
 
@@ -307,12 +307,12 @@ Module ModSearchRec
         Dim rsrd As Recordset
         Dim db As String
         Dim i As Short
-        conMDBPath = Win32ApiRegistration.get_RegStr("MDBPath")
+        conMDBPath = Win32ApiRegistration.RegStr("MDBPath")
 
         ReDim ArrData(0)
         conMDB = New ConnectionClass
         rsrd = New Recordset
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & conMDBPath & "\" & myDB
         conMDB.Open(db)
 
@@ -351,11 +351,11 @@ Module ModSearchRec
         Dim rsrd As Recordset
         Dim db As String
 
-        conMDBPath = Win32ApiRegistration.get_RegStr("MDBPath")
+        conMDBPath = Win32ApiRegistration.RegStr("MDBPath")
 
         conMDB = New ConnectionClass
         rsrd = New Recordset
-        db = "Provider=Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        db = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
                     ";Data Source=" & conMDBPath & "\" & myDB
 1:      conMDB.Open(db)
 2:      rsrd.Open("SELECT * FROM " & tbl & " WHERE Convertion=0", conMDB, 1, 1)

@@ -52,8 +52,8 @@ Partial Module TiKIndexes
 
     Public Sub Set_numformat_of_system()
 
-        Dim con1 As Object = Globals.Settings.ChesLen
-        Dim pan1 As Object = Globals.Settings.PalLen
+        Dim con1 As Object = Globals_Renamed.Settings.ChesLen
+        Dim pan1 As Object = Globals_Renamed.Settings.PalLen
         ' Con_type is set to 8 just before the Select, so only Case 8 runs and the other cases are
         ' never reached here.
         Tik9Globals.Con_type = 8 'For Config1.INI

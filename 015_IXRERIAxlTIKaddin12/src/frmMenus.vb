@@ -24,7 +24,7 @@ Friend Class frmMenus
         On Error Resume Next
 		Dim mb = xlHost.CommandBars(MELVOTIXCONTROLNAME)
 		If mb Is Nothing Then
-            Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
+            Logs.Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
 			Close()
 			FillList = Nothing
 			Exit Function
@@ -132,7 +132,7 @@ Friend Class frmMenus
 
 		Dim melvotixMenu = xlHost.CommandBars(MELVOTIXCONTROLNAME)
 		If melvotixMenu Is Nothing Then
-            Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
+            Logs.Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
 			Close()
 			Return
 		End If
@@ -174,7 +174,7 @@ Friend Class frmMenus
 
 		Dim melvotixMenu = xlHost.CommandBars(MELVOTIXCONTROLNAME)
 		If melvotixMenu Is Nothing Then
-            Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
+            Logs.Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
 			Close()
 			Return
 		End If
@@ -217,7 +217,7 @@ Friend Class frmMenus
 
         Dim melvotixMenu = xlHost.CommandBars(MELVOTIXCONTROLNAME)
         If melvotixMenu Is Nothing Then
-            Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
+            Logs.Msg.MsgLogBox.MsgBox("MelvoTix Menu Is Nothing")
             Close()
             Return
         End If

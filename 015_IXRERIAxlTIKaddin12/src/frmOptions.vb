@@ -226,8 +226,8 @@ Partial Public Class frmOptions
 
     Private Sub btnCopySettings_Click(sender As Object, e As EventArgs) Handles btnCopySettings.Click
         Dim sNETDSPath, sVB6DBPath As Object
-        sNETDSPath = Registration.WorkPath & "\CubToTikNet.mdb"
-        sVB6DBPath = Registration.WorkPath & "\CubToTik.mdb"
+        sNETDSPath = Melvotix.Registration.WorkPath & "\CubToTikNet.mdb"
+        sVB6DBPath = Melvotix.Registration.WorkPath & "\CubToTik.mdb"
 
         ' The source database is copied over the target. If the source is missing, nothing happens
         ' and no message is shown.

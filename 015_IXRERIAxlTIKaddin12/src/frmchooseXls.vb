@@ -27,7 +27,7 @@ Friend Class FrmChooseXls
 
             With ListObs
                 If .SelectedItems.Count = 0 Then
-                    Msg.MsgLogBox.MsgBox("Please select at least one file")
+                    Logs.Msg.MsgLogBox.MsgBox("Please select at least one file")
                     Exit Sub
                 End If
                 For Each x As xls.Workbook In xlHost.Workbooks
@@ -83,7 +83,7 @@ Friend Class FrmChooseXls
                 .ScreenUpdating = True
             End With
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
             ' Exit Sub inside the Try still runs this Finally, so the dialog closes on every path,
             ' including after the no-selection message.
@@ -143,7 +143,7 @@ Friend Class FrmChooseXls
             Next
             IO.File.WriteAllLines(strDbPath & "\" & xmlDataSetFile, FileSets)
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
     Public Sub SetData()
@@ -153,7 +153,7 @@ Friend Class FrmChooseXls
             ' one is absent, and it is left in place.
             If Not IO.File.Exists(strIniPath & "\" & xmlDataSetFile) Then
                 If Not IO.File.Exists(strIniPath & "\" & xmlDataSetFileOld) Then
-                    Msg.MsgLogBox.MsgBox("No Index\Meta data settings found in" & strIniPath & "\" & xmlDataSetFile & vbNewLine & vbNewLine & " Please Check your Settings")
+                    Logs.Msg.MsgLogBox.MsgBox("No Index\Meta data settings found in" & strIniPath & "\" & xmlDataSetFile & vbNewLine & vbNewLine & " Please Check your Settings")
                     Exit Sub
                 Else
                     UpdateC5MivibexSetsxmlToC17format()
@@ -178,10 +178,10 @@ Friend Class FrmChooseXls
             Catch ex As Exception
                 xmlRoot = Nothing
                 xmlDoc = Nothing
-                Msg.MsgLogBox.MsgBox(ex, False)
+                Logs.Msg.MsgLogBox.MsgBox(ex, False)
             End Try
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 
@@ -212,7 +212,7 @@ Friend Class FrmChooseXls
                         If FileFuncs.FileExists(RsMany.Fields(2).Value) And Len(Trim(RsMany.Fields(2).Value)) > 0 Then
                             .Items.Add(RsMany.Fields(2).Value)
                         ElseIf Len(Trim(RsMany.Fields(2).Value)) > 0 Then
-                            Msg.MsgLogBox.MsgBox(ModLanguage.LoadString(1271), MsgBoxStyle.Critical, My.Application.Info.AssemblyName)
+                            Logs.Msg.MsgLogBox.MsgBox(ModLanguage.LoadString(1271), MsgBoxStyle.Critical, My.Application.Info.AssemblyName)
                         End If
                     End If
                     RsMany.MoveNext()

@@ -140,7 +140,7 @@ ERR_:       ErrMsg(, " btnChangeSourcePivotOlap_Click", "xltikMenu")
 
     Private Sub btnOpenTMK_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) _
         Handles btnOpenTMK.Click
-        Msg.MsgLogBox.MsgBox("Under Construction")
+        Logs.Msg.MsgLogBox.MsgBox("Under Construction")
     End Sub
 
     Private Sub btnPasteAnafim_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) _
@@ -215,7 +215,7 @@ ERR_:       Exit Sub
             N.Show()
 
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex)
+            Logs.Msg.MsgLogBox.MsgBox(ex)
         Finally
             ' Clearing N does not close the form already shown.
             N = Nothing
@@ -438,11 +438,11 @@ ERR_:       ErrMsg(, "btnShowPivotOlap_Click", "xltikMenu")
                     End If
 
                 Catch ex As Exception
-                    Msg.MsgLogBox.MsgBox(ex)
+                    Logs.Msg.MsgLogBox.MsgBox(ex)
                 End Try
             End If
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex)
+            Logs.Msg.MsgLogBox.MsgBox(ex)
         Finally
             Try
                 Fini(False, True)
@@ -606,7 +606,7 @@ ERR_:       ErrMsg(, "btnShowPivotOlap_Click", "xltikMenu")
 
 
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
             ' This runs on every path, including after the Fini(Nothing, False) above on the
             ' success path.
@@ -722,7 +722,7 @@ L1:         PrintToLog("AddButTotikolapbar")
 
         Catch ex As Exception
             Fini(False, True)
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
             ' On any failure the caller gets Nothing, and the WithEvents field it assigns
             ' stays unhooked.
             BarBut = Nothing
@@ -764,7 +764,7 @@ L0:         PrintToLog("addpivot cell menu")
             End If
 
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
             Return Nothing
         End Try
 
@@ -787,7 +787,7 @@ L0:         PrintToLog("addpivot cell menu")
                         Dim pic1 As stdole.IPictureDisp = ImageAxHost.Image_Convert(bm)
                         .Picture = pic1
                     Catch ex As Exception
-                        Msg.MsgLogBox.LogWrite(ex)
+                        Logs.Msg.MsgLogBox.LogWrite(ex)
                     End Try
                 Else
 6:                      .FaceId = FaceId
@@ -1003,7 +1003,7 @@ L0:         PrintToLog("addpivot cell menu")
             System.GC.Collect()
             System.GC.WaitForPendingFinalizers()
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
 
     End Sub
@@ -1065,7 +1065,7 @@ L0:         PrintToLog("addpivot cell menu")
         Catch ex As Exception
             Try
             Catch ey As Exception
-                Msg.MsgLogBox.MsgBox(ey, False)
+                Logs.Msg.MsgLogBox.MsgBox(ey, False)
             End Try
         End Try
     End Sub
@@ -1099,7 +1099,7 @@ L0:         PrintToLog("addpivot cell menu")
                                 cmdBut.Enabled = True
 
                             Catch ex As Exception
-                                Msg.MsgLogBox.LogWrite(ex)
+                                Logs.Msg.MsgLogBox.LogWrite(ex)
                             End Try
 
                         End If
@@ -1108,7 +1108,7 @@ L0:         PrintToLog("addpivot cell menu")
                 Next
             End If
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
 
     End Sub
@@ -1307,7 +1307,7 @@ L0:         PrintToLog("addpivot cell menu")
             Case 10
 3:                  AddMenuPopup = ComBar.Parent.FindControl(, , Tag, , True)
             Case Else
-                Msg.MsgLogBox.MsgBox(ComBar.Type)
+                Logs.Msg.MsgLogBox.MsgBox(ComBar.Type)
         End Select
         If AddMenuPopup Is Nothing Then
             ' A Before of 0 or beyond the control count appends at the end. Otherwise the
@@ -1356,7 +1356,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                 Case 10
 3:                      MenuItem = MenuPopUp.Parent.FindControl(MsoControlType.msoControlButton, , Tag, , True)
                 Case Else
-                    Msg.MsgLogBox.MsgBox(MenuPopUp.Type)
+                    Logs.Msg.MsgLogBox.MsgBox(MenuPopUp.Type)
             End Select
             If MenuItem Is Nothing Then
                 If Before = 0 Or Before > MenuPopUp.Controls.Count Then
@@ -1387,7 +1387,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                         Dim pic1 As stdole.IPictureDisp = ImageAxHost.Image_Convert(bm)
                         .Picture = pic1
                     Catch ex As Exception
-                        Msg.MsgLogBox.LogWrite(ex)
+                        Logs.Msg.MsgLogBox.LogWrite(ex)
                     End Try
                 Else
 9:                      Select Case FaceId
@@ -1398,7 +1398,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                                 Dim picExit As stdole.IPictureDisp = ImageAxHost.Image_Convert(bmExit)
                                 .Picture = picExit
                             Catch ex As Exception
-                                Msg.MsgLogBox.LogWrite(ex)
+                                Logs.Msg.MsgLogBox.LogWrite(ex)
                             End Try
                         Case Else
                             .FaceId = FaceId
@@ -1424,7 +1424,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
         Catch ex As Exception
             ' On error a message is shown and whatever MenuItem holds, possibly Nothing, is
             ' returned.
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
         Return MenuItem
     End Function
@@ -1482,7 +1482,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                 Case 10
                     MenuItem = MenuPopUp.Parent.FindControl(MsoControlType.msoControlButton, , Tag, , True)
                 Case Else
-                    Msg.MsgLogBox.MsgBox(MenuPopUp.Type)
+                    Logs.Msg.MsgLogBox.MsgBox(MenuPopUp.Type)
             End Select
             If MenuItem Is Nothing Then
                 If Before = 0 Or Before > MenuPopUp.Controls.Count Then
@@ -1505,7 +1505,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                         Dim pic1 As stdole.IPictureDisp = ImageAxHost.Image_Convert(bm)
                         .Picture = pic1
                     Catch ex As Exception
-                        Msg.MsgLogBox.LogWrite(ex)
+                        Logs.Msg.MsgLogBox.LogWrite(ex)
                     End Try
                 Else
                     .FaceId = FaceId
@@ -1525,7 +1525,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                 End Try
             End With
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
         Return MenuItem
     End Function
@@ -1561,7 +1561,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
     Private Sub btnCloseXlapp_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) _
         Handles btnCloseXlapp.Click
         Try
-            If Msg.MsgLogBox.MsgBox("Do you want close all Excel processes?", MsgBoxStyle.YesNo, "Force kill all Excel related") = MsgBoxResult.Yes Then
+            If Logs.Msg.MsgLogBox.MsgBox("Do you want close all Excel processes?", MsgBoxStyle.YesNo, "Force kill all Excel related") = MsgBoxResult.Yes Then
                 Try
                     ' This matches names that begin with "microsoft excel" or end in "excel",
                     ' ignoring case, so the host Excel's own process is among them.
@@ -1588,7 +1588,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                 xlHost.Application.Quit()
             End If
         Catch ex As Exception
-            Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 

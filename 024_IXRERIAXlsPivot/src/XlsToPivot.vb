@@ -32,7 +32,7 @@ Public Class XlsToPivot
                 xlApp.Workbooks.Add(1)
             Catch ex1 As Exception
                 MsgLogBox.MsgBox(ex1, False)
-                Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+                If Runtime.InteropServices.Marshal.IsComObject(xlApp) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
                 xlApp = Nothing
                 System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Culture)
                 Return 1000
@@ -157,7 +157,7 @@ Public Class XlsToPivot
            MessageBoxButtons.OK, _
            MessageBoxIcon.Exclamation)
 
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+            If Runtime.InteropServices.Marshal.IsComObject(xlApp) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
             xlApp = Nothing
             System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Culture)
             Return 500
@@ -262,7 +262,7 @@ Public Class XlsToPivot
 
 
                 If Not PivotTable1 Is Nothing Then
-                    Runtime.InteropServices.Marshal.FinalReleaseComObject(PivotTable1)
+                    If Runtime.InteropServices.Marshal.IsComObject(PivotTable1) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(PivotTable1)
                     PivotTable1 = Nothing
                 End If
             End If
@@ -276,7 +276,7 @@ Public Class XlsToPivot
                     xlApp.Quit()
                     System.Threading.Thread.Sleep(1000)
                 End If
-                Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+                If Runtime.InteropServices.Marshal.IsComObject(xlApp) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
                 xlApp = Nothing
             End If
             System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Culture)
@@ -292,7 +292,7 @@ Public Class XlsToPivot
         Sheet = Nothing
         wb = Nothing
         System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Culture)
-        Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+        If Runtime.InteropServices.Marshal.IsComObject(xlApp) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
         xlApp = Nothing
         Return 0
     End Function

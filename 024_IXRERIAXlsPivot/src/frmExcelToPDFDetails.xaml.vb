@@ -28,7 +28,7 @@ Partial Public Class frmExcelToPDFDetails
 
     End Sub
     Private pdfDC As DcExcelToPDF
-    Private WithEvents updateRecord
+    Private WithEvents updateRecord As Object
     Public Sub loadDAta()
         Try
             ' An empty string is an empty sequence of characters, so the grid shows no rows until
@@ -229,7 +229,7 @@ Partial Public Class frmExcelToPDFDetails
             End With
 
             Dim msetResultRecord = (From p In pdfDC.tblConvertToPDFDetails Select p)
-            Dim idGroupResult = (From p In pdfDC.tblConvertToPDFHeaders Where p.SetName = mastergroup Select p).ToList
+            Dim idGroupResult = (From p In pdfDC.tblConvertToPDFDetails Where p.SetName = mastergroup Select p).ToList
 
             If idGroupResult.Count > 0 Then
                 If MessageBox.Show("Group " & mastergroup & " Exists. Overwrite?", "Esisting group ", MessageBoxButton.YesNo) = Windows.MessageBoxResult.Yes Then

@@ -8,7 +8,7 @@ Public Class frmSelectMeasToPivot
 #End Region
 
 #Region "XML CubeList"
-    Const xmlFilename As String = "CubeList.xml "
+    Const xmlFilename As String = "CubeList.xml"
     Dim xmlFilePath As String
 #End Region
 

@@ -8,7 +8,7 @@ Imports IXRERIA.Logs
 ''' Select cube from list, create new cube connection, delete cube.
 ''' </summary>
 Public Class frmStart
-    Private Const xmlFilename As String = "CubeList.xml "
+    Private Const xmlFilename As String = "CubeList.xml"
     Private xmlFilePath As String
     Private strXmlPath As String
 

@@ -3,7 +3,7 @@ Imports ADODB
 Imports System.IO
 Public Class frm_Measure
     Inherits IXRERIA.UI.Forms.frmGradient
-    Private ClCubeDef As IXRERIA.CubSettings.ClDataSettings
+    Private ClCubeDef As ClDataSettings
 
     ''' <summary>
     ''' Only the overload taking ClDataSettings sets ClCubeDef, which FrmMeasure_Load dereferences.
@@ -69,7 +69,7 @@ Public Class frm_Measure
     ''' </summary>
     ''' <remarks></remarks>
     <CLSCompliant(False)> _
-    Public Sub New(ByVal ClDef As IXRERIA.CubSettings.ClDataSettings)
+    Public Sub New(ByVal ClDef As ClDataSettings)
 
         Xceed.SmartUI.Licenser.LicenseKey = "XXXXX-XXXXX-XXXXX-XXXX"
 

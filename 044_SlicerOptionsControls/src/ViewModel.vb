@@ -9,7 +9,7 @@ Imports IXRERIA.Logs.Msg
 Imports Ker = System.Runtime.InteropServices
 Imports Win = System.Windows
 Imports Xl = Microsoft.Office.Interop.Excel
-Imports Ms = Microsoft.Office.Core
+Imports Mso = Microsoft.Office.Core
 
 
 ''' <summary>
@@ -854,7 +854,7 @@ Public Class ViewModel
                     Me.Columns = BaseSlicer.NumberOfColumns
 
                     ' Only msoTrue reads as True. Any other tri-state value reads as False.
-                    Me.LockAspectRatio = BaseSlicer.Shape.LockAspectRatio = Ms.MsoTriState.msoTrue
+                    Me.LockAspectRatio = BaseSlicer.Shape.LockAspectRatio = Mso.MsoTriState.msoTrue
                     ' After a match, exactly one placement flag is True. This matches the
                     ' priority order the commands use when writing placement back.
                     Select Case BaseSlicer.Shape.Placement

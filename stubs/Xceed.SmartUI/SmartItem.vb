@@ -127,13 +127,19 @@ Namespace Xceed.SmartUI
             End Set
         End Property
 
-        ''' <summary>The position of the item among its parent's items.</summary>
-        Public ReadOnly Property Index As Integer
+        ''' <summary>The position of the item among its parent's items; setting it moves the item there (006's frmFunctionWizzard).</summary>
+        Public Property Index As Integer
             Get
                 If ParentItem IsNot Nothing Then Return ParentItem.Items.IndexOf(Me)
                 If OwnerControl IsNot Nothing Then Return OwnerControl.Items.IndexOf(Me)
                 Return -1
             End Get
+            Set(ByVal value As Integer)
+                Dim items = If(ParentItem IsNot Nothing, ParentItem.Items, If(OwnerControl IsNot Nothing, OwnerControl.Items, Nothing))
+                If items Is Nothing OrElse value < 0 OrElse value >= items.Count Then Return
+                items.Remove(Me)
+                items.Insert(value, Me)
+            End Set
         End Property
 
         ''' <summary>The control that shows the item (through its parents).</summary>

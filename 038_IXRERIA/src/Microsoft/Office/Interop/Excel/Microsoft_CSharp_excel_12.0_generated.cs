@@ -10,7 +10,7 @@ namespace Microsoft.Office.Interop.Excel {
             /// Template to get one blank worksheet.
             /// </summary>
             [global::System.Runtime.InteropServices.DispIdAttribute(181)]
-            [global::System.Runtime.InteropServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             [return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Interface)]
             [global::System.Runtime.InteropServices.LCIDConversionAttribute(1)]
             Microsoft.Office.Interop.Excel.Workbook Add([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Struct)] [global::System.Runtime.InteropServices.OptionalAttribute()] object Template) ;
@@ -23,7 +23,7 @@ namespace Microsoft.Office.Interop.Excel {
             int Count
             {
                 [global::System.Runtime.InteropServices.DispIdAttribute(118)]
-                [global::System.Runtime.InteropServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+                [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
                 get ;
             }
             
@@ -35,7 +35,7 @@ namespace Microsoft.Office.Interop.Excel {
             [global::System.Runtime.CompilerServices.IndexerNameAttribute("_Default")]
             Microsoft.Office.Interop.Excel.Workbook this[[global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Struct)] object Index] {
                 [global::System.Runtime.InteropServices.DispIdAttribute(0)]
-                [global::System.Runtime.InteropServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+                [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
                 [return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Interface)]
                 get ;
             }

@@ -1,0 +1,142 @@
+Imports System.IO
+Imports System.Reflection
+Imports ClosedXML.Excel
+Imports IXRERIA.MSExcel
+Imports IXRERIA.Melvotix
+
+''' <summary>
+''' The Excel-side jobs (004, 037, 038, 046) on workbooks that the tests write, through the Excel stand-in
+''' (.xlsx files read and written by ClosedXML) and the SQL Server stand-in.
+''' </summary>
+Public Class ExcelTests
+    Inherits StandInTest
+
+    Implements IDisposable
+    Private ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "excel-tests-" & Guid.NewGuid.ToString("N"))).FullName
+
+    Public Shadows Sub Dispose() Implements IDisposable.Dispose
+        MyBase.Dispose()
+        Directory.Delete(Dir, True)
+    End Sub
+
+    ''' <summary>Writes a workbook with the named sheets; a sheet's print titles are rows 1 to its number.</summary>
+    Private Function Book(ByVal name As String, ParamArray sheets As String()) As String
+        Dim file = Path.Combine(Dir, name)
+        Using wb As New XLWorkbook()
+            For i = 0 To sheets.Length - 1
+                Dim ws = wb.AddWorksheet(sheets(i))
+                ws.Cell(1, 1).Value = sheets(i)
+                ws.PageSetup.SetRowsToRepeatAtTop(1, i + 1)
+            Next
+            wb.SaveAs(file)
+        End Using
+        Return file
+    End Function
+
+    Private Shared Function Member(ByVal target As Object, ByVal name As String) As Object
+        Dim f = target.GetType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        Return If(f IsNot Nothing, f.GetValue(target), target.GetType.GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target))
+    End Function
+
+    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Dim t = If(TypeOf target Is Type, CType(target, Type), target.GetType)
+        Dim m = t.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
+        Return m.Invoke(If(TypeOf target Is Type, Nothing, target), args)
+    End Function
+
+    <Fact>
+    Public Sub SelectPivFunc_SavesASetOfAWorkbooksSheets()
+        Dim file = Book("set.xlsx", "Sales", "Costs")
+        Using f As New frmSelectPiv_Func
+            f.Show()
+            Dim sheets As Array = Nothing
+            f.GetListSheets(file, sheets)
+            Assert.Contains("Sales", sheets.Cast(Of String))
+            Assert.Contains("Costs", sheets.Cast(Of String))
+            CType(Member(f, "RefXls"), RefreshXls).AddRow("Monthly", file, sheets, True)
+            Dim log = Statements(Sub() Invoke(f, "TaskSave_Click", Nothing, Nothing))
+            Assert.Equal(sheets.Length, log.Count(Function(l) l.Contains("INSERT INTO tblRefreshXlWSheetDetails") AndAlso l.Contains(file)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefreshSheets_OpensRefreshesAndSavesTheWorkbookOfASet()
+        Dim book1 = Book("refresh.xlsx", "Data")
+        Dim before = File.GetLastWriteTimeUtc(book1)
+        Threading.Thread.Sleep(1100)
+        Using refXls As New RefreshXls
+            refXls.AddRow("Daily", book1, {"Data"}, True)
+            Dim rows = refXls.DsRefreshXls1.tblRefreshXlWSheetDetails.Select("Name = 'Daily'")
+            Assert.True(CBool(Invoke(New OpenExcel, "RefreshSheets", New Object() {rows})))
+        End Using
+        Assert.True(File.GetLastWriteTimeUtc(book1) > before)
+        Using wb As New XLWorkbook(book1)
+            Assert.Equal("Data", wb.Worksheet("Data").Cell(1, 1).GetString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefreshData_ASetWithNoFiles_Throws()
+        Dim failed As New List(Of String)
+        Using refXls As New RefreshXls
+            Dim ex = Assert.ThrowsAny(Of Exception)(Function() refXls.RefreshData("NoSuchSet", failed))
+            Assert.Contains("No files found to refresh in 'NoSuchSet'", ex.Message)
+        End Using
+        Assert.Empty(failed)
+    End Sub
+
+    <Fact>
+    Public Sub GetSheetNamesPlan_ListsTheSheetsAndStoresThemInThePlan()
+        Dim file = Book("plan.xlsx", "North", "South")
+        Dim names As Array = Nothing
+        Dim log = Statements(Sub() names = New OpenExcel().GetSheetNamesPlan(file))
+        Assert.Equal({"North", "South"}, names.Cast(Of String))
+        Assert.Contains(log, Function(l) l.Contains("INSERT INTO [tblRefreshPlan]") AndAlso l.Contains("North"))
+        Assert.Contains(log, Function(l) l.Contains("INSERT INTO [tblRefreshPlan]") AndAlso l.Contains("South"))
+    End Sub
+
+    <Fact>
+    Public Sub GetSheetNamesPlan_AMissingWorkbook_GivesNothing()
+        Assert.Null(New OpenExcel().GetSheetNamesPlan(Path.Combine(Dir, "missing.xlsx")))
+    End Sub
+
+    <Fact>
+    Public Sub PatchXls2XlsX_ConvertsTheSetsWorkbooksToXls()
+        Dim xlsx = Book("patch.xlsX", "Sheet1")
+        Dim workPath = Registration.WorkPath
+        Try
+            Registration.WorkPath = Dir
+            File.WriteAllText(Path.Combine(Dir, "IXRERIA.IDX.Sets.xml"), "<Sets><Set><Filepath>" & xlsx & "</Filepath></Set></Sets>")
+            Using f As New IXRERIA.PatchXls2XlsX.FormPatchXls2Xlsx
+                CType(Member(f, "RadioButtonxls2xlsx"), RadioButton).Checked = False
+                AnswerDialogs(Sub() Invoke(f, "xmlxls2XlsX"))
+            End Using
+        Finally
+            Registration.WorkPath = workPath
+        End Try
+        Using s As New FileStream(xlsx.Substring(0, xlsx.Length - 1), FileMode.Open), wb As New XLWorkbook(s)
+            Assert.Equal("Sheet1", wb.Worksheet(1).Cell(1, 1).GetString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefreshSheets_AMissingWorkbookInASet_Fails()
+        Dim missing = Path.Combine(Dir, "gone.xlsx")
+        Using refXls As New RefreshXls
+            refXls.AddRow("Weekly", missing, {"Data"}, True)
+            Dim rows = refXls.DsRefreshXls1.tblRefreshXlWSheetDetails.Select("Name = 'Weekly'")
+            Assert.False(CBool(Invoke(New OpenExcel, "RefreshSheets", New Object() {rows})))
+        End Using
+        Assert.False(File.Exists(missing))
+    End Sub
+
+    <Fact>
+    Public Sub ExcelManager_FormOpensWithItsIcon()
+        Using f As New IXRERIA.ExcelManager.frmExcelManager
+            f.Show()
+            Assert.NotNull(f.Icon)
+            Assert.Equal(3, f.Controls.OfType(Of Button).Count)
+        End Using
+    End Sub
+End Class

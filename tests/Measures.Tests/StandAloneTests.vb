@@ -1,0 +1,67 @@
+Imports IXRERIA.Measures.CreateMeasures
+Imports IXRERIA.Melvotix
+Imports IXRERIA.Logs.Msg
+Imports Xunit
+
+Public Class StandAloneTests
+    ''' <summary>frmStart over a fresh work folder; the user's WorkPath is put back afterwards.</summary>
+    Private Shared Sub WithWorkPath(ByVal test As Action(Of String))
+        Dim old As String = Registration.WorkPath
+        Dim dir As String = TempDir()
+        MsgLogBox.LogSilent = True
+        Registration.WorkPath = dir
+        Try
+            test(dir)
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
+
+    Private Shared Function Rows(ByVal f As frmStart) As DataTable
+        Return CType(Member(f, "CubeList1"), DataSet).Tables(0)
+    End Function
+
+    <Fact> Public Sub NewConnectionIsListedInCubeListXmlAndF12RemovesIt()
+        WithWorkPath(
+            Sub(dir)
+                Dim file As String = IO.Path.Combine(dir, "CubeList.xml")
+                Using f As New frmStart
+                    f.Show()
+                    WhileModal(Sub() Raise(f, "CmdTskNew_Click", EventArgs.Empty),
+                               Sub(d)
+                                   CType(Member(d, "TxtName"), TextBox).Text = "Sales cube"
+                                   CType(Member(d, "TxtMode2"), TextBox).Text = "/data/Sales.cub"
+                                   CType(Member(d, "CmbCatalog"), ComboBox).Text = "Sales"
+                                   CType(Member(d, "CmbCube"), ComboBox).Text = "Sales"
+                                   CType(Member(d, "BtnSave"), Button).PerformClick()
+                               End Sub)
+                    Assert.Contains("<Fname>/data/Sales.cub</Fname>", IO.File.ReadAllText(file))
+                End Using
+
+                Using f As New frmStart
+                    f.Show()
+                    Assert.Equal(1, Rows(f).Rows.Count)
+                    Assert.Equal("Sales cube", Rows(f).Rows(0)("NameList"))
+                    Assert.Equal(2S, Rows(f).Rows(0)("ConnectionType"))
+                    Dim asked = WhileModal(Sub() Raise(f, "DataGrid1_KeyDown1", New KeyEventArgs(Keys.F12)),
+                                           Sub(m) Click(m, DialogResult.Yes))
+                    Assert.Single(asked)
+                End Using
+                Assert.DoesNotContain("Sales cube", IO.File.ReadAllText(file))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub AnsweringNoToF12KeepsTheConnection()
+        WithWorkPath(
+            Sub(dir)
+                Dim file As String = IO.Path.Combine(dir, "CubeList.xml")
+                IO.File.WriteAllText(file, "<CubeList><NameList><NameList>Kept</NameList><Fname>srv</Fname><CatalogName>c</CatalogName><cubename>c</cubename><ConnectionType>1</ConnectionType></NameList></CubeList>")
+                Using f As New frmStart
+                    f.Show()
+                    WhileModal(Sub() Raise(f, "DataGrid1_KeyDown1", New KeyEventArgs(Keys.F12)), Sub(m) Click(m, DialogResult.No))
+                    Assert.Equal(1, Rows(f).Rows.Count)
+                End Using
+                Assert.Contains("Kept", IO.File.ReadAllText(file))
+            End Sub)
+    End Sub
+End Class

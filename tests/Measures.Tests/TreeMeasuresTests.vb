@@ -1,0 +1,53 @@
+Imports IXRERIA.CubeControls
+Imports Xunit
+
+Public Class TreeMeasuresTests
+    Private Shared Function Custom(ByVal tree As TreeMeasures) As TreeNodeCollection
+        Return tree.TreeMeas.Nodes(2).Nodes
+    End Function
+
+    <Fact> Public Sub SavedMeasureReloadsWithItsMdx()
+        Dim file As String = IO.Path.Combine(TempDir(), "Sales.xml")
+        Using tree As New TreeMeasures
+            tree.SaveMeasures("Margin", "[Measures].[Profit]/[Measures].[Sales]", "Profit share", "Percent")
+            tree.SaveXml(file)
+        End Using
+        Using tree As New TreeMeasures
+            tree.SetTemplateMeasures(file, 2)
+            Assert.Equal(1, Custom(tree).Count)
+            Assert.Equal("Margin", Custom(tree)(0).Text)
+            Assert.Equal("Profit share|[Measures].[Profit]/[Measures].[Sales]|Percent", Custom(tree)(0).Tag)
+        End Using
+    End Sub
+
+    <Fact> Public Sub SavingUnderAnExistingNameReplacesIt()
+        Using tree As New TreeMeasures
+            tree.SaveMeasures("Margin", "1", "old", "")
+            tree.SaveMeasures("Other", "2", "x", "")
+            tree.SaveMeasures("Margin", "3", "new", "")
+            Assert.Equal({"Other", "Margin"}, Custom(tree).Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal("new|3", Custom(tree)(1).Tag)
+        End Using
+    End Sub
+
+    <Fact> Public Sub MdxHoldingDoubleDashIsNotSaved()
+        ' The MDX goes into an XML comment, which can't hold "--": the writer's error is shown and
+        ' the file keeps no such measure.
+        Dim file As String = IO.Path.Combine(TempDir(), "Sales.xml")
+        Using tree As New TreeMeasures
+            tree.SaveMeasures("Minus", "[Measures].[A]--[Measures].[B]", "d", "")
+            Dim shown = WhileModal(Sub() tree.SaveXml(file), Sub(f) Click(f, DialogResult.OK))
+            Assert.Single(shown)
+        End Using
+        Assert.DoesNotContain("[Measures].[A]--", IO.File.ReadAllText(file))
+    End Sub
+
+    <Fact> Public Sub MissingTemplateFileIsReportedAndLeavesTheTree()
+        Using tree As New TreeMeasures
+            Dim shown = WhileModal(Sub() tree.SetTemplateMeasures(IO.Path.Combine(TempDir(), "none.xml"), 1),
+                                   Sub(f) Click(f, DialogResult.OK))
+            Assert.Single(shown)
+            Assert.Equal(0, tree.TreeMeas.Nodes(1).Nodes.Count)
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,66 @@
+Public Class AddinTests
+    Private Shared Function Names(ByVal wb As Excel.Workbook) As List(Of String)
+        Return wb.Names.Cast(Of Excel.Name).Select(Function(n) n.Name).ToList()
+    End Function
+
+    <Fact>
+    Public Sub FixIndexesRepairsTheNamesOfTheActiveWorkbook()
+        Using s As New StartedAddin(WriteIndexes("Indexes.xlsx"))
+            s.Addin.FixIndexes(New StartedAddin.Control("FixIndexes"))
+            Dim names = AddinTests.Names(s.App.ActiveWorkbook)
+            Assert.DoesNotContain("OldName", names)
+            Assert.Contains("ACCS1", names)
+            Assert.Equal("='OBS'!$C$6:$K$8", s.App.ActiveWorkbook.Names.Item("_Obs_table").RefersTo)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddNewOBSAddsTheNextOBSSheet()
+        Using s As New StartedAddin(WriteIndexes("Indexes.xlsx"))
+            s.Addin.AddNewOBS(New StartedAddin.Control("AddNewOBS"))
+            Assert.NotNull(s.App.ActiveWorkbook.Worksheets("OBS1"))
+        End Using
+    End Sub
+End Class
+
+Public Class LibraryTests
+    <Fact>
+    Public Sub RunTikAsMacroOpensTik17AndClosesItSaved()
+        Dim install = IO.Path.Combine(Dir, "install")
+        IO.Directory.CreateDirectory(IO.Path.Combine(install, "Tik"))
+        Dim xlam = IO.Path.Combine(install, "Tik", "Tik17.xlam")
+        IO.File.Copy(WriteIndexes("Tik17.xlsx"), xlam, True)
+        IO.File.SetLastWriteTime(xlam, New Date(2020, 1, 1))
+        Using reg As New RegistryValues
+            reg.SetValue("Software\IXRERIA\MelvoTix 17", "InstallPath", install & IO.Path.DirectorySeparatorChar)
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            ' Its Finally releases its Excel as a COM object, which the stand-in Excel is not.
+            Dim ex = Record.Exception(Function() New IXRERIA.xlTIKaddin12.ClRunTik().runTikAsMacro("Report1"))
+            If ex IsNot Nothing Then Assert.Contains("Com object", ex.Message)
+        End Using
+        Assert.True(IO.File.GetLastWriteTime(xlam) > New Date(2020, 1, 1))
+    End Sub
+End Class
+
+Public Class ErrorPathTests
+    <Fact>
+    Public Sub AddNewOBSLeavesAWorkbookThatIsNoIndexFile()
+        Dim file = IO.Path.Combine(Dir, "Plain.xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook()
+            wb.Worksheets.Add("Sheet1")
+            wb.SaveAs(file)
+        End Using
+        Using s As New StartedAddin(file)
+            s.Addin.AddNewOBS(New StartedAddin.Control("AddNewOBS"))
+            Assert.Equal(1, s.App.ActiveWorkbook.Worksheets.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FixIndexesWithNoActiveWorkbookOpensNone()
+        Using s As New StartedAddin()
+            s.Addin.FixIndexes(New StartedAddin.Control("FixIndexes"))
+            Assert.Equal(0, s.App.Workbooks.Count)
+        End Using
+    End Sub
+End Class
