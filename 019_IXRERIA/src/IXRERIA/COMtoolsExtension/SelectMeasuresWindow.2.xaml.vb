@@ -15,7 +15,7 @@ Imports MessageBoxManager
 
 Namespace IXRERIA.COMtoolsExtension
 Partial Public Class SelectMeasuresWindow
-    Inherits Window
+    Inherits System.Windows.Window
 
     ''' <summary>
     ''' Each long operation runs on its own BackgroundWorker. Excel calls and changes to bound
@@ -29,33 +29,6 @@ Partial Public Class SelectMeasuresWindow
 
 
 #Region "Properties"
-
-    Public Property RefreshStatus As Boolean?
-        Get
-            Return GetValue(RefreshStatusProperty)
-        End Get
-        Set(ByVal value As Boolean?)
-            SetValue(RefreshStatusProperty, value)
-        End Set
-    End Property
-
-    Public Property SourceFileName As String
-        Get
-            Return GetValue(SourceFileNameProperty)
-        End Get
-        Set(ByVal value As String)
-            SetValue(SourceFileNameProperty, value)
-        End Set
-    End Property
-
-    Public Property TargetFileName As String
-        Get
-            Return GetValue(TargetFileNameProperty)
-        End Get
-        Set(ByVal value As String)
-            SetValue(TargetFileNameProperty, value)
-        End Set
-    End Property
 
     ''' <summary>
     ''' An empty sheet name only clears the measures. A name not yet in SourceSheets is added and
@@ -110,14 +83,6 @@ Partial Public Class SelectMeasuresWindow
         End Try
     End Sub
 
-    Public Property SelectedSheet As String
-        Get
-            Return GetValue(SelectedSheetProperty)
-        End Get
-        Set(ByVal value As String)
-            SetValue(SelectedSheetProperty, value)
-        End Set
-    End Property
 
     Private Shared Sub OnSelectedTargetTableChanged(ByVal d As System.Windows.DependencyObject, ByVal e As System.Windows.DependencyPropertyChangedEventArgs)
 
@@ -141,14 +106,6 @@ Partial Public Class SelectMeasuresWindow
 
     End Sub
 
-    Public Property SelectedTargetTable As String
-        Get
-            Return GetValue(SelectedTargetTableProperty)
-        End Get
-        Set(ByVal value As String)
-            SetValue(SelectedTargetTableProperty, value)
-        End Set
-    End Property
 #End Region
 
 #Region "Background Worker Procedures"
@@ -278,7 +235,7 @@ Partial Public Class SelectMeasuresWindow
                                   ' Excel alerts are off during the export, and the previous value
                                   ' is restored in Finally.
                                   XLApp.DisplayAlerts = False
-                                  With CType(getExcel(), Excel.Workbook)
+                                  With CType(GetSourceExcel(), Excel.Workbook)
                                       For Each s In .Sheets
                                           ws.Add(s.Name)
                                       Next
@@ -288,7 +245,10 @@ Partial Public Class SelectMeasuresWindow
 
             For Each w In ws
                 DoEvents()
-                Dispatcher.Invoke(Sub() ExportExcelList(w))
+                Dispatcher.Invoke(Sub()
+                                      SelectedSheet = w
+                                      ExportExcelList()
+                                  End Sub)
             Next
 
             Dispatcher.Invoke(Sub()
@@ -391,7 +351,7 @@ Partial Public Class SelectMeasuresWindow
     ''' workbook is opened there, while FillTables runs on the worker thread.
     ''' </summary>
     Private Sub LoadTargetData(fn As String)
-        Dim XLx As Excel.Application = Nothing
+        Dim XLx As Excel.Workbook = Nothing
         Try
             Dispatcher.Invoke(Sub() Activate())
             TargetBackgroundWorker.ReportProgress(1)
@@ -400,7 +360,7 @@ Partial Public Class SelectMeasuresWindow
             Dispatcher.Invoke(Sub() TargetMeasures.Clear())
             Dim newApp = False
             If IO.File.Exists(fn) Then
-                Dispatcher.Invoke(Sub() XLx = GetTargetExcel(fn, newApp))
+                Dispatcher.Invoke(Sub() XLx = GetTargetExcel(newApp, fn))
 
                 FillTables(XLx, TargetTables, TargetMeasures)
             End If

@@ -272,17 +272,17 @@ Partial Public Class SelectMeasuresWindow
             If My.Settings.IsLoadDefaultListDirectly Then
                 SourceFileName = Melvotix.Registration.ExcelMeasuresPath
             End If
-            Me.Title = Language.ModLang.TXT(Tag, Nothing)
+            Me.Title = IXRERIA.LANG.Language.ModLang.TXT(Tag, Nothing)
 
-            CodeLang = Language.ModLang.ReadRegistry(Registry.CurrentUser, "Software\IXRERIA\MelvoTix 17", "CodeLanguage")
+            CodeLang = IXRERIA.LANG.Language.ModLang.ReadRegistry(Registry.CurrentUser, "Software\IXRERIA\MelvoTix 17", "CodeLanguage")
             If CodeLang = "he" Then
                 Try
                     ' For Hebrew, message boxes read right-to-left and the thread culture is
                     ' switched. MessageBoxManager replaces the standard button captions once
                     ' Register is called.
                     MsgOptions = MessageBoxOptions.RightAlign Or MessageBoxOptions.RtlReading
-                    Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("he-IL")
-                    Threading.Thread.CurrentThread.CurrentUICulture = Threading.Thread.CurrentThread.CurrentCulture
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("he-IL")
+                    System.Threading.Thread.CurrentThread.CurrentUICulture = System.Threading.Thread.CurrentThread.CurrentCulture
                     System.Windows.Forms.MessageBoxManager.Cancel = "ביטול"
                     System.Windows.Forms.MessageBoxManager.OK = "בסדר"
                     System.Windows.Forms.MessageBoxManager.No = "לא"

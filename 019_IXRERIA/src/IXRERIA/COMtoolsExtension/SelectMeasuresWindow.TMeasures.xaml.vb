@@ -17,7 +17,7 @@ Partial Public Class SelectMeasuresWindow
 #Region "Save"
 
     Private Sub SaveTargetMeasures()
-        Dim session As New ExcelSessionState()
+        Dim session As New ExcelSessionState(Nothing)
         session.Owner = Me
         session.TargetWorkbook = Nothing
         session.AlertsWereOn = False
@@ -38,7 +38,7 @@ Partial Public Class SelectMeasuresWindow
             Dispatcher.Invoke(New Action(AddressOf session.PrepareExcel))
 
             For Each tableName In session.SheetNameList
-                Dim saver As New TableMeasureSaver()
+                Dim saver As New TableMeasureSaver(Nothing)
                 saver.State = session
                 saver.TableName = tableName
 
