@@ -649,11 +649,11 @@ Friend Class DI_GlobalFldFunction
     End Property
 
     ''' <summary>
-    ''' Same mapping as the GlobalFunctionsName setter, and the two must be kept in step. This
-    ''' indexer changes no state. A FieldNames value not listed returns the default (zero)
+    ''' Same mapping as the GlobalFunctionsName setter, and the two must be kept in step. This overload
+    ''' changes no state. A FieldNames value not listed returns the default (zero)
     ''' DestTypes value.
     ''' </summary>
-    Default Public ReadOnly Property GetDestType(ByVal FieldName As FieldNames) As DestTypes
+    Public ReadOnly Property GetDestType(ByVal FieldName As FieldNames) As DestTypes
         Get
             Select Case FieldName
                 Case FieldNames.ActCode, FieldNames.ActName, FieldNames.ActAtt

@@ -6,6 +6,8 @@ Imports IXRERIA.SHA1Helper
 Imports IXRERIA.Logs.Msg.MsgLogBox
 Imports IXRERIA.LANG
 
+' DAOFunctions calls it as IXRERIA.DataLib.TextFunctions.
+Namespace Global.IXRERIA.DataLib
 Public Module TextFunctions
     Public Enum SideLR As Byte
         Left = 0
@@ -141,7 +143,7 @@ functest:
             Dim wLocation As Integer
             ' wLocation stays 0 when no field definition is given.
             If TP IsNot Nothing Then wLocation = TP.Location
-            Dim TUF As DI_TextFunctions = GlobalDI.TUFsTbl.Item(FunctionName)
+            Dim TUF As DI_TextFunctions = GlobalDI.TUFsTbl(FunctionName)
             If Not IsNothing(TUF) Then
                 For txtF As Short = 0 To CShort(TUF.Count - 1)
                     Dim Tcc As DI_TextFunction = TUF(txtF)
@@ -942,3 +944,4 @@ functest:
         Return Result
     End Function
 End Module
+End Namespace

@@ -6,8 +6,8 @@ Imports IXRERIA.Logs
 
 Public Class frmImportIDXTik
     Private pGlobal As String
-    Private WithEvents xlSh2Txt As IXRERIA.IDX.xlSheetToTextFile
-    Private WithEvents climpTxt As IXRERIA.IDX.ImportIDX
+    Private WithEvents xlSh2Txt As xlSheetToTextFile
+    Private WithEvents climpTxt As ImportIDX
     Private GlobalSettingsName As String
     Private IDXSheetArr As System.Collections.ArrayList
     Private DI_sets As IXRERIA.MelvoTix.Data.dcDI_settings
@@ -56,7 +56,7 @@ Public Class frmImportIDXTik
         GroupBoxSource.Text = IXRERIA.LANG.Language.ModLang.TXT(GroupBoxSource.Text, Nothing)
         ' The connection string must be set before IniDs, because the data adapters fill through
         ' SqlConnection1.
-        Me.SqlConnection1.ConnectionString = IXRERIA.Reg.Registration.SqlConstr(IXRERIA.Reg.Registration.TimeOut.LONG)
+        Me.SqlConnection1.ConnectionString = Registration.SqlConstr(Registration.TimeOut.LONG)
         Me.IniDs()
     End Sub
     ''' <summary>
@@ -71,7 +71,7 @@ Public Class frmImportIDXTik
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         ScriptMode = False
-        Me.SqlConnection1.ConnectionString = IXRERIA.Reg.Registration.SqlConstr(IXRERIA.Reg.Registration.TimeOut.LONG)
+        Me.SqlConnection1.ConnectionString = Registration.SqlConstr(Registration.TimeOut.LONG)
         Try
             DI_sets = New IXRERIA.MelvoTix.Data.dcDI_settings
             DI_sets.LoadData()
@@ -86,7 +86,7 @@ Public Class frmImportIDXTik
         ScriptMode = False
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        Me.SqlConnection1.ConnectionString = IXRERIA.Reg.Registration.SqlConstr(IXRERIA.Reg.Registration.TimeOut.SHORT)
+        Me.SqlConnection1.ConnectionString = Registration.SqlConstr(Registration.TimeOut.SHORT)
         Try
             DI_sets = New IXRERIA.MelvoTix.Data.dcDI_settings
             DI_sets.LoadData()
@@ -104,7 +104,7 @@ Public Class frmImportIDXTik
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         DsAccXActxObsName1 = New IXRERIA.MelvoTix.Data.dsAccXActXObsName
-        Me.SqlConnection1.ConnectionString = IXRERIA.Reg.Registration.SqlConstr(IXRERIA.Reg.Registration.TimeOut.LONG)
+        Me.SqlConnection1.ConnectionString = Registration.SqlConstr(Registration.TimeOut.LONG)
         Try
             DI_sets = New IXRERIA.MelvoTix.Data.dcDI_settings
             DI_sets.LoadData()
@@ -142,7 +142,7 @@ Public Class frmImportIDXTik
                 .CheckFileExists = True
                 .Filter = "Excel files |*.xlsx;*.xls;*.xls?|All files (*.*)|*.*"
                 .Multiselect = False
-                .InitialDirectory = IXRERIA.Reg.Registration.WorkPath
+                .InitialDirectory = Registration.WorkPath
                 If .ShowDialog() = DialogResult.OK Then
                     If .FileName <> "" Then
                         xlSh2Txt = New xlSheetToTextFile
@@ -227,7 +227,7 @@ Public Class frmImportIDXTik
     End Sub
     Private Sub ButtonCreateSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCreateSettings.Click
         Try
-            climpTxt = New IXRERIA.IDX.ImportIDX(Me.DI_sets)
+            climpTxt = New ImportIDX(Me.DI_sets)
             With climpTxt
                 .pGlobal = pGlobal
                 .CheckBoxIncludeAccsChecked = Me.CheckBoxIncludeAccs.Checked
@@ -422,7 +422,7 @@ Public Class frmImportIDXTik
                     .Connection = IXRERIA.MelvoTix.Data.GlobalDI.SqlCon
                     .CommandText = "DeleteIDXs"
                     .CommandType = CommandType.StoredProcedure
-                    .CommandTimeout = CInt(IXRERIA.Reg.Registration.TimeOutMedium)
+                    .CommandTimeout = CInt(Registration.TimeOutMedium)
                     ' The connection is shared. It is opened and closed here only when it arrives
                     ' closed, so a connection the caller already opened is left open.
                     If .Connection.State = ConnectionState.Closed Then
@@ -448,11 +448,11 @@ Public Class frmImportIDXTik
         ' This handler returns OK even though the designer gives BtnClose DialogResult.Cancel.
         Me.DialogResult = DialogResult.OK
     End Sub
-    Private Sub IniImportProps(ByVal xlwbImportprops As IXRERIA.IDX.xlSheetToTextFile.xlBookProps)
+    Private Sub IniImportProps(ByVal xlwbImportprops As xlSheetToTextFile.xlBookProps)
         Try
             ' A database name mismatch only warns. The workbook's settings are still applied.
-            If IXRERIA.Reg.Registration.SQLDBName <> xlwbImportprops.DataBase Then
-                IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Warning!!", Nothing) & vbCrLf & "Indexes are from another database named " & xlwbImportprops.DataBase & " and you are connected to " & IXRERIA.Reg.Registration.SQLDBName, MsgBoxStyle.Exclamation)
+            If Registration.SQLDBName <> xlwbImportprops.DataBase Then
+                IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Warning!!", Nothing) & vbCrLf & "Indexes are from another database named " & xlwbImportprops.DataBase & " and you are connected to " & Registration.SQLDBName, MsgBoxStyle.Exclamation)
             End If
             Me.CheckBoxIncludeAccs.Checked = xlwbImportprops.AccsIncluded
             Me.CheckBoxIncludeActs.Checked = xlwbImportprops.ActsIncluded
@@ -489,7 +489,7 @@ Public Class frmImportIDXTik
             Try
                 Dim fio As New ExportIDX
                 Try
-                    Me.DsLocalSettings1 = fio.XmlData(IXRERIA.Reg.Registration.SQLDBName)
+                    Me.DsLocalSettings1 = fio.XmlData(Registration.SQLDBName)
                     If Not DsLocalSettings1 Is Nothing Then
                         Me.TextBoxPath.DataBindings.Add(New Binding("Text", DsLocalSettings1.tblImExportIDX, "FilePath"))
                         Me.CheckBoxIncludeAccs.DataBindings.Add(New Binding("Checked", DsLocalSettings1.tblImExportIDX, "ExportAccs"))
@@ -572,7 +572,7 @@ Public Class frmImportIDXTik
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
-    Private Sub CheckValidityOfSettings(ByVal xlwbImportprops As IXRERIA.IDX.xlSheetToTextFile.xlBookProps)
+    Private Sub CheckValidityOfSettings(ByVal xlwbImportprops As xlSheetToTextFile.xlBookProps)
         Try
             ' If the workbook's id is not in the list, the SelectedValue assignment in
             ' IniImportProps leaves the combo on another value, so the mismatch shows up here. A
@@ -664,7 +664,7 @@ Public Class frmImportIDXTik
             End If
             ' RunImport runs synchronously on the UI thread, which is why the progress handler
             ' below refreshes the bar itself.
-            climpTxt = New IXRERIA.IDX.ImportIDX()
+            climpTxt = New ImportIDX()
             climpTxt.RunImport(Me.TextBoxPath.Text)
             RunImportNew = 0
             Me.StatusBar1.Text = IXRERIA.LANG.Language.ModLang.TXT("Finished", Nothing)
