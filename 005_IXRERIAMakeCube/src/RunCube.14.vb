@@ -9,20 +9,6 @@ Imports IXRERIA.Logs.Msg
 Partial Public Class RunCube
 
 #Const CodeMode = 0 'Debug mode
-    'for constraints
-    Dim ClSetCube As ClCubeSet
-    Dim Balance As ArrayList
-    Private GroupingBy As Boolean
-    Dim DatesDims As ArrayList
-    Dim ToDate As Date
-    ''' <summary>
-    ''' Bounds for the dates view year range.
-    ''' </summary>
-    Private Const iMaxDateLimit As Integer = 2100
-    Private Const iMinDateLimit As Integer = 2000
-
-    Public Event WriteStatus As WriteStatusEventHandler
-
     ''' <summary>
     ''' Builds a UNION ALL of the view's data rows and one PL-Balance running-total block per
     ''' balance group, tries to create it as &lt;view&gt;_Union, and returns the SQL.

@@ -58,7 +58,7 @@ Partial Public Class RunCube
             ' A line of 60 dashes, reused to frame the start and end reports.
             Dim sReportLine As String = sbReportLine.Append("-"c, 60).ToString
             ClSetCube = New ClCubeSet
-            ClSetCube.ConnectionString = SqlConstr(TimeOut.Fast)
+            ClSetCube.ConnectionString = SqlConstr(Registration.TimeOut.Fast)
             ClSetCube.CreateDataSet()
 
             strReport = sReportLine & vbCrLf
@@ -425,14 +425,15 @@ Partial Public Class RunCube
                     MsgLogBox.LogWrite(strReport)
 
                     Try
-                        Dim sCubeMDXfile As Object = WorkPath & "\log\_cube.mdx"
+                        Dim sCubeMDXfile As Object = WorkPath & "\Log\_cube.mdx"
                         Dim sExeTextToCube As Object = GetInstallPath & "LocalCubeFromText.exe"
                         IO.File.WriteAllText(CStr(sCubeMDXfile), Cube)
 
 
                         ' Process.Start can return Nothing without starting a process; that case
                         ' is treated as a build failure.
-                        Dim CubeBuilder As Process = System.Diagnostics.Process.Start(CStr(sExeTextToCube), CStr(sCubeMDXfile))
+                        ' The file is quoted so that it reaches the builder as one argument, backslashes and spaces included.
+                        Dim CubeBuilder As Process = System.Diagnostics.Process.Start(CStr(sExeTextToCube), """" & CStr(sCubeMDXfile) & """")
                         If IsNothing(CubeBuilder) Then Throw New ArgumentException("Failed create .cub")
 
                         ' Blocks this thread until the builder exits. cubedatefinished is set only
@@ -444,7 +445,7 @@ Partial Public Class RunCube
                         Throw tex
                     Catch ex As Exception
                         MsgLogBox.LogWrite(ex)
-                        Dim strSelectNew As String = Registration.SqlConstr(TimeOut.Fast)
+                        Dim strSelectNew As String = Registration.SqlConstr(Registration.TimeOut.Fast)
                         Using SqlConn As New SqlConnection(strSelectNew)
                             SqlConn.Open()
 

@@ -148,7 +148,7 @@ Partial Public Class RunCube
             For i = 8 To 1 Step -1
                 StrSQL = "SELECT COUNT(L" & i.ToString & ") FROM tblIDXOBS  WHERE " & _
                 "(LEN(L" & i.ToString & ") > 0)  AND (ID_ActX = " & ActX & ") AND (ObsName = @ObsName)"
-                cmd = New Data.SqlClient.SqlCommand(StrSQL, cn)
+                cmd = New SqlCommand(StrSQL, cn)
                 cmd.Parameters.AddWithValue("@ObsName", If(ObsName, ""))
                 NL = cmd.ExecuteScalar
                 If NL > 0 Then
@@ -194,7 +194,7 @@ Partial Public Class RunCube
             For i = 8 To 1 Step -1
                 StrSQL = "SELECT COUNT(L" & i.ToString & ") FROM tblIDXOBS  WHERE " & _
                 "(LEN(L" & i.ToString & ") > 0) "
-                cmd = New Data.SqlClient.SqlCommand(StrSQL, cn)
+                cmd = New SqlCommand(StrSQL, cn)
                 NL = cmd.ExecuteScalar
                 If NL > 0 Then
                     NL = i

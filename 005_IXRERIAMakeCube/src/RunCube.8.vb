@@ -515,9 +515,8 @@ Partial Public Class RunCube
                 RaiseEvent CubeReport(TXT("Skipping cube creation, create scripts only selected..."))
             Else
                 Try
-                    ' Paths are case-insensitive on Windows, so "\log\" is the same folder created
-                    ' above.
-                    Dim mdxPath = WorkPath & "\log\_cube.mdx"
+                    ' "\Log\" is the folder created above.
+                    Dim mdxPath = WorkPath & "\Log\_cube.mdx"
                     ' GetInstallPath is joined with no separator here, so it must end in a
                     ' backslash.
                     Dim localCubePath = GetInstallPath & "LocalCubeFromText.exe"
@@ -526,7 +525,8 @@ Partial Public Class RunCube
 
                     IO.File.WriteAllText(mdxPath, MDXcube)
 
-                    LocalCubeProcess = System.Diagnostics.Process.Start(localCubePath, mdxPath)
+                    ' The file is quoted so that it reaches the builder as one argument, backslashes and spaces included.
+                    LocalCubeProcess = System.Diagnostics.Process.Start(localCubePath, """" & mdxPath & """")
 
                     ' Process.Start returns Nothing when no new process is started; that is
                     ' treated as a failure.

@@ -25,11 +25,11 @@ Partial Public Class RunCube
 #End Region
 
 #Region "Events"
-    Public Event WriteToForm(ByVal Text As String)
-    Public Event Finish(ByVal CubeName As String, ByVal LngTime As Long, ByVal ScriptsOnly As Boolean, ByVal FillStrucOnly As Boolean)
-    Public Event NameCube()
-    Public Event Begintime()
-    Public Event ElapsedTime()
+    Public Event WriteToForm As WriteToFormEventHandler
+    Public Event Finish As FinishEventHandler
+    Public Event NameCube As NameCubeEventHandler
+    Public Event Begintime As BegintimeEventHandler
+    Public Event ElapsedTime As ElapsedTimeEventHandler
 
 
     ''' <summary>
@@ -37,10 +37,10 @@ Partial Public Class RunCube
     ''' from the old object and attaches them to the new one.
     ''' </summary>
     Private WithEvents ExportIndexes As ExportIDX
-    Public Event WriteStatus(ByVal Status As String)
+    Public Event WriteStatus As WriteStatusEventHandler
 
-    Public Event WriteCubeName(ByVal CubeName As String, ByVal LogPath As String)
-    Public Event CubeReport(ByVal CubeName As String, ByVal LogPath As String)
+    Public Event WriteCubeName As WriteCubeNameEventHandler
+    Public Event CubeReport As CubeReportEventHandler
 #End Region
 
 #Region "New"
