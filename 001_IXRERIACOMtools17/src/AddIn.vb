@@ -613,7 +613,8 @@ SUMMARIZECOLUMNS (
         End Try
 
     End Sub
-    Public Shared Property MeasuresWindow As COMtoolsExtension.SelectMeasuresWindow
+    ' Held as Object: a field typed as the WPF window stops the class from loading where WPF is missing (Mono).
+    Public Shared Property MeasuresWindow As Object
     Sub CopyMeasures(control As Office.Core.IRibbonControl)
         Try
 

@@ -61,7 +61,7 @@ Public Class ViewModel
         End Try
     End Sub
 
-    Friend Property Owner As Window
+    Friend Property Owner As Object
     Public Property BookSet As ObservableCollection(Of Workbook)
         Get
             Return GetValue(BookSetProperty)

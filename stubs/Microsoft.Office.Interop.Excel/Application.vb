@@ -272,7 +272,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
         Friend Sub OnSheetActivate(sh As Worksheet, previous As Worksheet)
             If Not EnableEvents Then Return
-            If previous IsNot Nothing AndAlso previous IsNot sh Then RaiseEvent SheetDeactivate(previous)
+            If previous Is sh Then Return
+            If previous IsNot Nothing Then RaiseEvent SheetDeactivate(previous)
             RaiseEvent SheetActivate(sh)
         End Sub
         Friend Sub OnSheetChange(sh As Worksheet, target As Range)

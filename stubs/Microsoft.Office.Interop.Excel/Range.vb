@@ -174,7 +174,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         ''' <summary>Cells(row, column) relative to the range; one index counts cells (or rows/columns) in order.</summary>
-        Default Public ReadOnly Property Item(RowIndex As Object, Optional ColumnIndex As Object = Nothing) As Range
+        Default Public Property Item(RowIndex As Object, Optional ColumnIndex As Object = Nothing) As Object
             Get
                 If mode = Kind.Rows AndAlso ColumnIndex Is Nothing Then
                     If TypeOf RowIndex Is String Then Return Resolve(ws.Parent, CStr(RowIndex), ws)
@@ -195,6 +195,9 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim rr = Row1 + Convert.ToInt32(RowIndex) - 1, cc = Col1 + col - 1
                 Return New Range(ws, rr, cc, rr, cc)
             End Get
+            Set(value As Object)
+                CType(Item(RowIndex, ColumnIndex), Range).Value = value
+            End Set
         End Property
 
         Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range

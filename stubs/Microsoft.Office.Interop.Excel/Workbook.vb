@@ -66,6 +66,33 @@ Namespace Microsoft.Office.Interop.Excel
             Return bookCount
         End Function
 
+        ''' <summary>Opens an XML data file as a list: one row a record, the field names in row 1.</summary>
+        Public Function OpenXML(Filename As String, Optional Stylesheets As Object = Nothing, Optional LoadOption As Object = Nothing) As Workbook
+            Dim doc = System.Xml.Linq.XDocument.Load(Filename)
+            Dim x As New XLWorkbook()
+            Dim sh = x.AddWorksheet("Sheet1")
+            Dim names As New List(Of String)
+            Dim r = 1
+            For Each rec In doc.Root.Elements()
+                r += 1
+                For Each f In rec.Elements()
+                    Dim c = names.IndexOf(f.Name.LocalName)
+                    If c < 0 Then
+                        names.Add(f.Name.LocalName)
+                        c = names.Count - 1
+                        sh.Cell(1, c + 1).Value = f.Name.LocalName
+                    End If
+                    sh.Cell(r, c + 1).Value = f.Value
+                Next
+            Next
+            Dim wb As New Workbook(app, x, Nothing)
+            wb.Name = IO.Path.GetFileName(Filename)
+            items.Add(wb)
+            Activate(wb)
+            app.OnWorkbookOpen(wb)
+            Return wb
+        End Function
+
         ''' <summary>Opens an .xlsx/.xlsm file (an open one is only activated, as in Excel).</summary>
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing,
                              Optional Format As Object = Nothing, Optional Password As Object = Nothing, Optional WriteResPassword As Object = Nothing,
