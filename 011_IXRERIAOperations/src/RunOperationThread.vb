@@ -10,7 +10,6 @@ Imports System.Runtime.InteropServices
 Imports IXRERIA.MakeCube
 Imports System.Data.OleDb
 Imports IXRERIA.Data
-Imports IXRERIA.MelvoTix.Data
 Imports System.Text
 Imports IXRERIA.Operations.My
 Imports DateDefinitionControls.clsDate
@@ -57,6 +56,10 @@ Public Class RunOperationThread
         Silent = 25
         AlarmOn = 26
         RecommendedAlarmSettings = 27
+        ' Group nodes of the task tree (frmOperations.SaveNode): kept out of the task numbers.
+        Header = 252
+        HeaderRed = 253
+        HeaderBlue = 254
         None = 255
     End Enum
     ''' <summary>
@@ -632,7 +635,7 @@ Public Class RunOperationThread
                     success = runFlatPlan(drTask.OperationName, isKillExcelWhenFinished)
                 Catch ex As Exception
                     success = ""
-                    Helper.KillExcel()
+                    MSExcel.Helper.KillExcel()
                     System.Threading.Thread.Sleep(500)
                 End Try
                 IXRERIA.Logs.Msg.MsgLogBox.LogSilent = oldLogSilent
@@ -908,7 +911,7 @@ Public Class RunOperationThread
             RaiseEvent Info(LANG.Language.ModLang.TXT("Preparing to Export Indexes") & " " & TaskName)
             ' Any Excel instance is killed before and after the export, so the task starts and
             ' ends without Excel processes.
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
 
             Dim ExpInd As IXRERIA.IDX.ExportIDX = Nothing
             Try
@@ -923,7 +926,7 @@ Public Class RunOperationThread
             Catch ex As Exception
                 Logs.Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                If Helper.DetectExcel() Then Helper.KillExcel()
+                If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
                 RaiseEvent Info(LANG.Language.ModLang.TXT("Exit Export Indexes") & " " & TaskName)
                 RemoveHandler ExpInd.Status, AddressOf RaiseInfoEvent
                 ExpInd = Nothing
@@ -936,7 +939,7 @@ Public Class RunOperationThread
     Private Shared Sub ImportIDX(ByVal TaskName As String)
         Try
             RaiseEvent Info(LANG.Language.ModLang.TXT("Preparing to Import Indexes") & " " & TaskName)
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
             Dim ImpIdx As IXRERIA.Melvotix.Data.ImportIDX = Nothing
             Try
                 ImpIdx = New IXRERIA.Melvotix.Data.ImportIDX()
@@ -952,7 +955,7 @@ Public Class RunOperationThread
             Catch ex As Exception
                 Logs.Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                If Helper.DetectExcel() Then Helper.KillExcel()
+                If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
                 RemoveHandler ImpIdx.StatusBar, AddressOf ProgressPercentProgress
                 RemoveHandler ImpIdx.WriteToStatus, AddressOf RaiseInfoEvent
                 RemoveHandler ImpIdx.Msg, AddressOf RaiseInfoEvent
@@ -1221,8 +1224,8 @@ rightName = "Fnc.cub" Then
             ID_SourceType = rdc.ID_SourceType
             If (ID_SourceType = 1 OrElse
                 ID_SourceType = 5) AndAlso
-    Helper.DetectExcel() Then
-                Helper.KillExcel()
+    MSExcel.Helper.DetectExcel() Then
+                MSExcel.Helper.KillExcel()
             ElseIf ID_SourceType = 3 Then
 
             End If
@@ -1235,7 +1238,7 @@ rightName = "Fnc.cub" Then
         If ID_SourceType = 5 Then
             RaiseEvent Info(LANG.Language.ModLang.TXT("Starting download Web API Data."))
             GetWebAPIData(GlobalName, SubSetName)
-            Helper.KillExcel()
+            MSExcel.Helper.KillExcel()
             RaiseEvent Info(LANG.Language.ModLang.TXT("Finished Web API task."))
         Else
             Try
@@ -1321,8 +1324,8 @@ rightName = "Fnc.cub" Then
             ' For Excel-based sources, Excel is killed again after the import.
             If (ID_SourceType = 1 OrElse
                 ID_SourceType = 5) AndAlso
-        Helper.DetectExcel() Then
-                Helper.KillExcel()
+        MSExcel.Helper.DetectExcel() Then
+                MSExcel.Helper.KillExcel()
             End If
         End If
     End Sub
@@ -1711,7 +1714,7 @@ rightName = "Fnc.cub" Then
         Dim success As String = ""
         Static flatVM As ComToolsFlatExtension.ViewModel = Nothing
         Try
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
             ComToolsFlatExtension.ViewModel.XLApp = New Microsoft.Office.Interop.Excel.Application
             ComToolsFlatExtension.ViewModel.XLApp.Visible = True
             ' Interactive is off while the plan runs so user input cannot interfere. The Finally
@@ -1746,7 +1749,7 @@ rightName = "Fnc.cub" Then
             Try
                 RemoveHandler flatVM.WriteStatus, AddressOf RaiseInfoEvent
                 If isKillExcelWhenFinished AndAlso
-        Helper.DetectExcel() Then
+        MSExcel.Helper.DetectExcel() Then
                     If Not IsNothing(ComToolsFlatExtension.ViewModel.XLApp) Then
                         ' All workbooks are closed without saving before the COM object is
                         ' released and remaining Excel processes are killed.
@@ -1757,7 +1760,7 @@ rightName = "Fnc.cub" Then
                         ComToolsFlatExtension.ViewModel.XLApp = Nothing
                     End If
                     flatVM = Nothing
-                    Helper.KillExcel()
+                    MSExcel.Helper.KillExcel()
                 Else
                     ' Excel kept for a following FlatPlan is made interactive again with the
                     ' default cursor.
@@ -1825,13 +1828,13 @@ rightName = "Fnc.cub" Then
         Dim returnStatus As String = ""
         Try
             ' Excel is killed before and after zipping. On an exception the status stays empty.
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
             Dim rn As New IXRERIA.XlsPivot.ZipActions
             returnStatus = rn.runZip(GlobalName).ToString
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex.ToString())
         Finally
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
         End Try
         Return returnStatus
     End Function
@@ -1847,13 +1850,13 @@ rightName = "Fnc.cub" Then
         Dim returnStatus As String = "OK"
         returnStatus = ""
         Try
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
             Dim rn As New IXRERIA.XlsPivot.ZipActions
             returnStatus = rn.runPDfToXLs(GlobalName).ToString
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex.ToString())
         Finally
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
         End Try
         Return returnStatus
     End Function
@@ -1924,7 +1927,7 @@ rightName = "Fnc.cub" Then
             If Not xlHeader.FreezeExcelHeaders(GlobalName) Then
                 returnStatus = ""
             End If
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
         Catch ex As Exception
             Logs.Msg.MsgLogBox.LogWrite(ex)
             returnStatus = ""
@@ -1945,14 +1948,14 @@ rightName = "Fnc.cub" Then
         returnStatus = ""
         Dim tikRun As IXRERIA.xlTIKaddin12.ClRunTik
         Try
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
             tikRun = New IXRERIA.xlTIKaddin12.ClRunTik
             tikRun.runTikAsMacro(GlobalName)
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex.ToString())
         Finally
             tikRun = Nothing
-            If Helper.DetectExcel() Then Helper.KillExcel()
+            If MSExcel.Helper.DetectExcel() Then MSExcel.Helper.KillExcel()
         End Try
         Return returnStatus
     End Function

@@ -231,7 +231,7 @@ Partial Public Class frmOperations
                 Case System.Windows.Forms.Keys.Delete
                     If Not ComboBoxTaskName.SelectedItem Is Nothing Then
 
-                        If MsgBox(TXT("Delete") & " '" & ComboBoxTaskName.SelectedItem & "'?", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Ok Then
+                        If MsgBox(TXT("Delete") & " '" & CStr(ComboBoxTaskName.SelectedItem) & "'?", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Ok Then
                             ' The set is deleted from storage before it is removed from the list,
                             ' so a failed delete leaves the list entry in place.
                             Me.Operations.DeleteSet(ComboBoxTaskName.SelectedItem)

@@ -1,0 +1,344 @@
+' Written for the build: the typed DataSets dsRunSettings and dsAccXActXObsNames that comOperations
+' fills are missing from the first commit. Tables, columns and keys come from comOperations' adapter
+' mappings and commands, with only the members that the part calls.
+Imports System.Reflection
+
+''' <summary>
+''' A typed table built from a list of (column name, type) pairs; key names the primary key columns.
+''' </summary>
+Public Class OperationsDataTable(Of TRow As DataRow)
+    Inherits TypedTableBase(Of TRow)
+
+    Public Sub New(ByVal name As String, ByVal key As String(), ParamArray ByVal columns As Object())
+        MyBase.New()
+        TableName = name
+        For i As Integer = 0 To columns.Length - 1 Step 2
+            Me.Columns.Add(CStr(columns(i)), CType(columns(i + 1), Type))
+        Next
+        PrimaryKey = key.Select(Function(k) Me.Columns(k)).ToArray
+    End Sub
+
+    Public ReadOnly Property Count() As Integer
+        Get
+            Return Rows.Count
+        End Get
+    End Property
+
+    Default Public ReadOnly Property Item(ByVal index As Integer) As TRow
+        Get
+            Return CType(Rows(index), TRow)
+        End Get
+    End Property
+
+    Protected Function FindKey(ParamArray ByVal keys As Object()) As TRow
+        Return CType(Rows.Find(keys), TRow)
+    End Function
+
+    Protected Overrides Function NewRowFromBuilder(ByVal builder As DataRowBuilder) As DataRow
+        Return CType(Activator.CreateInstance(GetType(TRow), BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, New Object() {builder}, Nothing), DataRow)
+    End Function
+
+    Protected Overrides Function GetRowType() As Type
+        Return GetType(TRow)
+    End Function
+End Class
+
+''' <summary>
+''' The run settings lists of frmOperations: cube sets, import settings and sources, delete sets, refresh
+''' lists, batch commands, flat plans, mail groups, zip and PDF sets and tik reports.
+''' </summary>
+<System.ComponentModel.DesignerCategory("code")>
+Public Class dsRunSettings
+    Inherits DataSet
+
+    Public ReadOnly tblCrCCreateCube As New tblCrCCreateCubeDataTable
+    Public ReadOnly tblDI_Global As New tblDI_GlobalDataTable
+    Public ReadOnly tblDI_SourceName As New OperationsDataTable(Of tblDI_SourceNameRow)("tblDI_SourceName", {"GlobalName", "SourceName"}, "GlobalName", GetType(String), "SourceName", GetType(String), "ID_SourceType", GetType(Short))
+    Public ReadOnly tblDeleteData As New tblDeleteDataDataTable
+    Public ReadOnly VwRefreshxlsNameList As New OperationsDataTable(Of VwRefreshxlsNameListRow)("VwRefreshxlsNameList", {}, "Name", GetType(String))
+    Public ReadOnly tblRunBatchHeader As New OperationsDataTable(Of tblRunBatchHeaderRow)("tblRunBatchHeader", {"Name"}, "Name", GetType(String))
+    Public ReadOnly tblRefreshPlan As New OperationsDataTable(Of tblRefreshPlanRow)("tblRefreshPlan", {"PageName"}, "PageName", GetType(String), "FolderDestination", GetType(String), "PageNameDestination", GetType(String), "CreateFlatFormat", GetType(Boolean), "Margin", GetType(Byte), "Append", GetType(Boolean))
+    Public ReadOnly tblMailGroup As New OperationsDataTable(Of tblMailGroupRow)("tblMailGroup", {"GroupName"}, "GroupName", GetType(String))
+    Public ReadOnly tblZipXlsHeader As New OperationsDataTable(Of tblZipXlsHeaderRow)("tblZipXlsHeader", {"SetName"}, "SetName", GetType(String))
+    Public ReadOnly tblConvertToPDFHeader As New OperationsDataTable(Of tblConvertToPDFHeaderRow)("tblConvertToPDFHeader", {"SetName"}, "SetName", GetType(String))
+    Public ReadOnly tbltikReports As New OperationsDataTable(Of tbltikReportsRow)("tbltikReports", {"ID"}, "WorkSheet", GetType(String), "ID", GetType(Decimal))
+
+    Public Sub New()
+        DataSetName = "dsRunSettings"
+        Tables.AddRange(New DataTable() {tblCrCCreateCube, tblDI_Global, tblDI_SourceName, tblDeleteData, VwRefreshxlsNameList, tblRunBatchHeader,
+                        tblRefreshPlan, tblMailGroup, tblZipXlsHeader, tblConvertToPDFHeader, tbltikReports})
+    End Sub
+
+    ' A DataSet lets the designer set SchemaSerializationMode only where a typed DataSet overrides it.
+    Public Overrides Property SchemaSerializationMode As SchemaSerializationMode = SchemaSerializationMode.IncludeSchema
+
+    Public Class tblCrCCreateCubeDataTable
+        Inherits OperationsDataTable(Of tblCrCCreateCubeRow)
+        Public Sub New()
+            MyBase.New("tblCrCCreateCube", {"SetName"}, "SetName", GetType(String), "Description", GetType(String))
+        End Sub
+        Public Function FindBySetName(ByVal SetName As String) As tblCrCCreateCubeRow
+            Return FindKey(SetName)
+        End Function
+    End Class
+
+    Public Class tblDI_GlobalDataTable
+        Inherits OperationsDataTable(Of tblDI_GlobalRow)
+        Public Sub New()
+            MyBase.New("tblDI_Global", {"GlobalName"}, "GlobalName", GetType(String))
+        End Sub
+        Public Function FindByGlobalName(ByVal GlobalName As String) As tblDI_GlobalRow
+            Return FindKey(GlobalName)
+        End Function
+    End Class
+
+    Public Class tblDeleteDataDataTable
+        Inherits OperationsDataTable(Of tblDeleteDataRow)
+        Public Sub New()
+            MyBase.New("tblDeleteData", {"Name"}, "Name", GetType(String))
+        End Sub
+        Public Function FindByName(ByVal Name As String) As tblDeleteDataRow
+            Return FindKey(Name)
+        End Function
+    End Class
+
+    Public Class tblCrCCreateCubeRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property SetName As String
+            Get
+                Return CStr(Me("SetName"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblDI_GlobalRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property GlobalName As String
+            Get
+                Return CStr(Me("GlobalName"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblDI_SourceNameRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property GlobalName As String
+            Get
+                Return CStr(Me("GlobalName"))
+            End Get
+        End Property
+        Public ReadOnly Property SourceName As String
+            Get
+                Return CStr(Me("SourceName"))
+            End Get
+        End Property
+        Public ReadOnly Property ID_SourceType As Short
+            Get
+                Return CShort(Me("ID_SourceType"))
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The rows whose only column the lists show is Name.</summary>
+    Public Class NamedRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property Name As String
+            Get
+                Return CStr(Me("Name"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblDeleteDataRow
+        Inherits NamedRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+    End Class
+
+    Public Class VwRefreshxlsNameListRow
+        Inherits NamedRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+    End Class
+
+    Public Class tblRunBatchHeaderRow
+        Inherits NamedRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+    End Class
+
+    Public Class tblRefreshPlanRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property PageName As String
+            Get
+                Return CStr(Me("PageName"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblMailGroupRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property GroupName As String
+            Get
+                Return CStr(Me("GroupName"))
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The rows whose only column the lists show is SetName.</summary>
+    Public Class SetNameRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property SetName As String
+            Get
+                Return CStr(Me("SetName"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblZipXlsHeaderRow
+        Inherits SetNameRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+    End Class
+
+    Public Class tblConvertToPDFHeaderRow
+        Inherits SetNameRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+    End Class
+
+    Public Class tbltikReportsRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property WorkSheet As String
+            Get
+                Return CStr(Me("WorkSheet"))
+            End Get
+        End Property
+    End Class
+End Class
+
+''' <summary>
+''' The names of the index dimensions (AccX, ActX) and of the OBS of each ActX, for the unassigned checks.
+''' </summary>
+<System.ComponentModel.DesignerCategory("code")>
+Public Class dsAccXActXObsNames
+    Inherits DataSet
+
+    Public ReadOnly tblIDXAccX As New tblIDXAccXDataTable
+    Public ReadOnly tblIDXActX As New tblIDXActXDataTable
+    Public ReadOnly tblIDXObsName As New OperationsDataTable(Of tblIDXObsNameRow)("tblIDXObsName", {"ID_ActX", "ObsName"}, "ID_ActX", GetType(Short), "ObsName", GetType(String), "ObsFriendlyName", GetType(String))
+
+    Public Sub New()
+        DataSetName = "dsAccXActXObsNames"
+        Tables.AddRange(New DataTable() {tblIDXAccX, tblIDXActX, tblIDXObsName})
+        Relations.Add("tblIDXActXtblIDXObsName", tblIDXActX.Columns("ID_ActX"), tblIDXObsName.Columns("ID_ActX"), False)
+    End Sub
+
+    Public Overrides Property SchemaSerializationMode As SchemaSerializationMode = SchemaSerializationMode.IncludeSchema
+
+    Public Class tblIDXAccXDataTable
+        Inherits OperationsDataTable(Of tblIDXAccXRow)
+        Public Sub New()
+            MyBase.New("tblIDXAccX", {"ID_AccX"}, "ID_AccX", GetType(Short), "AccXName", GetType(String))
+        End Sub
+        Public Function FindByID_AccX(ByVal ID_AccX As Short) As tblIDXAccXRow
+            Return FindKey(ID_AccX)
+        End Function
+    End Class
+
+    Public Class tblIDXActXDataTable
+        Inherits OperationsDataTable(Of tblIDXActXRow)
+        Public Sub New()
+            MyBase.New("tblIDXActX", {"ID_ActX"}, "ID_ActX", GetType(Short), "ActXName", GetType(String))
+        End Sub
+        Public Function FindByID_ActX(ByVal ID_ActX As Short) As tblIDXActXRow
+            Return FindKey(ID_ActX)
+        End Function
+    End Class
+
+    Public Class tblIDXAccXRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property ID_AccX As Short
+            Get
+                Return CShort(Me("ID_AccX"))
+            End Get
+        End Property
+        Public ReadOnly Property AccXName As String
+            Get
+                Return CStr(Me("AccXName"))
+            End Get
+        End Property
+    End Class
+
+    Public Class tblIDXActXRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property ID_ActX As Short
+            Get
+                Return CShort(Me("ID_ActX"))
+            End Get
+        End Property
+        Public ReadOnly Property ActXName As String
+            Get
+                Return CStr(Me("ActXName"))
+            End Get
+        End Property
+        Public Function GettblIDXObsNameRows() As tblIDXObsNameRow()
+            Return GetChildRows("tblIDXActXtblIDXObsName").Cast(Of tblIDXObsNameRow).ToArray
+        End Function
+    End Class
+
+    Public Class tblIDXObsNameRow
+        Inherits DataRow
+        Friend Sub New(ByVal rb As DataRowBuilder)
+            MyBase.New(rb)
+        End Sub
+        Public ReadOnly Property ObsName As String
+            Get
+                Return CStr(Me("ObsName"))
+            End Get
+        End Property
+        Public ReadOnly Property ObsFriendlyName As String
+            Get
+                Return CStr(Me("ObsFriendlyName"))
+            End Get
+        End Property
+        Public Function IsObsFriendlyNameNull() As Boolean
+            Return IsNull("ObsFriendlyName")
+        End Function
+    End Class
+End Class

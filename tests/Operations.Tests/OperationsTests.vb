@@ -1,0 +1,142 @@
+Imports TaskType = IXRERIA.Operations.RunOperationThread.TaskTypeID
+
+''' <summary>
+''' 011's jobs against the SQL Server stand-in: tasks saved through comOperations and frmOperations, the
+''' scheduler's pending runs, and single tasks run by RunOperationThread.
+''' </summary>
+Public Class OperationsTests
+    Inherits StandInTest
+
+    Private Shared Sub AddMain(ByVal ops As comOperations, ByVal name As String, ByVal start As Date, ByVal type As String, ByVal units As Short, ByVal times As Short)
+        Dim m = ops.DsOperationSchedules1.tblOperationsMain.NewtblOperationsMainRow
+        m.RunID = -1 : m.GlobalName = name : m.StartDateTime = start : m.RepeatType = type : m.RepeatTypeUnits = units : m.RepeatTimes = times
+        ops.DsOperationSchedules1.tblOperationsMain.AddtblOperationsMainRow(m)
+    End Sub
+
+    Private Shared Function Detail(ByVal ops As comOperations, ByVal name As String, ByVal order As Short, ByVal type As TaskType, ByVal operation As String, Optional ByVal detail1 As String = "") As dsOperationSchedules.tblOperationDetailsRow
+        Dim d = ops.DsOperationSchedules1.tblOperationDetails.NewtblOperationDetailsRow
+        d.RunID = -1 : d.GlobalName = name : d.OperationOrder = order : d.OperationType = CByte(type) : d.OperationName = operation
+        d.OperationDetail1 = detail1 : d.OperationDetail2 = "" : d.OperationDetail3 = ""
+        Return d
+    End Function
+
+    ''' <summary>Runs one task as RunTasks does and returns the Info lines it raised.</summary>
+    Private Shared Function RunTask(ByVal task As dsOperationSchedules.tblOperationDetailsRow, Optional ByRef ended As Integer = 0) As String
+        Dim info As New Text.StringBuilder, endCount As Integer
+        Dim onInfo As RunOperationThread.InfoEventHandler = Sub(s) info.AppendLine(s)
+        Dim onEnd As RunOperationThread.EndTaskEventHandler = Sub() endCount += 1
+        AddHandler RunOperationThread.Info, onInfo
+        AddHandler RunOperationThread.EndTask, onEnd
+        Try
+            GetType(RunOperationThread).GetMethod("RunTask", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {task})
+        Finally
+            RemoveHandler RunOperationThread.Info, onInfo
+            RemoveHandler RunOperationThread.EndTask, onEnd
+        End Try
+        ended = endCount
+        Return info.ToString
+    End Function
+
+    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
+        Return CType(target.GetType.GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
+    End Function
+
+    <Fact> Public Sub ATaskWithTwoOperationsIsSavedAndLoadedAgain()
+        Using ops As New comOperations
+            AddMain(ops, "Nightly", #1/2/2030 3:00:00 AM#, "D ", 1, -1)
+            Dim main = ops.DsOperationSchedules1.tblOperationsMain.FindByRunIDGlobalName(-1, "Nightly")
+            ops.AddSet(main, Detail(ops, "Nightly", 0, TaskType.BackUp, "BackUp"))
+            ops.AddSet(main, Detail(ops, "Nightly", 1, TaskType.ShrinkDB, "Shrink Database"))
+            Dim saved = Statements(Sub() ops.SaveChanges())
+            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationsMain]") AndAlso s.Contains("Nightly"))
+            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("BackUp"))
+            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("Shrink Database"))
+            Dim loaded = Statements(Sub() ops.FilldaOperations("Nightly"))
+            Assert.Contains(loaded, Function(s) s.Contains("FROM tblOperationsMain WHERE GlobalName = @GlobalName ORDER BY") AndAlso s.Contains("Nightly"))
+            Assert.Contains(loaded, Function(s) s.Contains("FROM tblOperationDetails WHERE GlobalName = @GlobalName ORDER BY") AndAlso s.Contains("Nightly"))
+        End Using
+    End Sub
+
+    <Fact> Public Sub TheFormSavesTheCheckedOperationsAsANamedTask()
+        Using f As New frmOperations
+            f.Show()
+            ' A new name typed over "<New>" (Mono keeps the index of the item it replaces).
+            Dim name = Field(Of ComboBox)(f, "ComboBoxTaskName")
+            name.SelectedIndex = -1
+            name.Text = "Weekly"
+            Dim utilities = Field(Of ListView)(f, "ListViewUtilities")
+            utilities.Items(0).Checked = True
+            Click(f, "ButtonAdd_Click")
+            Dim saved = Statements(Sub() Click(f, "ButtonSaveTask_Click"))
+            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationsMain]") AndAlso s.Contains("Weekly"))
+            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("Weekly") AndAlso s.Contains(utilities.Items(0).Text))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact> Public Sub TheScheduleRunsEachDueOccurrenceInStartOrder()
+        Using ops As New comOperations
+            Dim now = Date.Now
+            AddMain(ops, "Twice", now.AddHours(-1), "H ", 2, 3)      ' -1h is past: +1h and +3h remain
+            AddMain(ops, "Disabled", now.AddHours(1), "H ", 1, 0)
+            AddMain(ops, "Past", now.AddHours(-5), "H ", 1, 2)
+            AddMain(ops, "Always", now.AddDays(-2).AddMinutes(30), "D ", 1, -1)
+            ops.DsOperationSchedules1.tblOperationDetails.AddtblOperationDetailsRow(Detail(ops, "Twice", 0, TaskType.KillExcel, "Kill Excel"))
+            Dim pending = ops.GettblPendingData.ToList
+            Dim twice = pending.Where(Function(r) r.GlobalName = "Twice").ToList
+            Assert.Equal({1S, 0S}, twice.Select(Function(r) r.RepeatTimes))
+            Assert.Equal(now.AddHours(1), twice(0).StartDateTime)
+            Assert.Equal(now.AddHours(3), twice(1).StartDateTime)
+            Assert.Single(twice(1).GettblOperationDetailsRows)
+            Assert.DoesNotContain(pending, Function(r) r.GlobalName = "Disabled" OrElse r.GlobalName = "Past")
+            Dim always = pending.Where(Function(r) r.GlobalName = "Always").ToList
+            Assert.Equal(400, always.Count)
+            Assert.Equal(now.AddMinutes(30), always(0).StartDateTime)
+            Assert.Equal(pending.OrderBy(Function(r) r.StartDateTime).Select(Function(r) r.RunID), pending.Select(Function(r) r.RunID))
+        End Using
+    End Sub
+
+    <Fact> Public Sub AnImportTaskRunsTheImportOfItsSource()
+        Using ops As New comOperations
+            RunOperationThread.Operations = ops
+            Dim info As String = Nothing
+            Dim sent = Statements(Sub() info = RunTask(Detail(ops, "Demo", 0, TaskType.Import, "Demo", "Sales.txt")))
+            Assert.Contains("OperationType = Import", info)
+            Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_SourceName"))
+            Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_FileProps"))
+            Assert.Contains("Finished current Task", info)
+        End Using
+    End Sub
+
+    <Fact> Public Sub TheRunWindowRunsANamedTaskAndShowsItsProgress()
+        Dim shown As String = ""
+        Dim sent = Statements(
+            Sub()
+                Using f As New frmRunOperations
+                    f.RunTasks("Nightly", "server", "db", True)
+                    ' The window closes itself when the run ends (isNoGUI): its log is read until then.
+                    Dim box = Field(Of RichTextBox)(f, "RichTextBox1")
+                    Dim until = Date.Now.AddSeconds(20)
+                    Do While Not box.IsDisposed AndAlso Date.Now < until
+                        shown = box.Text
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(50)
+                    Loop
+                    shown &= CStr(f.GetType.GetField("InfoBuffer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                End Using
+            End Sub)
+        Assert.Contains(sent, Function(s) s.Contains("FROM tblOperationsMain WHERE GlobalName = @GlobalName") AndAlso s.Contains("Nightly"))
+        Assert.Contains("Start Task Nightly", shown)
+        Assert.Contains("Finished Running Tasks", shown)
+    End Sub
+
+    <Fact> Public Sub AnUnknownTaskTypeEndsTheTaskWithoutRunningIt()
+        Using ops As New comOperations
+            Dim ended As Integer = -1
+            Dim info = RunTask(Detail(ops, "Odd", 0, CType(99, TaskType), "Odd"), ended)
+            Assert.Contains("OperationType = 99", info)
+            Assert.DoesNotContain("Finished current Task", info)
+            Assert.Equal(0, ended)
+        End Using
+    End Sub
+End Class
