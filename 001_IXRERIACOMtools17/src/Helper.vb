@@ -23,12 +23,6 @@ Public Module Helper
     ) As Integer
     End Function
 
-    <DllImport("oleacc.dll", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)>
-    Public Function WindowFromAccessibleObject(
-    pacc As Microsoft.Office.Core.IAccessible,
-    ByRef phwnd As IntPtr
-) As Integer
-    End Function
     <DllImport("User32.dll", SetLastError:=True, CharSet:=CharSet.Auto)>
     Private Function PostMessage(hWnd As IntPtr, Msg As UInt32, wParam As IntPtr, lParam As IntPtr) As Boolean
     End Function
@@ -455,44 +449,6 @@ Public Module Helper
         End Try
 
 
-    End Function
-
-    ''' <summary>
-    ''' Returns the key unchanged unless the Office UI language is Hebrew and the key is listed
-    ''' below. On a COM error it also returns the key, because the result is set before the Try.
-    ''' </summary>
-    Function PP_TXT(xlApp As Excel.Application, key As String) As String
-        PP_TXT = key
-
-        Try
-            Select Case xlApp.Application.LanguageSettings.LanguageID(Microsoft.Office.Core.MsoAppLanguageID.msoLanguageIDUI)
-
-                ' Each Hebrew string is the label the Hebrew Power Pivot interface shows for
-                ' the same English key.
-                Case Microsoft.Office.Core.MsoLanguageID.msoLanguageIDHebrew ' Hebrew
-                    Select Case key
-
-                        Case "Manage"
-                            Return "נהל"
-                        Case "Button"
-                            Return "לחצן"
-                        Case "Sort by Column"
-                            Return "מיין לפי עמודה"
-                        Case "Power Pivot for Excel"
-                            Return "Power Pivot עבור Excel"
-                        Case "Validate"
-                            Return "אימות"
-                        Case "Save"
-                            Return "שמור"
-                        Case "Edit Table Properties"
-                            Return "עריכת מאפייני טבלה"
-
-                    End Select
-
-            End Select
-        Catch ex As Exception
-            Debug.Print(ex.Message)
-        End Try
     End Function
 
     ''' <summary>

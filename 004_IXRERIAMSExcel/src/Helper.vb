@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The Helper module that OpenExcel (and 046's ViewModel) call, which the first commit holds in pieces: the
 ''' window and Excel-process members are 014's Helper (IXRERIA.SendMailList), called through; PP_TXT and
-''' WindowFromAccessibleObject are 001's Helper members, which is built above this part; GetExcelWorkbook
+''' WindowFromAccessibleObject, which 001 and 020 use too, stand here, the lowest part of the three; GetExcelWorkbook
 ''' is OpenExcel's.
 ''' </summary>
 Public Module Helper

@@ -63,17 +63,6 @@ Public Module Helper
         End Try
     End Sub
 
-    ''' <summary>The Power Pivot window title in the language of Excel's interface.</summary>
-    Public Function PP_TXT(xlApp As Excel.Application, key As String) As String
-        PP_TXT = key
-        Try
-            If xlApp.LanguageSettings.LanguageID(Microsoft.Office.Core.MsoAppLanguageID.msoLanguageIDUI) = Microsoft.Office.Core.MsoLanguageID.msoLanguageIDHebrew _
-                AndAlso key = "Power Pivot for Excel" Then Return "Power Pivot עבור Excel"
-        Catch ex As Exception
-            Debug.Print(ex.Message)
-        End Try
-    End Function
-
     ''' <summary>Checks that the workbook's SQL Server connections point at server and db.</summary>
     Public Function ValidatePPConnection2SQL(xlWb As Excel.Workbook, server As String, db As String) As Integer
         Return CheckConnections(xlWb, AddressOf IsSqlConnection, Function(b) SameText(b, "Data Source", server) AndAlso SameText(b, "Initial Catalog", db))
