@@ -4,6 +4,8 @@ set -uo pipefail
 cd "$(dirname "$0")"
 name="${1:-}"; shift || true
 declare -A exe=(
+  [melvotix]=003_IXRERIAMelvoTix/src/bin/Release/IXRERIA.MelvoTix.17.exe
+  [zalralor]=021_ZalraLor/src/bin/Release/ZalraLor.exe
   [excel]=stubs/ExcelHost/bin/Release/ExcelHost.exe
   [measures]=010_IXRERIAMeasures/src/bin/Release/IXRERIA.Measures.exe
   [registeraddin]=012_IXRERIARegisterAddIn/src/bin/Release/IXRERIA.RegisterAddIn.exe
@@ -13,7 +15,7 @@ declare -A exe=(
   [localcube]=030_LocalCubeFromText/src/bin/Release/LocalCubeFromText.exe
 )
 declare -A servers=(
-  [excel]=1 [patchxls2xlsx]=1
+  [melvotix]=1 [excel]=1 [patchxls2xlsx]=1 [zalralor]=1
 )
 . ./stubs/servers.sh
 if [ "$name" = sqlserver ]; then seed_settings; run_sqlserver; fi

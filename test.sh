@@ -20,7 +20,7 @@ export HOME="$(mktemp -d)"
 passed=0; failed=0
 for proj in $(grep -oE 'tests[\\/][^"]+\.(vb|cs)proj' IXRERIA.sln | tr '\\' /); do
   dll="$(dirname "$proj")/bin/Release/$(basename "${proj%.*}").dll"
-  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1); echo "$out"
+  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1); echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')

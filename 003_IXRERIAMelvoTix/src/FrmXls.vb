@@ -109,7 +109,7 @@ Public Class FrmXls
             If IXRERIA.Logs.Msg.MsgLogBox.MsgBox("Please check Excel closed otherwise data can be corrupted!", MsgBoxStyle.OkCancel) = System.Windows.Forms.DialogResult.OK Then
                 ' Excel is ended only after the user confirms with OK, and before the add-in
                 ' dialog opens.
-                IXRERIA.MelvoTix.Helper.KillExcel()
+                IXRERIA.MSExcel.Helper.KillExcel()
                 ' Makes the current principal a WindowsPrincipal built from the Windows account.
                 System.AppDomain.CurrentDomain.SetPrincipalPolicy(System.Security.Principal.PrincipalPolicy.WindowsPrincipal)
                 Dim AddIn As New IXRERIA.RegisterAddIn.RegAddin

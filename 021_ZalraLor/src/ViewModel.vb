@@ -281,9 +281,8 @@ Partial Public Class ViewModel
     Public Sub InitSettings()
         Try
             Settings.Clear()
-            ' The cast needs Thread.CurrentPrincipal to be a WindowsPrincipal. Any other principal
-            ' throws here, and Settings stays empty because Clear has already run.
-            Dim principal As WindowsPrincipal = Thread.CurrentPrincipal
+            ' The principal of the Windows user running the program.
+            Dim principal As New WindowsPrincipal(WindowsIdentity.GetCurrent())
             If principal.IsInRole(WindowsBuiltInRole.Administrator) Then
                 Settings.Add("admin = on")
             Else
@@ -1268,10 +1267,10 @@ Partial Public Class ViewModel
                             ' stored as text; the tree shows the looked-up name. A value that
                             ' CShort cannot convert throws, the row's Catch reports it, and the
                             ' loop goes on with the next row.
-                            Case RunOperationThread.TaskTypeID.StopIfUnAssignedAccX
+                            Case RunOperationThread.TaskTypeID.NewAcc
                                 selectedRow = Context.tblIDXAccXes.Find(CShort(operation.OperationName))
                                 If IsNothing(selectedRow) = False Then operationName = selectedRow.AccXName.ToString
-                            Case RunOperationThread.TaskTypeID.StopIfUnAssignedActX
+                            Case RunOperationThread.TaskTypeID.NewAct
                                 selectedRow = Context.tblIDXActXes.Find(CShort(operation.OperationName))
                                 If IsNothing(selectedRow) = False Then operationName = selectedRow.ActXName.ToString
                             Case Else
@@ -1383,7 +1382,7 @@ Partial Public Class ViewModel
 
             SourceOperations.Clear()
             Gp = New OperationGroup With {
-            .Group = ActionGroup.ImportData
+            .Group = ActionGroup.ImportDataFile
         }
             With Gp
                 .Name = Language.ModLang.TXT("Import Data", Nothing)
@@ -1400,7 +1399,7 @@ Partial Public Class ViewModel
             SourceOperations.Add(Gp)
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.ExcelImport
+            .Group = ActionGroup.ImportIDX
         }
             With Gp
                 .Name = Language.ModLang.TXT("Import Dimensions from Excel", Nothing)
@@ -1408,7 +1407,7 @@ Partial Public Class ViewModel
             SourceOperations.Add(Gp)
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.ExcelExport
+            .Group = ActionGroup.ExportIDX
         }
             With Gp
                 .Name = Language.ModLang.TXT("Export Dimensions to Excel", Nothing)
@@ -1438,7 +1437,7 @@ Partial Public Class ViewModel
             SourceOperations.Add(Gp)
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.RunBatch
+            .Group = ActionGroup.RunCommand
         }
             With Gp
                 .Name = Language.ModLang.TXT("Run Batch", Nothing)
@@ -1456,7 +1455,7 @@ Partial Public Class ViewModel
 
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.RefreshExcel
+            .Group = ActionGroup.RefreshXls
         }
             With Gp
                 .Name = Language.ModLang.TXT("Refresh Excel", Nothing)
@@ -1473,7 +1472,7 @@ Partial Public Class ViewModel
             SourceOperations.Add(Gp)
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.RemovePP
+            .Group = ActionGroup.ZipXls
         }
             With Gp
                 .Name = Language.ModLang.TXT("Remove PP Feature", Nothing)
@@ -1491,7 +1490,7 @@ Partial Public Class ViewModel
 
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.ExcelPDF
+            .Group = ActionGroup.PDFToXls
         }
             With Gp
                 .Name = Language.ModLang.TXT("Excel to PDF", Nothing)
@@ -1499,7 +1498,7 @@ Partial Public Class ViewModel
             SourceOperations.Add(Gp)
 
             Gp = New OperationGroup With {
-            .Group = ActionGroup.TikHeader
+            .Group = ActionGroup.ExcelHeaders
         }
             With Gp
                 .Name = Language.ModLang.TXT("TIK Headers", Nothing)
@@ -1527,11 +1526,11 @@ Partial Public Class ViewModel
 
         'ImportData
         Try
-            Dim existingImportDataGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ImportData).FirstOrDefault
+            Dim existingImportDataGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ImportDataFile).FirstOrDefault
             If IsNothing(existingImportDataGroup) Then
                 existingImportDataGroup = New OperationGroup
                 With existingImportDataGroup
-                    .Group = ActionGroup.ImportData
+                    .Group = ActionGroup.ImportDataFile
                     .Name = Language.ModLang.TXT("Import Data", Nothing)
                 End With
                 SourceOperations.Add(existingImportDataGroup)
@@ -1544,8 +1543,8 @@ Partial Public Class ViewModel
                     mi = New OperationMenuItem With {
                         .Tag = gImport.GlobalName,
                         .Name = .Tag,
-                        .OperationType = RunOperationThread.TaskTypeID.ImportData,
-                        .Group = ActionGroup.ImportData
+                        .OperationType = RunOperationThread.TaskTypeID.Import,
+                        .Group = ActionGroup.ImportDataFile
                         }
 
                     Dim sourcenames = Context.tblDI_SourceName.ToList
@@ -1554,8 +1553,8 @@ Partial Public Class ViewModel
                         cmi = New OperationMenuItem With {
                             .Tag = sourcename.SourceName,
                             .Name = .Tag,
-                            .OperationType = RunOperationThread.TaskTypeID.ImportData,
-                            .Group = ActionGroup.ImportData
+                            .OperationType = RunOperationThread.TaskTypeID.Import,
+                            .Group = ActionGroup.ImportDataFile
                         }
                         cmi.ParentItem = mi
                         mi.ChildItems.Add(cmi)
@@ -1606,11 +1605,11 @@ Partial Public Class ViewModel
 
         'ExcelImport
         Try
-            Dim existingImportExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ExcelImport).FirstOrDefault
+            Dim existingImportExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ImportIDX).FirstOrDefault
             If IsNothing(existingImportExcelGroup) Then
                 existingImportExcelGroup = New OperationGroup
                 With existingImportExcelGroup
-                    .Group = ActionGroup.ExcelImport
+                    .Group = ActionGroup.ImportIDX
                     .Name = Language.ModLang.TXT("Import Dimensions from Excel", Nothing)
                 End With
                 SourceOperations.Add(existingImportExcelGroup)
@@ -1620,11 +1619,11 @@ Partial Public Class ViewModel
                 If IsNothing(.MenuItems) Then .MenuItems = New ObservableCollection(Of OperationMenuItem)
             End With
 
-            Dim existingExportExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ExcelExport).FirstOrDefault
+            Dim existingExportExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ExportIDX).FirstOrDefault
             If IsNothing(existingExportExcelGroup) Then
                 existingExportExcelGroup = New OperationGroup
                 With existingExportExcelGroup
-                    .Group = ActionGroup.ExcelExport
+                    .Group = ActionGroup.ExportIDX
                     .Name = Language.ModLang.TXT("Export Dimensions to Excel", Nothing)
                 End With
                 SourceOperations.Add(existingExportExcelGroup)
@@ -1648,8 +1647,8 @@ Partial Public Class ViewModel
                         mi = New OperationMenuItem With {
                         .Tag = cfl,
                         .Name = .Tag,
-                        .OperationType = RunOperationThread.TaskTypeID.ExcelExportFiles,
-                        .Group = ActionGroup.ExcelExport
+                        .OperationType = RunOperationThread.TaskTypeID.ExportIDX,
+                        .Group = ActionGroup.ExportIDX
                         }
 
                         mi.ParentCollection = .MenuItems
@@ -1660,8 +1659,8 @@ Partial Public Class ViewModel
                         mi = New OperationMenuItem With {
                         .Tag = cfl,
                         .Name = .Tag,
-                        .OperationType = RunOperationThread.TaskTypeID.ExcelImportFiles,
-                        .Group = ActionGroup.ExcelImport
+                        .OperationType = RunOperationThread.TaskTypeID.ImportIDX,
+                        .Group = ActionGroup.ImportIDX
                         }
 
                         mi.ParentCollection = .MenuItems
@@ -1692,7 +1691,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Empty Fact Table",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.EmptyFactTable,
+                    .OperationType = RunOperationThread.TaskTypeID.EmptyDb,
                     .Group = ActionGroup.Deletes
                 }
 
@@ -1701,7 +1700,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Empty All Dimensions",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.EmptyAllDimensions,
+                    .OperationType = RunOperationThread.TaskTypeID.EmptyIndexes,
                     .Group = ActionGroup.Deletes
                 }
 
@@ -1744,7 +1743,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "BackUp",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.BackupDB,
+                    .OperationType = RunOperationThread.TaskTypeID.BackUp,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1762,7 +1761,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Syncronize Data with IDX",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.SyncroIDX,
+                    .OperationType = RunOperationThread.TaskTypeID.SyncDatawithIDX,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1783,7 +1782,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Show failed to refresh",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.ShowFailed2Refresh,
+                    .OperationType = RunOperationThread.TaskTypeID.ReportFailed,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1792,7 +1791,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Show problematic dates",
                     .Name = Language.ModLang.TXT(.Tag, Nothing),
-                    .OperationType = RunOperationThread.TaskTypeID.ShowProblematicDates,
+                    .OperationType = RunOperationThread.TaskTypeID.ReportProblematicDates,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1813,7 +1812,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Disable alarm",
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.AlarmOff,
+                    .OperationType = RunOperationThread.TaskTypeID.Silent,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1833,7 +1832,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = "Recommended Alarm Settings",
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.AlarmRecSettings,
+                    .OperationType = RunOperationThread.TaskTypeID.RecommendedAlarmSettings,
                     .Group = ActionGroup.Utilities
                 }
 
@@ -1851,11 +1850,11 @@ Partial Public Class ViewModel
         'Run Batch
         Try
 
-            Dim existingRunBatchGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.RunBatch).FirstOrDefault
+            Dim existingRunBatchGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.RunCommand).FirstOrDefault
             If IsNothing(existingRunBatchGroup) Then
                 existingRunBatchGroup = New OperationGroup
                 With existingRunBatchGroup
-                    .Group = ActionGroup.RunBatch
+                    .Group = ActionGroup.RunCommand
                     .Name = Language.ModLang.TXT("Run Batch", Nothing)
                 End With
                 SourceOperations.Add(existingRunBatchGroup)
@@ -1870,7 +1869,7 @@ Partial Public Class ViewModel
                                 .Tag = RunBatch.Name,
                                 .Name = .Tag,
                                 .OperationType = RunOperationThread.TaskTypeID.RunBatch,
-                                .Group = ActionGroup.RunBatch
+                                .Group = ActionGroup.RunCommand
                             }
 
                     mi.ParentCollection = .MenuItems
@@ -1917,11 +1916,11 @@ Partial Public Class ViewModel
         'RefreshExcel
         Try
 
-            Dim existingRefreshExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.RefreshExcel).FirstOrDefault
+            Dim existingRefreshExcelGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.RefreshXls).FirstOrDefault
             If IsNothing(existingRefreshExcelGroup) Then
                 existingRefreshExcelGroup = New OperationGroup
                 With existingRefreshExcelGroup
-                    .Group = ActionGroup.RefreshExcel
+                    .Group = ActionGroup.RefreshXls
                     .Name = Language.ModLang.TXT("Refresh Excel", Nothing)
                 End With
                 SourceOperations.Add(existingRefreshExcelGroup)
@@ -1934,8 +1933,8 @@ Partial Public Class ViewModel
                     mi = New OperationMenuItem With {
                     .Tag = RefreshExcel.Name,
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.RefreshExcel,
-                    .Group = ActionGroup.RefreshExcel
+                    .OperationType = RunOperationThread.TaskTypeID.RefreshXls,
+                    .Group = ActionGroup.RefreshXls
                     }
 
                     mi.ParentCollection = .MenuItems
@@ -1983,18 +1982,18 @@ Partial Public Class ViewModel
         'Remove PP
         Try
 
-            Dim existingRemovePPGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.RemovePP).FirstOrDefault
+            Dim existingRemovePPGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ZipXls).FirstOrDefault
             If IsNothing(existingRemovePPGroup) Then
                 existingRemovePPGroup = New OperationGroup
                 With existingRemovePPGroup
-                    .Group = ActionGroup.RemovePP
+                    .Group = ActionGroup.ZipXls
                     .Name = Language.ModLang.TXT("Remove PP Feature", Nothing)
                 End With
                 SourceOperations.Add(existingRemovePPGroup)
             End If
 
             With existingRemovePPGroup
-                .Group = ActionGroup.RemovePP
+                .Group = ActionGroup.ZipXls
                 .Name = Language.ModLang.TXT("Remove PP Feature", Nothing)
                 If IsNothing(.MenuItems) Then .MenuItems = New ObservableCollection(Of OperationMenuItem)
                 'LoadLists
@@ -2002,8 +2001,8 @@ Partial Public Class ViewModel
                     mi = New OperationMenuItem With {
                     .Tag = MailGroup.SetName,
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.RemovePP,
-                    .Group = ActionGroup.RemovePP
+                    .OperationType = RunOperationThread.TaskTypeID.ZipXls,
+                    .Group = ActionGroup.ZipXls
                     }
 
                     mi.ParentCollection = .MenuItems
@@ -2051,18 +2050,18 @@ Partial Public Class ViewModel
         'PDFConvert
         Try
 
-            Dim existingExcelPDFGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ExcelPDF).FirstOrDefault
+            Dim existingExcelPDFGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.PDFToXls).FirstOrDefault
             If IsNothing(existingExcelPDFGroup) Then
                 existingExcelPDFGroup = New OperationGroup
                 With existingExcelPDFGroup
-                    .Group = ActionGroup.ExcelPDF
+                    .Group = ActionGroup.PDFToXls
                     .Name = Language.ModLang.TXT("Excel to PDF", Nothing)
                 End With
                 SourceOperations.Add(existingExcelPDFGroup)
             End If
 
             With existingExcelPDFGroup
-                .Group = ActionGroup.ExcelPDF
+                .Group = ActionGroup.PDFToXls
                 .Name = Language.ModLang.TXT("Excel to PDF", Nothing)
                 If IsNothing(.MenuItems) Then .MenuItems = New ObservableCollection(Of OperationMenuItem)
                 'LoadLists
@@ -2070,8 +2069,8 @@ Partial Public Class ViewModel
                     mi = New OperationMenuItem With {
                     .Tag = XLS2PDF.SetName,
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.ConvertToPDF,
-                    .Group = ActionGroup.ExcelPDF
+                    .OperationType = RunOperationThread.TaskTypeID.PDFToXls,
+                    .Group = ActionGroup.PDFToXls
                     }
 
                     mi.ParentCollection = .MenuItems
@@ -2085,11 +2084,11 @@ Partial Public Class ViewModel
         'TIKHeaders Freezing List
         Try
 
-            Dim existingTikHeadersGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.TikHeader).FirstOrDefault
+            Dim existingTikHeadersGroup = SourceOperations.Where(Function(g) g.Group = ActionGroup.ExcelHeaders).FirstOrDefault
             If IsNothing(existingTikHeadersGroup) Then
                 existingTikHeadersGroup = New OperationGroup
                 With existingTikHeadersGroup
-                    .Group = ActionGroup.TikHeader
+                    .Group = ActionGroup.ExcelHeaders
                     .Name = Language.ModLang.TXT("Tik Headers", Nothing)
                 End With
                 SourceOperations.Add(existingTikHeadersGroup)
@@ -2105,8 +2104,8 @@ Partial Public Class ViewModel
                         mi = New OperationMenuItem With {
                     .Tag = TIKH.GroupName,
                     .Name = .Tag,
-                    .OperationType = RunOperationThread.TaskTypeID.TIKHeaderFreeze,
-                    .Group = ActionGroup.TikHeader
+                    .OperationType = RunOperationThread.TaskTypeID.ExcelHeaders,
+                    .Group = ActionGroup.ExcelHeaders
                     }
 
                         mi.ParentCollection = .MenuItems
@@ -2255,7 +2254,7 @@ Partial Public Class ViewModel
                 mi = New OperationMenuItem With {
                     .Tag = CStr(items.ID_AccX),
                     .Name = items.AccXName,
-                    .OperationType = RunOperationThread.TaskTypeID.StopIfUnAssignedAccX
+                    .OperationType = RunOperationThread.TaskTypeID.NewAcc
                 }
 
                 mi.ParentCollection = existingStopUnAssignedGroup.MenuItems
@@ -2266,7 +2265,7 @@ Partial Public Class ViewModel
                 cmi = New OperationMenuItem With {
                     .Tag = CStr(ids.ID_ActX),
                     .Name = ids.ActXName,
-                    .OperationType = RunOperationThread.TaskTypeID.StopIfUnAssignedActX
+                    .OperationType = RunOperationThread.TaskTypeID.NewAct
                 }
 
                 cmi.ParentCollection = mi.ChildItems
@@ -2278,7 +2277,7 @@ Partial Public Class ViewModel
                     sosmi = New OperationMenuItem With {
                         .Name = child.ObsName,
                          .Tag = .Name,
-                         .OperationType = RunOperationThread.TaskTypeID.StopIfUnAssignedActX
+                         .OperationType = RunOperationThread.TaskTypeID.NewAct
                     }
 
 

@@ -90,7 +90,7 @@ Public Class AddinTests
                 Assert.True(GetType(Addin).GetMethod(n) IsNot Nothing, n)
             Next
         Finally
-            Registration.LangSettings = saved
+            If saved IsNot Nothing Then Registration.LangSettings = saved
         End Try
     End Sub
 

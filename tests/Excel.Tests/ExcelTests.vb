@@ -113,7 +113,7 @@ Public Class ExcelTests
                 AnswerDialogs(Sub() Invoke(f, "xmlxls2XlsX"))
             End Using
         Finally
-            Registration.WorkPath = workPath
+            If workPath IsNot Nothing Then Registration.WorkPath = workPath
         End Try
         Using s As New FileStream(xlsx.Substring(0, xlsx.Length - 1), FileMode.Open), wb As New XLWorkbook(s)
             Assert.Equal("Sheet1", wb.Worksheet(1).Cell(1, 1).GetString)

@@ -1,0 +1,15 @@
+''' <summary>
+''' ChangeCubeTemplate, which the language menu calls after a change of language (written from its
+''' caller and from the template copy that 010 and 040 make at their start): the chosen language's
+''' CubeTemplate.xml becomes the user's copy. A missing template leaves the copy as it is.
+''' </summary>
+Friend Module CubeTemplates
+    Public Sub ChangeCubeTemplate()
+        Try
+            Dim source As String = Replace(Registration.TemplatePath & "\" & Registration.LangSettings & "\CubeTemplate.xml", "\\", "\")
+            Dim target As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\IXRERIA\Melvotix17\CubeTemplate.xml"
+            IO.File.Copy(source, target, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+End Module
