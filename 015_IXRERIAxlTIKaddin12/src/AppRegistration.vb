@@ -241,7 +241,7 @@ Lerr:
             RegStrLOCYAH("DateExpired") = .DateExpired
             RegStrLOCYAH("Expired") = CShort(.Expired)
 
-            RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), Day(.ExpireDate)).ToOADate
+            RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), DateAndTime.Day(.ExpireDate)).ToOADate
             RegStrLOCYAH("ExpireDelay") = .ExpireDelay
 
         End With
@@ -266,7 +266,7 @@ Lerr:  'IN CASE OF ERROR
             RegStrLOCYAH("DateExpired") = ""
             RegStrLOCYAH("Expired") = 0
 
-            RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), Day(.ExpireDate)).ToOADate
+            RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), DateAndTime.Day(.ExpireDate)).ToOADate
             RegStrLOCYAH("ExpireDelay") = .ExpireDelay
         End With
         SaveAppSecurityInfo()
@@ -305,7 +305,7 @@ Lerr:  'IN CASE OF ERROR
             Static intExpireDay As Integer
             If intExpireDay = 0 Then
                 MelvoTixSecurity()
-                intExpireDay = Day(AppSecurityInfo.ExpireDate)
+                intExpireDay = DateAndTime.Day(AppSecurityInfo.ExpireDate)
             End If
             Return (intExpireDay)
         End Get
@@ -407,7 +407,7 @@ sLogin:
                         RegStrLOCYAH("DateExpired") = ""
                         RegStrLOCYAH("Expired") = 0
 
-                        RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), Day(.ExpireDate)).ToOADate
+                        RegStrLOCYAH("ExpireDate") = DateSerial(Year(.ExpireDate), Month(.ExpireDate), DateAndTime.Day(.ExpireDate)).ToOADate
                         RegStrLOCYAH("ExpireDelay") = .ExpireDelay
                     End With
                 Else

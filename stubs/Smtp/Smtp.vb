@@ -53,6 +53,8 @@ Public Class Server
             Loop
         Catch ex As SocketException
         Catch ex As ObjectDisposedException
+        Catch ex As InvalidOperationException
+            ' Stopped.
         End Try
     End Sub
 
