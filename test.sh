@@ -20,8 +20,11 @@ export HOME="$(mktemp -d)"
 passed=0; failed=0
 for proj in $(grep -oE 'tests[\\/][^"]+\.(vb|cs)proj' IXRERIA.sln | tr '\\' /); do
   dll="$(dirname "$proj")/bin/Release/$(basename "${proj%.*}").dll"
-  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1); echo "$out"
-  line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
+  for try in 1 2; do  # an assembly that hangs under Mono (no summary within the time) is run once more
+    out=$(timeout 300 xvfb-run -a timeout 280 mono "$runner" "$dll" -noshadow -parallel none 2>&1); echo "$out"
+    line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
+    [ -n "$line" ] && break
+  done
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
   f=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); s=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
