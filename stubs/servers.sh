@@ -1,7 +1,9 @@
 # Stand-in servers on 127.0.0.1 for the suite's programs and tests; sourced from the repository root by
 # test.sh and start.sh.
 #   SQL Server: stubs/SqlServer (TDS on 127.0.0.1:${IXRERIA_SQLSERVER_PORT:-1433}, SQL Server Browser on UDP 1434),
-#   statement log ${IXRERIA_SQLSERVER_LOG:-/tmp/ixreria-sqlserver.log}, its own output /tmp/ixreria-sqlserver.out.
+#   statement log ${IXRERIA_SQLSERVER_LOG:-/tmp/ixreria-sqlserver.log}, its own output /tmp/ixreria-sqlserver.out,
+#   table files <Table>.tsv in ${IXRERIA_SQLSERVER_DATA:-/tmp/ixreria-sqlserver-data} (exported here and created, so
+#   that the stand-in and the tests started after it share the folder; see stubs/SqlServer/SqlServer.vb).
 #   SMTP: stubs/Smtp on 127.0.0.1:${IXRERIA_SMTP_PORT:-2525}, mail kept in ${IXRERIA_SMTP_DIR:-/tmp/ixreria-smtp}.
 # start_servers: starts each stand-in in the background unless its port already answers, and waits for it.
 # stop_servers:  stops the stand-ins that start_servers started.
@@ -10,6 +12,8 @@
 SQLSERVER_EXE=stubs/SqlServer/bin/Release/SqlServer.exe
 SQLSERVER_PORT=${IXRERIA_SQLSERVER_PORT:-1433}
 _sqlserver_pid=""
+export IXRERIA_SQLSERVER_DATA=${IXRERIA_SQLSERVER_DATA:-/tmp/ixreria-sqlserver-data}
+mkdir -p "$IXRERIA_SQLSERVER_DATA"
 SMTP_EXE=stubs/Smtp/bin/Release/Smtp.exe
 SMTP_PORT=${IXRERIA_SMTP_PORT:-2525}
 _smtp_pid=""

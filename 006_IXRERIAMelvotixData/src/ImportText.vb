@@ -1675,7 +1675,7 @@ ReadNextDone:
                             If Right(TempPathFromServerTmp, 1) <> "\" Then
                                 TempPathFromServerTmp &= "\"
                             End If
-                            If Len(TempPathFromServerTmp) <= 1 AndAlso String.Compare(TempPathFromServerTmp, TempPath, True) <> 0 Then
+                            If Len(TempPathFromServerTmp) > 1 AndAlso String.Compare(TempPathFromServerTmp, TempPath, True) <> 0 Then
                                 TempPath = TempPathFromServerTmp
                                 GlobalBlock = False
                                 RaiseEvent ProgresInfo(IXRERIA.LANG.Language.ModLang.TXT("Bulk insert path as seen from Server: ", Nothing) & TempPath)
@@ -3141,7 +3141,7 @@ ReadNextDone:
                             If Right(TempPathFromServerTmp, 1) <> "\" Then
                                 TempPathFromServerTmp &= "\"
                             End If
-                            If Len(TempPathFromServerTmp) <= 1 AndAlso String.Compare(TempPathFromServerTmp, TempPath, True) <> 0 Then
+                            If Len(TempPathFromServerTmp) > 1 AndAlso String.Compare(TempPathFromServerTmp, TempPath, True) <> 0 Then
                                 TempPath = TempPathFromServerTmp
                                 GlobalBlock = False
                                 RaiseEvent ProgresInfo(IXRERIA.LANG.Language.ModLang.TXT("Bulk insert path as seen from Server: ", Nothing) & TempPath)

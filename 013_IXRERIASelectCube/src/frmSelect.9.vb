@@ -196,20 +196,25 @@ Partial Public Class frmSelect
 #End Region
 
     ''' <summary>
-    ''' Asks for a set name, makes it the current SetName, then reloads with it. SetName must change
-    ''' before the reload calls.
+    ''' Asks for a set name, makes its cube and destination rows (FilterSetName), then copies the
+    ''' current set's dimensions and measures under it through InsertNewSet, which saves and selects it.
     ''' </summary>
     Private Sub CopySet()
         Dim strsetName As String
         strsetName = InputBox("Write Cube Set  Name ", "Set Name", SetName)
         ' InputBox returns an empty string on Cancel or a blank entry, which ends the copy.
         If strsetName = "" Then Exit Sub
-        ' The copy continues only when FindDuplicates returns a non-empty name.
-        strsetName = FindDuplicates(strsetName)
-        If strsetName = "" Then Exit Sub
-        Me.SetName = strsetName
-        TavlaReader()
-        UpdateDsetfromTAble(0)
+        ' A name that FindDuplicates finds among the set's dimensions and measures ends the copy.
+        If FindDuplicates(strsetName) <> "" Then Exit Sub
+        ' The current set's values of a column, once each; Nothing when the set has no rows there.
+        Dim names = Function(tbl As DataTable, col As String) As String()
+                        Dim n As String() = tbl.Select("SetName = '" & SetName & "'").Select(Function(r) CStr(r(col))).Distinct.ToArray
+                        Return If(n.Length = 0, Nothing, n)
+                    End Function
+        FilterSetName(strsetName)
+        With DsDefineCube1
+            InsertNewSet(names(.tblCrCDateType, "Dim_Name"), names(.tblCrCActivities, "Dim_Name"), names(.tblCrcAccount, "Dim_Name"), names(.tblCrCMeasures, "Name"), names(.tblCrcCalcMeasures, "CalcMeasName"), strsetName)
+        End With
     End Sub
     Private Sub tskCopySet_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles tskCopySet.Click
 
@@ -593,7 +598,7 @@ Partial Public Class frmSelect
             vKey(0) = SetName
             vKey(1) = strFind
             Dim idx As Integer = dvDimensions.Find(vKey)
-            If idx > 0 Then
+            If idx >= 0 Then
                 FindDuplicates = strFind
                 Exit Function
             End If
@@ -601,7 +606,7 @@ Partial Public Class frmSelect
             vKey(0) = SetName
             vKey(1) = strFind
             idx = dvMeasures.Find(vKey)
-            If idx > 0 Then
+            If idx >= 0 Then
                 FindDuplicates = strFind
                 Exit Function
             End If

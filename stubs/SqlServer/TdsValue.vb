@@ -1,5 +1,6 @@
 ' Part of the SQL Server stand-in (see SqlServer.vb): reads one RPC parameter (TYPE_INFO and value, as
-' System.Data.SqlClient sends them) and writes it as a T-SQL literal for the log.
+' System.Data.SqlClient sends them) and writes it as a T-SQL literal for the log; writes the columns and values
+' of a table file (TYPE_INFO and value of its type name) and compares them with a literal.
 Module TdsValue
     Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
     Private ReadOnly Ansi As Encoding = Encoding.GetEncoding(1252)
@@ -133,4 +134,79 @@ Module TdsValue
             Case Else : Return "'" & Ansi.GetString(data).Replace("'", "''") & "'"
         End Select
     End Function
+    ''' <summary>The column types that a table file may name; any other is nvarchar.</summary>
+    Friend ReadOnly Types As String() = {"int", "bigint", "smallint", "tinyint", "bit", "float", "decimal", "datetime", "uniqueidentifier", "nvarchar"}
+
+    ''' <summary>A table file's text as a value of its column type.</summary>
+    Private Function Parse(type As String, s As String) As Object
+        Select Case type
+            Case "int", "bigint", "smallint", "tinyint" : Return Long.Parse(s, Inv)
+            Case "bit" : Return s = "1" OrElse s.Equals("true", StringComparison.OrdinalIgnoreCase)
+            Case "float" : Return Double.Parse(s, Inv)
+            Case "decimal" : Return Decimal.Parse(s, NumberStyles.Float, Inv)
+            Case "datetime" : Return Date.Parse(s, Inv)
+            Case "uniqueidentifier" : Return Guid.Parse(s)
+            Case Else : Return s
+        End Select
+    End Function
+
+    ''' <summary>col = value for a file's text: never for NULL, text ignoring case (the CI collation).</summary>
+    Function Same(type As String, text As String, value As String) As Boolean
+        If text Is Nothing OrElse text = "\N" OrElse value Is Nothing Then Return False
+        Try
+            Dim a As Object = Parse(type, text), b As Object = Parse(type, value)
+            If TypeOf a Is String Then Return String.Equals(CStr(a), CStr(b), StringComparison.OrdinalIgnoreCase)
+            Return a.Equals(b)
+        Catch ex As FormatException
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>A COLMETADATA column: user type, flags (nullable, updatability unknown), TYPE_INFO, name.</summary>
+    Sub WriteColumn(w As BinaryWriter, name As String, type As String, scale As Integer)
+        w.Write(0) : w.Write(CUShort(9))
+        Select Case type
+            Case "int" : w.Write(New Byte() {&H26, 4}) ' INTN
+            Case "bigint" : w.Write(New Byte() {&H26, 8})
+            Case "smallint" : w.Write(New Byte() {&H26, 2})
+            Case "tinyint" : w.Write(New Byte() {&H26, 1})
+            Case "bit" : w.Write(New Byte() {&H68, 1}) ' BITN
+            Case "float" : w.Write(New Byte() {&H6D, 8}) ' FLTN
+            Case "decimal" : w.Write(New Byte() {&H6A, 17, 38, CByte(scale)}) ' DECIMALN(38, scale)
+            Case "datetime" : w.Write(New Byte() {&H6F, 8}) ' DATETIMN
+            Case "uniqueidentifier" : w.Write(New Byte() {&H24, 16}) ' GUID
+            Case Else : w.Write(CByte(&HE7)) : w.Write(CUShort(8000)) : w.Write(New Byte() {9, 4, &HD0, 0, 52}) ' NVARCHAR(4000)
+        End Select
+        w.Write(CByte(name.Length)) : w.Write(Encoding.Unicode.GetBytes(name))
+    End Sub
+
+    ''' <summary>A ROW value of a column: its length, then its bytes (\N = NULL).</summary>
+    Sub Write(w As BinaryWriter, type As String, text As String, scale As Integer)
+        If text Is Nothing OrElse text = "\N" Then
+            If type = "nvarchar" Then w.Write(CUShort(&HFFFF)) Else w.Write(CByte(0))
+            Return
+        End If
+        Dim v As Object = Parse(type, text)
+        Select Case type
+            Case "int" : w.Write(CByte(4)) : w.Write(CInt(v))
+            Case "bigint" : w.Write(CByte(8)) : w.Write(CLng(v))
+            Case "smallint" : w.Write(CByte(2)) : w.Write(CShort(v))
+            Case "tinyint" : w.Write(CByte(1)) : w.Write(CByte(v))
+            Case "bit" : w.Write(CByte(1)) : w.Write(If(CBool(v), CByte(1), CByte(0)))
+            Case "float" : w.Write(CByte(8)) : w.Write(CDbl(v))
+            Case "decimal" ' sign (1 = positive), then the scaled magnitude in 16 little-endian bytes
+                Dim d As Decimal = CDec(v)
+                Dim mag As Byte() = New Numerics.BigInteger(Math.Round(Math.Abs(d) * CDec(10 ^ scale))).ToByteArray()
+                ReDim Preserve mag(15)
+                w.Write(CByte(17)) : w.Write(If(d < 0, CByte(0), CByte(1))) : w.Write(mag)
+            Case "datetime" ' days since 1900-01-01, then 1/300 seconds since midnight
+                Dim d As Date = CDate(v)
+                w.Write(CByte(8)) : w.Write(CInt((d.Date - New Date(1900, 1, 1)).TotalDays))
+                w.Write(CUInt(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3)))
+            Case "uniqueidentifier" : w.Write(CByte(16)) : w.Write(CType(v, Guid).ToByteArray())
+            Case Else
+                Dim b As Byte() = Encoding.Unicode.GetBytes(text)
+                w.Write(CUShort(b.Length)) : w.Write(b)
+        End Select
+    End Sub
 End Module

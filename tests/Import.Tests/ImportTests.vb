@@ -1,5 +1,6 @@
 Imports IXRERIA.Melvotix.Data
 Imports IXRERIA.DataLib
+Imports IXRERIA.Melvotix
 
 ''' <summary>ImportText against the SQL Server stand-in: its settings come from the tblDI_* tables.</summary>
 Public Class ImportTextTests
@@ -20,6 +21,81 @@ Public Class ImportTextTests
         Dim hits = order.Select(Function(t) Array.FindIndex(sent, Function(s) s.EndsWith(" " & t))).ToArray
         Assert.DoesNotContain(-1, hits)
         Assert.Equal(hits.OrderBy(Function(i) i), hits)
+    End Sub
+End Class
+
+''' <summary>ImportText of a text file through a data link that the stand-in's tblDI_* table files define.</summary>
+Public Class ImportTextFileTests
+    Inherits StandInTest
+
+    ''' <summary>Writes the stand-in's table files (rows with "|" between the fields), runs the action, deletes them.</summary>
+    Private Shared Sub WithTables(ByVal action As Action, ByVal ParamArray tables As String()())
+        Dim data As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
+        Try
+            For Each t As String() In tables
+                IO.File.WriteAllLines(IO.Path.Combine(data, t(0) & ".tsv"), t.Skip(1).Select(Function(l) l.Replace("|", vbTab)))
+            Next
+            action()
+        Finally
+            For Each t As String() In tables
+                IO.File.Delete(IO.Path.Combine(data, t(0) & ".tsv"))
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
+    ''' firma;account;activity;day;month;year;value; returns its result and the statements that the stand-in logged.</summary>
+    Private Shared Function Import(ByVal src As String, ByVal dir As String, ByRef sent As String()) As Long
+        Dim field = Function(ui As String, name As String, location As Integer) "Demo|Sales|Link|" & ui & "|" & name & "|0|" & location & "|\N|\N|\N|\N|1"
+        Dim oldTemp As String = Registration.TempPath
+        Dim result As Long = -1, log As String() = Nothing
+        Registration.TempPath = dir
+        Try
+            WithTables(Sub() log = Statements(Sub() result = New ImportText().ImportText("Demo", "Sales", True)),
+                {"tblDI_SourceName", "GlobalName|SourceName|ID_SourceType:smallint", "Demo|Sales|0"},
+                {"tblDI_FileProps", "GlobalName|SourceName|Path|Encoding:smallint|CodePage:smallint|GlobalDelimiter|FirstLine:int|TableSheet|PPsign|Provider|Server|DB|DbUser|DbPwd|Tbl|Sql|IncludeZer0:bit|CheckLen:bit|TimeOut:int",
+                    "Demo|Sales|" & src & "|3|0|;|0|\N|\N|\N|\N|\N|\N|\N|\N|\N|0|0|30"},
+                {"tblDI_DataLinks", "GlobalName|SourceName|DataLinkName|IncludeIndex:smallint", "Demo|Sales|Link|0"},
+                {"tblDI_UIFields", "ID_UI_Fields|ID_AccX:tinyint|ID_ActX:smallint|ID_Acredit:tinyint|ID_Date:tinyint|ID_Group:tinyint|ID_NumType:tinyint|ID_Cur:tinyint|ObsName|RateDate:datetime",
+                    "Firma|\N|\N|\N|\N|\N|\N|\N|\N|\N", "Acc|1|\N|\N|\N|\N|\N|\N|\N|\N", "Act|\N|1|\N|\N|\N|\N|\N|\N|\N",
+                    "Date|\N|\N|\N|1|\N|\N|\N|\N|\N", "Value|\N|\N|2|\N|3|4|5|\N|\N"},
+                {"tblDI_DataFields", "GlobalName|SourceName|DataLinkName|ID_UI_Fields|DataFieldName|MergeRank:tinyint|Location:smallint|Delimiter|Lenght:tinyint|Text|FunctionUserName|Mandatory:bit",
+                    field("Firma", "Firma", 0), field("Acc", "AccCode", 1), field("Act", "ActCode", 2), field("Date", "Day", 3), field("Date", "Month", 4), field("Date", "Year", 5), field("Value", "Value", 6)},
+                {"tblDI_Functions", "FunctionUserName|FunctionNesting:tinyint|FunctionName|Prop1|Prop2|Prop3|Prop4|Prop5|Prop6"},
+                {"tblDI_FldFunction", "DataFieldName|DestType:tinyint|FunctionUserName"},
+                {"tblDIFile", "ID_File:smallint|Path|FileDate:datetime"})
+        Finally
+            Registration.TempPath = oldTemp
+        End Try
+        sent = log
+        Return result
+    End Function
+
+    Private Shared Function TempDir() As String
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportText" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+    <Fact> Public Sub ImportTextWritesTheKeptLinesForBulkInsert()
+        Dim dir As String = TempDir(), sent As String() = Nothing
+        Dim src As String = IO.Path.Combine(dir, "sales.txt")
+        ' The all-zero second line is not kept (IncludeZer0 off).
+        IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5" & vbCrLf & "F1;A200;C8;29;2;2020;0" & vbCrLf & "F2;A100;C7;15;3;2020;-40" & vbCrLf)
+        Assert.Equal(0L, Import(src, dir, sent))
+        Assert.Contains(sent, Function(s) s.StartsWith("EXEC sp_executesql N'INSERT INTO [tblDIFile]") AndAlso s.Contains(src))
+        ' ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value
+        Assert.Equal({"1" & vbTab & "0" & vbTab & "3" & vbTab & "4" & vbTab & "2" & vbTab & "5" & vbTab & "125.5", "2" & vbTab & "0" & vbTab & "3" & vbTab & "4" & vbTab & "2" & vbTab & "5" & vbTab & "-40"},
+                     IO.File.ReadAllLines(IO.Path.Combine(dir, "tblDataNumeric.txt"), Text.Encoding.Unicode))
+        Assert.Contains(sent, Function(s) s.StartsWith("BULK INSERT tblDataNumeric") AndAlso s.Contains(dir))
+        IO.Directory.Delete(dir, True)
+    End Sub
+
+    <Fact> Public Sub ImportTextOfAMissingFileInScriptModeReturnsOneAndRegistersNothing()
+        Dim dir As String = TempDir(), sent As String() = Nothing
+        Assert.Equal(1L, Import(IO.Path.Combine(dir, "none.txt"), dir, sent))
+        Assert.DoesNotContain(sent, Function(s) s.Contains("tblDIFile") OrElse s.StartsWith("BULK INSERT"))
+        IO.Directory.Delete(dir, True)
     End Sub
 End Class
 
