@@ -48,8 +48,8 @@ Partial Public Class frmCCedit
         Try
             ' Sorting the view lists the codes in order in the combo.
             dsIDXs.DsIndexes1.tblIDXSumGroup3.DefaultView.Sort = dsIDXs.DsIndexes1.tblIDXSumGroup3.SumCode3Column.ColumnName
-            cboSG3.DataSource = dsIDXs.DsIndexes1.tblIDXSumGroup3.DefaultView
             cboSG3.DisplayMember = dsIDXs.DsIndexes1.tblIDXSumGroup3.SumCode3Column.ColumnName
+            cboSG3.DataSource = dsIDXs.DsIndexes1.tblIDXSumGroup3.DefaultView
 
         Catch ee As Exception
             MsgLogBox.MsgBox(ee, False)

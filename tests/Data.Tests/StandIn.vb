@@ -76,4 +76,19 @@ Module StandIn
     Public Function Find(Of T As Control)(ByVal f As Control, ByVal name As String) As T
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
+
+    ''' <summary>Writes the stand-in's table files (IXRERIA_SQLSERVER_DATA; fields split by "|"), runs the action, deletes them.</summary>
+    Public Sub WithTables(ByVal action As Action, ByVal ParamArray tables As String()())
+        Dim data As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
+        Try
+            For Each t As String() In tables
+                IO.File.WriteAllLines(IO.Path.Combine(data, t(0) & ".tsv"), t.Skip(1).Select(Function(l) l.Replace("|", vbTab)))
+            Next
+            action()
+        Finally
+            For Each t As String() In tables
+                IO.File.Delete(IO.Path.Combine(data, t(0) & ".tsv"))
+            Next
+        End Try
+    End Sub
 End Module

@@ -28,21 +28,6 @@ End Class
 Public Class ImportTextFileTests
     Inherits StandInTest
 
-    ''' <summary>Writes the stand-in's table files (rows with "|" between the fields), runs the action, deletes them.</summary>
-    Private Shared Sub WithTables(ByVal action As Action, ByVal ParamArray tables As String()())
-        Dim data As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
-        Try
-            For Each t As String() In tables
-                IO.File.WriteAllLines(IO.Path.Combine(data, t(0) & ".tsv"), t.Skip(1).Select(Function(l) l.Replace("|", vbTab)))
-            Next
-            action()
-        Finally
-            For Each t As String() In tables
-                IO.File.Delete(IO.Path.Combine(data, t(0) & ".tsv"))
-            Next
-        End Try
-    End Sub
-
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
     ''' firma;account;activity;day;month;year;value; returns its result and the statements that the stand-in logged.</summary>
     Private Shared Function Import(ByVal src As String, ByVal dir As String, ByRef sent As String()) As Long
