@@ -49,15 +49,17 @@ Module StandIn
 
     ''' <summary>
     ''' Runs the action while a timer answers every dialog that it opens: OK (its accept button) when
-    ''' accept is set, else closes it.
+    ''' accept is set, else closes it; returns how many it answered.
     ''' </summary>
-    Public Sub AnswerDialogs(ByVal action As Action, Optional ByVal accept As Boolean = False, Optional ByVal fill As Action(Of Form) = Nothing)
+    Public Function AnswerDialogs(ByVal action As Action, Optional ByVal accept As Boolean = False, Optional ByVal fill As Action(Of Form) = Nothing) As Integer
         Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim answered As Integer
         Using t As New Timer With {.Interval = 300}
             AddHandler t.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                                        If before.Contains(f) OrElse Not f.Visible Then Continue For
                                        before.Add(f)
+                                       answered += 1
                                        If fill IsNot Nothing Then fill(f)
                                        If accept AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
                                    Next
@@ -65,7 +67,8 @@ Module StandIn
             t.Start()
             action()
         End Using
-    End Sub
+        Return answered
+    End Function
 
     ''' <summary>Calls a form's own event handler, as its button would.</summary>
     Public Sub Click(ByVal target As Object, ByVal handler As String)

@@ -13,8 +13,8 @@ Public Class SelectCubeTests
 
     ''' <summary>Clicks one of frmSelect's tasks through its handler, typing name into the dialog it opens.</summary>
     Private Shared Function Task(ByVal f As frmSelect, ByVal handler As String, ByVal name As String) As String
-        Return Logged(Sub() AnswerDialogs(Sub() GetType(frmSelect).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing}),
-                                          Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = name), True))
+        Return String.Join(vbLf, Statements(Sub() AnswerDialogs(Sub() GetType(frmSelect).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing}),
+                                          True, Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = name))))
     End Function
 
     ''' <summary>A Cube Builder holding the saved set Sales, added through its Add New Set task, with the dimension Region.</summary>
@@ -46,7 +46,7 @@ Public Class SelectCubeTests
         AnswerDialogs(Sub() f.FilterSetName("Sales"))
         f.FilterAct("Sales", "Region")
         Assert.Equal(0L, f.FilterMeasures("Sales", "Amount"))
-        Dim log As String = Logged(Sub() AnswerDialogs(Sub() f.SaveSettings()))
+        Dim log As String = String.Join(vbLf, Statements(Sub() AnswerDialogs(Sub() f.SaveSettings())))
         Assert.Contains("INSERT INTO [tblCrCCreateCube]", log)
         Assert.Matches("INSERT INTO \[tblCrCDimensions\].*@Dim_Name=N'Region'.*@SetName=N'Sales'", log)
         Assert.Matches("INSERT INTO \[tblCrCMeasures\].*@SetName=N'Sales'.*@Name=N'Amount'", log)
