@@ -10,7 +10,7 @@
 ' rows: first line the column names, tab-separated, each Name or Name:type (int, bigint, smallint, tinyint, bit,
 ' float, decimal, datetime, uniqueidentifier, nvarchar = the default); then one line a row, tab-separated, \N for
 ' NULL. A batch or sp_executesql that is one SELECT on such a table
-'   SELECT [DISTINCT] * | col, ... FROM [dbo.][Table] [WHERE col = 'literal' | number | @param [AND ...]] [ORDER BY ...]
+'   SELECT [DISTINCT] * | col, ... FROM [dbo.][Table] [AS alias] [WHERE col = 'literal' | number | @param [AND ...]] [ORDER BY ...]
 ' is answered with the file's rows (columns by name, WHERE applied, in the file's order); any other statement,
 ' or a column the file lacks, is answered done with no rows as above. The SET FMTONLY / NO_BROWSETABLE options
 ' that SqlClient puts around it for a schema (a command builder's) are heeded: FMTONLY ON gives the columns only,
@@ -331,7 +331,7 @@ End Class
 Module TableFiles
     Private ReadOnly Folder As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
     Private ReadOnly SetOption As New Regex("\s*SET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\s*;", RegexOptions.IgnoreCase)
-    Private ReadOnly SelectOne As New Regex("^\s*SELECT\s+(?<distinct>DISTINCT\s+)?(?<cols>.+?)\s+FROM\s+(\[?dbo\]?\.)?\[?(?<table>[^\[\]\s.;]+)\]?" &
+    Private ReadOnly SelectOne As New Regex("^\s*SELECT\s+(?<distinct>DISTINCT\s+)?(?<cols>.+?)\s+FROM\s+(\[?dbo\]?\.)?\[?(?<table>[^\[\]\s.;]+)\]?(\s+AS\s+\[?\w+\]?)?" &
         "(\s+WHERE\s+(?<where>.+?))?(\s+ORDER\s+BY\s+.+?)?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
     Private ReadOnly Condition As New Regex("^\s*(\[?\w+\]?\.)?\[?(?<col>\w+)\]?\s*=\s*(?<value>N?'(?:[^']|'')*'|@\w+|-?[\d.]+)\s*$", RegexOptions.IgnoreCase)
 

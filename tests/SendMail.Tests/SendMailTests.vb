@@ -74,37 +74,32 @@ Public Class SendMailTests
         Assert.Empty(Received())
     End Sub
 
-    ''' <summary>
-    ''' Points 029's settings at the SQL Server stand-in (stubs/servers.sh: 127.0.0.1, IXRERIA_SQLSERVER_PORT) and
-    ''' returns the statements that it logged while the action ran.
-    ''' </summary>
+    ''' <summary>Runs the action against the SQL Server stand-in and returns the statements that it logged meanwhile.</summary>
     Private Function SqlStatements(action As Action) As String
-        Dim port As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_PORT")
-        Dim log As String = If(Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_LOG"), "/tmp/ixreria-sqlserver.log")
-        Registration.SQLServerName = If(String.IsNullOrEmpty(port) OrElse port = "1433", "127.0.0.1", "127.0.0.1," & port)
-        Registration.SQLDBName = "SendMailTests"
-        Registration.NTAuthentication = False
-        Registration.SSPIMode = False
-        Registration.SQLUser = "sa"
-        Registration.SQLPwd = "stand-in"
-        Dim mark As Long = If(IO.File.Exists(log), New FileInfo(log).Length, 0)
-        action()
-        Threading.Thread.Sleep(200)
-        Using s As New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            s.Position = mark
-            Return New StreamReader(s).ReadToEnd()
-        End Using
+        Dim restore As Action = UseStandIn()
+        Try
+            Return String.Join(vbLf, Statements(action))
+        Finally
+            restore()
+        End Try
     End Function
 
     <Fact>
-    Public Sub SendmailOfAGroupReadsTheSettingsRowFromTheDatabase()
-        Dim result As String = Nothing
-        Dim sql As String = SqlStatements(Sub() result = New IXRERIA.SendMailList.SendMail().sendmail("Sales"))
+    Public Sub SendmailOfAGroupMailsTheGroupsRowsWithTheSettingsRowOfTheDatabase()
+        Dim result As String = Nothing, sql As String = Nothing
+        WithTables(Sub() sql = SqlStatements(Sub() result = New IXRERIA.SendMailList.SendMail().sendmail("Sales")),
+            {"tblMailDefinitions", "SetName|SenderEmail|SenderDisplayName|SenderEmailPassword|SMTPSERVER|Body|PORT|Subject|ISSSL:bit|MaxLenght:int|TSL:bit",
+                "MelvotixMail|logs@melvotix.example|Melvotix|plain|127.0.0.1|\N|" & Mail.Port & "|\N|0|10|0"},
+            {"tblMailList", "GroupName|RecipientEmail|Body|AttachFile1|AttachFile2|AttachFile3|AttachFile4|BCC|CC|Subject|ID:int",
+                "Sales|anna@example.test|Hello|" & Attachment("anna.txt") & "|\N|\N|\N|\N|\N|Report|1",
+                "Other|ben@example.test|Hello|\N|\N|\N|\N|\N|\N|Report|2"})
 
-        ' The stand-in keeps no rows: the settings row is missing, so nothing is sent.
-        Assert.Contains("FROM [dbo].[tblMailDefinitions]", sql)
+        Assert.Matches("FROM \[dbo\].\[tblMailList\] AS \[t0\] WHERE \[t0\].\[GroupName\] = @p0.*@p0=N'Sales'", sql)
         Assert.Equal("OK", result)
-        Assert.Empty(Received())
+        Dim mails As String() = Received()
+        Assert.Equal(1, mails.Length)
+        Assert.Contains("X-Envelope-To: anna@example.test" & vbCrLf, mails(0))
+        Assert.Contains("filename=anna.txt", mails(0))
     End Sub
 
     <Fact>
