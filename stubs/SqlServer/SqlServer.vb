@@ -8,13 +8,13 @@
 ' output. Integrated security can't reach it: Mono's SqlClient fails in Kerberos before it sends a login.
 ' Table files, its only data: a file <Table>.tsv in the data folder (name matched ignoring case) holds a table's
 ' rows: first line the column names, tab-separated, each Name or Name:type (int, bigint, smallint, tinyint, bit,
-' float, decimal, datetime, uniqueidentifier, nvarchar = the default); then one line a row, tab-separated, \N for
+' float, decimal, datetime, uniqueidentifier, nvarchar = the default), ending in :key for a key column; then one line a row, tab-separated, \N for
 ' NULL. A batch or sp_executesql that is one SELECT on such a table
 '   SELECT [DISTINCT] * | col, ... FROM [dbo.][Table] [AS alias] [WHERE col = 'literal' | number | @param [AND ...]] [ORDER BY ...]
 ' is answered with the file's rows (columns by name, WHERE applied, in the file's order); any other statement,
 ' or a column the file lacks, is answered done with no rows as above. The SET FMTONLY / NO_BROWSETABLE options
 ' that SqlClient puts around it for a schema (a command builder's) are heeded: FMTONLY ON gives the columns only,
-' NO_BROWSETABLE ON adds the table name to them (no column is a key).
+' NO_BROWSETABLE ON adds the table name and the key columns to them.
 ' Settings: port = first argument, else IXRERIA_SQLSERVER_PORT, else 1433;
 '           log  = IXRERIA_SQLSERVER_LOG, else /tmp/ixreria-sqlserver.log;
 '           data folder = IXRERIA_SQLSERVER_DATA (unset: no table files).
@@ -353,11 +353,12 @@ Module TableFiles
         End Try
         If lines.Length = 0 Then Return -1
         Dim head As String() = lines(0).Split(ControlChars.Tab)
-        Dim names(head.Length - 1) As String, types(head.Length - 1) As String
+        Dim names(head.Length - 1) As String, types(head.Length - 1) As String, keys(head.Length - 1) As Boolean
         For i As Integer = 0 To head.Length - 1
             Dim parts As String() = head(i).Split(":"c)
             names(i) = parts(0).Trim()
             types(i) = If(parts.Length > 1 AndAlso TdsValue.Types.Contains(parts(1).Trim().ToLowerInvariant()), parts(1).Trim().ToLowerInvariant(), "nvarchar")
+            keys(i) = parts.Last().Trim().Equals("key", StringComparison.OrdinalIgnoreCase)
         Next
         Dim cols As New List(Of Integer)
         If m.Groups("cols").Value.Trim() = "*" Then
@@ -399,12 +400,12 @@ Module TableFiles
         For Each i As Integer In cols
             TdsValue.WriteColumn(w, names(i), types(i), scales(i))
         Next
-        If browse Then ' TABNAME (one table, one part), COLINFO (each column from table 1, no status)
+        If browse Then ' TABNAME (one table, one part), COLINFO (each column from table 1, 8 for a key)
             Dim table As Byte() = Encoding.Unicode.GetBytes(IO.Path.GetFileNameWithoutExtension(path))
             w.Write(CByte(&HA4)) : w.Write(CUShort(3 + table.Length)) : w.Write(CByte(1)) : w.Write(CUShort(table.Length \ 2)) : w.Write(table)
             w.Write(CByte(&HA5)) : w.Write(CUShort(3 * cols.Count))
             For n As Integer = 1 To cols.Count
-                w.Write(New Byte() {CByte(n), 1, 0})
+                w.Write(New Byte() {CByte(n), 1, If(keys(cols(n - 1)), CByte(8), CByte(0))})
             Next
         End If
         For Each fields As String() In rows

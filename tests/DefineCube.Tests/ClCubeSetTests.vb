@@ -50,6 +50,37 @@ Public Class ClCubeSetTests
     End Sub
 
     <Fact>
+    Public Sub UpdateTable_SavesTheAddedChangedAndDeletedRowsThroughTheCommandBuilder()
+        Dim cs As New ClCubeSet("Data Source=127.0.0.1," & Port() & ";Initial Catalog=CubeTest;User ID=sa;Password=x;Pooling=false;Connect Timeout=5")
+        Dim result As Long = -1, sent As String() = Nothing
+        ' The suite's database holds the lookup tables that CreateDataSet seeds (here empty) and the table to save.
+        WithTables(Sub()
+                       Dim worker As New Threading.Thread(Sub() cs.CreateDataSet())
+                       worker.IsBackground = True
+                       worker.Start()
+                       Assert.True(worker.Join(120000), "CreateDataSet did not end")
+                       With cs.DsSetts.tblIDXTikXlFileName
+                           Assert.Equal(2, .Rows.Count)
+                           .Rows(0)("TikXlFileName") = "/tmp/b.xlsx"
+                           .Rows(1).Delete()
+                           .Rows.Add(3, "Services", "Main", "/tmp/c.xlsx")
+                       End With
+                       sent = Statements(Sub() result = cs.UpdateTable("tblIDXTikXlFileName"))
+                   End Sub, {"tblIDXTikXlFileName", "ID_ActX:smallint:key|ActXName|ObsName:key|TikXlFileName", "1|Sales|Main|/tmp/a.xlsx", "2|Admin|Main|/tmp/x.xlsx"},
+                   {"tblCrcGlobalSettings", "UnasignedCostCenter"}, {"tblCrcTypeMeasures", "Id_Type:tinyint|TypeName|TypeDescription"},
+                   {"tblCrCStrongName", "Strong_ID:tinyint|Strong_Name|Strong_Caption"}, {"tblCrCOrderBy", "Order_ID:tinyint|Oder_Name|Order_Caption"},
+                   {"tblCrCMergeType", "Merge_ID:tinyint|Merge_Name|Merge_Caption"}, {"tblCrCIncomplete", "id:tinyint|Name|Description"},
+                   {"tblCrCCubeType", "id:tinyint|Name|Description"}, {"tblCrCConvertion", "Conv_Id:tinyint|Conv_Name|Conv_Description"},
+                   {"tblCrCSourceType", "id:tinyint|Name|Description"})
+        Assert.Equal(0L, result)
+        Dim log As String = String.Join(vbLf, sent)
+        Assert.Matches("INSERT INTO \[tblIDXTikXlFileName\].*N'Services'.*N'/tmp/c.xlsx'", log)
+        Assert.Matches("UPDATE \[tblIDXTikXlFileName\] SET .*N'/tmp/b.xlsx'", log)
+        Assert.Matches("DELETE FROM \[tblIDXTikXlFileName\] WHERE .*N'Admin'", log)
+        Assert.Null(cs.DsSetts.tblIDXTikXlFileName.GetChanges())
+    End Sub
+
+    <Fact>
     Public Sub FindSetName_AddsTheCubeAndItsDestinationOnce()
         Dim cs As New ClCubeSet()
         cs.FindSetName("Sales")
