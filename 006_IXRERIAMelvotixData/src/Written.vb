@@ -156,12 +156,12 @@ Public Class dcDI_settings
         da.DeleteCommand = New SqlClient.SqlCommand("DELETE FROM " & table.TableName & " WHERE " & String.Join(" AND ", keys), cn)
         For Each cmd As SqlClient.SqlCommand In {da.InsertCommand, da.UpdateCommand}
             For Each c As String In cols
-                cmd.Parameters.Add(New SqlClient.SqlParameter("@" & c, Nothing) With {.SourceColumn = c})
+                cmd.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@" & c, .SourceColumn = c})
             Next
         Next
         For Each cmd As SqlClient.SqlCommand In {da.UpdateCommand, da.DeleteCommand}
             For Each c As DataColumn In table.PrimaryKey
-                cmd.Parameters.Add(New SqlClient.SqlParameter("@Original_" & c.ColumnName, Nothing) With {.SourceColumn = c.ColumnName, .SourceVersion = DataRowVersion.Original})
+                cmd.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@Original_" & c.ColumnName, .SourceColumn = c.ColumnName, .SourceVersion = DataRowVersion.Original})
             Next
         Next
         Return da
@@ -213,6 +213,8 @@ Public Class dcDI_settings
         If sheets.Count > 0 Then
             RaiseEvent Info(LANG.Language.ModLang.TXT("Converting sheet data...", Nothing) & " " & xlsFile)
             Dim conv As New xlSheetToTextFile
+            ' GetSheetNames reads the book's properties, which choose the index export for an index workbook.
+            conv.GetSheetNames(xlsFile)
             conv.xlSheetToFile(xlsFile, sheets.ToArray)
         End If
         Return done.ToArray
@@ -260,7 +262,7 @@ Public Class dcFileIndexes
         Dim da As New SqlClient.SqlDataAdapter("SELECT [" & String.Join("], [", cols) & "] FROM " & table.TableName, cn)
         da.InsertCommand = New SqlClient.SqlCommand("INSERT INTO " & table.TableName & " ([" & String.Join("], [", cols) & "]) VALUES (@" & String.Join(", @", cols) & ")", cn)
         For Each c As String In cols
-            da.InsertCommand.Parameters.Add(New SqlClient.SqlParameter("@" & c, Nothing) With {.SourceColumn = c})
+            da.InsertCommand.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@" & c, .SourceColumn = c})
         Next
         Return da
     End Function
@@ -343,8 +345,8 @@ Public Class dcGrouping
         da.DeleteCommand = New SqlClient.SqlCommand("DELETE FROM tbl_Grouping WHERE GroupName = @GroupName AND Path = @Path", cn)
         For Each cmd As SqlClient.SqlCommand In {da.InsertCommand, da.DeleteCommand}
             Dim version As DataRowVersion = If(cmd Is da.DeleteCommand, DataRowVersion.Original, DataRowVersion.Current)
-            cmd.Parameters.Add(New SqlClient.SqlParameter("@GroupName", Nothing) With {.SourceColumn = "GroupName", .SourceVersion = version})
-            cmd.Parameters.Add(New SqlClient.SqlParameter("@Path", Nothing) With {.SourceColumn = "Path", .SourceVersion = version})
+            cmd.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@GroupName", .SourceColumn = "GroupName", .SourceVersion = version})
+            cmd.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@Path", .SourceColumn = "Path", .SourceVersion = version})
         Next
         Return da
     End Function

@@ -271,7 +271,7 @@ Namespace dsImportDataTablesTableAdapters
             Next
             Adapter.InsertCommand = New SqlClient.SqlCommand("INSERT INTO [dbo].[" & TableName & "] ([" & String.Join("], [", names) & "]) VALUES (@" & String.Join(", @", names) & ")")
             For Each name As String In names
-                Adapter.InsertCommand.Parameters.Add(New SqlClient.SqlParameter("@" & name, Nothing) With {.SourceColumn = name})
+                Adapter.InsertCommand.Parameters.Add(New SqlClient.SqlParameter With {.ParameterName = "@" & name, .SourceColumn = name})
             Next
         End Sub
         Friend Property Connection As SqlClient.SqlConnection
