@@ -18,6 +18,33 @@ Public Class MelvoTixDataTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The "Show Tables" editor's write-back: the table chosen from the list and shown, a row changed, one deleted and
+    ''' one added in the grid, then Update: the command builder's UPDATE, DELETE and INSERT reach the server.
+    ''' </summary>
+    <Fact>
+    Public Sub GridSavesTheChangedDeletedAndAddedRowsOfTheShownTable()
+        Dim sent As String() = Nothing
+        WithTables(Sub()
+                       Using f As New frmGrid
+                           f.Show()
+                           Find(Of ComboBox)(f, "cmbDatabases").SelectedIndex = 0
+                           Click(f, "ViewDb_Click")
+                           Dim grid = Find(Of Xceed.Grid.GridControl)(f, "GridControl1")
+                           grid.DataRows(0).Cells("CurName").Value = "Euro"
+                           grid.DataRows(1).Delete()
+                           Dim added = grid.DataRows.AddNew()
+                           added.Cells("ID_Cur").Value = 3
+                           added.Cells("CurName").Value = "Yen"
+                           added.EndEdit()
+                           sent = Statements(Sub() Click(f, "cmdUpdate_Click"))
+                       End Using
+                   End Sub, {"sysobjects", "name|xtype", "tblNumCurNames|U"}, {"tblNumCurNames", "ID_Cur:int:key|CurName", "1|Dollar", "2|Pound"})
+        Assert.Contains(sent, Function(s) s.Contains("UPDATE [tblNumCurNames] SET [CurName] = @p1 WHERE") AndAlso s.Contains("@p1=N'Euro'"))
+        Assert.Contains(sent, Function(s) s.Contains("DELETE FROM [tblNumCurNames] WHERE") AndAlso s.Contains("N'Pound'"))
+        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO [tblNumCurNames]") AndAlso s.Contains("=3") AndAlso s.Contains("N'Yen'"))
+    End Sub
+
     ''' <summary>003's Entities menu: frmSettings on a lookup table, a new row, Save, "Commit Changes?" answered.</summary>
     Private Shared Function SaveNewActivity(ByVal answer As DialogResult) As String()
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False

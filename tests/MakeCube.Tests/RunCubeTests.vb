@@ -4,8 +4,9 @@ Imports IXRERIA.DefineCube
 Imports IXRERIA.MakeCube
 Imports IXRERIA.Melvotix
 
-' 005's RunCube against the SQL Server stand-in, which holds no rows: the set's settings are put into the cube set
-' that CreateCube has just loaded, when it names the cube (WriteCubeName), as the server would have held them.
+' 005's RunCube against the SQL Server stand-in. Run puts the set's settings into the cube set that CreateCube has just
+' loaded, when it names the cube (WriteCubeName), as the server would have held them; the TIK test gives them to the
+' stand-in as table files.
 ' The cube builder is 030's LocalCubeFromText.exe over the ADODB stand-in, whose log records the connection string.
 Public Class RunCubeTests
     Inherits StandInTest
@@ -84,6 +85,63 @@ Public Class RunCubeTests
         Assert.False(finished)
         Assert.DoesNotContain("FilltblOlapAccounts", sql)
         Assert.False(File.Exists(Path.Combine(Work, "Log", "_cube.mdx")))
+    End Sub
+
+    ''' <summary>
+    ''' A TIK cube (CubeType 2) from the set's tables given as table files: CreateCubeTIK lists one index workbook per
+    ''' activity group and OBS, saves that list over the old one through the command builder, and exports the indexes
+    ''' into the listed workbook (a template that already has its sheets).
+    ''' </summary>
+    <Fact>
+    Public Sub CreateCubeTIK_SavesTheWorkbookListAndExportsTheIndexesIntoIt()
+        ' The workbook that the list names for activity group 1, OBS Main, under the cube's folder (the listed name ends
+        ' in a space, which Windows drops, and so do Mono's file calls with MONO_IOMAP=all).
+        Dim book As String = Path.Combine(Work, "Sales", "Accounts Activities Main.xlsX")
+        Directory.CreateDirectory(Path.GetDirectoryName(book))
+        Using template As New ClosedXML.Excel.XLWorkbook
+            For Each sheet In {"Statics", "Cost Centers", "OBS", "Summary Groupings", "Super Summary Groupings", "Activities", "Accounts"}
+                template.AddWorksheet(sheet).Cell("A1").Value = "Code"
+            Next
+            template.Worksheet("Cost Centers").Range("G5:R124").AddToNamed("_Anaf_block")
+            template.SaveAs(book)
+        End Using
+        ' The export drives Excel in the culture that this setting names.
+        Registration.LocaleXlApp = "en-US"
+        Dim sent As String = "", finished As Boolean
+        Dim rc As New RunCube("Sales", True)
+        AddHandler rc.Finish, Sub(ok) finished = ok
+        WithTables(Sub() sent = String.Join(vbLf, Statements(Sub() rc.CreateCube())),
+            {"tblCrCCreateCube", "SetName|Description", "Sales|"}, {"TblCrCDimensions", "Dim_Name|SetName", "GL|Sales", "Dates|Sales", "Region|Sales", "GenAtt|Sales"},
+            {"tblCrCGeneralDimensionsCaptions", "Include:bit|Dim_Name|Caption|IncFilter:bit|FilterField|SetName|FilterPrefix|Merge_ID:tinyint", "0|GenAtt|GenAtt|0||Sales||0"},
+            {"tblCrCDestination", "SetName|Server|SourceType:tinyint|CubeName|Catalog|Provider|AllowBlank:bit|UserName|Password|CubeType|Incomplete:tinyint|RenewTables:tinyint|KeepTemporaryTables:bit|" &
+                "KeepTablesOlP:bit|GetActAccNameFromDb:bit|CreateCubeScriptsOnly:bit|CreateTabFile:bit|NotKey:bit|GL2:bit|GroupingBy:bit|GroupMore:bit|CompressTab:bit|GroupMonthly:bit",
+                "Sales|" & Path.Combine(Work, "Sales.cub") & "|0|Sales|||1|||2|0|0|0|0|1|0|0|0|0|0|0|0|0"},
+            {"tblCrCMeasures", "SetName|Name|Description|MoneyGroup|TypeMeasure:tinyint|NumType:tinyint|MoneyConvertion:tinyint|Id_Acredit:tinyint|ID_Cur|AllMoneySet:tinyint|AllID_Cur:tinyint",
+                "Sales|Amount||1|0|1|0|0|1|0|0"},
+            {"tblCrcAccount", "Filter_AccX:tinyint|Filter_Level:tinyint|Filter_Member|Dim_Name|SetName|Prefix|IncludeBalance:bit", "0|0||GL|Sales||0"},
+            {"tblCrCAccountFields", "Level_Name|Include:bit|Level_Caption|Dim_Name|SetName|Order_ID:int|Merge_ID:tinyint", "AccCode|1|Account|GL|Sales|1|0"},
+            {"tblCrCDatesFields", "Include:bit|Name|Caption|Dim_Name|SetName|Order_ID:int", "1|YEAR|Year|Dates|Sales|1"},
+            {"tblCrCDateType", "SetName|Dim_Name|Id_DateType:tinyint|chkDates:bit|FromDate:datetime|ToDate:datetime|LimitSlicers:bit", "Sales|Dates|0|0|2024-01-01|2024-12-31|0"},
+            {"tblCrCActivities", "Strongs:bit|Def_Cost_Center|Filter_Actx:smallint|Filter_Obs|Filter_Level|Filter_Member|Dim_Name|SetName|Prefix|ShowAccInAct:bit", "1||1|Main|0||Region|Sales||0"},
+            {"tblIDXActX", "ID_ActX:smallint|ActXName", "1|Activities"}, {"tblIDXAccX", "ID_AccX:tinyint|AccXName", "0|Accounts"},
+            {"tblIDXObsName", "ID_ActX:smallint|ObsName|ObsFriendlyName", "1|Main|Main OBS"},
+            {"tblIDXObs", "ID_ActX:smallint|ObsName|CCname|CCrank:smallint|L1|L2|L3|L4|L5|L6|L7|L8", "1|Main|Sales|1|\N|\N|\N|\N|\N|\N|\N|\N"},
+            {"tblIDXTikXlFileName", "ID_ActX:smallint:key|ActXName|ObsName:key|TikXlFileName", "1|Activities|Old|/tmp/old.xlsx"},
+            {"tblCrcGlobalSettings", "UnasignedCostCenter"}, {"tblCrcTypeMeasures", "Id_Type:tinyint|TypeName|TypeDescription"},
+            {"tblCrCStrongName", "Strong_ID:tinyint|Strong_Name|Strong_Caption"}, {"tblCrCOrderBy", "Order_ID:tinyint|Oder_Name|Order_Caption"},
+            {"tblCrCMergeType", "Merge_ID:tinyint|Merge_Name|Merge_Caption"}, {"tblCrCIncomplete", "id:tinyint|Name|Description"},
+            {"tblCrCCubeType", "id:tinyint|Name|Description"}, {"tblCrCConvertion", "Conv_Id:tinyint|Conv_Name|Conv_Description"},
+            {"tblCrCSourceType", "id:tinyint|Name|Description"})
+        Assert.Matches("DELETE FROM \[tblIDXTikXlFileName\] WHERE .*N'Old'", sent)
+        Assert.Matches("INSERT INTO \[tblIDXTikXlFileName\].*N'Activities'.*N'Main'.*Accounts Activities Main.xlsX '", sent)
+        Assert.Contains("EXEC SinchronizeMetadata @Synchro=N'1111'", sent)
+        Using wb As New ClosedXML.Excel.XLWorkbook(New MemoryStream(File.ReadAllBytes(book)))
+            Assert.Equal("Main", wb.CustomProperty("OBSname").Value.ToString)
+            Assert.Equal("Sales", wb.Worksheet("Cost Centers").Cell("C5").GetString)
+        End Using
+        ' Then the TIK cube, whose rows are joined to the listed workbooks, goes to the cube builder.
+        Assert.True(finished)
+        Assert.Matches("CREATE CUBE SalesTIK\(.* HIERARCHY \[xlFile\],.* INNER JOIN +tblIDXTikXlFileName ON ", Cube().Replace(vbCrLf, " "))
     End Sub
 
     <Fact>
