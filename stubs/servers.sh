@@ -59,16 +59,25 @@ run_sqlserver() {
 }
 
 # seed_settings: points the suite's own SQL Server settings (029's Registration, Mono's registry under
-# HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, for each value that is empty.
+# HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, and gives the TIK add-in its work
+# folder (HKCU\Software\IXRERIA\MelvoTix 17\MDBPath, ~/IXRERIA/Tik; without it the add-in writes the value through
+# advapi32, which Mono lacks), for each value that is empty.
 seed_settings() {
-  python3 - "$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17/sqlserver/values.xml" "$SQLSERVER_PORT" <<'PY'
+  local server=127.0.0.1 key="$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17"
+  [ "$SQLSERVER_PORT" = 1433 ] || server="127.0.0.1,$SQLSERVER_PORT"
+  mkdir -p "$HOME/IXRERIA/Tik"
+  _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
+  _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
+    SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
+    ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"
+}
+
+# _seed_values FILE NAME=VALUE...: sets each string value of Mono's registry file FILE that is missing or empty.
+_seed_values() {
+  python3 - "$@" <<'PY'
 import os, sys, xml.etree.ElementTree as ET
-path, port = sys.argv[1], sys.argv[2]
-server = "127.0.0.1" if port == "1433" else "127.0.0.1," + port
-want = {"DefaultServer": server, "DefaultDB": "MelvoTixDemo", "NTAuthentication": "False", "SSPIMode": "False",
-        "SSPI": "", "User": "sa", "SQLPwd": "stand-in",
-        "ConnectionString": "Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;"
-                            "Data Source=" + server + ";Pooling='True'"}
+path = sys.argv[1]
+want = dict(a.split("=", 1) for a in sys.argv[2:])
 os.makedirs(os.path.dirname(path), exist_ok=True)
 root = ET.parse(path).getroot() if os.path.exists(path) else ET.Element("values")
 have = {v.get("name"): (v.text or "") for v in root.findall("value")}

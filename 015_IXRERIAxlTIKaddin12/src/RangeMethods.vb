@@ -5,8 +5,8 @@
 Module RangeMethods
     ''' <summary>
     ''' Selects every row of the selection's current region in the selection's own columns; the
-    ''' region's first row (its title) is left out when it is formatted otherwise than the row under it,
-    ''' unless KeepTitle. A region of B1:K9 with a bold title and B1 selected gives B2:B9.
+    ''' region's first row (its title) is left out when its font, fill or wrapping differ from the row
+    ''' under it, unless KeepTitle. A region of B1:K9 with a bold title and B1 selected gives B2:B9.
     ''' </summary>
     Public Sub Select_Range_Rows(Optional ByVal KeepTitle As Boolean = False)
         With xlHost
@@ -19,7 +19,7 @@ Module RangeMethods
             Dim t As Microsoft.Office.Interop.Excel.Range = sel.Cells(1, col), d As Microsoft.Office.Interop.Excel.Range = sel.Cells(2, col)
             If t.Font.Bold <> d.Font.Bold OrElse t.Font.Italic <> d.Font.Italic OrElse t.Font.Name <> d.Font.Name OrElse
                t.Font.Size <> d.Font.Size OrElse t.Font.Color <> d.Font.Color OrElse t.Interior.Color <> d.Interior.Color OrElse
-               t.NumberFormat <> d.NumberFormat OrElse t.WrapText <> d.WrapText Then
+               t.WrapText <> d.WrapText Then
                 sel.Offset(1, 0).Resize(sel.Rows.Count - 1, sel.Columns.Count).Select()
             End If
         End With

@@ -117,7 +117,7 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 Dim all As New List(Of Window)
                 For Each wb As Workbook In Workbooks
-                    all.AddRange(wb.Windows.All)
+                    all.AddRange(wb.Windows.Items)
                 Next
                 Return New Windows(all)
             End Get

@@ -119,28 +119,16 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class ModelMeasures
-        Implements IEnumerable
-        Friend ReadOnly Items As New List(Of ModelMeasure)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As ModelMeasure
-            Get
-                If TypeOf Index Is String Then Return Items.First(Function(m) String.Equals(m.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
+        Inherits NamedItems(Of ModelMeasure)
+        Public Sub New()
+            MyBase.New(Function(x) x.Name)
+        End Sub
         Public Function Add(MeasureName As String, AssociatedTable As Object, Formula As String, FormatInformation As Object,
                             Optional Description As Object = Nothing) As ModelMeasure
             Dim m As New ModelMeasure With {.Owner = Me, .Name = MeasureName, .AssociatedTable = AssociatedTable, .Formula = Formula,
                                             .FormatInformation = FormatInformation, .Description = CStr(If(Description, ""))}
             Items.Add(m)
             Return m
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
         End Function
     End Class
 
@@ -188,29 +176,13 @@ Namespace Microsoft.Office.Interop.Excel
 
     ''' <summary>A workbook's connections; the data model's own connection is always there.</summary>
     Public Class Connections
-        Implements IEnumerable
+        Inherits NamedItems(Of WorkbookConnection)
         Private ReadOnly wb As Workbook
-        Friend ReadOnly Items As New List(Of WorkbookConnection)
         Friend Sub New(wb As Workbook)
+            MyBase.New(Function(c) c.Name)
             Me.wb = wb
             Items.Add(New WorkbookConnection(wb, "ThisWorkbookDataModel", XlConnectionType.xlConnectionTypeMODEL))
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As WorkbookConnection
-            Get
-                If TypeOf Index Is String Then
-                    For Each c In Items
-                        If String.Equals(c.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return c
-                    Next
-                    Throw New ArgumentException("No connection " & CStr(Index))
-                End If
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
         Public Function Add2(Name As String, Description As String, ConnectionString As Object, CommandText As Object,
                              Optional lCmdtype As Object = Nothing, Optional CreateModelConnection As Object = Nothing, Optional ImportRelationships As Object = Nothing) As WorkbookConnection
             Dim c As New WorkbookConnection(wb, Name, XlConnectionType.xlConnectionTypeOLEDB) With {.Description = Description}
@@ -218,9 +190,6 @@ Namespace Microsoft.Office.Interop.Excel
             c.OLEDBConnection.CommandText = CommandText
             Items.Add(c)
             Return c
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
         End Function
     End Class
 
@@ -329,26 +298,14 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class CalculatedMembers
-        Implements IEnumerable
-        Friend ReadOnly Items As New List(Of CalculatedMember)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As CalculatedMember
-            Get
-                If TypeOf Index Is String Then Return Items.First(Function(m) String.Equals(m.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
+        Inherits NamedItems(Of CalculatedMember)
+        Public Sub New()
+            MyBase.New(Function(x) x.Name)
+        End Sub
         Public Function Add(Name As String, Formula As Object, Optional SolveOrder As Object = Nothing, Optional Type As Object = Nothing) As CalculatedMember
             Dim m As New CalculatedMember With {.Owner = Me, .Name = Name, .Formula = CStr(Formula), .Type = If(Type Is Nothing, 0, Convert.ToInt32(Type))}
             Items.Add(m)
             Return m
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
         End Function
     End Class
 
@@ -361,22 +318,10 @@ Namespace Microsoft.Office.Interop.Excel
 
     ''' <summary>The cube's fields: the cube is not read here, so only what the code added to it.</summary>
     Public Class CubeFields
-        Implements IEnumerable
-        Friend ReadOnly Items As New List(Of CubeField)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As CubeField
-            Get
-                If TypeOf Index Is String Then Return Items.First(Function(m) String.Equals(m.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
-        End Function
+        Inherits NamedItems(Of CubeField)
+        Public Sub New()
+            MyBase.New(Function(x) x.Name)
+        End Sub
     End Class
 
     Public Class PivotTable
@@ -415,30 +360,10 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class PivotTables
-        Implements IEnumerable
-        Private ReadOnly items As List(Of PivotTable)
+        Inherits NamedItems(Of PivotTable)
         Friend Sub New(items As List(Of PivotTable))
-            Me.items = items
+            MyBase.New(Function(p) p.Name, items)
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As PivotTable
-            Get
-                If TypeOf Index Is String Then
-                    For Each p In items
-                        If String.Equals(p.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return p
-                    Next
-                    Throw New ArgumentException("No pivot table " & CStr(Index))
-                End If
-                Return items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return items.ToArray().GetEnumerator()
-        End Function
     End Class
 
     Public Class QueryTable
@@ -482,27 +407,10 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Slicers
-        Implements IEnumerable
-        Friend ReadOnly Items As New List(Of Slicer)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As Slicer
-            Get
-                If TypeOf Index Is String Then
-                    For Each s In Items
-                        If String.Equals(s.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return s
-                    Next
-                    Throw New ArgumentException("No slicer " & CStr(Index))
-                End If
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
-        End Function
+        Inherits NamedItems(Of Slicer)
+        Public Sub New()
+            MyBase.New(Function(x) x.Name)
+        End Sub
     End Class
 
     Public Class SlicerCache
@@ -513,21 +421,9 @@ Namespace Microsoft.Office.Interop.Excel
 
     ''' <summary>A workbook's slicer caches: ClosedXML reads no slicers, so a workbook has none until added.</summary>
     Public Class SlicerCaches
-        Implements IEnumerable
-        Friend ReadOnly Items As New List(Of SlicerCache)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As SlicerCache
-            Get
-                If TypeOf Index Is String Then Return Items.First(Function(s) String.Equals(s.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return Items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.ToArray().GetEnumerator()
-        End Function
+        Inherits NamedItems(Of SlicerCache)
+        Public Sub New()
+            MyBase.New(Function(x) x.Name)
+        End Sub
     End Class
 End Namespace

@@ -91,6 +91,13 @@ Namespace Microsoft.Office.Interop.Excel
                 Return ws.Sheet.Range(Row1, Col1, Row2, Col2)
             End Get
         End Property
+        ''' <summary>The range's style; for the whole sheet the sheet's own, which every cell takes (not cell by cell).</summary>
+        Private ReadOnly Property WholeStyle As IXLStyle
+            Get
+                If Row1 = 1 AndAlso Col1 = 1 AndAlso Row2 = MaxRows AndAlso Col2 = MaxColumns Then Return ws.Sheet.Style
+                Return XL.Style
+            End Get
+        End Property
         Friend ReadOnly Property LastRow As Integer
             Get
                 Return Row2
@@ -494,7 +501,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.FirstCell().Style.Protection.Locked
             End Get
             Set(value As Object)
-                XL.Style.Protection.Locked = CBool(value)
+                WholeStyle.Protection.Locked = CBool(value)
             End Set
         End Property
         Public Property FormulaHidden As Object
@@ -502,7 +509,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.FirstCell().Style.Protection.Hidden
             End Get
             Set(value As Object)
-                XL.Style.Protection.Hidden = CBool(value)
+                WholeStyle.Protection.Hidden = CBool(value)
             End Set
         End Property
         Public Property ColumnWidth As Object
@@ -530,7 +537,14 @@ Namespace Microsoft.Office.Interop.Excel
                 If mode = Kind.Columns Then
                     If CBool(value) Then ws.Sheet.Columns(Col1, Col2).Hide() Else ws.Sheet.Columns(Col1, Col2).Unhide()
                 Else
-                    If CBool(value) Then ws.Sheet.Rows(Row1, Row2).Hide() Else ws.Sheet.Rows(Row1, Row2).Unhide()
+                    If CBool(value) Then
+                        ws.Sheet.Rows(Row1, Row2).Hide()
+                    Else
+                        ' Only rows that exist can be hidden: unhiding the others changes nothing.
+                        For Each r In ws.Sheet.Rows().Where(Function(x) x.RowNumber >= Row1 AndAlso x.RowNumber <= Row2).ToList()
+                            r.Unhide()
+                        Next
+                    End If
                 End If
             End Set
         End Property

@@ -440,25 +440,10 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Windows
-        Implements IEnumerable
-        Friend ReadOnly All As List(Of Window)
+        Inherits NamedItems(Of Window)
         Friend Sub New(all As List(Of Window))
-            Me.All = all
+            MyBase.New(Function(w) w.Caption, all)
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return All.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(Index As Object) As Window
-            Get
-                If TypeOf Index Is String Then Return All.First(Function(w) String.Equals(w.Caption, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return All(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return All.ToArray().GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>A workbook window: its state, frozen panes, display options, selection and active cell.</summary>

@@ -2,6 +2,8 @@
 ' interfaces, the CommandBar family and the document properties that the add-ins call. There is no
 ' Office here; the command bars live in memory, and the Excel host raises a button's Click through
 ' Execute, as Office does when a user clicks it.
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("Microsoft.Office.Interop.Excel")>
+
 Namespace Microsoft.Office.Core
 
     Public Enum MsoControlType
@@ -233,32 +235,48 @@ Namespace Microsoft.Office.Core
         End Property
     End Class
 
-    Public Class CommandBarControls
+    ''' <summary>What the collections of the Office and Excel stand-ins share: an item by 1-based number or by
+    ''' name (case ignored; a missing one raises, as in Office), Count, and For Each over a copy.</summary>
+    Public Class NamedItems(Of T)
         Implements IEnumerable
-        Private ReadOnly owner As CommandBar
-        Private ReadOnly items As New List(Of CommandBarControl)
-        Friend Sub New(owner As CommandBar)
-            Me.owner = owner
+        Friend ReadOnly Items As List(Of T)
+        Private ReadOnly nameOfItem As Func(Of T, String)
+        Protected Sub New(nameOfItem As Func(Of T, String), Optional items As List(Of T) = Nothing)
+            Me.nameOfItem = nameOfItem
+            Me.Items = If(items, New List(Of T))
         End Sub
 
         Public ReadOnly Property Count As Integer
             Get
-                Return items.Count
+                Return Items.Count
             End Get
         End Property
 
-        ''' <summary>By 1-based number or by caption.</summary>
-        Default Public ReadOnly Property Item(Index As Object) As CommandBarControl
+        Default Public ReadOnly Property Item(Index As Object) As T
             Get
                 If TypeOf Index Is String Then
-                    For Each c In items
-                        If String.Equals(c.Caption, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return c
+                    For Each x In Items
+                        If String.Equals(nameOfItem(x), CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return x
                     Next
-                    Throw New ArgumentException("No control " & CStr(Index))
+                    Throw New ArgumentException("Invalid procedure call or argument: no item " & CStr(Index))
                 End If
-                Return items(Convert.ToInt32(Index) - 1)
+                Return Items(Convert.ToInt32(Index) - 1)
             End Get
         End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return Items.ToArray().GetEnumerator()
+        End Function
+    End Class
+
+    ''' <summary>A bar's controls, by 1-based number or by caption.</summary>
+    Public Class CommandBarControls
+        Inherits NamedItems(Of CommandBarControl)
+        Private ReadOnly owner As CommandBar
+        Friend Sub New(owner As CommandBar)
+            MyBase.New(Function(c) c.Caption)
+            Me.owner = owner
+        End Sub
 
         Public Function Add(Optional Type As Object = Nothing, Optional Id As Object = Nothing, Optional Parameter As Object = Nothing,
                             Optional Before As Object = Nothing, Optional Temporary As Object = Nothing) As CommandBarControl
@@ -280,16 +298,6 @@ Namespace Microsoft.Office.Core
         Friend Sub Remove(c As CommandBarControl)
             items.Remove(c)
         End Sub
-
-        Friend ReadOnly Property All As List(Of CommandBarControl)
-            Get
-                Return items
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return items.ToArray().GetEnumerator()
-        End Function
     End Class
 
     Public Class CommandBar
@@ -328,7 +336,7 @@ Namespace Microsoft.Office.Core
 
         ''' <summary>Back to the built-in controls: those added by code go.</summary>
         Public Sub Reset()
-            Controls.All.Clear()
+            Controls.Items.Clear()
         End Sub
 
         ''' <summary>The first control that fits every criterion given (Recursive looks into pop-ups).</summary>
@@ -341,49 +349,30 @@ Namespace Microsoft.Office.Core
 
     ''' <summary>The application's command bars ("Worksheet Menu Bar", "Cell", ... and added ones).</summary>
     Public Class CommandBars
-        Implements IEnumerable
-        Private ReadOnly bars As New List(Of CommandBar)
+        Inherits NamedItems(Of CommandBar)
 
         Public Sub New()
+            MyBase.New(Function(b) b.Name)
             For Each n In {"Worksheet Menu Bar", "Cell", "PivotTable Context Menu", "Ribbon"}
-                bars.Add(New CommandBar(Me, n, If(n = "Worksheet Menu Bar", MsoBarPosition.msoBarMenuBar, MsoBarPosition.msoBarPopup)) With {.Visible = True})
+                Items.Add(New CommandBar(Me, n, If(n = "Worksheet Menu Bar", MsoBarPosition.msoBarMenuBar, MsoBarPosition.msoBarPopup)) With {.Visible = True})
             Next
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return bars.Count
-            End Get
-        End Property
-
-        ''' <summary>By 1-based number or by name; a missing bar raises, as in Office.</summary>
-        Default Public ReadOnly Property Item(Index As Object) As CommandBar
-            Get
-                If TypeOf Index Is String Then
-                    For Each b In bars
-                        If String.Equals(b.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return b
-                    Next
-                    Throw New ArgumentException("Invalid procedure call or argument: no command bar " & CStr(Index))
-                End If
-                Return bars(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
 
         Public Function Add(Optional Name As Object = Nothing, Optional Position As Object = Nothing, Optional MenuBar As Object = Nothing,
                             Optional Temporary As Object = Nothing) As CommandBar
             Dim p = If(Position Is Nothing, MsoBarPosition.msoBarFloating, CType(Convert.ToInt32(Position), MsoBarPosition))
-            Dim b As New CommandBar(Me, If(Name Is Nothing, "Custom " & (bars.Count + 1), CStr(Name)), p)
-            bars.Add(b)
+            Dim b As New CommandBar(Me, If(Name Is Nothing, "Custom " & (Items.Count + 1), CStr(Name)), p)
+            Items.Add(b)
             Return b
         End Function
 
         Friend Sub Remove(b As CommandBar)
-            bars.Remove(b)
+            Items.Remove(b)
         End Sub
 
         Public Function FindControl(Optional Type As Object = Nothing, Optional Id As Object = Nothing, Optional Tag As Object = Nothing,
                                     Optional Visible As Object = Nothing) As CommandBarControl
-            For Each b In bars
+            For Each b In Items
                 Dim c = Search(b.Controls, Type, Id, Tag, Visible, True)
                 If c IsNot Nothing Then Return c
             Next
@@ -394,7 +383,7 @@ Namespace Microsoft.Office.Core
         Public Function FindControls(Optional Type As Object = Nothing, Optional Id As Object = Nothing, Optional Tag As Object = Nothing,
                                      Optional Visible As Object = Nothing) As List(Of CommandBarControl)
             Dim found As New List(Of CommandBarControl)
-            For Each b In bars
+            For Each b In Items
                 Collect(b.Controls, Type, Id, Tag, Visible, found)
             Next
             Return found
@@ -413,11 +402,11 @@ Namespace Microsoft.Office.Core
         End Function
 
         Friend Shared Function Search(ctrls As CommandBarControls, Type As Object, Id As Object, Tag As Object, Visible As Object, deep As Boolean) As CommandBarControl
-            For Each c In ctrls.All
+            For Each c In ctrls.Items
                 If Fits(c, Type, Id, Tag, Visible) Then Return c
             Next
             If deep Then
-                For Each c In ctrls.All
+                For Each c In ctrls.Items
                     Dim p = TryCast(c, CommandBarPopup)
                     If p Is Nothing Then Continue For
                     Dim r = Search(p.Controls, Type, Id, Tag, Visible, True)
@@ -428,16 +417,12 @@ Namespace Microsoft.Office.Core
         End Function
 
         Private Shared Sub Collect(ctrls As CommandBarControls, Type As Object, Id As Object, Tag As Object, Visible As Object, found As List(Of CommandBarControl))
-            For Each c In ctrls.All
+            For Each c In ctrls.Items
                 If Fits(c, Type, Id, Tag, Visible) Then found.Add(c)
                 Dim p = TryCast(c, CommandBarPopup)
                 If p IsNot Nothing Then Collect(p.Controls, Type, Id, Tag, Visible, found)
             Next
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return bars.ToArray().GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>One COM add-in known to the application.</summary>
@@ -451,34 +436,17 @@ Namespace Microsoft.Office.Core
         Public Property Description As String = ""
     End Class
 
+    ''' <summary>The loaded COM add-ins, by 1-based number or by ProgId.</summary>
     Public Class COMAddIns
-        Implements IEnumerable
-        Private ReadOnly items As New List(Of COMAddIn)
-        Public ReadOnly Property Count As Integer
-            Get
-                Return items.Count
-            End Get
-        End Property
-        ''' <summary>By 1-based number or by ProgId.</summary>
-        Default Public ReadOnly Property Item(Index As Object) As COMAddIn
-            Get
-                If TypeOf Index Is String Then
-                    For Each a In items
-                        If String.Equals(a.ProgId, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return a
-                    Next
-                    Throw New ArgumentException("No COM add-in " & CStr(Index))
-                End If
-                Return items(Convert.ToInt32(Index) - 1)
-            End Get
-        End Property
+        Inherits NamedItems(Of COMAddIn)
+        Public Sub New()
+            MyBase.New(Function(a) a.ProgId)
+        End Sub
         ''' <summary>Called by the host when it loads an add-in.</summary>
         Public Function Register(progId As String, [object] As Object) As COMAddIn
             Dim a As New COMAddIn(progId, [object])
             items.Add(a)
             Return a
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return items.ToArray().GetEnumerator()
         End Function
     End Class
 End Namespace

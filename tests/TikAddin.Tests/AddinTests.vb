@@ -21,6 +21,23 @@ Public Class AddinTests
             Assert.NotNull(s.App.ActiveWorkbook.Worksheets("OBS1"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub UpdatingTheCostCentersSheetListsItsCostCentersAndLocksTheRest()
+        Using s As New StartedAddin(WriteIndexes("Indexes.xlsx"))
+            Dim cc As Excel.Worksheet = s.App.ActiveWorkbook.Worksheets("Cost Centers")
+            cc.Activate()
+            cc.Range("G5").Select()
+            ' The Cell menu's "update active index sheet" button, as Excel clicks it.
+            s.App.CommandBars.FindControls(Tag:="UpdateActiveIDXsheet")(0).Execute()
+            ' The list in C, with the month headers in D, ends with the mark that R5 gets (Tik.ini: English).
+            Assert.Equal({"CC1", "CC2", "CC3", "No link assigned", ""}, {5, 6, 7, 8, 9}.Select(Function(r) CStr(cc.Range("C" & r).Formula)))
+            Assert.Equal("Cost centers", cc.Range("D5").Formula)
+            Assert.Equal(3.0, CDbl(cc.Range("B7").Value))
+            Assert.True(CBool(cc.Range("C5").Locked))
+            Assert.False(CBool(cc.Range("G6").Locked))
+        End Using
+    End Sub
 End Class
 
 Public Class LibraryTests

@@ -26,7 +26,7 @@ Module Host
                 obs.Cell(r, 2).Value = r - 5 : obs.Cell(r, 3).Value = "CC" & (r - 5) : obs.Cell(r, 4).Value = 1
             Next
             Dim cc = wb.Worksheet("Cost Centers")
-            cc.Cell("G4").Value = "Cost centers" : cc.Cell("G4").Style.Font.Bold = True
+            cc.Cell("F4").Value = "Nr" : cc.Cell("G4").Value = "Cost centers" : cc.Cell("G4").Style.Font.Bold = True
             For r = 5 To 7
                 cc.Cell(r, 7).Value = "CC" & (r - 4)
             Next
@@ -54,9 +54,15 @@ Public Class StartedAddin
     Implements IDisposable
     Public ReadOnly App As New Excel.Application With {.Visible = True, .UserControl = True}
     Public ReadOnly Addin As New IXRERIA.xlTIKaddin12.Addin
+    Private ReadOnly reg As New RegistryValues
 
     Public Sub New(Optional ByVal file As String = Nothing)
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        ' The Tik folder of an installed machine; without it the add-in writes the value through advapi32,
+        ' which Mono lacks, and starts with no settings, strings or menus. Its Tik.ini asks for English.
+        IO.Directory.CreateDirectory(Dir)
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "TiK.ini"), "[TiK]" & vbLf & "TikUILanguage=1" & vbLf)
+        reg.SetValue("Software\IXRERIA\MelvoTix 17", "MDBPath", Dir)
         If file IsNot Nothing Then App.Workbooks.Open(file)
         Dim custom As Array = New Object() {}
         Addin.OnConnection(App, MIVIBEX.Interop.MSADDNDR.ext_ConnectMode.ext_cm_Startup, App.COMAddIns.Register("IXRERIA.TIK17.Addin", Addin), custom)
@@ -79,5 +85,6 @@ Public Class StartedAddin
         Addin.OnBeginShutdown(custom)
         Addin.OnDisconnection(MIVIBEX.Interop.MSADDNDR.ext_DisconnectMode.ext_dm_HostShutdown, custom)
         App.Quit()
+        reg.Dispose()
     End Sub
 End Class
