@@ -12,6 +12,17 @@ Module Host
         Return CInt(asm.GetType("ExcelHost.Host").GetMethod("Main").Invoke(Nothing, {args}))
     End Function
 
+    ''' <summary>
+    ''' The Tik folder of an installed machine; without it the add-in writes the value through advapi32, which
+    ''' Mono lacks, and starts with no settings, strings or menus. Its Tik.ini asks for English (the add-in keeps
+    ''' the strings of its first start in the process).
+    ''' </summary>
+    Public Sub UseTikFolder(ByVal reg As RegistryValues)
+        IO.Directory.CreateDirectory(Dir)
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "TiK.ini"), "[TiK]" & vbLf & "TikUILanguage=1" & vbLf)
+        reg.SetValue("Software\IXRERIA\MelvoTix 17", "MDBPath", Dir)
+    End Sub
+
     ''' <summary>An index workbook: the sheets of a Tik file with a title row and a few rows.</summary>
     Public Function WriteIndexes(ByVal name As String) As String
         IO.Directory.CreateDirectory(Dir)
@@ -58,11 +69,7 @@ Public Class StartedAddin
 
     Public Sub New(Optional ByVal file As String = Nothing)
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
-        ' The Tik folder of an installed machine; without it the add-in writes the value through advapi32,
-        ' which Mono lacks, and starts with no settings, strings or menus. Its Tik.ini asks for English.
-        IO.Directory.CreateDirectory(Dir)
-        IO.File.WriteAllText(IO.Path.Combine(Dir, "TiK.ini"), "[TiK]" & vbLf & "TikUILanguage=1" & vbLf)
-        reg.SetValue("Software\IXRERIA\MelvoTix 17", "MDBPath", Dir)
+        UseTikFolder(reg)
         If file IsNot Nothing Then App.Workbooks.Open(file)
         Dim custom As Array = New Object() {}
         Addin.OnConnection(App, MIVIBEX.Interop.MSADDNDR.ext_ConnectMode.ext_cm_Startup, App.COMAddIns.Register("IXRERIA.TIK17.Addin", Addin), custom)

@@ -7,6 +7,7 @@ Public Class RegisterAddInTests
                 reg.Keep(Addins & id)
             Next
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            UseTikFolder(reg)
             Using f As New IXRERIA.RegisterAddIn.RegAddin
                 f.Show()
                 DirectCast(f.Controls.Find("BtnMelvotix17", True)(0), Button).PerformClick()
