@@ -14,14 +14,13 @@ if ! dotnet build IXRERIA.sln -c Release -nologo -v q -clp:ErrorsOnly; then
 fi
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-# The tests write settings to Mono's registry under $HOME: each run starts from an empty one.
-export HOME="$(mktemp -d)"
 . ./stubs/servers.sh 2>/dev/null && start_servers
 passed=0; failed=0
 for proj in $(grep -oE 'tests[\\/][^"]+\.(vb|cs)proj' IXRERIA.sln | tr '\\' /); do
   dll="$(dirname "$proj")/bin/Release/$(basename "${proj%.*}").dll"
   for try in 1 2; do  # an assembly that hangs under Mono (no summary within the time) is run once more
-    out=$(timeout 300 xvfb-run -a timeout 280 mono "$runner" "$dll" -noshadow -parallel none 2>&1); echo "$out"
+    # The tests write settings to Mono's registry under $HOME: each assembly starts from an empty one.
+    out=$(HOME="$(mktemp -d)" timeout 300 xvfb-run -a timeout 280 mono "$runner" "$dll" -noshadow -parallel none 2>&1); echo "$out"
     line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
     [ -n "$line" ] && break
   done

@@ -13,8 +13,15 @@ Public Class ExcelTests
 
     Implements IDisposable
     Private ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "excel-tests-" & Guid.NewGuid.ToString("N"))).FullName
+    Private ReadOnly Locale As String = Registration.LocaleXlApp
+
+    Public Sub New()
+        ' The Excel locale of an installed machine's settings: the code works in Excel under it.
+        Registration.LocaleXlApp = "en-US"
+    End Sub
 
     Public Shadows Sub Dispose() Implements IDisposable.Dispose
+        If Locale IsNot Nothing Then Registration.LocaleXlApp = Locale
         MyBase.Dispose()
         Directory.Delete(Dir, True)
     End Sub
