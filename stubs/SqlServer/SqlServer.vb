@@ -339,7 +339,8 @@ Module TableFiles
     ''' -1 (nothing written) when it is no such SELECT or its table has no file.</summary>
     Function Answer(sql As String, params As Dictionary(Of String, String), w As BinaryWriter) As Long
         If String.IsNullOrEmpty(Folder) OrElse Not Directory.Exists(Folder) Then Return -1
-        Dim fmtOnly As Boolean = sql.ToUpperInvariant().Contains("SET FMTONLY ON"), browse As Boolean = sql.ToUpperInvariant().Contains("SET NO_BROWSETABLE ON")
+        Dim upper As String = sql.ToUpperInvariant()
+        Dim fmtOnly As Boolean = upper.Contains("SET FMTONLY ON"), browse As Boolean = upper.Contains("SET NO_BROWSETABLE ON")
         Dim m As Match = SelectOne.Match(SetOption.Replace(sql, " "))
         If Not m.Success Then Return -1
         Dim path As String = Array.Find(Directory.GetFiles(Folder, "*.tsv"),
