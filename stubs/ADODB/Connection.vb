@@ -2,10 +2,12 @@
 ' SQL Server providers (SQLOLEDB, SQLNCLI, MSOLEDBSQL) hand on to System.Data.SqlClient.
 ' MSOLAP, ACE/Jet and MSDASQL (ODBC) can't be had here: Open records the connection string, Execute
 ' and Recordset.Open record their command text, OpenSchema returns an empty rowset with the schema's
-' columns. Nothing is computed.
+' columns. Nothing is computed. MSOLAP opens only a local cube (see LocalCube.vb), whose schema rows
+' OpenSchema answers.
 Public Class Connection
     Private _connectionString As String = ""
     Private _sql As SqlConnection
+    Private _cubeFile As String
     Private _state As Integer = ObjectStateEnum.adStateClosed
     Private _defaultDatabase As String = ""
 
@@ -72,6 +74,7 @@ Public Class Connection
             _defaultDatabase = _sql.Database
         ElseIf p.StartsWith("msolap") OrElse p.StartsWith("microsoft.ace.oledb") OrElse p.StartsWith("microsoft.jet.oledb") OrElse p.StartsWith("msdasql") Then
             Log("ADODB", "Open " & _connectionString)
+            If p.StartsWith("msolap") Then _cubeFile = LocalCube.Open(Pairs(_connectionString))
             For Each kv In Pairs(_connectionString)
                 If kv.Key.Equals("Initial Catalog", StringComparison.OrdinalIgnoreCase) Then _defaultDatabase = kv.Value
             Next
@@ -88,6 +91,7 @@ Public Class Connection
             _sql = Nothing
         Else
             Log("ADODB", "Close")
+            _cubeFile = Nothing
         End If
         _state = ObjectStateEnum.adStateClosed
     End Sub
@@ -133,8 +137,9 @@ Public Class Connection
         Log("ADODB", "OpenSchema " & Schema.ToString() & " " & _defaultDatabase)
         Dim table As New DataTable
         For Each name In columns.Split(" "c)
-            table.Columns.Add(name)
+            table.Columns.Add(name, If(name = "MEASURE_AGGREGATOR", GetType(Integer), GetType(String)))
         Next
+        If _cubeFile IsNot Nothing Then LocalCube.Fill(table, Schema, _cubeFile)
         Dim rs As New Recordset
         rs.Load(Me, table, Nothing)
         Return rs
