@@ -36,6 +36,7 @@ Public Class LocalCubeTests
             Assert.True(recorded.IndexOf(" ADODB Close", opened, StringComparison.Ordinal) > opened, recorded)
         Finally
             File.Delete(cube)
+            File.Delete(Path.Combine(Path.GetTempPath(), "Tmp.Cub"))
         End Try
     End Sub
 
