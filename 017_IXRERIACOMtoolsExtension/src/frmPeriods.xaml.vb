@@ -47,14 +47,23 @@ Partial Public Class frmPeriods
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs the view model's query, which closes the dialog with DialogResult True when it is done.
+    ''' </summary>
     Private Sub cmdQuery_Click(sender As Object, e As RoutedEventArgs) Handles cmdQuery.Click
-
+        ViewModel.RunQueryCommand.Execute(Nothing, Me)
     End Sub
 
     Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs)
         ' The ViewModel is queued to run after Loaded finishes, so controls have no DataContext
         ' until then.
-        Dispatcher.BeginInvoke(Sub() Me.DataContext = New ViewModel(DirectCast(Me, Window)))
+        ' Then the data source and the period set of the last query are chosen again.
+        Dispatcher.BeginInvoke(Sub()
+                                   Dim vm As New ViewModel(DirectCast(Me, Window))
+                                   Me.DataContext = vm
+                                   vm.GetLastDataSource()
+                                   vm.GetLastPeriodSet()
+                               End Sub)
 
 
     End Sub

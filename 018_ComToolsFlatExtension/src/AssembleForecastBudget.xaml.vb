@@ -136,6 +136,19 @@ Partial Public Class AssembleForecastBudget
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Builds the flat output of the consolidated page's sources and shows it; the outcome is the
+    ''' view model's OperationStatus.
+    ''' </summary>
+    Private Sub btnStartNow_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+        Try
+            CType(Me.DataContext, ViewModel).RunSoonTransformToFlat(True)
+        Catch ex As Exception
+            Debug.Print(ex.Message)
+        Finally
+            Activate()
+        End Try
+    End Sub
     Private Sub Button_Click_1(ByVal sender As Object, ByVal e As RoutedEventArgs)
         Dim vm As ViewModel = Nothing
         Try

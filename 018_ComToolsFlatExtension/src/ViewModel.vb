@@ -55,6 +55,7 @@ Public Class ViewModel
             _consolodatedPage = value
             SelectedPlanSettings.PageName = value
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(NameOf(ConsolodatedPage)))
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(NameOf(SelectedPlanSettings)))
         End Set
     End Property
 

@@ -12,4 +12,22 @@ Partial Public Class Application
         End Get
     End Property
 
+    ''' <summary>
+    ''' Shows the main window and answers its OpenDefinitions: the suite's Definitions window (the main
+    ''' program's frmSettings1) opens modally, then the main window shows again, which rebuilds its list.
+    ''' </summary>
+    Private Sub Application_Startup(sender As Object, e As Windows.StartupEventArgs)
+        Dim win As New StartRichGUI
+        AddHandler win.OpenDefinitions, Sub()
+                                            Try
+                                                Call New IXRERIA.MelvoTix.frmSettings1().ShowDialog()
+                                            Catch ex As Exception
+                                                IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
+                                            Finally
+                                                win.Show()
+                                            End Try
+                                        End Sub
+        win.Show()
+    End Sub
+
 End Class
