@@ -8,6 +8,7 @@
 # start_servers: starts each stand-in in the background unless its port already answers, and waits for it.
 # stop_servers:  stops the stand-ins that start_servers started.
 # run_sqlserver: runs the SQL Server stand-in alone in the foreground (bash start.sh sqlserver).
+# create_default_db: creates the database that the settings name (MelvoTixDemo) when the stand-in lists none.
 
 SQLSERVER_EXE=stubs/SqlServer/bin/Release/SqlServer.exe
 SQLSERVER_PORT=${IXRERIA_SQLSERVER_PORT:-1433}
@@ -55,8 +56,31 @@ stop_servers() {
 
 run_sqlserver() {
   _build_sqlserver || return 1
+  ( for _ in $(seq 1 150); do _port_answers "$SQLSERVER_PORT" && { create_default_db; break; }; sleep 0.1; done ) &
   exec mono "$SQLSERVER_EXE" "$SQLSERVER_PORT"
 }
+
+# create_default_db: when the server lists no database of the name that the settings hold, creates it through 007's
+# own CreateNewDb from the script that 003 installs in <InstallPath>/Scripts/CreateDB (run by Mono's C# shell).
+create_default_db() {
+  local bin=003_IXRERIAMelvoTix/src/bin/Release
+  [ -f "$bin/IXRERIAData.dll" ] || return 0
+  # The suite's message box class needs a display even when it is silent.
+  local x=""; [ -n "${DISPLAY:-}" ] || x="xvfb-run -a"
+  MONO_IOMAP=all $x csharp -lib:"$bin" -r:IXRERIAData.dll -r:IXRERIAMelvotix.dll -r:IXRERIALogs.dll -r:System.Data.dll -e '
+    IXRERIA.Logs.Msg.MsgLogBox.LogSilent = true;
+    string server = IXRERIA.Melvotix.Registration.SQLServerName, db = IXRERIA.Melvotix.Registration.SQLDBName;
+    var con = new System.Data.SqlClient.SqlConnection(
+      IXRERIA.Melvotix.Registration.ConnectionString(IXRERIA.Melvotix.Registration.TimeOut.Normal, server, "master"));
+    var cmd = new System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM sys.databases WHERE name = @db", con);
+    var p = cmd.Parameters.AddWithValue("@db", db);
+    con.Open();
+    if (System.Convert.ToInt32(cmd.ExecuteScalar()) == 0 && IXRERIA.Data.SqlServer.CreateDB.CreateNewDb(server, db,
+        IXRERIA.Melvotix.Registration.GetInstallPath + "Scripts/CreateDB/CreateMelvoTixDB.sql", 120))
+      System.Console.WriteLine("Created database " + db + " from the CreateDB script");
+    con.Close();'
+}
+
 
 # seed_settings: points the suite's own SQL Server settings (029's Registration, Mono's registry under
 # HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, and gives the TIK add-in its work
@@ -67,6 +91,7 @@ seed_settings() {
   [ "$SQLSERVER_PORT" = 1433 ] || server="127.0.0.1,$SQLSERVER_PORT"
   mkdir -p "$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
+  _seed_values "$key/values.xml" InstallPath="$PWD/003_IXRERIAMelvoTix/src/bin/Release/"
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"
