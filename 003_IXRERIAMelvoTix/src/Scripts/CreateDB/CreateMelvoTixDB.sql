@@ -841,6 +841,17 @@ CREATE VIEW [dbo].[DistinctAccounts] AS
 SELECT DISTINCT ID_AccX, Firma, AccCode, AccName, SumCode3, PL FROM tblIDXAccounts
 GO
 
+-- The accounts under their summary groups, whose codes and names 013's cube editor offers as filter members
+-- (its frmIndexes: SumCode1/SumName1 to SumCode3/SumName3, AccCode, PL, for one ID_AccX).
+CREATE VIEW [dbo].[VWSumGroup] AS
+SELECT tblIDXAccounts.ID_AccX, tblIDXSumGroup1.SumCode1, tblIDXSumGroup1.SumName1, tblIDXSumGroup2.SumCode2,
+	tblIDXSumGroup2.SumName2, tblIDXSumGroup3.SumCode3, tblIDXSumGroup3.SumName3, tblIDXAccounts.AccCode, tblIDXAccounts.PL
+FROM tblIDXAccounts
+	LEFT OUTER JOIN tblIDXSumGroup3 ON tblIDXAccounts.ID_AccX = tblIDXSumGroup3.ID_AccX AND tblIDXAccounts.SumCode3 = tblIDXSumGroup3.SumCode3
+	LEFT OUTER JOIN tblIDXSumGroup2 ON tblIDXSumGroup3.ID_AccX = tblIDXSumGroup2.ID_AccX AND tblIDXSumGroup3.SumCode2 = tblIDXSumGroup2.SumCode2
+	LEFT OUTER JOIN tblIDXSumGroup1 ON tblIDXSumGroup3.ID_AccX = tblIDXSumGroup1.ID_AccX AND tblIDXSumGroup3.SumCode1 = tblIDXSumGroup1.SumCode1
+GO
+
 -- The ActX and AccX that the cube sets filter on.
 CREATE VIEW [dbo].[ActXInCubeSetts] AS
 SELECT Filter_Actx, Dim_Name, SetName, Filter_Obs FROM tblCrCActivities
