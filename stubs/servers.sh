@@ -2,8 +2,9 @@
 # test.sh and start.sh.
 #   SQL Server: stubs/SqlServer (TDS on 127.0.0.1:${IXRERIA_SQLSERVER_PORT:-1433}, SQL Server Browser on UDP 1434),
 #   statement log ${IXRERIA_SQLSERVER_LOG:-/tmp/ixreria-sqlserver.log}, its own output /tmp/ixreria-sqlserver.out,
-#   table files <Table>.tsv in ${IXRERIA_SQLSERVER_DATA:-/tmp/ixreria-sqlserver-data} (exported here and created, so
-#   that the stand-in and the tests started after it share the folder; see stubs/SqlServer/SqlServer.vb).
+#   its databases (SQLite files <name>.mdf, listed in master.mdf) in ${IXRERIA_SQLSERVER_DATA:-/tmp/ixreria-sqlserver-data}
+#   (exported here and created, so that the stand-in and the tests started after it share the folder; see
+#   stubs/SqlServer/SqlServer.vb).
 #   SMTP: stubs/Smtp on 127.0.0.1:${IXRERIA_SMTP_PORT:-2525}, mail kept in ${IXRERIA_SMTP_DIR:-/tmp/ixreria-smtp}.
 # start_servers: starts each stand-in in the background unless its port already answers, and waits for it.
 # stop_servers:  stops the stand-ins that start_servers started.

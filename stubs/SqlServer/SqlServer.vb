@@ -1,23 +1,17 @@
 ' Stand-in for Microsoft SQL Server, the database engine that the suite reaches through System.Data.SqlClient.
-' A plain TDS 7.4 listener on 127.0.0.1: it answers PRELOGIN (encryption not supported), LOGIN7 (any login is
-' accepted, the database named in the login becomes the current one), SQL batches, RPC calls, transaction
-' requests and attention, each as done and successful with no result set (every RPC returns status 0).
+' A TDS 7.4 listener on 127.0.0.1: it answers PRELOGIN (encryption not supported), LOGIN7 (any login is accepted;
+' the database named in the login becomes the current one, an error when there is none), SQL batches, RPC calls
+' (sp_executesql with its parameters, the system procedures, any other as a procedure that the database lacks),
+' transaction requests and attention. The data is kept in SQLite through Mono.Data.Sqlite (Store.vb): each database
+' one file in the data folder, each statement rewritten into SQLite's dialect (Rewrite.vb) and run there, the
+' catalog answered from SQLite's own (Catalog.vb); what it can't run is answered with SQL Server's error.
 ' It also answers the SQL Server Browser's instance query (UDP 1434) with its own port, so that a data source
-' "127.0.0.1\INSTANCE" reaches it too. It runs no SQL. It writes each statement it receives
-' (batch text, or EXEC with the RPC name and its parameter values) as one line to its log file and to standard
-' output. Integrated security can't reach it: Mono's SqlClient fails in Kerberos before it sends a login.
-' Table files, its only data: a file <Table>.tsv in the data folder (name matched ignoring case) holds a table's
-' rows: first line the column names, tab-separated, each Name or Name:type (int, bigint, smallint, tinyint, bit,
-' float, decimal, datetime, uniqueidentifier, nvarchar = the default), ending in :key for a key column; then one line a row, tab-separated, \N for
-' NULL. A batch or sp_executesql that is one SELECT on such a table
-'   SELECT [DISTINCT] * | col, ... FROM [dbo.][Table] [AS alias] [WHERE col = 'literal' | number | @param [AND ...]] [ORDER BY ...]
-' is answered with the file's rows (columns by name, WHERE applied, in the file's order); any other statement,
-' or a column the file lacks, is answered done with no rows as above. The SET FMTONLY / NO_BROWSETABLE options
-' that SqlClient puts around it for a schema (a command builder's) are heeded: FMTONLY ON gives the columns only,
-' NO_BROWSETABLE ON adds the table name and the key columns to them.
+' "127.0.0.1\INSTANCE" reaches it too. It writes each statement it receives (batch text, or EXEC with the RPC name
+' and its parameter values) and each error it answers as one line to its log file and to standard output.
+' Integrated security can't reach it: Mono's SqlClient fails in Kerberos before it sends a login.
 ' Settings: port = first argument, else IXRERIA_SQLSERVER_PORT, else 1433;
 '           log  = IXRERIA_SQLSERVER_LOG, else /tmp/ixreria-sqlserver.log;
-'           data folder = IXRERIA_SQLSERVER_DATA (unset: no table files).
+'           data folder = IXRERIA_SQLSERVER_DATA, else <temp>/ixreria-sqlserver-data.
 Module StandIn
     Private ReadOnly LogLock As New Object
     Private LogPath As String
@@ -29,6 +23,8 @@ Module StandIn
         Dim port As Integer = If(String.IsNullOrEmpty(setting), 1433, CInt(setting))
         LogPath = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_LOG")
         If String.IsNullOrEmpty(LogPath) Then LogPath = "/tmp/ixreria-sqlserver.log"
+        Dim data As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
+        Databases.Start(If(String.IsNullOrEmpty(data), IO.Path.Combine(IO.Path.GetTempPath(), "ixreria-sqlserver-data"), data))
         Dim listener As New TcpListener(IPAddress.Loopback, port)
         listener.Start()
         Console.WriteLine("SQL Server stand-in on 127.0.0.1:" & port & ", log " & LogPath)
@@ -79,8 +75,7 @@ Class TdsSession
     Private ReadOnly Net As NetworkStream
     Private ReadOnly Spid As Integer
     Private PacketSize As Integer = 4096
-    Private Transaction As Long
-    Private Shared NextTransaction As Long
+    Private ReadOnly Store As New Session
 
     Sub New(client As TcpClient, spid As Integer)
         Me.Client = client
@@ -99,17 +94,17 @@ Class TdsSession
                 If type = &H12 Then Send(PreLoginReply()) : Continue Do
                 Dim reply As New MemoryStream
                 Dim w As New BinaryWriter(reply, Encoding.Unicode)
-                ' RESETCONNECTION or RESETCONNECTIONSKIPTRAN: pooling's sp_reset_connection. Nothing to reset; Mono's
-                ' SqlClient fails on a RESETCONNECTIONACK change, so the answer is the plain one.
-                If (status And &H18) <> 0 Then StandIn.Log("-- spid " & Spid & ": sp_reset_connection", False)
+                Store.W = w
+                ' RESETCONNECTION or RESETCONNECTIONSKIPTRAN: pooling's sp_reset_connection (Mono's SqlClient fails on a
+                ' RESETCONNECTIONACK change, so none is sent).
+                If (status And &H18) <> 0 Then StandIn.Log("-- spid " & Spid & ": sp_reset_connection", False) : Store.Reset((status And &H10) <> 0)
                 Select Case type
                     Case &H10 : Login(msg, w)
                     Case &H1
                         Dim p As Integer = SkipHeaders(msg)
                         Dim batch As String = Encoding.Unicode.GetString(msg, p, msg.Length - p)
                         StandIn.Log(OneLine(batch), True)
-                        Dim rows As Long = TableFiles.Answer(batch, Nothing, w)
-                        Done(w, &HFD, If(rows < 0, 0, &H10), Math.Max(rows, 0))
+                        Done(w, &HFD, If(Store.Run(batch, Nothing, w, False), 0, 2))
                     Case &H3 : Rpc(msg, w)
                     Case &HE : TransactionRequest(msg, w)
                     Case &H6 : Done(w, &HFD, &H20) ' attention: DONE_ATTN
@@ -124,6 +119,7 @@ Class TdsSession
         Catch ex As Exception
             StandIn.Log("-- spid " & Spid & ": " & ex.ToString(), False)
         Finally
+            Store.Close()
             Client.Close()
         End Try
     End Sub
@@ -202,6 +198,14 @@ Class TdsSession
         If BitConverter.ToUInt16(m, 80) > 0 OrElse (m(25) And &H80) <> 0 Then user = "(integrated security)"
         If database.Length = 0 Then database = "master"
         StandIn.Log("-- spid " & Spid & ": login " & user & " from " & LoginText(m, 36) & " app '" & app & "' database " & database, False)
+        Try
+            Store.Login(database)
+        Catch ex As Exception When TypeOf ex Is SqlError OrElse TypeOf ex Is Mono.Data.Sqlite.SqliteException
+            Store.Fail(New SqlError(4060, "Cannot open database """ & database & """ requested by the login. The login failed.", 11))
+            Store.Fail(New SqlError(18456, "Login failed for user '" & user & "'.", 14))
+            Done(w, &HFD, 2)
+            Return
+        End Try
         EnvChange(w, 1, BVarChar(database), BVarChar("master"))
         EnvChange(w, 7, BVarByte(New Byte() {9, 4, &HD0, 0, 52}), BVarByte(New Byte() {})) ' SQL_Latin1_General_CP1_CI_AS
         EnvChange(w, 2, BVarChar("us_english"), BVarChar(""))
@@ -238,16 +242,14 @@ Class TdsSession
                 name = Encoding.Unicode.GetString(m, p, 2 * nameLength) : p += 2 * nameLength
             End If
             p += 2 ' option flags
-            Dim values As New List(Of String), literals As New List(Of String)
-            Dim named As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            Dim values As New List(Of String), args As New List(Of KeyValuePair(Of String, Object))
             Try
                 While p < m.Length AndAlso m(p) <> &HFF AndAlso m(p) <> &H80
                     Dim param As String = Encoding.Unicode.GetString(m, p + 1, 2 * m(p)) : p += 1 + 2 * m(p)
                     Dim output As Boolean = (m(p) And 1) <> 0 : p += 1
-                    Dim v As String = TdsValue.Read(m, p)
-                    values.Add(If(param.Length > 0, param & "=", "") & v & If(output, " OUTPUT", ""))
-                    literals.Add(v)
-                    If param.Length > 0 Then named(param) = v
+                    Dim v As Object = TdsValue.Read(m, p)
+                    values.Add(If(param.Length > 0, param & "=", "") & TdsValue.Literal(v) & If(output, " OUTPUT", ""))
+                    args.Add(New KeyValuePair(Of String, Object)(param, v))
                 End While
             Catch ex As Exception
                 values.Add("(parameters not read: " & ex.Message & ")")
@@ -255,12 +257,9 @@ Class TdsSession
             End Try
             StandIn.Log(OneLine("EXEC " & name & If(values.Count > 0, " " & String.Join(", ", values), "")), True)
             If p < m.Length Then p += 1 ' batch separator
-            If name = "sp_executesql" AndAlso literals.Count > 0 Then
-                Dim rows As Long = TableFiles.Answer(TableFiles.Unquote(literals(0)), named, w)
-                If rows >= 0 Then Done(w, &HFF, &H11, rows) ' DONEINPROC: DONE_MORE, DONE_COUNT
-            End If
-            w.Write(CByte(&H79)) : w.Write(0) ' RETURNSTATUS 0
-            Done(w, &HFE, If(p < m.Length, 1, 0)) ' DONE_MORE before the last
+            Dim ok As Boolean = Store.RunProcedure(name, args, w)
+            w.Write(CByte(&H79)) : w.Write(If(ok, 0, -6)) ' RETURNSTATUS
+            Done(w, &HFE, If(p < m.Length, 1, 0) Or If(ok, 0, 2)) ' DONE_MORE before the last, DONE_ERROR
         End While
     End Sub
 
@@ -268,48 +267,51 @@ Class TdsSession
     Private Sub TransactionRequest(m As Byte(), w As BinaryWriter)
         Dim p As Integer = SkipHeaders(m)
         Dim request As Integer = BitConverter.ToUInt16(m, p) : p += 2
+        Try
+            Transact(m, p, request)
+            Done(w, &HFD, 0)
+        Catch ex As Exception When TypeOf ex Is SqlError OrElse TypeOf ex Is Mono.Data.Sqlite.SqliteException
+            Store.Fail(If(TryCast(ex, SqlError), SqlError.From(TryCast(ex, Mono.Data.Sqlite.SqliteException))))
+            Done(w, &HFD, 2)
+        End Try
+    End Sub
+
+    Private Sub Transact(m As Byte(), p As Integer, request As Integer)
         Select Case request
             Case 5 ' TM_BEGIN_XACT: isolation level, name
                 StandIn.Log(OneLine(("BEGIN TRANSACTION " & Encoding.Unicode.GetString(m, p + 2, 2 * m(p + 1))).TrimEnd()), True)
-                BeginTransaction(w)
+                Store.BeginTransaction()
             Case 7, 8 ' TM_COMMIT_XACT / TM_ROLLBACK_XACT: name, flags (1 = begin another)
                 Dim name As String = Encoding.Unicode.GetString(m, p + 1, 2 * m(p))
                 p += 1 + 2 * m(p)
                 StandIn.Log(OneLine((If(request = 7, "COMMIT", "ROLLBACK") & " TRANSACTION " & name).TrimEnd()), True)
                 If request = 7 OrElse name.Length = 0 Then ' a rollback to a savepoint keeps the transaction
-                    EnvChange(w, If(request = 7, CByte(9), CByte(10)), BVarByte(New Byte() {}), BVarByte(BitConverter.GetBytes(Transaction)))
-                    Transaction = 0
-                    If p < m.Length AndAlso (m(p) And 1) <> 0 Then BeginTransaction(w)
+                    If request = 7 Then Store.CommitTransaction() Else Store.RollbackAll()
+                    If p < m.Length AndAlso (m(p) And 1) <> 0 Then Store.BeginTransaction()
                 End If
             Case 9 ' TM_SAVE_XACT
                 StandIn.Log(OneLine("SAVE TRANSACTION " & Encoding.Unicode.GetString(m, p + 1, 2 * m(p))), True)
             Case Else
                 StandIn.Log("-- spid " & Spid & ": transaction request " & request & " answered done", False)
         End Select
-        Done(w, &HFD, 0)
-    End Sub
-
-    Private Sub BeginTransaction(w As BinaryWriter)
-        Transaction = Interlocked.Increment(NextTransaction)
-        EnvChange(w, 8, BVarByte(BitConverter.GetBytes(Transaction)), BVarByte(New Byte() {}))
     End Sub
 
     ' ---- tokens ----
 
-    Private Shared Sub Done(w As BinaryWriter, token As Byte, status As Integer, Optional count As Long = 0)
+    Friend Shared Sub Done(w As BinaryWriter, token As Byte, status As Integer, Optional count As Long = 0)
         w.Write(token) : w.Write(CUShort(status)) : w.Write(CUShort(0)) : w.Write(count)
     End Sub
 
-    Private Shared Sub EnvChange(w As BinaryWriter, type As Byte, newValue As Byte(), oldValue As Byte())
+    Friend Shared Sub EnvChange(w As BinaryWriter, type As Byte, newValue As Byte(), oldValue As Byte())
         w.Write(CByte(&HE3)) : w.Write(CUShort(1 + newValue.Length + oldValue.Length))
         w.Write(type) : w.Write(newValue) : w.Write(oldValue)
     End Sub
 
-    Private Shared Function BVarChar(s As String) As Byte()
+    Friend Shared Function BVarChar(s As String) As Byte()
         Return BVarByte(Encoding.Unicode.GetBytes(s), s.Length)
     End Function
 
-    Private Shared Function BVarByte(b As Byte(), Optional count As Integer = -1) As Byte()
+    Friend Shared Function BVarByte(b As Byte(), Optional count As Integer = -1) As Byte()
         Dim r(b.Length) As Byte
         r(0) = CByte(If(count < 0, b.Length, count))
         Buffer.BlockCopy(b, 0, r, 1, b.Length)
@@ -326,107 +328,3 @@ Class TdsSession
         Return s.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
     End Function
 End Class
-
-''' <summary>The table files of the data folder (see the header): answers a SELECT on one of them.</summary>
-Module TableFiles
-    Private ReadOnly Folder As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
-    Private ReadOnly SetOption As New Regex("\s*SET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\s*;", RegexOptions.IgnoreCase)
-    Private ReadOnly SelectOne As New Regex("^\s*SELECT\s+(?<distinct>DISTINCT\s+)?(?<cols>.+?)\s+FROM\s+(\[?dbo\]?\.)?\[?(?<table>[^\[\]\s.;]+)\]?(\s+AS\s+\[?\w+\]?)?" &
-        "(\s+WHERE\s+(?<where>.+?))?(\s+ORDER\s+BY\s+.+?)?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-    Private ReadOnly Condition As New Regex("^\s*(\[?\w+\]?\.)?\[?(?<col>\w+)\]?\s*=\s*(?<value>N?'(?:[^']|'')*'|@\w+|-?[\d.]+)\s*$", RegexOptions.IgnoreCase)
-
-    ''' <summary>Writes COLMETADATA and the ROWs of the table that the SELECT names and returns their count;
-    ''' -1 (nothing written) when it is no such SELECT or its table has no file.</summary>
-    Function Answer(sql As String, params As Dictionary(Of String, String), w As BinaryWriter) As Long
-        If String.IsNullOrEmpty(Folder) OrElse Not Directory.Exists(Folder) Then Return -1
-        Dim upper As String = sql.ToUpperInvariant()
-        Dim fmtOnly As Boolean = upper.Contains("SET FMTONLY ON"), browse As Boolean = upper.Contains("SET NO_BROWSETABLE ON")
-        Dim m As Match = SelectOne.Match(SetOption.Replace(sql, " "))
-        If Not m.Success Then Return -1
-        Dim path As String = Array.Find(Directory.GetFiles(Folder, "*.tsv"),
-            Function(f) String.Equals(IO.Path.GetFileNameWithoutExtension(f), m.Groups("table").Value, StringComparison.OrdinalIgnoreCase))
-        If path Is Nothing Then Return -1
-        Dim lines As String()
-        Try
-            lines = File.ReadAllLines(path)
-        Catch ex As IOException ' a file that a test is deleting: as if it had none
-            Return -1
-        End Try
-        If lines.Length = 0 Then Return -1
-        Dim head As String() = lines(0).Split(ControlChars.Tab)
-        Dim names(head.Length - 1) As String, types(head.Length - 1) As String, keys(head.Length - 1) As Boolean
-        For i As Integer = 0 To head.Length - 1
-            Dim parts As String() = head(i).Split(":"c)
-            names(i) = parts(0).Trim()
-            types(i) = If(parts.Length > 1 AndAlso TdsValue.Types.Contains(parts(1).Trim().ToLowerInvariant()), parts(1).Trim().ToLowerInvariant(), "nvarchar")
-            keys(i) = parts.Last().Trim().Equals("key", StringComparison.OrdinalIgnoreCase)
-        Next
-        Dim cols As New List(Of Integer)
-        If m.Groups("cols").Value.Trim() = "*" Then
-            For i As Integer = 0 To names.Length - 1 : cols.Add(i) : Next
-        Else
-            For Each col As String In m.Groups("cols").Value.Split(","c)
-                Dim i As Integer = IndexOf(names, col.Split("."c).Last())
-                If i < 0 Then Return -1
-                cols.Add(i)
-            Next
-        End If
-        Dim filter As New List(Of KeyValuePair(Of Integer, String))
-        If m.Groups("where").Success Then
-            For Each part As String In Regex.Split(m.Groups("where").Value, "\s+AND\s+", RegexOptions.IgnoreCase)
-                Dim c As Match = Condition.Match(part)
-                If Not c.Success Then Return -1
-                Dim i As Integer = IndexOf(names, c.Groups("col").Value)
-                Dim value As String = c.Groups("value").Value
-                If i < 0 OrElse (value.StartsWith("@") AndAlso (params Is Nothing OrElse Not params.TryGetValue(value, value))) Then Return -1
-                filter.Add(New KeyValuePair(Of Integer, String)(i, Unquote(value)))
-            Next
-        End If
-        Dim rows As New List(Of String())
-        For Each line As String In lines.Skip(1)
-            If line.Length = 0 Then Continue For
-            Dim fields As String() = line.Split(ControlChars.Tab)
-            ReDim Preserve fields(names.Length - 1)
-            If fmtOnly OrElse Not filter.All(Function(f) TdsValue.Same(types(f.Key), fields(f.Key), f.Value)) Then Continue For
-            If m.Groups("distinct").Success AndAlso rows.Exists(Function(r) cols.TrueForAll(Function(i) r(i) = fields(i))) Then Continue For
-            rows.Add(fields)
-        Next
-        Dim scales(names.Length - 1) As Integer ' decimal: the most places after the point in the rows
-        For Each fields As String() In rows
-            For i As Integer = 0 To names.Length - 1
-                If fields(i) IsNot Nothing AndAlso fields(i).Contains(".") Then scales(i) = Math.Max(scales(i), fields(i).Length - fields(i).IndexOf("."c) - 1)
-            Next
-        Next
-        w.Write(CByte(&H81)) : w.Write(CUShort(cols.Count)) ' COLMETADATA
-        For Each i As Integer In cols
-            TdsValue.WriteColumn(w, names(i), types(i), scales(i))
-        Next
-        If browse Then ' TABNAME (one table, one part), COLINFO (each column from table 1, 8 for a key)
-            Dim table As Byte() = Encoding.Unicode.GetBytes(IO.Path.GetFileNameWithoutExtension(path))
-            w.Write(CByte(&HA4)) : w.Write(CUShort(3 + table.Length)) : w.Write(CByte(1)) : w.Write(CUShort(table.Length \ 2)) : w.Write(table)
-            w.Write(CByte(&HA5)) : w.Write(CUShort(3 * cols.Count))
-            For n As Integer = 1 To cols.Count
-                w.Write(New Byte() {CByte(n), 1, If(keys(cols(n - 1)), CByte(8), CByte(0))})
-            Next
-        End If
-        For Each fields As String() In rows
-            w.Write(CByte(&HD1)) ' ROW
-            For Each i As Integer In cols
-                TdsValue.Write(w, types(i), fields(i), scales(i))
-            Next
-        Next
-        Return rows.Count
-    End Function
-
-    Private Function IndexOf(names As String(), name As String) As Integer
-        Return Array.FindIndex(names, Function(n) String.Equals(n, name.Trim().Trim("["c, "]"c), StringComparison.OrdinalIgnoreCase))
-    End Function
-
-    ''' <summary>The text of a T-SQL literal as the log writes it ('..', N'..', a number); Nothing for NULL.</summary>
-    Function Unquote(literal As String) As String
-        If literal = "NULL" Then Return Nothing
-        If literal.StartsWith("N'") Then literal = literal.Substring(1)
-        If literal.StartsWith("'") AndAlso literal.EndsWith("'") Then Return literal.Substring(1, literal.Length - 2).Replace("''", "'")
-        Return literal
-    End Function
-End Module
