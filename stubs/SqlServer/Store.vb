@@ -73,6 +73,9 @@ Module Databases
     Function Connect(path As String) As SqliteConnection
         Dim con As New SqliteConnection("Data Source=" & path & ";Synchronous=Off;Default Timeout=30")
         con.Open()
+        Using cmd As New SqliteCommand("PRAGMA foreign_keys = ON", con) ' as SQL Server holds its FOREIGN KEY constraints
+            cmd.ExecuteNonQuery()
+        End Using
         Return con
     End Function
 
@@ -178,6 +181,11 @@ Class Session
         If old IsNot Nothing AndAlso old <> Database Then TdsSession.EnvChange(W, 1, TdsSession.BVarChar(Database), TdsSession.BVarChar(old))
     End Sub
 
+    ''' <summary>Opens the current database again when its file was dropped or replaced since it was opened.</summary>
+    Private Sub Reopen()
+        If Database IsNot Nothing AndAlso Databases.Generation(Database) <> OpenGeneration Then Use(Database)
+    End Sub
+
     Sub Close()
         If Con IsNot Nothing Then Con.Dispose() : Con = Nothing
     End Sub
@@ -233,7 +241,7 @@ Class Session
         Current = Me
         Params = parameters : Me.InProc = inProc : Me.W = w
         Try
-            If Database IsNot Nothing AndAlso Databases.Generation(Database) <> OpenGeneration Then Use(Database)
+            Reopen()
             For Each s As Stmt In Rewrite.Parse(sql)
                 RunStatement(s)
             Next
@@ -249,6 +257,7 @@ Class Session
         Current = Me
         Params = Nothing : InProc = True : Me.W = w
         Try
+            Reopen()
             Procedure(name, args)
             Return True
         Catch ex As Exception When TypeOf ex Is SqlError OrElse TypeOf ex Is SqliteException
@@ -639,7 +648,8 @@ Class Session
     ''' = '..', FIRSTROW = n, ...)]: the file's rows into the table, each field in its column's order.</summary>
     Private Sub BulkInsert(t As List(Of Tok))
         Dim table As String = Rewrite.ToSqlite(t.Skip(2).TakeWhile(Function(k) k.Word <> "FROM").ToList(), AddressOf SchemaOf, AddressOf HasTable)(0)
-        Dim file As String = LocalPath(After(t, "FROM"))
+        Dim from As Integer = t.FindIndex(Function(k) k.Word = "FROM")
+        Dim file As String = LocalPath(If(from < 0, Nothing, NameAt(t, from + 1)))
         If Not IO.File.Exists(file) Then Throw New SqlError(4860, "Cannot bulk load. The file """ & file & """ does not exist or you don't have file access rights.")
         Dim options As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Dim i As Integer = t.FindIndex(Function(k) k.Word = "WITH")

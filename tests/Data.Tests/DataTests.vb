@@ -2,7 +2,7 @@ Imports IXRERIA.Data
 Imports IXRERIA.Data.SqlServer
 Imports IXRERIA.Melvotix
 
-''' <summary>007's database dialogs against the SQL Server stand-in: the SQL that each job sends.</summary>
+''' <summary>007's database dialogs against the SQL Server stand-in: what each job leaves in the database or its files.</summary>
 <Collection("SQL Server stand-in")>
 Public Class DataTests
     Inherits StandInTest
@@ -25,45 +25,44 @@ Public Class DataTests
 
     <Fact>
     Public Sub BackupBacksUpTheCurrentDatabase()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "backup" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Registration.BackUPPath = folder
         Using f As New frmBackup
-            Dim sent = Statements(Sub() AnswerDialogs(Sub() Click(f, "BtnRun_Click")))
-            Assert.Contains(sent, Function(s) s.Contains("BACKUP DATABASE @p0 TO DISK = @p1") AndAlso s.Contains(Db))
+            AnswerDialogs(Sub() Click(f, "BtnRun_Click"))
         End Using
+        Assert.NotEqual(0L, New IO.FileInfo(Assert.Single(IO.Directory.GetFiles(folder, Db & "_*_Data.bak"))).Length)
+        IO.Directory.Delete(folder, True)
     End Sub
 
     <Fact>
     Public Sub RecoveryModelIsSetToSimple()
         Using f As New frmRecovery
-            Dim sent = Statements(Sub() Click(f, "ButtonClose_Click"))
-            Assert.Contains("ALTER DATABASE [" & Db & "] SET RECOVERY SIMPLE", sent)
+            Click(f, "ButtonClose_Click")
         End Using
+        Assert.Equal("SIMPLE", Rows("SELECT CONVERT(nvarchar(60), DATABASEPROPERTYEX(@p0, 'Recovery')) AS r", Db)(0)("r"))
     End Sub
 
-    Private Shared Function WriteScripts() As String
+    ''' <summary>Scripts 1.0.0.1, 1.0.0.2 and 1.0.0.10 that each add their number to the name of a delete set.</summary>
+    Private Shared Sub WriteScripts()
         Registration.GetInstallPath = ""
         Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Scripts", "UpdateDB")
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         For Each n As Integer In {10, 2, 1}
-            IO.File.WriteAllText(IO.Path.Combine(folder, "1.0.0." & n & ".sql"), "UPDATE tblX SET A = " & n & vbLf & "GO" & vbLf)
+            IO.File.WriteAllText(IO.Path.Combine(folder, "1.0.0." & n & ".sql"), "UPDATE tblDeleteData SET Name = Name + '," & n & "'" & vbLf & "GO" & vbLf)
         Next
-        Return folder
-    End Function
+        Insert("tblDeleteData", "Name", {"0"})
+    End Sub
 
     <Fact>
     Public Sub AutoScriptRunsTheFolderInOrderAndRecordsEachScript()
         WriteScripts()
         Using a As New AutoScript
-            Dim sent = Statements(Sub() a.CheckScript(True)).Select(Function(s) s.Trim).ToArray
-            Dim order As New List(Of Integer)
-            For Each n As Integer In {1, 2, 10}
-                Dim run As Integer = Array.FindIndex(sent, Function(s) s = "UPDATE tblX SET A = " & n)
-                Dim recorded As Integer = Array.FindIndex(sent, Function(s) s.Contains("INSERT INTO tblScriptHistory1") AndAlso s.Contains("1.0.0." & n & ".sql"))
-                Assert.True(run >= 0 AndAlso recorded > run, "script " & n)
-                order.Add(run)
-            Next
-            Assert.Equal(order.OrderBy(Function(i) i), order)
+            a.CheckScript(True)
         End Using
+        Assert.Equal("0,1,2,10", Rows("SELECT Name FROM tblDeleteData")(0)("Name"))
+        Assert.Equal({"1.0.0.1.sql", "1.0.0.10.sql", "1.0.0.2.sql"}, Rows("SELECT ScriptName FROM tblScriptHistory1 ORDER BY ScriptName").Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>
@@ -71,45 +70,45 @@ Public Class DataTests
         WriteScripts()
         Using a As New AutoScript
             a.FileProp = New AutoScript.FilesList("1.0.0.2", Now, Now)
-            Dim sent = Statements(Sub() a.CheckScript(True)).Select(Function(s) s.Trim).ToArray
-            Assert.Contains("UPDATE tblX SET A = 10", sent)
-            Assert.DoesNotContain("UPDATE tblX SET A = 1", sent)
-            Assert.DoesNotContain("UPDATE tblX SET A = 2", sent)
+            a.CheckScript(True)
         End Using
+        Assert.Equal("0,10", Rows("SELECT Name FROM tblDeleteData")(0)("Name"))
     End Sub
 
     <Fact>
     Public Sub SqlLogonGoesBackToThePreviousDatabaseWhenTheChosenOneIsNotCompatible()
         Dim server As String = Registration.SQLServerName
-        Dim sent = Statements(Sub() AnswerDialogs(Sub() SqlLogon.ShowSQLLogonSettings(),
+        ' A database without the suite's tables (no tblCrCCreateCube): not compatible.
+        Using con As New SqlClient.SqlConnection(Registration.ConnectionString(Registration.TimeOut.Normal, server, "master")),
+              cmd As New SqlClient.SqlCommand("IF DB_ID('OtherDb') IS NULL CREATE DATABASE OtherDb", con)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        AnswerDialogs(Sub() SqlLogon.ShowSQLLogonSettings(),
                       fill:=Sub(f)
                                 If f.GetType.Name <> "frmSQLServersLogin" Then Return
                                 Find(Of ComboBox)(f, "txtServer").Text = server
                                 Find(Of ComboBox)(f, "txtDataBases").Text = "OtherDb"
                                 Click(f, "cmdSelect_Click")
-                            End Sub))
-        ' The stand-in has no tblCrCCreateCube, so the chosen database is not compatible.
-        Assert.Contains("EXEC sp_tables 'tblCrCCreateCube'", sent)
+                            End Sub)
         Assert.Equal(Db, Registration.SQLDBNameSettings)
         Assert.Contains("Initial Catalog=" & Db & ";", Registration.SqlConstr)
     End Sub
 
     <Fact>
-    Public Sub DeleteSetSavesTheSetBeforeItsConditions()
+    Public Sub DeleteSetSavesTheSetAndItsConditions()
         Using d As New DeleteSetts
             Assert.Equal(0, d.LoadData())
-            Dim sent = Statements(Sub()
-                                      d.DsDeleteSettings1.tblDeleteData.Rows.Add("Old Files")
-                                      Dim line As DataRowView = d.SearchLine("Old Files").AddNew
-                                      line("Name") = "Old Files" : line("TblName") = "tblDataAttributes" : line("ColumName") = "ID_Data"
-                                      line("Prefix1") = "=" : line("ID_Data1") = "12" : line("TypeData") = DeleteSetts.DataTypes.eNumeric
-                                      line.EndEdit()
-                                      d.SaveSettings()
-                                  End Sub)
-            Dim setRow As Integer = Array.FindIndex(sent, Function(s) s.Contains("INSERT INTO tblDeleteData (Name)") AndAlso s.Contains("Old Files"))
-            Dim condition As Integer = Array.FindIndex(sent, Function(s) s.Contains("INSERT INTO tblDeleteDataDetails") AndAlso s.Contains("@ID_Data1=N'12'"))
-            Assert.True(setRow >= 0 AndAlso condition > setRow)
+            d.DsDeleteSettings1.tblDeleteData.Rows.Add("Old Files")
+            Dim line As DataRowView = d.SearchLine("Old Files").AddNew
+            line("Name") = "Old Files" : line("TblName") = "tblDataAttributes" : line("ColumName") = "ID_Data"
+            line("Prefix1") = "=" : line("ID_Data1") = "12" : line("TypeData") = DeleteSetts.DataTypes.eNumeric
+            line.EndEdit()
+            d.SaveSettings()
         End Using
+        Assert.Equal("Old Files", Assert.Single(Rows("SELECT Name FROM tblDeleteData"))("Name"))
+        Dim condition As DataRow = Assert.Single(Rows("SELECT * FROM tblDeleteDataDetails"))
+        Assert.Equal({"Old Files", "tblDataAttributes", "ID_Data", "=", "12"}, {"Name", "TblName", "ColumName", "Prefix1", "ID_Data1"}.Select(Function(c) CStr(condition(c))))
     End Sub
 
     <Fact>

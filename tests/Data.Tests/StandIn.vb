@@ -1,9 +1,11 @@
+Imports System.Data.SqlClient
 Imports IXRERIA.Melvotix
 ''' <summary>
 ''' Points the settings at the SQL Server stand-in (stubs/servers.sh: 127.0.0.1, port IXRERIA_SQLSERVER_PORT)
-''' with a SQL login, and reads the statements that the stand-in logged since a mark.
+''' with a SQL login and a new database made from the suite's database script, puts rows in and reads them back,
+''' and reads the statements that the stand-in logged since a mark.
 ''' </summary>
-''' <summary>A test on the stand-in: the settings are set back after each test.</summary>
+''' <summary>A test on the stand-in, on its own new database: the settings are set back after each test.</summary>
 Public MustInherit Class StandInTest
     Implements IDisposable
     Private ReadOnly Restore As Action = UseStandIn()
@@ -29,6 +31,7 @@ Module StandIn
         Registration.SQLPwd = "stand-in"
         Registration.WriteSqlConnection()
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        NewDatabase()
         Return Sub()
                    Registration.SQLServerName = server : Registration.SQLDBName = dbName : Registration.NTAuthentication = nt
                    Registration.SSPIMode = sspi : Registration.SQLUser = user : Registration.SQLPwd = pwd
@@ -80,18 +83,50 @@ Module StandIn
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
-    ''' <summary>Writes the stand-in's table files (IXRERIA_SQLSERVER_DATA; fields split by "|"), runs the action, deletes them.</summary>
-    Public Sub WithTables(ByVal action As Action, ByVal ParamArray tables As String()())
-        Dim data As String = Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_DATA")
-        Try
-            For Each t As String() In tables
-                IO.File.WriteAllLines(IO.Path.Combine(data, t(0) & ".tsv"), t.Skip(1).Select(Function(l) l.Replace("|", vbTab)))
-            Next
-            action()
-        Finally
-            For Each t As String() In tables
-                IO.File.Delete(IO.Path.Combine(data, t(0) & ".tsv"))
-            Next
-        End Try
+    ''' <summary>The suite's database script, as 003 ships it to &lt;InstallPath&gt;\Scripts\CreateDB.</summary>
+    Public Function Script() As String
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(dir, "003_IXRERIAMelvoTix"))
+            dir = IO.Path.GetDirectoryName(dir.TrimEnd("/"c, "\"c))
+        Loop
+        Return IO.Path.Combine(dir, "003_IXRERIAMelvoTix", "src", "Scripts", "CreateDB", "CreateMelvoTixDB.sql")
+    End Function
+
+    ''' <summary>Makes the database Db anew from the suite's script through 007's CreateNewDb, as Create DB does.</summary>
+    Public Sub NewDatabase()
+        Using con As New SqlConnection(Registration.ConnectionString(Registration.TimeOut.Normal, Registration.SQLServerName, "master")),
+              cmd As New SqlCommand("IF DB_ID(@p0) IS NOT NULL DROP DATABASE [" & Db & "]", con)
+            cmd.Parameters.AddWithValue("@p0", Db)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        If Not IXRERIA.Data.SqlServer.CreateDB.CreateNewDb(Registration.SQLServerName, Db, Script(), 120) Then Throw New InvalidOperationException("no database " & Db)
     End Sub
+
+    ''' <summary>Puts rows into a table of the database with plain INSERTs: columns "A, B", each row its values in order.</summary>
+    Public Sub Insert(ByVal table As String, ByVal columns As String, ByVal ParamArray rows As Object()())
+        Using con As New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Normal))
+            con.Open()
+            For Each row As Object() In rows
+                Using cmd As New SqlCommand("INSERT INTO " & table & " (" & columns & ") VALUES (" & String.Join(", ", row.Select(Function(v, i) "@p" & i)) & ")", con)
+                    For i As Integer = 0 To row.Length - 1
+                        cmd.Parameters.AddWithValue("@p" & i, If(row(i), DBNull.Value))
+                    Next
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>The rows of a query on the database (parameters @p0, @p1...).</summary>
+    Public Function Rows(ByVal sql As String, ByVal ParamArray values As Object()) As DataRow()
+        Using adapter As New SqlDataAdapter(sql, Registration.SqlConstr(Registration.TimeOut.Normal))
+            For i As Integer = 0 To values.Length - 1
+                adapter.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Dim t As New DataTable
+            adapter.Fill(t)
+            Return t.Select()
+        End Using
+    End Function
 End Module

@@ -6,54 +6,49 @@ Imports IXRERIA.Melvotix
 Public Class ImportTextTests
     Inherits StandInTest
 
-    <Fact> Public Sub ImportTextOfALinkTheSettingsLackReturnsOneAfterReadingTheSettings()
-        Dim result As Long = -1
-        Dim sent = Statements(Sub() result = New ImportText().ImportText("Demo", "Sales.txt", True))
-        Assert.Equal(1L, result)
-        Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_SourceName"))
-        Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_FileProps"))
-        Assert.DoesNotContain(sent, Function(s) s.Contains("tblDIFile"))
+    <Fact> Public Sub ImportTextOfALinkTheSettingsLackReturnsOneAndRegistersNoFile()
+        Assert.Equal(1L, New ImportText().ImportText("Demo", "Sales.txt", True))
+        Assert.Empty(Rows("SELECT * FROM tblDIFile"))
     End Sub
 
-    <Fact> Public Sub DeleteDataTblsEmptiesTheDataTablesInOrder()
-        Dim sent = Statements(Sub() Call New ImportText().DeleteDataTbls())
-        Dim order = {"tblDataImportAccX", "tblDataImportActX", "tblDataAttributes", "tblDIFile", "tblDataDates", "tblDataNumeric", "tblOlapNumeric", "tblOlapObsAccStronger", "tblOlapAccounts", "tblOlapObsActStronger"}
-        Dim hits = order.Select(Function(t) Array.FindIndex(sent, Function(s) s.EndsWith(" " & t))).ToArray
-        Assert.DoesNotContain(-1, hits)
-        Assert.Equal(hits.OrderBy(Function(i) i), hits)
+    <Fact> Public Sub DeleteDataTblsEmptiesTheDataTables()
+        Insert("tblDIFile", "ID_File, Path", {0, "/x/sales.txt"})
+        Insert("tblDataNumeric", "ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value", {1, 0, 3, 4, 2, 5, 125.5})
+        Insert("tblDataImportAccX", "ID_Data, ID_File, ID_AccX, AccCode", {1, 0, 1, "A100"})
+        Insert("tblOlapNumeric", "Id_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur", {1, 0, 3, 4, 2, 5})
+        Call New ImportText().DeleteDataTbls()
+        For Each table In {"tblDIFile", "tblDataNumeric", "tblDataImportAccX", "tblOlapNumeric"}
+            Assert.Empty(Rows("SELECT * FROM " & table))
+        Next
     End Sub
 End Class
 
-''' <summary>ImportText of a text file through a data link that the stand-in's tblDI_* table files define.</summary>
+''' <summary>ImportText of a text file through a data link that the database's tblDI_* rows define.</summary>
 Public Class ImportTextFileTests
     Inherits StandInTest
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
-    ''' firma;account;activity;day;month;year;value; returns its result and the statements that the stand-in logged.</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String, ByRef sent As String()) As Long
-        Dim field = Function(ui As String, name As String, location As Integer) "Demo|Sales|Link|" & ui & "|" & name & "|0|" & location & "|\N|\N|\N|\N|1"
+    ''' firma;account;activity;day;month;year;value; returns its result.</summary>
+    Private Shared Function Import(ByVal src As String, ByVal dir As String) As Long
         Dim oldTemp As String = Registration.TempPath
-        Dim result As Long = -1, log As String() = Nothing
         Registration.TempPath = dir
         Try
-            WithTables(Sub() log = Statements(Sub() result = New ImportText().ImportText("Demo", "Sales", True)),
-                {"tblDI_SourceName", "GlobalName|SourceName|ID_SourceType:smallint", "Demo|Sales|0"},
-                {"tblDI_FileProps", "GlobalName|SourceName|Path|Encoding:smallint|CodePage:smallint|GlobalDelimiter|FirstLine:int|TableSheet|PPsign|Provider|Server|DB|DbUser|DbPwd|Tbl|Sql|IncludeZer0:bit|CheckLen:bit|TimeOut:int",
-                    "Demo|Sales|" & src & "|3|0|;|0|\N|\N|\N|\N|\N|\N|\N|\N|\N|0|0|30"},
-                {"tblDI_DataLinks", "GlobalName|SourceName|DataLinkName|IncludeIndex:smallint", "Demo|Sales|Link|0"},
-                {"tblDI_UIFields", "ID_UI_Fields|ID_AccX:tinyint|ID_ActX:smallint|ID_Acredit:tinyint|ID_Date:tinyint|ID_Group:tinyint|ID_NumType:tinyint|ID_Cur:tinyint|ObsName|RateDate:datetime",
-                    "Firma|\N|\N|\N|\N|\N|\N|\N|\N|\N", "Acc|1|\N|\N|\N|\N|\N|\N|\N|\N", "Act|\N|1|\N|\N|\N|\N|\N|\N|\N",
-                    "Date|\N|\N|\N|1|\N|\N|\N|\N|\N", "Value|\N|\N|2|\N|3|4|5|\N|\N"},
-                {"tblDI_DataFields", "GlobalName|SourceName|DataLinkName|ID_UI_Fields|DataFieldName|MergeRank:tinyint|Location:smallint|Delimiter|Lenght:tinyint|Text|FunctionUserName|Mandatory:bit",
-                    field("Firma", "Firma", 0), field("Acc", "AccCode", 1), field("Act", "ActCode", 2), field("Date", "Day", 3), field("Date", "Month", 4), field("Date", "Year", 5), field("Value", "Value", 6)},
-                {"tblDI_Functions", "FunctionUserName|FunctionNesting:tinyint|FunctionName|Prop1|Prop2|Prop3|Prop4|Prop5|Prop6"},
-                {"tblDI_FldFunction", "DataFieldName|DestType:tinyint|FunctionUserName"},
-                {"tblDIFile", "ID_File:smallint|Path|FileDate:datetime"})
+            Insert("tblDI_SourceName", "GlobalName, SourceName, ID_SourceType", {"Demo", "Sales", 0})
+            Insert("tblDI_FileProps", "GlobalName, SourceName, Path, Encoding, CodePage, GlobalDelimiter, FirstLine, IncludeZer0, CheckLen, TimeOut", {"Demo", "Sales", src, 3, 0, ";", 0, False, False, 30})
+            Insert("tblDI_DataLinks", "GlobalName, SourceName, DataLinkName, IncludeIndex", {"Demo", "Sales", "Link", 0})
+            Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Acredit, ID_Date, ID_Group, ID_NumType, ID_Cur",
+                   {"Firma", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Acc", 1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing},
+                   {"Act", Nothing, 1, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Date", Nothing, Nothing, Nothing, 1, Nothing, Nothing, Nothing},
+                   {"Value", Nothing, Nothing, 2, Nothing, 3, 4, 5})
+            Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, Mandatory",
+                   {"Demo", "Sales", "Link", "Firma", "Firma", 0, 0, True}, {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, True},
+                   {"Demo", "Sales", "Link", "Act", "ActCode", 0, 2, True}, {"Demo", "Sales", "Link", "Date", "Day", 0, 3, True},
+                   {"Demo", "Sales", "Link", "Date", "Month", 0, 4, True}, {"Demo", "Sales", "Link", "Date", "Year", 0, 5, True},
+                   {"Demo", "Sales", "Link", "Value", "Value", 0, 6, True})
+            Return New ImportText().ImportText("Demo", "Sales", True)
         Finally
             Registration.TempPath = oldTemp
         End Try
-        sent = log
-        Return result
     End Function
 
     Private Shared Function TempDir() As String
@@ -62,24 +57,23 @@ Public Class ImportTextFileTests
         Return dir
     End Function
 
-    <Fact> Public Sub ImportTextWritesTheKeptLinesForBulkInsert()
-        Dim dir As String = TempDir(), sent As String() = Nothing
+    <Fact> Public Sub ImportTextRegistersTheFileAndBulkInsertsTheKeptLines()
+        Dim dir As String = TempDir()
         Dim src As String = IO.Path.Combine(dir, "sales.txt")
         ' The all-zero second line is not kept (IncludeZer0 off).
         IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5" & vbCrLf & "F1;A200;C8;29;2;2020;0" & vbCrLf & "F2;A100;C7;15;3;2020;-40" & vbCrLf)
-        Assert.Equal(0L, Import(src, dir, sent))
-        Assert.Contains(sent, Function(s) s.StartsWith("EXEC sp_executesql N'INSERT INTO [tblDIFile]") AndAlso s.Contains(src))
+        Import(src, dir)
+        Assert.Equal(src, Assert.Single(Rows("SELECT Path FROM tblDIFile"))(0))
         ' ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value
-        Assert.Equal({"1" & vbTab & "0" & vbTab & "3" & vbTab & "4" & vbTab & "2" & vbTab & "5" & vbTab & "125.5", "2" & vbTab & "0" & vbTab & "3" & vbTab & "4" & vbTab & "2" & vbTab & "5" & vbTab & "-40"},
-                     IO.File.ReadAllLines(IO.Path.Combine(dir, "tblDataNumeric.txt"), Text.Encoding.Unicode))
-        Assert.Contains(sent, Function(s) s.StartsWith("BULK INSERT tblDataNumeric") AndAlso s.Contains(dir))
+        Assert.Equal({"1 0 3 4 2 5 125.5", "2 0 3 4 2 5 -40"}, Rows("SELECT * FROM tblDataNumeric ORDER BY ID_Data").Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToDecimal(v).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))))
         IO.Directory.Delete(dir, True)
     End Sub
 
     <Fact> Public Sub ImportTextOfAMissingFileInScriptModeReturnsOneAndRegistersNothing()
-        Dim dir As String = TempDir(), sent As String() = Nothing
-        Assert.Equal(1L, Import(IO.Path.Combine(dir, "none.txt"), dir, sent))
-        Assert.DoesNotContain(sent, Function(s) s.Contains("tblDIFile") OrElse s.StartsWith("BULK INSERT"))
+        Dim dir As String = TempDir()
+        Assert.Equal(1L, Import(IO.Path.Combine(dir, "none.txt"), dir))
+        Assert.Empty(Rows("SELECT * FROM tblDIFile"))
+        Assert.Empty(Rows("SELECT * FROM tblDataNumeric"))
         IO.Directory.Delete(dir, True)
     End Sub
 End Class

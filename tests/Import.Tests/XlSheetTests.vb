@@ -33,11 +33,11 @@ Public Class ImportIdxTests
     Inherits StandInTest
     Private Const GlobalName As String = "IDX Budget 3 4 Obs1"
 
-    ''' <summary>RunImport(book) with the workbook's row in WorkPath\IXRERIA.IDX.Sets.xml; returns the statements sent.</summary>
-    Private Shared Function RunImport(ByVal accs As Boolean, ByVal acts As Boolean, ByRef result As Long, ByRef dir As String) As String()
+    ''' <summary>RunImport(book) with the workbook's row in WorkPath\IXRERIA.IDX.Sets.xml; returns its result.</summary>
+    Private Shared Function RunImport(ByVal accs As Boolean, ByVal acts As Boolean, ByRef dir As String) As Long
         dir = IO.Path.Combine(IO.Path.GetTempPath, "ImportIdx" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(dir)
-        Dim book As String = IO.Path.Combine(dir, "Budget.xlsx"), r As Long = -1
+        Dim book As String = IO.Path.Combine(dir, "Budget.xlsx")
         Using wb As New ClosedXML.Excel.XLWorkbook
             wb.Worksheets.Add("Accounts").Cell(1, 1).Value = "100"
             wb.Worksheets.Add("Activities").Cell(1, 1).Value = "C7"
@@ -50,9 +50,7 @@ Public Class ImportIdxTests
         Registration.WorkPath = dir
         Registration.LocaleXlApp = "en-US"
         Try
-            Dim sent As String() = Statements(Sub() r = New ImportIDX().RunImport(book))
-            result = r
-            Return sent
+            Return New ImportIDX().RunImport(book)
         Finally
             If workPath IsNot Nothing Then Registration.WorkPath = workPath
             If locale IsNot Nothing Then Registration.LocaleXlApp = locale
@@ -60,60 +58,50 @@ Public Class ImportIdxTests
     End Function
 
     <Fact> Public Sub RunImportSavesALinkForEachIncludedSheet()
-        Dim result As Long = -1, dir As String = Nothing
-        Dim sent As String() = RunImport(True, True, result, dir)
+        Dim dir As String = Nothing
         ' Under Mono RunImport goes no further: its conversion to text stops as XlSheetToTextTests says, and
         ' the error is only reported, so it returns 0 without importing a sheet.
-        Assert.Equal(0L, result)
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_Global") AndAlso s.Contains("@GlobalName=N'" & GlobalName & "'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_SourceName") AndAlso s.Contains("@SourceName=N'Accounts 3', @ID_SourceType=2"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_FileProps") AndAlso s.Contains("@SourceName=N'Activities 4 Obs1', @Path=N'" & IO.Path.Combine(dir, "Budget.Activities.txt") & "'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_UIFields") AndAlso s.Contains("@ID_UI_Fields=N'3 4 Obs1'"))
+        Assert.Equal(0L, RunImport(True, True, dir))
+        Assert.Equal(GlobalName, Assert.Single(Rows("SELECT GlobalName FROM tblDI_Global"))(0))
+        Assert.Equal(2, Rows("SELECT ID_SourceType FROM tblDI_SourceName WHERE SourceName = 'Accounts 3'")(0)(0))
+        Assert.Equal(IO.Path.Combine(dir, "Budget.Activities.txt"), Rows("SELECT Path FROM tblDI_FileProps WHERE SourceName = 'Activities 4 Obs1'")(0)(0))
+        Assert.Single(Rows("SELECT * FROM tblDI_UIFields WHERE ID_UI_Fields = '3 4 Obs1'"))
         IO.Directory.Delete(dir, True)
     End Sub
 
     <Fact> Public Sub RunImportOfABookThatIncludesNoSheetSavesNothing()
-        Dim result As Long = -1, dir As String = Nothing
-        Dim sent As String() = RunImport(False, False, result, dir)
-        Assert.Equal(0L, result)
-        Assert.DoesNotContain(sent, Function(s) s.Contains("INSERT INTO"))
+        Dim dir As String = Nothing
+        Assert.Equal(0L, RunImport(False, False, dir))
+        Assert.Empty(Rows("SELECT * FROM tblDI_Global"))
+        Assert.Empty(Rows("SELECT * FROM tblDI_SourceName"))
         IO.Directory.Delete(dir, True)
     End Sub
 
     ''' <summary>
     ''' What RunImport does next for each sheet: ImportTextNew on the sheet's link, as CreateSettings defines it,
-    ''' over the text file of the sheet. (";" stands for the tab of the real settings, which a table file can't hold;
-    ''' CheckLen is off, as the stand-in has no INFORMATION_SCHEMA to give the column lengths.)
+    ''' over the text file of the sheet (";" standing for the tab of the real settings).
     ''' </summary>
     <Fact> Public Sub TheLinkOfAnActivitiesSheetAddsItsActivitiesToTblIDXActivities()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportIdx" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim txt As String = IO.Path.Combine(dir, "Budget.Activities.txt"), src As String = "Activities 4 Obs1"
         IO.File.WriteAllText(txt, "C7;Marketing;F1;CC;" & vbCrLf & "C8;Sales;F1;CC;" & vbCrLf, Text.Encoding.Unicode)
-        Dim field = Function(ui As String, name As String, location As Integer) GlobalName & "|" & src & "|" & src & "|" & ui & "|" & name & "|0|" & location & "|\N|\N|\N||1"
-        Dim oldTemp As String = Registration.TempPath, result As Long = -1, sent As String() = Nothing
+        Dim field = Function(ui As String, name As String, location As Integer) New Object() {GlobalName, src, src, ui, name, 0, location, "", True}
+        Dim oldTemp As String = Registration.TempPath, result As Long = -1
         Registration.TempPath = dir
         Try
-            WithTables(Sub() sent = Statements(Sub() result = New ImportText().ImportTextNew(GlobalName, src, False)),
-                {"tblDI_SourceName", "GlobalName|SourceName|ID_SourceType:smallint", GlobalName & "|" & src & "|2"},
-                {"tblDI_FileProps", "GlobalName|SourceName|Path|Encoding:smallint|CodePage:smallint|GlobalDelimiter|FirstLine:int|TableSheet|PPsign|Provider|Server|DB|DbUser|DbPwd|Tbl|Sql|IncludeZer0:bit|CheckLen:bit|TimeOut:int",
-                    GlobalName & "|" & src & "|" & txt & "|1|0|;|\N|\N|\N|\N|\N|\N|\N|\N|\N|\N|1|0|\N"},
-                {"tblDI_DataLinks", "GlobalName|SourceName|DataLinkName|IncludeIndex:smallint", GlobalName & "|" & src & "|" & src & "|1"},
-                {"tblDI_UIFields", "ID_UI_Fields|ID_AccX:tinyint|ID_ActX:smallint|ID_Acredit:tinyint|ID_Date:tinyint|ID_Group:tinyint|ID_NumType:tinyint|ID_Cur:tinyint|ObsName|RateDate:datetime",
-                    "<None>|\N|\N|\N|\N|\N|\N|\N|\N|\N", "3 4 Obs1|3|4|\N|\N|\N|\N|\N|Obs1|\N"},
-                {"tblDI_DataFields", "GlobalName|SourceName|DataLinkName|ID_UI_Fields|DataFieldName|MergeRank:tinyint|Location:smallint|Delimiter|Lenght:tinyint|Text|FunctionUserName|Mandatory:bit",
-                    field("<None>", "Firma", 2), field("3 4 Obs1", "ActCode", 0), field("3 4 Obs1", "ActName", 1), field("3 4 Obs1", "CCName", 3)},
-                {"tblDI_Functions", "FunctionUserName|FunctionNesting:tinyint|FunctionName|Prop1|Prop2|Prop3|Prop4|Prop5|Prop6"},
-                {"tblDI_FldFunction", "DataFieldName|DestType:tinyint|FunctionUserName"},
-                {"tblDIFile", "ID_File:smallint|Path|FileDate:datetime"})
+            Insert("tblDI_SourceName", "GlobalName, SourceName, ID_SourceType", {GlobalName, src, 2})
+            Insert("tblDI_FileProps", "GlobalName, SourceName, Path, Encoding, CodePage, GlobalDelimiter, IncludeZer0, CheckLen", {GlobalName, src, txt, 1, 0, ";", True, False})
+            Insert("tblDI_DataLinks", "GlobalName, SourceName, DataLinkName, IncludeIndex", {GlobalName, src, src, 1})
+            Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ObsName", {"<None>", Nothing, Nothing, Nothing}, {"3 4 Obs1", 3, 4, "Obs1"})
+            Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, FunctionUserName, Mandatory",
+                   field("<None>", "Firma", 2), field("3 4 Obs1", "ActCode", 0), field("3 4 Obs1", "ActName", 1), field("3 4 Obs1", "CCName", 3))
+            result = New ImportText().ImportTextNew(GlobalName, src, False)
         Finally
             Registration.TempPath = oldTemp
         End Try
         Assert.Equal(0L, result)
-        Dim inserts = sent.Where(Function(s) s.Contains("INSERT INTO tblIDXActivities")).ToArray
-        Assert.Equal(2, inserts.Length)
-        Assert.Contains("@ID_ActX=4, @ObsName=N'Obs1', @Firma=N'F1', @ActCode=N'C7', @ActName=N'Marketing'", inserts(0))
-        Assert.Contains("@ActCode=N'C8', @ActName=N'Sales'", inserts(1))
+        Assert.Equal({"4 Obs1 F1 C7 Marketing", "4 Obs1 F1 C8 Sales"}, Rows("SELECT ID_ActX, ObsName, Firma, ActCode, ActName FROM tblIDXActivities ORDER BY ActCode").Select(Function(r) String.Join(" ", r.ItemArray)))
         IO.Directory.Delete(dir, True)
     End Sub
 End Class
