@@ -407,6 +407,22 @@ Module Rewrite
         If open < 0 Then Return
         Dim close As Integer = Closing(t, open)
         Dim defs As List(Of List(Of Tok)) = Split(t, open + 1, close)
+        ' T-SQL lets a table constraint follow a column with no comma between them.
+        For n As Integer = defs.Count - 1 To 0 Step -1
+            Dim def As List(Of Tok) = defs(n)
+            Dim k As Integer = def.FindIndex(1, Function(x) x.Word = "CONSTRAINT" OrElse x.Word = "PRIMARY" OrElse x.Word = "UNIQUE")
+            While k > 0
+                Dim at As Integer = k + If(def(k).Word = "CONSTRAINT", 2, 0)
+                Dim list As Integer = at + If(at < def.Count AndAlso def(at).Word = "UNIQUE", 1, 2)
+                If list < def.Count AndAlso {"PRIMARY", "UNIQUE", "FOREIGN"}.Contains(def(at).Word) AndAlso def(list).Text = "(" AndAlso
+                    Not TableConstraints.Contains(def(0).Word) Then
+                    defs.Insert(n + 1, def.GetRange(k, def.Count - k))
+                    def.RemoveRange(k, def.Count - k)
+                    Exit While
+                End If
+                k = def.FindIndex(k + 1, Function(x) x.Word = "CONSTRAINT" OrElse x.Word = "PRIMARY" OrElse x.Word = "UNIQUE")
+            End While
+        Next
         Dim identity As String = Nothing
         For n As Integer = 0 To defs.Count - 1
             If defs(n).Count > 0 AndAlso Not TableConstraints.Contains(defs(n)(0).Word) Then defs(n) = ColumnDef(defs(n), identity)

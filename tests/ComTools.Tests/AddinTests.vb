@@ -99,9 +99,8 @@ Public Class AddinTests
         Dim app As New Excel.Application
         app.Workbooks.Add()
         Dim a = Connect(app)
-        Dim sent = StandIn.Statements(Sub() a.Dates(Nothing))
-        Assert.Contains(sent, Function(s) s.Contains("OBJECT_ID(N'dbo.tblDateDefenitions', N'U')"))
-        Assert.Contains(sent, Function(s) s.Contains("CREATE TABLE [dbo].[tblDateDefenitions]"))
+        a.Dates(Nothing)
+        Assert.Empty(StandIn.Rows("SELECT * FROM tblDateDefenitions"))
         ' A table just made names no workbook: none is opened.
         Assert.Equal(1, app.Workbooks.Count)
     End Sub

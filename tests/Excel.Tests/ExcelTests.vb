@@ -61,8 +61,8 @@ Public Class ExcelTests
             Assert.Contains("Sales", sheets.Cast(Of String))
             Assert.Contains("Costs", sheets.Cast(Of String))
             CType(Member(f, "RefXls"), RefreshXls).AddRow("Monthly", file, sheets, True)
-            Dim log = Statements(Sub() Invoke(f, "TaskSave_Click", Nothing, Nothing))
-            Assert.Equal(sheets.Length, log.Count(Function(l) l.Contains("INSERT INTO tblRefreshXlWSheetDetails") AndAlso l.Contains(file)))
+            Invoke(f, "TaskSave_Click", Nothing, Nothing)
+            Assert.Equal(sheets.Cast(Of String).OrderBy(Function(n) n), Rows("SELECT WSheet FROM tblRefreshXlWSheetDetails WHERE Name = 'Monthly' AND XlFile = @p0 ORDER BY WSheet", file).Select(Function(r) CStr(r(0))))
             f.Close()
         End Using
     End Sub
@@ -97,10 +97,9 @@ Public Class ExcelTests
     Public Sub GetSheetNamesPlan_ListsTheSheetsAndStoresThemInThePlan()
         Dim file = Book("plan.xlsx", "North", "South")
         Dim names As Array = Nothing
-        Dim log = Statements(Sub() names = New OpenExcel().GetSheetNamesPlan(file))
+        names = New OpenExcel().GetSheetNamesPlan(file)
         Assert.Equal({"North", "South"}, names.Cast(Of String))
-        Assert.Contains(log, Function(l) l.Contains("INSERT INTO [tblRefreshPlan]") AndAlso l.Contains("North"))
-        Assert.Contains(log, Function(l) l.Contains("INSERT INTO [tblRefreshPlan]") AndAlso l.Contains("South"))
+        Assert.Equal({"North", "South"}, Rows("SELECT PageName FROM tblRefreshPlan ORDER BY PageName").Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>

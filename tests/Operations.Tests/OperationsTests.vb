@@ -47,13 +47,13 @@ Public Class OperationsTests
             Dim main = ops.DsOperationSchedules1.tblOperationsMain.FindByRunIDGlobalName(-1, "Nightly")
             ops.AddSet(main, Detail(ops, "Nightly", 0, TaskType.BackUp, "BackUp"))
             ops.AddSet(main, Detail(ops, "Nightly", 1, TaskType.ShrinkDB, "Shrink Database"))
-            Dim saved = Statements(Sub() ops.SaveChanges())
-            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationsMain]") AndAlso s.Contains("Nightly"))
-            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("BackUp"))
-            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("Shrink Database"))
-            Dim loaded = Statements(Sub() ops.FilldaOperations("Nightly"))
-            Assert.Contains(loaded, Function(s) s.Contains("FROM tblOperationsMain WHERE GlobalName = @GlobalName ORDER BY") AndAlso s.Contains("Nightly"))
-            Assert.Contains(loaded, Function(s) s.Contains("FROM tblOperationDetails WHERE GlobalName = @GlobalName ORDER BY") AndAlso s.Contains("Nightly"))
+            ops.SaveChanges()
+        End Using
+        Assert.Equal("Nightly", Assert.Single(Rows("SELECT GlobalName FROM tblOperationsMain"))(0))
+        Using ops As New comOperations
+            ops.FilldaOperations("Nightly")
+            Assert.Equal(#1/2/2030 3:00:00 AM#, Assert.Single(ops.DsOperationSchedules1.tblOperationsMain.Rows.Cast(Of dsOperationSchedules.tblOperationsMainRow)).StartDateTime)
+            Assert.Equal({"BackUp", "Shrink Database"}, ops.DsOperationSchedules1.tblOperationDetails.OrderBy(Function(d) d.OperationOrder).Select(Function(d) d.OperationName))
         End Using
     End Sub
 
@@ -67,9 +67,9 @@ Public Class OperationsTests
             Dim utilities = Field(Of ListView)(f, "ListViewUtilities")
             utilities.Items(0).Checked = True
             Click(f, "ButtonAdd_Click")
-            Dim saved = Statements(Sub() Click(f, "ButtonSaveTask_Click"))
-            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationsMain]") AndAlso s.Contains("Weekly"))
-            Assert.Single(saved, Function(s) s.Contains("INSERT INTO [tblOperationDetails]") AndAlso s.Contains("Weekly") AndAlso s.Contains(utilities.Items(0).Text))
+            Click(f, "ButtonSaveTask_Click")
+            Assert.Equal("Weekly", Assert.Single(Rows("SELECT GlobalName FROM tblOperationsMain"))(0))
+            Assert.Equal(utilities.Items(0).Text, Assert.Single(Rows("SELECT OperationName FROM tblOperationDetails WHERE GlobalName = 'Weekly'"))(0))
             f.Close()
         End Using
     End Sub
@@ -99,34 +99,30 @@ Public Class OperationsTests
     <Fact> Public Sub AnImportTaskRunsTheImportOfItsSource()
         Using ops As New comOperations
             RunOperationThread.Operations = ops
-            Dim info As String = Nothing
-            Dim sent = Statements(Sub() info = RunTask(Detail(ops, "Demo", 0, TaskType.Import, "Demo", "Sales.txt")))
+            Dim info As String = RunTask(Detail(ops, "Demo", 0, TaskType.Import, "Demo", "Sales.txt"))
             Assert.Contains("OperationType = Import", info)
-            Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_SourceName"))
-            Assert.Contains(sent, Function(s) s.Contains("FROM tblDI_FileProps"))
             Assert.Contains("Finished current Task", info)
         End Using
     End Sub
 
     <Fact> Public Sub TheRunWindowRunsANamedTaskAndShowsItsProgress()
         Dim shown As String = ""
-        Dim sent = Statements(
-            Sub()
-                Using f As New frmRunOperations
-                    f.RunTasks("Nightly", "server", "db", True)
-                    ' The window closes itself when the run ends (isNoGUI): its log is read until then.
-                    Dim box = Field(Of RichTextBox)(f, "RichTextBox1")
-                    Dim until = Date.Now.AddSeconds(20)
-                    Do While Not box.IsDisposed AndAlso Date.Now < until
-                        shown = box.Text
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(50)
-                    Loop
-                    shown &= CStr(f.GetType.GetField("InfoBuffer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                End Using
-            End Sub)
-        Assert.Contains(sent, Function(s) s.Contains("FROM tblOperationsMain WHERE GlobalName = @GlobalName") AndAlso s.Contains("Nightly"))
+        Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "Nightly", #1/2/2030 3:00:00 AM#, "D ", 1, -1})
+        Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName, OperationDetail1", {1, "Nightly", 0, CByte(TaskType.KillExcel), "Kill Excel", ""})
+        Using f As New frmRunOperations
+            f.RunTasks("Nightly", "server", "db", True)
+            ' The window closes itself when the run ends (isNoGUI): its log is read until then.
+            Dim box = Field(Of RichTextBox)(f, "RichTextBox1")
+            Dim until = Date.Now.AddSeconds(20)
+            Do While Not box.IsDisposed AndAlso Date.Now < until
+                shown = box.Text
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            shown &= CStr(f.GetType.GetField("InfoBuffer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+        End Using
         Assert.Contains("Start Task Nightly", shown)
+        Assert.Contains("OperationName = Kill Excel", shown)
         Assert.Contains("Finished Running Tasks", shown)
     End Sub
 

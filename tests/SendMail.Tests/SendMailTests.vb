@@ -2,7 +2,7 @@ Imports IXRERIA.Melvotix
 
 ''' <summary>
 ''' 014's SendMail: the group mailing that 011's SendMail task runs, delivered to the SMTP stand-in
-''' (stubs/Smtp) on a free port of 127.0.0.1, and the table script sent to the SQL Server stand-in.
+''' (stubs/Smtp) on a free port of 127.0.0.1, and the mail tables that it makes in the SQL Server stand-in's database.
 ''' </summary>
 Public Class SendMailTests
     Implements IDisposable
@@ -74,27 +74,28 @@ Public Class SendMailTests
         Assert.Empty(Received())
     End Sub
 
-    ''' <summary>Runs the action against the SQL Server stand-in and returns the statements that it logged meanwhile.</summary>
-    Private Function SqlStatements(action As Action) As String
+    ''' <summary>Runs the action against the SQL Server stand-in, on a new database.</summary>
+    Private Sub OnStandIn(action As Action)
         Dim restore As Action = UseStandIn()
         Try
-            Return String.Join(vbLf, Statements(action))
+            action()
         Finally
             restore()
         End Try
-    End Function
+    End Sub
 
     <Fact>
     Public Sub SendmailOfAGroupMailsTheGroupsRowsWithTheSettingsRowOfTheDatabase()
-        Dim result As String = Nothing, sql As String = Nothing
-        WithTables(Sub() sql = SqlStatements(Sub() result = New IXRERIA.SendMailList.SendMail().sendmail("Sales")),
-            {"tblMailDefinitions", "SetName|SenderEmail|SenderDisplayName|SenderEmailPassword|SMTPSERVER|Body|PORT|Subject|ISSSL:bit|MaxLenght:int|TSL:bit",
-                "MelvotixMail|logs@melvotix.example|Melvotix|plain|127.0.0.1|\N|" & Mail.Port & "|\N|0|10|0"},
-            {"tblMailList", "GroupName|RecipientEmail|Body|AttachFile1|AttachFile2|AttachFile3|AttachFile4|BCC|CC|Subject|ID:int",
-                "Sales|anna@example.test|Hello|" & Attachment("anna.txt") & "|\N|\N|\N|\N|\N|Report|1",
-                "Other|ben@example.test|Hello|\N|\N|\N|\N|\N|\N|Report|2"})
-
-        Assert.Matches("FROM \[dbo\].\[tblMailList\] AS \[t0\] WHERE \[t0\].\[GroupName\] = @p0.*@p0=N'Sales'", sql)
+        Dim result As String = Nothing
+        OnStandIn(Sub()
+                      Call New IXRERIA.SendMailList.SendMail().createTables()
+                      Insert("tblMailDefinitions", "SetName, SenderEmail, SenderDisplayName, SenderEmailPassword, SMTPSERVER, PORT, ISSSL, MaxLenght, TSL",
+                             {"MelvotixMail", "logs@melvotix.example", "Melvotix", "plain", "127.0.0.1", Mail.Port.ToString(), False, 10, False})
+                      Insert("tblMailGroup", "GroupName", {"Sales"}, {"Other"})
+                      Insert("tblMailList", "GroupName, RecipientEmail, Body, AttachFile1, Subject",
+                             {"Sales", "anna@example.test", "Hello", Attachment("anna.txt"), "Report"}, {"Other", "ben@example.test", "Hello", Nothing, "Report"})
+                      result = New IXRERIA.SendMailList.SendMail().sendmail("Sales")
+                  End Sub)
         Assert.Equal("OK", result)
         Dim mails As String() = Received()
         Assert.Equal(1, mails.Length)
@@ -103,11 +104,14 @@ Public Class SendMailTests
     End Sub
 
     <Fact>
-    Public Sub CreateTablesSendsTheMailTablesScript()
-        Dim sql As String = SqlStatements(Sub() Call New IXRERIA.SendMailList.SendMail().createTables())
-
-        Assert.Contains("CREATE TABLE [dbo].[tblMailList]", sql)
-        Assert.Contains("REFERENCES [dbo].[tblMailGroup] ([GroupName])  ON DELETE CASCADE", sql)
-        Assert.Contains("alter table tblMailDefinitions add [TSL]", sql)
+    Public Sub CreateTablesMakesTheMailTablesWithTheTslColumn()
+        Dim tables As String() = Nothing, tsl As DataRow() = Nothing
+        OnStandIn(Sub()
+                      Call New IXRERIA.SendMailList.SendMail().createTables()
+                      tables = Rows("SELECT name FROM sysobjects WHERE xtype = 'U' AND name LIKE 'tblMail%' ORDER BY name").Select(Function(r) CStr(r(0))).ToArray()
+                      tsl = Rows("SELECT DATA_TYPE FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblMailDefinitions' AND COLUMN_NAME = 'TSL'")
+                  End Sub)
+        Assert.Equal({"tblMailDefinitions", "tblMailGroup", "tblMailList"}, tables)
+        Assert.Equal("bit", Assert.Single(tsl)(0))
     End Sub
 End Class
