@@ -26,7 +26,8 @@ Class SqlError
             "FOREIGN KEY constraint failed|Insufficient parameters|database is locked|incomplete input)(?::\s*(?<name>.*))?")
         Dim name As String = m.Groups("name").Value.Trim()
         Select Case If(m.Success, m.Groups("what").Value, "")
-            Case "no such table" : Return New SqlError(208, "Invalid object name '" & name & "'.")
+            Case "no such table" ' a catalog view by the name that the statement gave it
+                Return New SqlError(208, "Invalid object name '" & Regex.Replace(name, "^(sys|INFORMATION_SCHEMA)_", "$1.", RegexOptions.IgnoreCase) & "'.")
             Case "no such view" : Return New SqlError(3701, "Cannot drop the view '" & name & "', because it does not exist or you do not have permission.", 11)
             Case "no such column" : Return New SqlError(207, "Invalid column name '" & name.Split("."c).Last() & "'.")
             Case "no such function" : Return New SqlError(195, "'" & name & "' is not a recognized built-in function name.", 15)

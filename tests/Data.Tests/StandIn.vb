@@ -2,8 +2,7 @@ Imports System.Data.SqlClient
 Imports IXRERIA.Melvotix
 ''' <summary>
 ''' Points the settings at the SQL Server stand-in (stubs/servers.sh: 127.0.0.1, port IXRERIA_SQLSERVER_PORT)
-''' with a SQL login and a new database made from the suite's database script, puts rows in and reads them back,
-''' and reads the statements that the stand-in logged since a mark.
+''' with a SQL login and a new database made from the suite's database script, puts rows in and reads them back.
 ''' </summary>
 ''' <summary>A test on the stand-in, on its own new database: the settings are set back after each test.</summary>
 Public MustInherit Class StandInTest
@@ -16,7 +15,6 @@ End Class
 
 Module StandIn
     Public Const Db As String = "DataTests"
-    Private ReadOnly LogPath As String = If(Environment.GetEnvironmentVariable("IXRERIA_SQLSERVER_LOG"), "/tmp/ixreria-sqlserver.log")
 
     ''' <summary>Returns an action that puts the settings back as they were.</summary>
     Public Function UseStandIn() As Action
@@ -37,17 +35,6 @@ Module StandIn
                    Registration.SSPIMode = sspi : Registration.SQLUser = user : Registration.SQLPwd = pwd
                    Registration.WriteSqlConnection()
                End Sub
-    End Function
-
-    ''' <summary>Runs the action and returns the statements that the stand-in logged meanwhile.</summary>
-    Public Function Statements(ByVal action As Action) As String()
-        Dim mark As Long = If(IO.File.Exists(LogPath), New IO.FileInfo(LogPath).Length, 0)
-        action()
-        Threading.Thread.Sleep(200)
-        Using s As New IO.FileStream(LogPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-            s.Position = mark
-            Return New IO.StreamReader(s).ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-        End Using
     End Function
 
     ''' <summary>

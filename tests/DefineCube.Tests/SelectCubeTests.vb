@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports IXRERIA.SelectCube
 Imports Xunit
 
-' 013's Cube Builder (frmSelect) against the SQL Server stand-in, which holds no rows.
+' 013's Cube Builder (frmSelect) against the SQL Server stand-in: the sets it saves, read back from the database.
 Public Class SelectCubeTests
 
     Private Shared Function Settings(ByVal f As frmSelect) As IXRERIA.DefineCube.DsSettings
@@ -12,9 +12,14 @@ Public Class SelectCubeTests
     End Function
 
     ''' <summary>Clicks one of frmSelect's tasks through its handler, typing name into the dialog it opens.</summary>
-    Private Shared Function Task(ByVal f As frmSelect, ByVal handler As String, ByVal name As String) As String
-        Return String.Join(vbLf, Statements(Sub() AnswerDialogs(Sub() GetType(frmSelect).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing}),
-                                          True, Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = name))))
+    Private Shared Sub Task(ByVal f As frmSelect, ByVal handler As String, ByVal name As String)
+        AnswerDialogs(Sub() GetType(frmSelect).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing}),
+                      True, Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = name))
+    End Sub
+
+    ''' <summary>The values of a column of the database's rows, in order.</summary>
+    Private Shared Function Values(ByVal sql As String) As String()
+        Return Rows(sql).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray
     End Function
 
     ''' <summary>A Cube Builder holding the saved set Sales, added through its Add New Set task, with the dimension Region.</summary>
@@ -33,52 +38,46 @@ Public Class SelectCubeTests
     Public Sub SaveSettings_InsertsANewSetWithItsDimensionAndMeasure()
         UseStandIn()
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        ' The lookups that a measure takes its defaults from.
+        Insert("tblNumGroupNames", "ID_Group, GroupName, GroupCode", {1, "Group", "G1"})
+        Insert("tblNumCurNames", "ID_Cur, CurName, CurCode, RatedToDate", {1, "Euro", "EUR", Date.Today})
+        Insert("tblNumAcredit", "ID_Acredit, AcreditName", {0, "Daily"})
+        Insert("tblNumRates", "ID_Cur, ID_Acredit, RateDate, Rate", {1, 0, Date.Today, 1.5D})
         Dim f As frmSelect = Nothing
         AnswerDialogs(Sub() f = New frmSelect())
-        ' The lookups that a measure takes its defaults from, as the suite's database holds them.
-        Dim ds = Settings(f)
-        ds.tblNumGroupNames.Rows.Add(1, "Group", "G1")
-        ds.tblNumCurNames.Rows.Add(1, "Euro", "EUR", Date.Today)
-        ds.tblNumAcredit.Rows.Add(0, "Daily")
-        ds.vwAcredit_Rate.Rows.Add(1, "Euro", 0)
-        ds.tblNumRates.Rows.Add(1, 0, Date.Today, 1.5D)
-        ' The set's own insert goes through a SqlCommandBuilder, which the stand-in can't serve: its rows stay pending.
         AnswerDialogs(Sub() f.FilterSetName("Sales"))
         f.FilterAct("Sales", "Region")
         Assert.Equal(0L, f.FilterMeasures("Sales", "Amount"))
-        Dim log As String = String.Join(vbLf, Statements(Sub() AnswerDialogs(Sub() f.SaveSettings())))
-        Assert.Contains("INSERT INTO [tblCrCCreateCube]", log)
-        Assert.Matches("INSERT INTO \[tblCrCDimensions\].*@Dim_Name=N'Region'.*@SetName=N'Sales'", log)
-        Assert.Matches("INSERT INTO \[tblCrCMeasures\].*@SetName=N'Sales'.*@Name=N'Amount'", log)
-        Assert.Contains("COMMIT", log)
+        AnswerDialogs(Sub() f.SaveSettings())
+        Assert.Equal({"Sales"}, Values("SELECT SetName FROM tblCrCCreateCube"))
+        Assert.Contains("Region Sales", Values("SELECT Dim_Name, SetName FROM tblCrCDimensions"))
+        Assert.Equal({"Sales Amount"}, Values("SELECT SetName, Name FROM tblCrCMeasures"))
     End Sub
 
     <Fact>
     Public Sub CopySet_InsertsTheSetsRowsUnderTheNewName()
         Dim f As frmSelect = BuilderWithSales()
-        Dim log As String = Task(f, "tskCopySet_Click", "Forecast")
-        Assert.Matches("INSERT INTO \[tblCrCCreateCube\].*@SetName=N'Forecast'", log)
-        Assert.Matches("INSERT INTO \[tblCrCDimensions\].*@Dim_Name=N'Region', @SetName=N'Forecast'", log)
-        Assert.Matches("INSERT INTO \[tblCrCActivities\].*@Dim_Name=N'Region', @SetName=N'Forecast'", log)
-        Assert.DoesNotMatch("INSERT INTO.*N'Sales'", log)
-        Assert.Contains("COMMIT", log)
+        Task(f, "tskCopySet_Click", "Forecast")
+        Assert.Equal({"Forecast", "Sales"}, Values("SELECT SetName FROM tblCrCCreateCube ORDER BY SetName"))
+        Assert.Contains("Region Forecast", Values("SELECT Dim_Name, SetName FROM tblCrCDimensions"))
+        Assert.Equal({"Region Forecast", "Region Sales"}, Values("SELECT Dim_Name, SetName FROM tblCrCActivities ORDER BY SetName"))
         Assert.Equal("Forecast", f.SetName)
     End Sub
 
     <Fact>
     Public Sub CopySet_RefusesANameTheSetAlreadyUses()
         Dim f As frmSelect = BuilderWithSales()
-        Assert.DoesNotContain("INSERT", Task(f, "tskCopySet_Click", "Region"))
+        Task(f, "tskCopySet_Click", "Region")
+        Assert.Equal({"Sales"}, Values("SELECT SetName FROM tblCrCCreateCube"))
         Assert.Equal("Sales", f.SetName)
     End Sub
 
     <Fact>
     Public Sub RenameSet_UpdatesTheSetAndItsRowsToTheNewName()
         Dim f As frmSelect = BuilderWithSales()
-        Dim log As String = Task(f, "TskRenameSet_Click", "Budget")
-        Assert.Contains("DROP VIEW [_v_Sales]", log)
-        Assert.Matches("UPDATE \[tblCrCCreateCube\].*@SetName=N'Budget'.*@Original_SetName=N'Sales'", log)
-        Assert.Matches("UPDATE \[tblCrCDimensions\].*@SetName=N'Budget'.*@Original_SetName=N'Sales'", log)
+        Task(f, "TskRenameSet_Click", "Budget")
+        Assert.Equal({"Budget"}, Values("SELECT SetName FROM tblCrCCreateCube"))
+        Assert.DoesNotContain(Values("SELECT SetName FROM tblCrCDimensions"), Function(v) v = "Sales")
         Assert.Equal("Budget", f.SetName)
     End Sub
 End Class
