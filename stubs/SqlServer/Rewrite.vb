@@ -202,7 +202,7 @@ Module Rewrite
             Case "DELETE", "UPDATE" : Return prev = "ON"
             Case "INSERT" : Return prev = "BULK"
             Case "EXEC", "EXECUTE" : Return first = "INSERT" AndAlso Not valuesSeen
-            Case "DROP" : Return first = "ALTER"
+            Case "DROP", "ALTER" : Return first = "ALTER"
             Case Else : Return False
         End Select
     End Function
