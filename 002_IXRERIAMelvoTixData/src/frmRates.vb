@@ -156,9 +156,9 @@ Public Class frmRates
         End If
 
 
-        ' ID_Cur is matched against the currency item's Tag (column 0 of tblNumCurNames), but
-        ' ID_Acredit is matched against the accreditation item's position in CmbAcredit.
-        DvRates.RowFilter = "ID_Cur =" & CmbIdCurrent.SelectedItem.Tag & " AND ID_Acredit =" & CmbAcredit.SelectedItem.Index
+        ' ID_Cur is matched against the currency item's Tag (column 0 of tblNumCurNames), and
+        ' ID_Acredit against the ID of the accreditation row at the item's position in CmbAcredit.
+        DvRates.RowFilter = "ID_Cur =" & CmbIdCurrent.SelectedItem.Tag & " AND ID_Acredit =" & DvAcredit(CmbAcredit.SelectedItem.Index)("ID_Acredit")
 
     End Sub
     Public Sub RunFilter()
@@ -168,7 +168,7 @@ Public Class frmRates
             ' Same filter as in frmRates_Load, so both must build it the same way. The empty Catch
             ' absorbs the call made while only one combo has a selected item, as happens in
             ' frmRates_Load between the two selections.
-            DvRates.RowFilter = "ID_Cur =" & CmbIdCurrent.SelectedItem.Tag & " AND ID_Acredit =" & CmbAcredit.SelectedItem.Index
+            DvRates.RowFilter = "ID_Cur =" & CmbIdCurrent.SelectedItem.Tag & " AND ID_Acredit =" & DvAcredit(CmbAcredit.SelectedItem.Index)("ID_Acredit")
         Catch ex As Exception
         End Try
 
@@ -231,7 +231,7 @@ Public Class frmRates
 
                     Dim Row = DvRates.AddNew
                     Row("ID_Cur") = CmbIdCurrent.SelectedItem.Tag
-                    Row("ID_Acredit") = CmbAcredit.SelectedItem.Index
+                    Row("ID_Acredit") = DvAcredit(CmbAcredit.SelectedItem.Index)("ID_Acredit")
                     Row("RateDate") = Format(dteNow.Date, "1/MM/yyyy")
                     Row("Rate") = 1
 

@@ -57,7 +57,7 @@ Public Class DeleteSetts
                 Next
                 Dim cols() As String = {"Name", "TblName", "ColumName", "tblNameDestination", "ColumNameDestination", "TypeData", "ID_Data1", "Prefix1", "ID_Data2", "Prefix2"}
                 Dim daDetails As New SqlDataAdapter With {
-                    .InsertCommand = New SqlCommand("INSERT INTO tblDeleteDataDetails (" & String.Join(", ", cols) & ") VALUES (@" & String.Join(", @", cols) & ")", con),
+                    .InsertCommand = New SqlCommand("INSERT INTO tblDeleteDataDetails (" & String.Join(", ", cols) & ") VALUES (@" & String.Join(", @", cols) & "); SELECT ID FROM tblDeleteDataDetails WHERE ID = SCOPE_IDENTITY()", con),
                     .UpdateCommand = New SqlCommand("UPDATE tblDeleteDataDetails SET " & String.Join(", ", cols.Select(Function(c) c & " = @" & c)) & " WHERE ID = @Original_ID", con),
                     .DeleteCommand = New SqlCommand("DELETE FROM tblDeleteDataDetails WHERE ID = @Original_ID", con)}
                 For Each cmd As SqlCommand In {daDetails.InsertCommand, daDetails.UpdateCommand, daDetails.DeleteCommand}

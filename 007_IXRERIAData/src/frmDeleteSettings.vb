@@ -35,10 +35,10 @@ Public Class frmDeleteSettings
     Dim dvID_Cur As DataView
     Dim dvFirma As DataView
     ''' <summary>
-    ''' Chooses which tab TaskApply writes back. It starts as Istop.File because that is the enum's
-    ''' zero value.
+    ''' Chooses which tab TaskApply writes back. It starts as Istop.Dates, the tab that the form
+    ''' opens on.
     ''' </summary>
-    Dim TopTab As Istop
+    Dim TopTab As Istop = Istop.Dates
 
     Private Enum Istop
         File
@@ -303,7 +303,7 @@ Public Class frmDeleteSettings
                             dr.Item("TypeData") = DeleteSetts.DataTypes.eDate
                             dr.Item("ID_Data1") = DateTimePicker1.Value.ToShortDateString
                             dr.Item("Prefix1") = CmbDate1.SelectedItem
-                            If Trim(TxtLine2.Text).Length > 0 Then
+                            If DateTimePicker2.Checked Then
                                 dr.Item("Prefix2") = CmbDate2.SelectedItem
                                 dr.Item("ID_Data2") = DateTimePicker2.Value.ToShortDateString
                             End If
@@ -376,12 +376,13 @@ Public Class frmDeleteSettings
                     If CDate(dvDelDetail(0).Item("ID_Data1")) > Date.FromOADate(0) Then DateTimePicker1.Checked = True
                 End If
                 DateTimePicker1.Value = dvDelDetail(0).Item("ID_Data1")
-                Select Case CmbPrefixLine1.SelectedIndex
+                Select Case CmbDate1.SelectedIndex
                     Case 0, 5
                     Case 1, 2, 3, 4
                         If Not (IsDBNull(dvDelDetail(0).Item("ID_Data2"))) Then
                             CmbDate2.SelectedItem = dvDelDetail(0).Item("Prefix2")
                             DateTimePicker2.Value = dvDelDetail(0).Item("ID_Data2")
+                            DateTimePicker2.Checked = True
                         Else
                         End If
                 End Select
@@ -585,17 +586,19 @@ Public Class frmDeleteSettings
         Try
             Select Case sender.selectedindex
                 Case 0
-                    TopTab = Istop.File : Group2.Text = Istop.File.ToString
+                    TopTab = Istop.Dates : Group2.Text = Istop.Dates.ToString
                 Case 1
                     TopTab = Istop.General : Group2.Text = Istop.General.ToString
                 Case 2
-                    TopTab = Istop.Dates : Group2.Text = Istop.Dates.ToString
+                    TopTab = Istop.File : Group2.Text = Istop.File.ToString
                 Case 3
-                    TopTab = Istop.Account : Group2.Text = Istop.Account.ToString
+                    TopTab = Istop.Attributes : Group2.Text = Istop.Attributes.ToString
                 Case 4
-                    TopTab = Istop.Activity : Group2.Text = Istop.Activity.ToString
-                Case 5
                     TopTab = Istop.Customize : Group2.Text = Istop.Customize.ToString
+                Case 5
+                    TopTab = Istop.Activity : Group2.Text = Istop.Activity.ToString
+                Case 6
+                    TopTab = Istop.Account : Group2.Text = Istop.Account.ToString
             End Select
         Catch ex As Exception
         End Try
@@ -690,7 +693,7 @@ Public Class frmDeleteSettings
     End Sub
 
     Private Sub BtnSelectDates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelectDates.Click
-        UpdateList(dvDateType, ListDateType, txtDateWch, "Dates", "tblDIDateTypes", "DateName", "tblDataDates", "ID_DateName", 0)
+        UpdateList(dvDateType, ListDateType, txtDateWch, "Date", "tblDIDateTypes", "DateName", "tblDataDates", "ID_DateName", 0)
     End Sub
 
     Private Sub BtnClearDates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClearDates.Click
@@ -861,7 +864,7 @@ Public Class frmDeleteSettings
                             Case "File"
                                 dvDelDetail = DelSet.SearchFile(DelName)
                             Case "Date"
-                                DelSet.SearchDateType(DelName)
+                                dvDelDetail = DelSet.SearchDateType(DelName)
                             Case "Money Set"
                                 dvDelDetail = DelSet.SearchMoneySet(DelName)
                             Case "Data Type"
@@ -960,7 +963,7 @@ Public Class frmDeleteSettings
                 Case "Extra" : dvDelDetail = DelSet.SearchExtra(DelName)
                 Case "GenAtt" : dvDelDetail = DelSet.SearchGenAtt(DelName)
                 Case "File" : dvDelDetail = DelSet.SearchFile(DelName)
-                Case "Date" : DelSet.SearchDateType(DelName)
+                Case "Date" : dvDelDetail = DelSet.SearchDateType(DelName)
                 Case "Money Set" : dvDelDetail = DelSet.SearchMoneySet(DelName)
                 Case "Data Type" : dvDelDetail = DelSet.SearchID_Cur(DelName)
             End Select
@@ -1005,7 +1008,7 @@ Public Class frmDeleteSettings
                 Case "File"
                     dvDelDetail = DelSet.SearchFile(DelName)
                 Case "Date"
-                    DelSet.SearchDateType(DelName)
+                    dvDelDetail = DelSet.SearchDateType(DelName)
                 Case "Money Set"
                     dvDelDetail = DelSet.SearchMoneySet(DelName)
                 Case "Data Type"

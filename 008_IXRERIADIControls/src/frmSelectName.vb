@@ -12,6 +12,10 @@ Public Class frmSelectName
         ClientSize = New Size(580, 90)
         StartPosition = FormStartPosition.CenterParent
         Controls.Add(InputBox1)
+        ' The box's own OK, hidden for the wizards that confirm with their Next, is shown here; it
+        ' turns enabled once a valid name is typed, and Enter clicks it.
+        InputBox1.BtnOK.Visible = True
+        AcceptButton = InputBox1.BtnOK
     End Sub
 
     Private Sub InputBox1_evOK() Handles InputBox1.evOK

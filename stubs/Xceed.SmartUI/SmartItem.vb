@@ -182,6 +182,9 @@ Namespace Xceed.SmartUI
 
         ''' <summary>Makes the item the selected item of its control.</summary>
         Public Sub [Select]()
+            ' An item of a combo box tool becomes the combo's selected item (007's frmDeleteSettings).
+            Dim combo = TryCast(ParentItem, Controls.ToolBar.ComboBoxTool)
+            If combo IsNot Nothing Then combo.SelectedItem = Me : Return
             Dim c As SmartControl = ParentSmartControl
             If c IsNot Nothing Then c.SelectedItem = Me
         End Sub

@@ -1,0 +1,29 @@
+Imports IXRERIA.Melvotix.Data
+
+''' <summary>006's function chain editor, created and shown as its caller would, on the SQL Server stand-in.</summary>
+<Collection("SQL Server stand-in")>
+Public Class FunctionWizzardTests
+    Inherits StandInTest
+
+    ''' <summary>Calls one of the form's own handlers of its edit bar's events.</summary>
+    Private Shared Sub Handle(ByVal f As Object, ByVal handler As String)
+        f.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub CopyAndRenameOfAChainFinishWithTheNewName()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", "1"})
+        Using f As New frmFunctionWizzard
+            f.Show()
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evCopy"), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Copied")
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evRename"), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Renamed")
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+            Try
+                AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evSaveClose"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+            Finally
+                IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            End Try
+        End Using
+        Assert.Equal({"Chain Trim", "Renamed Trim"}, Rows("SELECT FunctionUserName, FunctionName FROM tblDI_Functions ORDER BY FunctionUserName").Select(Function(r) r(0) & " " & r(1)))
+    End Sub
+End Class
