@@ -290,7 +290,8 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class AutoRecover
         Public Property Enabled As Boolean = True
-        Public Property Path As String = IO.Path.GetTempPath()
+        ' Excel's own AutoRecover folder under the user's application data (004's OpenExcel empties it), not the temp folder.
+        Public Property Path As String = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft", "Excel")).FullName
     End Class
 
     ''' <summary>An Excel add-in (.xla/.xlam) known to the application.</summary>
