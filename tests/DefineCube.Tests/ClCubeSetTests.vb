@@ -2,9 +2,8 @@ Imports System.Data
 Imports IXRERIA.DefineCube
 Imports Xunit
 
-' ClCubeSet (036)'s own changes to its settings dataset. What it reads from and writes to the server goes through
-' CreateDataSet, which reads the view VwDimDates, which no file defines (README), and retries for ever while a table
-' is missing: it can't run here.
+' ClCubeSet (036)'s own changes to its settings dataset; what it reads from and writes to the server is in
+' CubeSetLoadTests.
 Public Class ClCubeSetTests
 
     Private Shared Function Names(ByVal tbl As DataTable, ByVal col As String) As String

@@ -2,9 +2,7 @@ Imports System.IO
 Imports IXRERIA.MakeCube
 Imports IXRERIA.Melvotix
 
-' 005's utilities against the SQL Server stand-in. The cube build itself (RunCube.CreateCube) can't run here: it starts
-' with 036's ClCubeSet.CreateDataSet, which reads the view VwDimDates, which no file defines (README), and retries for
-' ever while a table is missing.
+' 005's utilities against the SQL Server stand-in; the cube build itself (RunCube.CreateCube) is in CubeBuildTests.
 Public Class RunCubeTests
     Inherits StandInTest
     Implements IDisposable

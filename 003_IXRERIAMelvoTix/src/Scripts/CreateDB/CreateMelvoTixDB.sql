@@ -897,3 +897,12 @@ GO
 CREATE VIEW [dbo].[VwRefreshxlsNameList] AS
 SELECT DISTINCT Name FROM tblRefreshXlWSheetDetails
 GO
+
+-- The dates that the cube sets' date dimensions are built from (036's settings load it with the set's tables):
+-- each date type's dates as the data holds them. 005 makes each date dimension from tblDataDates, joined by
+-- ID_Data/ID_File and limited to the dimension's date type (ID_DateName), every level taken from Dates.
+-- 022's calendar tblDates, which 005's _Dates views and vLstDates read, is made by the code after the database
+-- exists, and a view's tables must exist when it is created: so it reads tblDataDates.
+CREATE VIEW [dbo].[VwDimDates] AS
+SELECT DISTINCT ID_DateName, Dates FROM tblDataDates
+GO

@@ -1,0 +1,38 @@
+Imports IXRERIA.DefineCube
+Imports IXRERIA.Melvotix
+Imports Xunit
+
+''' <summary>036's ClCubeSet on a database made from the suite's script, as 005's cube build uses it.</summary>
+Public Class CubeSetLoadTests
+    Inherits StandInTest
+
+    ''' <summary>CreateDataSet retries for ever while a SELECT fails, so it runs on a thread that the test can leave.</summary>
+    Private Shared Function Loaded() As ClCubeSet
+        Dim cs As New ClCubeSet(Registration.SqlConstr(Registration.TimeOut.Normal))
+        Dim worker As New Threading.Thread(Sub() cs.CreateDataSet()) With {.IsBackground = True}
+        worker.Start()
+        Assert.True(worker.Join(60000), "CreateDataSet did not end")
+        Return cs
+    End Function
+
+    <Fact>
+    Public Sub CreateDataSet_LoadsTheSetsAndSeedsTheEmptyListsInTheDatabase()
+        Insert("tblCrCCreateCube", "SetName", {"Sales"})
+        Assert.Equal("Sales", Loaded().DsSetts.tblCrCCreateCube.Rows(0)("SetName"))
+        Assert.Equal({"SUM", "COUNT", "MAX", "MIN"}, Rows("SELECT TypeName FROM tblCrcTypeMeasures ORDER BY Id_Type").Select(Function(r) CStr(r(0))))
+        Assert.Equal("00000", Rows("SELECT UnasignedCostCenter FROM tblCrcGlobalSettings").Single()(0))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateTable_SavesTheAddedChangedAndDeletedRows()
+        Insert("tblIDXTikXlFileName", "ID_ActX, ActXName, ObsName, TikXlFileName", {1, "Sales", "Main", "/tmp/a.xlsx"}, {2, "Admin", "Main", "/tmp/x.xlsx"})
+        Dim cs As ClCubeSet = Loaded()
+        With cs.DsSetts.tblIDXTikXlFileName
+            .Select("ID_ActX = 1")(0)("TikXlFileName") = "/tmp/b.xlsx"
+            .Select("ID_ActX = 2")(0).Delete()
+            .Rows.Add(3, "Services", "Main", "/tmp/c.xlsx")
+        End With
+        Assert.Equal(0L, cs.UpdateTable("tblIDXTikXlFileName"))
+        Assert.Equal({"1 /tmp/b.xlsx", "3 /tmp/c.xlsx"}, Rows("SELECT ID_ActX, TikXlFileName FROM tblIDXTikXlFileName ORDER BY ID_ActX").Select(Function(r) r(0).ToString & " " & CStr(r(1))))
+    End Sub
+End Class

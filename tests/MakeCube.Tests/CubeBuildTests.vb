@@ -1,0 +1,60 @@
+Imports System.IO
+Imports IXRERIA.MakeCube
+Imports IXRERIA.Melvotix
+
+''' <summary>005's cube build on a database made from the suite's script, with the set's rows put in.</summary>
+Public Class CubeBuildTests
+    Inherits StandInTest
+    Implements IDisposable
+
+    Private ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "cubebuild-" & Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(Work)
+        Registration.WorkPath = Work
+        ' The destination's option columns, which 027's destination page adds when it is made.
+        Call New IXRERIA.DefineCubeControls.teldenoDestination().Dispose()
+    End Sub
+
+    Public Shadows Sub Dispose() Implements IDisposable.Dispose
+        MyBase.Dispose()
+        Directory.Delete(Work, True)
+    End Sub
+
+    ''' <summary>The set "Sales": a pivot cube of the accounts (GL), the activities of OBS 5-1 (Region) and a measure.</summary>
+    Private Sub DefineSet()
+        Insert("tblCrCCreateCube", "SetName", {"Sales"})
+        Insert("tblCrCDimensions", "Dim_Name, SetName", {"GL", "Sales"}, {"Region", "Sales"})
+        Insert("tblCrCDestination", "SetName, Server, SourceType, CubeName, Catalog, Provider, AllowBlank, UserName, Password, CubeType, Incomplete, RenewTables, " &
+               "KeepTemporaryTables, KeepTablesOlP, GetActAccNameFromDb, CreateCubeScriptsOnly, CreateTabFile, NotKey, GL2, GroupingBy, GroupMore, CompressTab, GroupMonthly",
+               {"Sales", Path.Combine(Work, "Sales.cub"), 0, "Sales", "", "", True, "", "", "0", 0, 0, False, False, True, False, False, False, False, False, False, False, False})
+        Insert("tblCrcAccount", "Filter_AccX, Filter_Level, Filter_Member, Dim_Name, SetName, Prefix, IncludeBalance", {1, 0, "", "GL", "Sales", "", False})
+        Insert("tblCrCAccountFields", "Level_Name, Include, Level_Caption, Dim_Name, SetName, Order_ID, Merge_ID", {"AccCode", True, "Account", "GL", "Sales", 1, 0})
+        Insert("tblCrCActivities", "Strongs, Def_Cost_Center, Filter_Actx, Filter_Obs, Filter_Level, Filter_Member, Dim_Name, SetName, Prefix, ShowAccInAct",
+               {True, "", 2, "5-1", "0", "", "Region", "Sales", "", False})
+        Insert("tblCrCActivityFields", "Include, Level_Name, Level_Caption, Dim_Name, SetName, Order_ID, Merge_ID", {True, "ActCode", "Activity", "Region", "Sales", 1, 2})
+        Insert("tblCrCMeasures", "SetName, Name, MoneyGroup, TypeMeasure, NumType, MoneyConvertion, Id_Acredit, ID_Cur, AllMoneySet, ID_Cur_Dest, AllID_Cur",
+               {"Sales", "Amount", "1", 0, 1, 0, 0, "1", 0, 0, 0})
+    End Sub
+
+    ''' <summary>
+    ''' The build reads the set from the database (036's CreateDataSet, which reads the view VwDimDates), finds its
+    ''' destination (else it returns 1) and its measures (else 0), then stops at the stored procedure
+    ''' createAndUpdatetblIDXOBSNumber, which no file defines (README): it returns 5, as the code does when that
+    ''' procedure fails, and writes no cube text.
+    ''' </summary>
+    <Fact>
+    Public Sub CreateCube_ReadsTheSetAndStopsAtTheMissingObsNumberProcedure()
+        DefineSet()
+        Dim rc As New RunCube("Sales", True)
+        Dim finished As Boolean?, result As Long = -1
+        AddHandler rc.Finish, Sub(ok) finished = ok
+        ' CreateDataSet retries for ever while a SELECT fails, so the build runs on a thread that the test can leave.
+        Dim worker As New Threading.Thread(Sub() result = rc.CreateCube()) With {.IsBackground = True}
+        worker.Start()
+        Assert.True(worker.Join(60000), "CreateCube did not end")
+        Assert.Equal(5L, result)
+        Assert.False(finished)
+        Assert.False(File.Exists(Path.Combine(Work, "Log", "_cube.mdx")))
+    End Sub
+End Class
