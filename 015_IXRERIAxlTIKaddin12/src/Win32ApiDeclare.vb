@@ -39,10 +39,11 @@ Module Win32ApiDeclare
     ''' Same entry point as RegSetValueExDW; two declarations let strings and integers marshal
     ''' differently. For REG_SZ, lLenData counts bytes including the terminating null.
     ''' </summary>
+    ' The name and text go in as plain ANSI strings under Mono too (see OSRegCreateKey in Win32ApiRegistration).
     Declare Function RegSetValueExSZ Lib "advapi32" Alias "RegSetValueExA" _
-     (ByVal lKey As Integer, ByVal sValueName As String, _
+     (ByVal lKey As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal sValueName As String, _
      ByVal lReserved As Integer, _
-     ByVal lType As Integer, ByVal lpData As String, _
+     ByVal lType As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpData As String, _
      ByVal lLenData As Integer) As Integer
 
     Declare Function RegSetValueExDW Lib "advapi32" _

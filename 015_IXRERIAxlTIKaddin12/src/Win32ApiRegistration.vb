@@ -46,8 +46,10 @@ Module Win32ApiRegistration
     Private Declare Function OSRegCloseKey Lib "advapi32" _
     Alias "RegCloseKey" (ByVal HKEY As Integer) As Integer
 
+    ' Names and text go in as plain ANSI strings: Mono hands a Declare's ByVal String back by its length in characters,
+    ' which cuts the UTF-8 of a Hebrew name ("Partial byte sequence").
     Private Declare Function OSRegCreateKey Lib "advapi32" _
-        Alias "RegCreateKeyA" (ByVal HKEY As Integer, ByVal lpszSubKey As String, phkResult As Integer) As Integer
+        Alias "RegCreateKeyA" (ByVal HKEY As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszSubKey As String, ByRef phkResult As Integer) As Integer
 
     Private Declare Function OSRegDeleteKey Lib "advapi32" _
     Alias "RegDeleteKeyA" (ByVal HKEY As Integer, ByVal lpszSubKey As String) As Integer
@@ -57,12 +59,16 @@ Module Win32ApiRegistration
     ByVal lpszName As String, ByVal cchName As Integer) As Integer
 
     Private Declare Function OSRegOpenKey Lib "advapi32" _
-        Alias "RegOpenKeyA" (ByVal HKEY As Integer, ByVal lpszSubKey As String, phkResult As Integer) As Integer
+        Alias "RegOpenKeyA" (ByVal HKEY As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszSubKey As String, ByRef phkResult As Integer) As Integer
 
     Private Declare Function OSRegQueryValueEx Lib "advapi32" _
-    Alias "RegQueryValueExA" (ByVal HKEY As Integer, ByVal lpszValueName As String, _
-    ByVal dwReserved As Integer, lpdwType As Integer, ByRef lpbData As String, _
-    cbData As Integer) As Integer
+    Alias "RegQueryValueExA" (ByVal HKEY As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszValueName As String, _
+    ByVal dwReserved As Integer, ByRef lpdwType As Integer, ByVal lpbData As String, _
+    ByRef cbData As Integer) As Integer
+    ' The same with no buffer (VB6's ByVal 0&), which asks only for the value's type and size.
+    Private Declare Function OSRegQueryValueEx Lib "advapi32" _
+    Alias "RegQueryValueExA" (ByVal HKEY As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszValueName As String, _
+    ByVal dwReserved As Integer, ByRef lpdwType As Integer, ByVal lpbData As IntPtr, ByRef cbData As Integer) As Integer
     Private Declare Function OSRegSetValueEx Lib "advapi32" _
     Alias "RegSetValueExA" (ByVal HKEY As Integer, ByVal lpValueName As String, _
     ByVal Reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, _
@@ -132,7 +138,7 @@ Module Win32ApiRegistration
         Dim Result As Boolean
 
         ' retrieve nul terminated string value lengths 
-        rc = OSRegQueryValueEx(HKEY, strValueName, 0&, lDataTypeValue, CStr(0), lValueLength)
+        rc = OSRegQueryValueEx(HKEY, strValueName, 0&, lDataTypeValue, IntPtr.Zero, lValueLength)
         If rc = ERROR_SUCCESS Then
 
             ' Only REG_SZ values are read. Any other type returns False and leaves strData as it

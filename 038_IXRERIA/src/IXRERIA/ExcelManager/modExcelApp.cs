@@ -163,7 +163,10 @@ namespace IXRERIA.ExcelManager
                 excelApp2 = null;
                 // Releases this process's references to the instance. The spreadsheet program
                 // keeps running because Visible and UserControl were set above.
-                Marshal.FinalReleaseComObject(excelApp);
+                // The Excel stand-in's Application is a plain object, which FinalReleaseComObject refuses ("Value must
+                // be a Com object"): it holds no COM reference to release.
+                if (Marshal.IsComObject(excelApp))
+                    Marshal.FinalReleaseComObject(excelApp);
                 excelApp = null;
                 return true;
             }
