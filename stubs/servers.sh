@@ -62,17 +62,19 @@ run_sqlserver() {
 # HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, and gives the TIK add-in its work
 # folder (HKCU\Software\IXRERIA\MelvoTix 17\MDBPath, ~/IXRERIA/Tik; without it the add-in takes its own folder), for
 # each value that is empty. Beside them go the values that an installer writes: InstallPath (the programs' folder, 003's
-# output), InstallVersion (Major.Minor.Build of 003's assembly) and LocaleXlApp (the machine's culture, as Mono takes
-# it from LC_ALL or LANG: C and POSIX give the invariant culture).
+# output), InstallVersion (Major.Minor.Build of 003's assembly), xlTargetVersion (the Excel stand-in's major version)
+# and LocaleXlApp (the machine's culture, as Mono takes it from LC_ALL or LANG: C and POSIX give the invariant culture).
 seed_settings() {
   local server=127.0.0.1 key="$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17"
-  local programs="$PWD/003_IXRERIAMelvoTix/src/bin/Release/" version locale="${LC_ALL:-${LANG:-}}"
+  local programs="$PWD/003_IXRERIAMelvoTix/src/bin/Release/" version excel locale="${LC_ALL:-${LANG:-}}"
   [ "$SQLSERVER_PORT" = 1433 ] || server="127.0.0.1,$SQLSERVER_PORT"
   version=$(monodis --assembly "$programs/IXRERIA.MelvoTix.17.exe" 2>/dev/null | awk '/^Version:/ { split($2, v, "."); print v[1] "." v[2] "." v[3] }')
+  excel=$(sed -n 's/.* Version As String = "\([0-9]*\)\..*/\1/p' stubs/Microsoft.Office.Interop.Excel/Application.vb)
   locale=${locale%%[.@]*}; [ "$locale" = C ] || [ "$locale" = POSIX ] && locale=
   mkdir -p "$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
-  _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" LocaleXlApp="${locale/_/-}"
+  _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" xlTargetVersion="$excel" \
+    LocaleXlApp="${locale/_/-}"
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"

@@ -290,7 +290,8 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class AutoRecover
         Public Property Enabled As Boolean = True
-        Public Property Path As String = IO.Path.GetTempPath()
+        ' Excel's own folder for recovered workbooks, as Excel keeps it in the user's application data (its files may be deleted).
+        Public Property Path As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft", "Excel")
     End Class
 
     ''' <summary>An Excel add-in (.xla/.xlam) known to the application.</summary>

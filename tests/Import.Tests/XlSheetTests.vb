@@ -1,13 +1,9 @@
 Imports IXRERIA.Melvotix.Data
 Imports IXRERIA.Melvotix
 
-''' <summary>
-''' The Excel-to-text step of frmXlData and ImportIDX. Under Mono their own paths (GetSheetNames, xlSheetToFile)
-''' stop in ReadxlBookProperties at Marshal.FinalReleaseComObject on the Excel stand-in's sheet (no COM object),
-''' before a sheet is listed or written; this runs the step that writes a sheet, on a workbook the stand-in opens.
-''' </summary>
+''' <summary>The Excel-to-text step of frmXlData (Extras > Excel To Text) and ImportIDX: GetSheetNames, xlSheetToFile.</summary>
 Public Class XlSheetToTextTests
-    <Fact> Public Sub ASheetIsWrittenBesideTheBookAsTabbedUnicodeLines()
+    <Fact> Public Sub TheSheetsAreListedAndOneIsWrittenBesideTheBookAsTabbedUnicodeLines()
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "XlSheet" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(dir)
@@ -17,10 +13,19 @@ Public Class XlSheetToTextTests
             ws.Cell(1, 1).Value = "Code" : ws.Cell(1, 2).Value = "Name"
             ws.Cell(2, 1).Value = 100 : ws.Cell(2, 2).Value = "5"" pipe"
             ws.Cell(3, 3).Value = "x"
+            wb.Worksheets.Add("Other")
             wb.SaveAs(book)
         End Using
-        Dim xlWB As Object = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(book)
-        GetType(xlSheetToTextFile).GetMethod("SaveXLWStoText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(New xlSheetToTextFile, {xlWB, xlWB.Sheets("Data")})
+        Dim locale As String = Registration.LocaleXlApp
+        Registration.LocaleXlApp = "en-US"
+        Try
+            ' What the form's Choose WorkBook and To TXT buttons call (Friend members).
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Assert.Equal({"Data", "Other"}, GetType(xlSheetToTextFile).GetMethod("GetSheetNames", flags).Invoke(New xlSheetToTextFile, {book}))
+            GetType(xlSheetToTextFile).GetMethod("xlSheetToFile", flags).Invoke(New xlSheetToTextFile, {book, New String() {"Data"}})
+        Finally
+            If locale IsNot Nothing Then Registration.LocaleXlApp = locale
+        End Try
         ' A1 to the last cell; a tab after every cell; a double quote becomes two single quotes.
         Assert.Equal({"Code" & vbTab & "Name" & vbTab & vbTab, "100" & vbTab & "5'' pipe" & vbTab & vbTab, vbTab & vbTab & "x" & vbTab},
                      IO.File.ReadAllLines(IO.Path.Combine(dir, "Book.Data.txt"), Text.Encoding.Unicode))
@@ -62,8 +67,8 @@ Public Class ImportIdxTests
     <Fact> Public Sub RunImportSavesALinkForEachIncludedSheet()
         Dim result As Long = -1, dir As String = Nothing
         Dim sent As String() = RunImport(True, True, result, dir)
-        ' Under Mono RunImport goes no further: its conversion to text stops as XlSheetToTextTests says, and
-        ' the error is only reported, so it returns 0 without importing a sheet.
+        ' It then writes each sheet as text and runs ImportTextNew on it; the stand-in keeps none of the rows that
+        ' were saved, so no sheet is imported, and it returns 0.
         Assert.Equal(0L, result)
         Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_Global") AndAlso s.Contains("@GlobalName=N'" & GlobalName & "'"))
         Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_SourceName") AndAlso s.Contains("@SourceName=N'Accounts 3', @ID_SourceType=2"))

@@ -51,9 +51,7 @@ Public Class LibraryTests
         Using reg As New RegistryValues
             reg.SetValue("Software\IXRERIA\MelvoTix 17", "InstallPath", install & IO.Path.DirectorySeparatorChar)
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
-            ' Its Finally releases its Excel as a COM object, which the stand-in Excel is not.
-            Dim ex = Record.Exception(Function() New IXRERIA.xlTIKaddin12.ClRunTik().runTikAsMacro("Report1"))
-            If ex IsNot Nothing Then Assert.Contains("Com object", ex.Message)
+            Call New IXRERIA.xlTIKaddin12.ClRunTik().runTikAsMacro("Report1")
         End Using
         Assert.True(IO.File.GetLastWriteTime(xlam) > New Date(2020, 1, 1))
     End Sub

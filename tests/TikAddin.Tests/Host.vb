@@ -13,9 +13,8 @@ Module Host
     End Function
 
     ''' <summary>
-    ''' The Tik folder of an installed machine; without it the add-in writes the value through advapi32, which
-    ''' Mono lacks, and starts with no settings, strings or menus. Its Tik.ini asks for English (the add-in keeps
-    ''' the strings of its first start in the process).
+    ''' The Tik folder of an installed machine; without it the add-in takes its own folder, which holds no Tik.ini.
+    ''' Its Tik.ini asks for English (the add-in keeps the strings of its first start in the process).
     ''' </summary>
     Public Sub UseTikFolder(ByVal reg As RegistryValues)
         IO.Directory.CreateDirectory(Dir)

@@ -19,15 +19,16 @@ Public Class RegistryValues
     End Sub
 
     ''' <summary>Saves a whole key (values only) to put it back, or delete it, at the end.</summary>
-    Public Sub Keep(ByVal key As String)
+    Public Sub Keep(ByVal key As String, Optional ByVal root As RegistryKey = Nothing)
         Dim old As Dictionary(Of String, Object) = Nothing
-        Using k = Registry.CurrentUser.OpenSubKey(key)
+        root = If(root, Registry.CurrentUser)
+        Using k = root.OpenSubKey(key)
             If k IsNot Nothing Then old = k.GetValueNames().ToDictionary(Function(n) n, Function(n) k.GetValue(n))
         End Using
         restore.Add(Sub()
-                        Registry.CurrentUser.DeleteSubKeyTree(key, False)
+                        root.DeleteSubKeyTree(key, False)
                         If old Is Nothing Then Return
-                        Using k = Registry.CurrentUser.CreateSubKey(key)
+                        Using k = root.CreateSubKey(key)
                             For Each v In old
                                 k.SetValue(v.Key, v.Value)
                             Next
