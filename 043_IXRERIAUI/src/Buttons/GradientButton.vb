@@ -22,6 +22,21 @@ Namespace Buttons
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+            ' Button turns these off; with them the control raises Click for a press and DoubleClick
+            ' for the second press of a double click, which the suite's forms handle.
+            SetStyle(ControlStyles.StandardClick Or ControlStyles.StandardDoubleClick, True)
+        End Sub
+
+        Private releasing As Boolean
+
+        ''' <summary>
+        ''' The standard click has answered the press already: Button's own Click on release is left out.
+        ''' Mono raises the standard click also for a release outside the button, which .NET doesn't.
+        ''' </summary>
+        Protected Overrides Sub OnClick(e As EventArgs)
+            Dim m = TryCast(e, MouseEventArgs)
+            If releasing OrElse (m IsNot Nothing AndAlso Not ClientRectangle.Contains(m.Location)) Then Return
+            MyBase.OnClick(e)
         End Sub
 
 #Region "Properties"
@@ -170,7 +185,12 @@ Namespace Buttons
         End Sub
 
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
-            MyBase.OnMouseUp(e)
+            releasing = True
+            Try
+                MyBase.OnMouseUp(e)
+            Finally
+                releasing = False
+            End Try
             TemplateType = If(ClientRectangle.Contains(e.Location), IGradient.GradientTemplate.ButtonHover, IGradient.GradientTemplate.ButtonNormal)
         End Sub
 
