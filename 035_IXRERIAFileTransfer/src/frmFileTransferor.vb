@@ -306,6 +306,9 @@ Public Class frmFileTransferor
             Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\IXRERIA\MelvoTix 17")
             LogPath = Convert.ToString(key.GetValue("LogPath", ""))
             key.Close()
+            ' Empty until a user stores one; the suite's log folder is then its default, as in
+            ' Registration.LogPath and MsgLogBox.LogPath (042), which this part can't reference.
+            If LogPath = "" Then LogPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Log"
             txtFileName.Text = ZipFileName
             txtFileName.BackColor = Color.White
             If Not String.IsNullOrEmpty(ZipFileName) Then
