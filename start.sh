@@ -27,5 +27,5 @@ fi
 export MONO_IOMAP=all
 # The Excel host finds the add-ins by their ProgId in these folders.
 export EXCEL_ADDINS_PATH="${EXCEL_ADDINS_PATH:-$PWD/001_IXRERIACOMtools17/src/bin/Release:$PWD/015_IXRERIAxlTIKaddin12/src/bin/Release}"
-if [ -n "${servers[$name]:-}" ]; then seed_settings; start_servers; trap stop_servers EXIT; fi
+if [ -n "${servers[$name]:-}" ]; then seed_settings; start_servers; start_filetransfer; trap stop_servers EXIT; fi
 if [ -z "${DISPLAY:-}" ]; then xvfb-run -a mono "${exe[$name]}" "$@"; else mono "${exe[$name]}" "$@"; fi

@@ -43,8 +43,20 @@ start_servers() {
   return 1
 }
 
+# start_filetransfer: the file-transfer stand-in (stubs/FileTransferService, 035's Send Logs) on
+# 127.0.0.1:${IXRERIA_FILETRANSFER_PORT:-8740}, for start.sh (the tests start their own).
+FILETRANSFER_EXE=stubs/FileTransferService/bin/Release/FileTransferService.exe
+_filetransfer_pid=""
+start_filetransfer() {
+  _port_answers "${IXRERIA_FILETRANSFER_PORT:-8740}" && return 0
+  [ -f "$FILETRANSFER_EXE" ] || dotnet build stubs/FileTransferService/FileTransferService.vbproj -c Release -nologo -v q -clp:ErrorsOnly >&2
+  mono "$FILETRANSFER_EXE" >>/tmp/ixreria-filetransfer.out 2>&1 &
+  _filetransfer_pid=$!
+}
+
 stop_servers() {
   if [ -n "$_smtp_pid" ]; then kill "$_smtp_pid" 2>/dev/null; wait "$_smtp_pid" 2>/dev/null; _smtp_pid=""; fi
+  if [ -n "$_filetransfer_pid" ]; then kill "$_filetransfer_pid" 2>/dev/null; wait "$_filetransfer_pid" 2>/dev/null; _filetransfer_pid=""; fi
   if [ -n "$_sqlserver_pid" ]; then
     kill "$_sqlserver_pid" 2>/dev/null
     wait "$_sqlserver_pid" 2>/dev/null
