@@ -85,6 +85,8 @@ seed_settings() {
   mkdir -p "$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" LocaleXlApp="${locale/_/-}"
+  # xlTargetVersion: the Excel version the install is for (033's update and genuine checks send it): the stand-in's 16.
+  _seed_values "$key/values.xml" xlTargetVersion=16
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"

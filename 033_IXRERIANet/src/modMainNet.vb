@@ -42,11 +42,12 @@ Public Sub Main()
 End Sub
 
     Private Sub TaskUpdateThread()
-        ' The service's answer to the check's ...Async call is posted to this thread and handled here
-        ' (CheckAbort on a refusal) before the thread, the process's last, ends. Mono's controls swap
-        ' any context other than WinForms' own for one of theirs unless AutoInstall is off.
-        Dim answers As New CheckContext
+        ' The service's answer to the check's ...Async call comes back to this thread and runs on its
+        ' message loop, which ends when no call is pending or when the program exits (CheckAbort);
+        ' without it the process, whose last thread this is, ends before the answer. Mono's controls
+        ' swap any context but WinForms' own for one of theirs unless AutoInstall is off.
         WindowsFormsSynchronizationContext.AutoInstall = False
+        Dim answers As New CheckContext
         SynchronizationContext.SetSynchronizationContext(answers)
         Try
             Dim LastUpdateCheck As String = Melvotix.Registration.LastUpdateCheckDate
@@ -70,34 +71,55 @@ End Sub
         Catch ex As Exception
             MsgBox(ex, False)
         End Try
-        answers.RunPosted()
+        answers.Run()
     End Sub
 
-    ''' <summary>Keeps what the ...Async calls post and counts their pending operations.</summary>
+    ''' <summary>
+    ''' Runs the answers that the ...Async calls post, one at a time, on the thread's message loop
+    ''' (not inside the windows that an answer opens), and counts the calls still pending.
+    ''' </summary>
     Private Class CheckContext
         Inherits SynchronizationContext
-        Private ReadOnly posted As New Concurrent.BlockingCollection(Of Action)
-        Private pending As Integer
+        Private ReadOnly posted As New Concurrent.ConcurrentQueue(Of Action)
+        Private ReadOnly messages As New Control
+        Private pending As Integer, running As Boolean
+
+        Public Sub New()
+            messages.CreateControl()
+        End Sub
 
         Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
-            posted.Add(Sub() d(state))
+            posted.Enqueue(Sub() d(state))
+            messages.BeginInvoke(New MethodInvoker(AddressOf RunNext))
         End Sub
 
         Public Overrides Sub OperationStarted()
             Interlocked.Increment(pending)
         End Sub
 
-        ''' <summary>Comes after the operation's answer was posted; the empty action wakes RunPosted.</summary>
         Public Overrides Sub OperationCompleted()
             Interlocked.Decrement(pending)
-            posted.Add(Sub() Return)
+            messages.BeginInvoke(New MethodInvoker(AddressOf RunNext))
         End Sub
 
-        ''' <summary>Runs what is posted, on this thread, until no operation is pending.</summary>
-        Public Sub RunPosted()
-            Do While Volatile.Read(pending) > 0 OrElse posted.Count > 0
-                posted.Take()()
-            Loop
+        Private Sub RunNext()
+            If running Then Return
+            Dim answer As Action = Nothing
+            If posted.TryDequeue(answer) Then
+                running = True
+                Try
+                    answer()
+                Finally
+                    running = False
+                End Try
+                messages.BeginInvoke(New MethodInvoker(AddressOf RunNext))
+            ElseIf Volatile.Read(pending) = 0 Then
+                Application.ExitThread()
+            End If
+        End Sub
+
+        Public Sub Run()
+            If Volatile.Read(pending) > 0 OrElse Not posted.IsEmpty Then Application.Run()
         End Sub
     End Class
 End Module
