@@ -199,12 +199,14 @@ Public Class Addin
             If xlHost.ActiveWorkbook.Sheets.Count < 1 Then
                 xlHost.ActiveWorkbook.Sheets.Add()
             End If
+            ' No space before the closing quote: Windows drops a file name's trailing space, Mono's
+            ' Shell keeps it and finds no file.
             If GetInstallNet(InstallPath) Then
-                Shell(Chr(34) & InstallPath & "\IXRERIA.Measures.exe " & Chr(34) & " " & 2)
+                Shell(Chr(34) & InstallPath & "\IXRERIA.Measures.exe" & Chr(34) & " " & 2)
             Else
                 ' If the install path is not found, the executable is taken from the add-in's own
                 ' directory.
-                Shell(Chr(34) & My.Application.Info.DirectoryPath & "\IXRERIA.Measures.exe " & Chr(34) & " " & 2)
+                Shell(Chr(34) & My.Application.Info.DirectoryPath & "\IXRERIA.Measures.exe" & Chr(34) & " " & 2)
             End If
         Catch ex As Exception
             MsgBox(ex)
@@ -227,11 +229,11 @@ Public Class Addin
         Dim InstallPath As String = ""
         Try
             If GetInstallNet(InstallPath) Then
-                Shell(Chr(34) & InstallPath & "\mivibexMeasures.exe " & Chr(34) & " " & 8)
+                Shell(Chr(34) & InstallPath & "\IXRERIA.Measures.exe" & Chr(34) & " " & 8)
             Else
                 ' Nothing is launched when the install path is not found. The message shows the
                 ' path that was tried.
-                MsgBox(Txt("Can't find\execute") & ";" & InstallPath & "\mivibexMeasures.exe " & Chr(34) & " 8")
+                MsgBox(Txt("Can't find\execute") & ";" & InstallPath & "\IXRERIA.Measures.exe" & Chr(34) & " 8")
             End If
         Catch ex As Exception
             MsgBox(ex)

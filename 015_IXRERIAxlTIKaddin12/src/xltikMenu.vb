@@ -91,10 +91,11 @@ Public Class xlTikMenu
         strInstallNetWork = ""
 
         If GetInstallNet(strInstallNetWork) Then
-            ' The path is quoted so folders with spaces survive, and the number after it is
-            ' the tool's only argument: 8 here, 7 for Refresh, 5 for Pivot, 2 for Show Pivot.
+            ' The path is quoted so folders with spaces survive (no space before the closing quote:
+            ' Windows drops a file name's trailing space, Mono's Shell keeps it), and the number
+            ' after it is the tool's only argument: 8 here, 7 for Refresh, 5 for Pivot, 2 for Show Pivot.
             ' Shell does not wait for the tool to finish.
-            Shell("""" & strInstallNetWork & "\mivibexMeasures.exe "" " & 8, AppWinStyle.NormalFocus, False)
+            Shell("""" & strInstallNetWork & "\IXRERIA.Measures.exe"" " & 8, AppWinStyle.NormalFocus, False)
         Else
             MsgBox("Net module not found")
         End If
@@ -230,9 +231,9 @@ ERR_:       Exit Sub
 
         ' If GetInstallNet fails, the tool is started from the add-in's own folder.
         If GetInstallNet(strInstallNetWork) Then
-            Shell("""" & strInstallNetWork & "\mivibexMeasures.exe "" " & 5, AppWinStyle.NormalFocus, False)
+            Shell("""" & strInstallNetWork & "\IXRERIA.Measures.exe"" " & 5, AppWinStyle.NormalFocus, False)
         Else
-            Shell("""" & My.Application.Info.DirectoryPath & "\mivibexMeasures.exe "" " & 5, AppWinStyle.NormalFocus, False)
+            Shell("""" & My.Application.Info.DirectoryPath & "\IXRERIA.Measures.exe"" " & 5, AppWinStyle.NormalFocus, False)
         End If
         Exit Sub
 ERR_:       ErrMsg(, "btnPivotOlap_Click", "xltikmenu")
@@ -255,7 +256,7 @@ ERR_:       ErrMsg(, "btnPivotOlap_Click", "xltikmenu")
         strInstallNetWork = ""
 
         If GetInstallNet(strInstallNetWork) Then
-            Shell("""" & strInstallNetWork & "\mivibexMeasures.exe "" " & 7, AppWinStyle.NormalFocus, False)
+            Shell("""" & strInstallNetWork & "\IXRERIA.Measures.exe"" " & 7, AppWinStyle.NormalFocus, False)
         Else
             MsgBox("Net module not found")
         End If
@@ -280,9 +281,9 @@ ERR_:       ErrMsg(, "btnRefreshPivotOlap_Click", "xltikMenu")
         If xlHost.Workbooks.Count = 0 Then xlHost.Workbooks.Add()
         If xlHost.ActiveWorkbook.Sheets.Count < 1 Then xlHost.ActiveWorkbook.Sheets.Add()
         If GetInstallNet(strInstallNetWork) Then
-            Shell("""" & strInstallNetWork & "\mivibexMeasures.exe "" " & 2, AppWinStyle.NormalFocus, False)
+            Shell("""" & strInstallNetWork & "\IXRERIA.Measures.exe"" " & 2, AppWinStyle.NormalFocus, False)
         Else
-            Shell("""" & My.Application.Info.DirectoryPath & "\mivibexMeasures.exe "" " & 2, AppWinStyle.NormalFocus, False)
+            Shell("""" & My.Application.Info.DirectoryPath & "\IXRERIA.Measures.exe"" " & 2, AppWinStyle.NormalFocus, False)
         End If
 
         Exit Sub
