@@ -27,10 +27,6 @@ fi
 export MONO_IOMAP=all
 # The Excel host finds the add-ins by their ProgId in these folders.
 export EXCEL_ADDINS_PATH="${EXCEL_ADDINS_PATH:-$PWD/001_IXRERIACOMtools17/src/bin/Release:$PWD/015_IXRERIAxlTIKaddin12/src/bin/Release}"
-<<<<<<< HEAD
-if [ -n "${servers[$name]:-}" ]; then seed_settings; start_servers; trap stop_servers EXIT; create_default_db; fi
-=======
 seed_settings
-if [ -n "${servers[$name]:-}" ]; then start_servers; start_filetransfer; trap stop_servers EXIT; fi
->>>>>>> i24
+if [ -n "${servers[$name]:-}" ]; then start_servers; start_filetransfer; trap stop_servers EXIT; create_default_db; fi
 if [ -z "${DISPLAY:-}" ]; then xvfb-run -a mono "${exe[$name]}" "$@"; else mono "${exe[$name]}" "$@"; fi

@@ -110,12 +110,8 @@ seed_settings() {
   locale=${locale%%[.@]*}; [ "$locale" = C ] || [ "$locale" = POSIX ] && locale=
   mkdir -p "$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
-<<<<<<< HEAD
-  _seed_values "$key/values.xml" InstallPath="$PWD/003_IXRERIAMelvoTix/src/bin/Release/"
-=======
   _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" xlTargetVersion="$excel" \
     LocaleXlApp="${locale/_/-}"
->>>>>>> i24
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"

@@ -290,13 +290,8 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class AutoRecover
         Public Property Enabled As Boolean = True
-<<<<<<< HEAD
         ' Excel's own AutoRecover folder under the user's application data (004's OpenExcel empties it), not the temp folder.
         Public Property Path As String = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft", "Excel")).FullName
-=======
-        ' Excel's own folder for recovered workbooks, as Excel keeps it in the user's application data (its files may be deleted).
-        Public Property Path As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft", "Excel")
->>>>>>> i24
     End Class
 
     ''' <summary>An Excel add-in (.xla/.xlam) known to the application.</summary>
