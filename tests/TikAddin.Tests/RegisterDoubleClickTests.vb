@@ -17,20 +17,15 @@ Public Class RegisterDoubleClickTests
         Using reg As New RegistryValues
             For Each id In {"IXRERIA.TIK17.Addin", "IXRERIA.COM17", "IXRERIA.Melvotix17.Addin"}
                 reg.Keep(Addins & id)
+                reg.Keep(Addins & id, Registry.LocalMachine)
             Next
             reg.SetValue("Software\IXRERIA\MelvoTix 17", "LocaleXlApp", "en-US")
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
-            Try
-                Using f As New IXRERIA.RegisterAddIn.RegAddin
-                    f.Show()
-                    DoubleClick(f.Controls.Find("BtnMelvotix17", True)(0))
-                End Using
-                Assert.Equal(3, CInt(Registry.GetValue("HKEY_LOCAL_MACHINE\" & Addins & "IXRERIA.TIK17.Addin", "LoadBehavior", 0)))
-            Finally
-                For Each id In {"IXRERIA.TIK17.Addin", "IXRERIA.COM17", "IXRERIA.Melvotix17.Addin"}
-                    Registry.LocalMachine.DeleteSubKeyTree(Addins & id, False)
-                Next
-            End Try
+            Using f As New IXRERIA.RegisterAddIn.RegAddin
+                f.Show()
+                DoubleClick(f.Controls.Find("BtnMelvotix17", True)(0))
+            End Using
+            Assert.Equal(3, CInt(Registry.GetValue("HKEY_LOCAL_MACHINE\" & Addins & "IXRERIA.TIK17.Addin", "LoadBehavior", 0)))
         End Using
     End Sub
 End Class
