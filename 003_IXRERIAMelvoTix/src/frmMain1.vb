@@ -163,6 +163,8 @@ Public Class frmMain1
     Private Sub frmMain1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then
             SetInfoText()
+            ' The error icon shows while the log holds an error that its viewer has not shown.
+            PicVisibe = IXRERIA.Logs.Msg.MsgLogBox.ErrorFound
         End If
 
     End Sub

@@ -89,7 +89,7 @@ Public Class frmFileConverse
                 Dim s As String
                 ' check for lines limit
                 If maxlines <> 0 Then
-                    If maxlines < lineCount Then Exit While
+                    If maxlines <= lineCount Then Exit While
                 End If
                 lineCount += 1
                 s = sr.ReadLine()

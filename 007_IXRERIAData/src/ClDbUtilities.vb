@@ -46,19 +46,21 @@ Public Class ClDbUtilities
     End Sub
 
     ''' <summary>
-    ''' Backs the database up to BackUPPath\&lt;db&gt;_&lt;time&gt;_Data.bak and keeps only the newest
-    ''' BackUPNumber backups of it there.
+    ''' Backs the database up to BackUPPath\&lt;time&gt;\&lt;db&gt;_Data.bak (the name from which frmBackup's
+    ''' restore takes the database name) and keeps only the newest BackUPNumber backups of it there.
     ''' </summary>
     Public Function BackUp() As Long
         Dim folder As String = Registration.BackUPPath
-        Dim file As String = IO.Path.Combine(folder, DBName & "_" & Now.ToString("yyyyMMdd_HHmmss") & "_Data.bak")
+        Dim file As String = IO.Path.Combine(folder, Now.ToString("yyyyMMdd_HHmmss"), DBName & "_Data.bak")
         RaiseEvent Info(LANG.Language.ModLang.TXT("Backup", Nothing) & " " & DBName)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
         BackUp = Execute("BACKUP DATABASE @p0 TO DISK = @p1 WITH INIT, STATS = 10", DBName, file)
-        If BackUp = 0 AndAlso IO.Directory.Exists(folder) AndAlso Registration.BackUPNumber > 0 Then
-            Dim old() As String = IO.Directory.GetFiles(folder, DBName & "_*_Data.bak")
+        If BackUp = 0 AndAlso Registration.BackUPNumber > 0 Then
+            Dim old() As String = IO.Directory.GetFiles(folder, DBName & "_Data.bak", IO.SearchOption.AllDirectories)
             Array.Sort(old)
             For i As Integer = 0 To old.Length - Registration.BackUPNumber - 1
                 IO.File.Delete(old(i))
+                If IO.Directory.GetFileSystemEntries(IO.Path.GetDirectoryName(old(i))).Length = 0 Then IO.Directory.Delete(IO.Path.GetDirectoryName(old(i)))
             Next
         End If
     End Function

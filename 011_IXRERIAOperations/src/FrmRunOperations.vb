@@ -533,7 +533,8 @@ Public Class frmRunOperations
             ' disconnect comnunicator connection from data source before stopping
             RemoveHandler RunOperationThread.Info, AddressOf OperationsInfoHandler
             RemoveHandler RunOperationThread.StartOperations, AddressOf OperationsStartHandler
-            RemoveHandler RunOperationThread.EndOperations, AddressOf OperationsFinishedHandler
+            RemoveHandler RunOperationThread.EndOperations, AddressOf NoGUIOperationsFinishedHandler
+            RemoveHandler Logs.Msg.MsgLogBox.FatalErrorEvent, AddressOf FatalErrorHandler
             RemoveHandler RunOperationThread.StartTask, AddressOf TaskStartHandler
             RemoveHandler RunOperationThread.EndTask, AddressOf TaskFinishedHandler
             RemoveHandler RunOperationThread.ProgressPercent, AddressOf ProgressBarHandler
@@ -697,6 +698,8 @@ Public Class frmRunOperations
         RemoveHandler RunOperationThread.Info, AddressOf OperationsInfoHandler
         RemoveHandler RunOperationThread.StartOperations, AddressOf OperationsStartHandler
         RemoveHandler RunOperationThread.EndOperations, AddressOf OperationsFinishedHandler
+        RemoveHandler RunOperationThread.EndOperations, AddressOf NoGUIOperationsFinishedHandler
+        RemoveHandler Logs.Msg.MsgLogBox.FatalErrorEvent, AddressOf FatalErrorHandler
         RemoveHandler RunOperationThread.StartTask, AddressOf TaskStartHandler
         RemoveHandler RunOperationThread.EndTask, AddressOf TaskFinishedHandler
         RemoveHandler RunOperationThread.ProgressPercent, AddressOf ProgressBarHandler

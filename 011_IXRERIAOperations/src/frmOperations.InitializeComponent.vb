@@ -116,6 +116,8 @@ Partial Class frmOperations
         Me.btnCopy.Enabled = False
         Me.btnCopy.SetBounds(760, 66, 80, 24)
         Me.btnCopy.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        ' The panel's width before its right-anchored controls are added, so that they keep their place.
+        Me.PanelGlobalSettings.Width = 860
         Me.PanelGlobalSettings.Controls.AddRange(New System.Windows.Forms.Control() {Me.LabelTaskName, Me.ComboBoxTaskName, Me.LabelRunSchedule, Me.ComboBoxHour,
             Me.LabelTimeSeperator, Me.ComboBoxMinutes, Me.LabelRepeatType, Me.ComboBoxRepeatType, Me.LabelRepeatUnits, Me.ComboBoxRepeatUnits,
             Me.LabelRepeatTimes, Me.ComboBoxRepeatTimes, Me.lblCmdLine, Me.txtCmdLine, Me.btnCopy})
@@ -140,6 +142,8 @@ Partial Class frmOperations
         Me.ButtonClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.ButtonClose.SetBounds(760, 8, 80, 28)
         Me.ButtonClose.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        ' The panel's width before its right-anchored controls are added, so that they keep their place.
+        Me.PanelActionButtons.Width = 860
         Me.PanelActionButtons.Controls.AddRange(New System.Windows.Forms.Control() {Me.ButtonRunScheduledTasks, Me.ButtonRunCurrentTask, Me.ButtonRunSelection,
             Me.ButtonSaveTask, Me.LinkLabel1, Me.ButtonClose})
         Me.PanelActionButtons.Dock = System.Windows.Forms.DockStyle.Bottom

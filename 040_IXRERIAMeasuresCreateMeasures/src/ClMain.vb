@@ -122,8 +122,9 @@ Public Class ClMain
         Return 0
     End Function
 
+    ''' <summary>042's log viewer: picks a log file of the program's Log folder and shows it; returns its answer.</summary>
     Public Function ShowLog() As Long Implements MivibexMeasure.ShowLog
-
+        Return MsgOut.ShowLog()
     End Function
 
     ''' <summary>

@@ -28,5 +28,31 @@ Namespace My
         Protected Overrides Sub OnCreateSplashScreen()
             Me.SplashScreen = Global.IXRERIA.MelvoTix.frmSplash17
         End Sub
+
+        ''' <summary>
+        ''' The command line of a scheduled run, as 011's and 021's Copy give it: /MI /DB "db" /RUN "task" runs
+        ''' the task on that database in 011's run window, which closes when the task ends; the program then
+        ''' ends without its splash and main window, and the database in the settings is set back.
+        ''' </summary>
+        Protected Overrides Function OnInitialize(ByVal commandLineArgs As Global.System.Collections.ObjectModel.ReadOnlyCollection(Of String)) As Boolean
+            Dim args As List(Of String) = commandLineArgs.Select(Function(a) a.ToUpperInvariant).ToList
+            Dim run As Integer = args.IndexOf("/RUN"), db As Integer = args.IndexOf("/DB")
+            If run < 0 OrElse run + 1 >= args.Count Then Return MyBase.OnInitialize(commandLineArgs)
+            Dim oldDB As String = Registration.SQLDBName
+            Try
+                If db >= 0 AndAlso db + 1 < args.Count Then
+                    Registration.SQLDBName = commandLineArgs(db + 1)
+                    Registration.WriteSqlConnection()
+                End If
+                Using f As New Global.IXRERIA.Operations.frmRunOperations
+                    f.RunTasks(commandLineArgs(run + 1), Registration.SQLServerName, Registration.SQLDBName, True)
+                    f.ShowDialog()
+                End Using
+            Finally
+                Registration.SQLDBName = oldDB
+                Registration.WriteSqlConnection()
+            End Try
+            Return False
+        End Function
     End Class
 End Namespace

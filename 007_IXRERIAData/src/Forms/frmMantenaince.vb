@@ -8,8 +8,8 @@ Imports IXRERIA.LANG.Language
 ''' </summary>
 Public Class frmMantenaince
     Inherits IXRERIA.UI.Forms.frmGradient
-    Friend TxtDb As New TextBox With {.Width = 220}
-    Friend TxtFile As New TextBox With {.Width = 220}
+    Friend TxtDb As New TextBox With {.Anchor = AnchorStyles.Left Or AnchorStyles.Right}
+    Friend TxtFile As New TextBox With {.Anchor = AnchorStyles.Left Or AnchorStyles.Right}
     Friend WithEvents BtnBrowse As New Button With {.Text = "..."}
     Friend WithEvents BtnDetach As New Button With {.Text = ModLang.TXT("Detach", Nothing)}
     Friend WithEvents BtnAttach As New Button With {.Text = ModLang.TXT("Attach", Nothing)}
@@ -19,9 +19,11 @@ Public Class frmMantenaince
         FormBorderStyle = FormBorderStyle.FixedDialog
         ClientSize = New Size(340, 130)
         Dim grid As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 3, .Padding = New Padding(8)}
+        ' The names and buttons take their own width, the boxes the rest: all stay inside the window.
+        grid.ColumnStyles.Add(New ColumnStyle(SizeType.AutoSize)) : grid.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100)) : grid.ColumnStyles.Add(New ColumnStyle(SizeType.AutoSize))
         grid.Controls.Add(New Label With {.Text = ModLang.TXT("Database", Nothing), .AutoSize = True}) : grid.Controls.Add(TxtDb) : grid.Controls.Add(BtnDetach)
         grid.Controls.Add(New Label With {.Text = ModLang.TXT("Data file", Nothing), .AutoSize = True}) : grid.Controls.Add(TxtFile) : grid.Controls.Add(BtnBrowse)
-        grid.Controls.Add(New Label) : grid.Controls.Add(New Label) : grid.Controls.Add(BtnAttach)
+        grid.Controls.Add(New Label With {.AutoSize = True}) : grid.Controls.Add(New Label With {.AutoSize = True}) : grid.Controls.Add(BtnAttach)
         Controls.Add(grid)
         TxtDb.Text = Registration.SQLDBName
     End Sub

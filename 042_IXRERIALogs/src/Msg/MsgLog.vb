@@ -445,9 +445,8 @@ Public Class MsgOut
 
     Public Shared Function ShowLog() As MsgBoxResult
         Dim LogFile As String
-        ' Looks in a "Log" folder beside the executable, not in the Path of any instance. Returns
-        ' Abort when that folder is missing.
-        Dim LogPath As String = System.IO.Path.GetDirectoryName(System.Environment.GetCommandLineArgs(0).ToString()) & "\Log\"
+        ' Looks in the folder where MsgLogBox writes the logs. Returns Abort when that folder is missing.
+        Dim LogPath As String = MsgLogBox.LogPath()
         Try
             Dim OFD As New OpenFileDialog
             With OFD
