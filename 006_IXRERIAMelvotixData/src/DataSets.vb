@@ -670,5 +670,7 @@ Public Class dsAccXActXObsName
         tblIDXObsName.Columns.Add("ObsName", GetType(String))
         tblIDXObsName.Columns.Add("ObsFriendlyName", GetType(String))
         Tables.AddRange(New DataTable() {tblIDXAccX, tblIDXActX, tblIDXObsName, tblDI_UIFields})
+        ' The ObsName combos list the names of the current ActX through this relation.
+        Relations.Add("tblIDXActXtblIDXObsName", tblIDXActX.Columns("ID_ActX"), tblIDXObsName.Columns("ID_ActX"), False)
     End Sub
 End Class

@@ -222,19 +222,6 @@ Public Class dcDI_settings
 End Class
 
 ''' <summary>
-''' The import settings dialog that 003's frmPopupImport opens; UploadData returns the settings tables
-''' (dsDI_Settings) as they stand on the server. The dialog's own designer was lost with the first commit.
-''' </summary>
-Public Class frmImport
-    Inherits IXRERIA.UI.Forms.frmGradient
-    Public Function UploadData() As Object
-        Dim dc As New dcDI_settings
-        dc.LoadData()
-        Return dc.DsDI_Settings1
-    End Function
-End Class
-
-''' <summary>
 ''' The index tables of an index-workbook import (tblIDXAccounts, tblIDXActivities): LoadDataSetIDX reads them,
 ''' UpdateAccX/UpdateActX add the accounts and activities of each line that they lack, UpdateDsIndexes
 ''' writes the added rows with parameterized inserts.

@@ -367,6 +367,7 @@ Public Class frmImportIDXTik
                 .DataSource = DsAccXActxObsName1.tblIDXActX
                 .EndUpdate()
             End With
+            ComboBoxActX_SelectedIndexChanged(Nothing, EventArgs.Empty)
 
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
@@ -384,7 +385,18 @@ Public Class frmImportIDXTik
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Mono's ComboBox doesn't follow the relation that ComboBoxObsNames' DisplayMember names (it lists the ActX
+    ''' rows as "System.Data.DataRowView"): under Mono the OBS names are bound as the current ActX row's child rows.
+    ''' </summary>
     Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxActX.SelectedIndexChanged
+        Dim row As DataRowView = TryCast(ComboBoxActX.SelectedItem, DataRowView)
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso row IsNot Nothing Then
+            ComboBoxObsNames.DataSource = Nothing
+            ComboBoxObsNames.DisplayMember = "ObsName"
+            ComboBoxObsNames.ValueMember = "ObsFriendlyName"
+            ComboBoxObsNames.DataSource = row.CreateChildView("tblIDXActXtblIDXObsName")
+        End If
         Try
             DataViewUIFieldsActX.RowFilter = "ID_ActX = " & ComboBoxActX.SelectedValue & " AND ObsName NOT IS NULL"
             If ComboBoxAccX.Text.Length > 0 AndAlso ComboBoxActX.Text.Length > 0 Then
@@ -461,7 +473,8 @@ Public Class frmImportIDXTik
             ' Each value is set in its own Try, so an id missing from one list does not stop the
             ' others from being applied.
             Try
-                Me.ComboBoxAccX.SelectedValue = xlwbImportprops.AccX
+                ' CByte: Mono's ComboBox finds a SelectedValue only of the column's own type (ID_AccX is a Byte).
+                Me.ComboBoxAccX.SelectedValue = CByte(xlwbImportprops.AccX)
             Catch ex As Exception
                 IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
             End Try

@@ -12,6 +12,9 @@ Public Class frmSelectName
         ClientSize = New Size(580, 90)
         StartPosition = FormStartPosition.CenterParent
         Controls.Add(InputBox1)
+        ' The input box hides its OK button: the dialog shows it and takes Enter as OK.
+        InputBox1.BtnOK.Visible = True
+        AcceptButton = InputBox1.BtnOK
     End Sub
 
     Private Sub InputBox1_evOK() Handles InputBox1.evOK

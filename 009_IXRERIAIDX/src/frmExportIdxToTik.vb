@@ -55,10 +55,12 @@ Public Class frmExportIdxToTik
         ComboBoxAccX.DataSource = Me.IDX.DsIndexes1.tblIDXAccX
         ComboBoxActX.DataSource = Me.IDX.DsIndexes1.tblIDXActX
         ComboBoxObsNames.DataSource = Me.IDX.DsIndexes1.tblIDXActX
+        ComboBoxActX_SelectedIndexChanged(Nothing, EventArgs.Empty)
         Me.StatusBar1.Text = "Ready"
         Me.Cursor = Cursors.Default
         Try
-            Me.ComboBoxAccX.SelectedValue = AccX
+            ' CByte: Mono's ComboBox finds a SelectedValue only of the column's own type (ID_AccX is a Byte).
+            Me.ComboBoxAccX.SelectedValue = CByte(AccX)
             ' ActX has to be set before the observation name. Both combos share tblIDXActX as
             ' their source, so the ObsName list follows the current ActX row.
             Me.ComboBoxActX.SelectedValue = ActX
@@ -84,6 +86,18 @@ Public Class frmExportIdxToTik
         Me.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' Mono's ComboBox doesn't follow the relation that ComboBoxObsNames' DisplayMember names (it lists the ActX
+    ''' rows as "System.Data.DataRowView"): under Mono the OBS names are bound as the current ActX row's child rows.
+    ''' </summary>
+    Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxActX.SelectedIndexChanged
+        Dim row As DataRowView = TryCast(ComboBoxActX.SelectedItem, DataRowView)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse row Is Nothing Then Exit Sub
+        ComboBoxObsNames.DataSource = Nothing
+        ComboBoxObsNames.DisplayMember = "ObsName"
+        ComboBoxObsNames.ValueMember = "ObsFriendlyName"
+        ComboBoxObsNames.DataSource = row.CreateChildView("tblIDXActXtblIDXObsName")
+    End Sub
     Private Sub ButtonExportToXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExportToXML.Click
         Me.IDX.WriteXml()
     End Sub
