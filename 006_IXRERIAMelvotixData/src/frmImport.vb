@@ -98,6 +98,7 @@ Public Class frmImport
         GridSources.DataSource = Nothing
         DvSources.RowFilter = "GlobalName = " & Quote(CmbGlobal.Text)
         GridSources.DataSource = DvSources
+        If GridSources.Rows.Count > 0 Then GridSources.CurrentCell = GridSources.Rows(0).Cells(0)
         GridSources_CurrentCellChanged(Nothing, EventArgs.Empty)
     End Sub
 
@@ -124,6 +125,7 @@ Public Class frmImport
         End Using
         CmbGlobal_TextChanged(Nothing, EventArgs.Empty)
         GridSources.CurrentCell = GridSources.Rows(GridSources.Rows.Count - 1).Cells(0)
+        GridSources_CurrentCellChanged(Nothing, EventArgs.Empty)
     End Sub
 
     ''' <summary>A new field of the chosen source's link, as the first part of the next unused data field, after the others.</summary>

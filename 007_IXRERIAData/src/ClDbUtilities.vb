@@ -53,9 +53,10 @@ Public Class ClDbUtilities
         Dim folder As String = Registration.BackUPPath
         Dim file As String = IO.Path.Combine(folder, Now.ToString("yyyyMMdd_HHmmss"), DBName & "_Data.bak")
         RaiseEvent Info(LANG.Language.ModLang.TXT("Backup", Nothing) & " " & DBName)
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
-        BackUp = Execute("BACKUP DATABASE @p0 TO DISK = @p1 WITH INIT, STATS = 10", DBName, file)
-        If BackUp = 0 AndAlso Registration.BackUPNumber > 0 Then
+        ' The server makes the backup's folder.
+        BackUp = Execute("EXEC master.dbo.xp_create_subdir @p0", IO.Path.GetDirectoryName(file))
+        If BackUp = 0 Then BackUp = Execute("BACKUP DATABASE @p0 TO DISK = @p1 WITH INIT, STATS = 10", DBName, file)
+        If BackUp = 0 AndAlso IO.Directory.Exists(folder) AndAlso Registration.BackUPNumber > 0 Then
             Dim old() As String = IO.Directory.GetFiles(folder, DBName & "_Data.bak", IO.SearchOption.AllDirectories)
             Array.Sort(old)
             For i As Integer = 0 To old.Length - Registration.BackUPNumber - 1

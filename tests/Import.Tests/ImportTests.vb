@@ -29,14 +29,15 @@ Public Class ImportTextFileTests
     Inherits StandInTest
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
-    ''' firma;account;activity;day;month;year;value; returns its result and the statements that the stand-in logged.</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String, ByRef sent As String()) As Long
+    ''' firma;account;activity;day;month;year;value (or run instead, on the same tables); returns its result and the
+    ''' statements that the stand-in logged.</summary>
+    Friend Shared Function Import(ByVal src As String, ByVal dir As String, ByRef sent As String(), Optional ByVal run As Func(Of Long) = Nothing) As Long
         Dim field = Function(ui As String, name As String, location As Integer) "Demo|Sales|Link|" & ui & "|" & name & "|0|" & location & "|\N|\N|\N|\N|1"
         Dim oldTemp As String = Registration.TempPath
         Dim result As Long = -1, log As String() = Nothing
         Registration.TempPath = dir
         Try
-            WithTables(Sub() log = Statements(Sub() result = New ImportText().ImportText("Demo", "Sales", True)),
+            WithTables(Sub() log = Statements(Sub() result = If(run Is Nothing, New ImportText().ImportText("Demo", "Sales", True), run())),
                 {"tblDI_SourceName", "GlobalName|SourceName|ID_SourceType:smallint", "Demo|Sales|0"},
                 {"tblDI_FileProps", "GlobalName|SourceName|Path|Encoding:smallint|CodePage:smallint|GlobalDelimiter|FirstLine:int|TableSheet|PPsign|Provider|Server|DB|DbUser|DbPwd|Tbl|Sql|IncludeZer0:bit|CheckLen:bit|TimeOut:int",
                     "Demo|Sales|" & src & "|3|0|;|0|\N|\N|\N|\N|\N|\N|\N|\N|\N|0|0|30"},
@@ -56,7 +57,7 @@ Public Class ImportTextFileTests
         Return result
     End Function
 
-    Private Shared Function TempDir() As String
+    Friend Shared Function TempDir() As String
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportText" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Return dir
