@@ -550,6 +550,8 @@ Class Session
                 Databases.Add(CStr(arg(0)), CStr(arg(1)), False) : Done()
             Case "sp_detach_db"
                 Databases.Remove(CStr(arg(0)), False) : Done()
+            Case "xp_create_subdir"
+                IO.Directory.CreateDirectory(LocalPath(CStr(arg(0)))) : Done()
             Case Else
                 Throw New SqlError(2812, "Could not find stored procedure '" & name & "'.")
         End Select

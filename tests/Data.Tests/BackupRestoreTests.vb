@@ -14,17 +14,18 @@ Public Class BackupRestoreTests
     Public Sub ARestoreOfABackupBringsBackTheDatabaseUnderItsName()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "backup" & Guid.NewGuid.ToString("N"))
         Registration.BackUPPath = dir
-        Dim sent = Statements(Sub() Call New ClDbUtilities(Registration.SQLServerName, Db).BackUp())
-        Dim file As String = Text.RegularExpressions.Regex.Match(sent.Single(Function(s) s.Contains("BACKUP DATABASE")), "@p1=N'([^']*)'").Groups(1).Value
+        Insert("tblDIFile", "ID_File, Path", {0, "/x/before.txt"})
+        Assert.Equal(0L, New ClDbUtilities(Registration.SQLServerName, Db).BackUp())
+        Insert("tblDIFile", "ID_File, Path", {1, "/x/after.txt"})
         Using f As New frmBackup
-            Field(Of TextBox)(f, "TxtRestore").Text = file
+            Field(Of TextBox)(f, "TxtRestore").Text = IO.Directory.GetFiles(dir, "*.bak", IO.SearchOption.AllDirectories).Single
             Field(Of TextBox)(f, "TxtWorkFolder").Text = dir
             ' The restore asks first (a box that a silent log doesn't show).
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
-            sent = Statements(Sub() AnswerDialogs(Sub() Click(f, "BtnRestore_Click"), fill:=Sub(d) d.DialogResult = DialogResult.Yes))
+            AnswerDialogs(Sub() Click(f, "BtnRestore_Click"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
         End Using
-        Assert.Contains(sent, Function(s) s.Contains("RESTORE DATABASE @p0 FROM DISK = @p1") AndAlso s.Contains("@p0=N'" & Db & "'"))
+        Assert.Equal({"/x/before.txt"}, Rows("SELECT Path FROM tblDIFile").Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>

@@ -9,77 +9,79 @@ Public Class ImportSettingsTests
         Return CType(target.GetType.GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(target), T)
     End Function
 
-    <Fact> Public Sub ASourceSetUpInImportSettingsIsSavedWithItsLinkAndField()
-        Dim sent As String() = Nothing
-        WithTables(Sub()
-                       Using f As New frmImport
-                           f.Show()
-                           Field(Of ComboBox)(f, "CmbGlobal").Text = "Shop"
-                           AnswerDialogs(Sub() Click(f, "BtnAddSource_Click"), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Daily")
-                           CType(Field(Of DataGridView)(f, "GridSources").Rows(0).DataBoundItem, DataRowView)("Path") = "/data/daily.txt"
-                           AnswerDialogs(Sub() Click(f, "BtnAddLink_Click"), False, Sub(d)
-                                                                                     Find(Of TextBox)(d, "txtName").Text = "Main"
-                                                                                     Find(Of ComboBox)(d, "CmbIndex").SelectedIndex = 0
-                                                                                     Find(Of Button)(d, "BtnOk").PerformClick()
-                                                                                 End Sub)
-                           Click(f, "BtnAddField_Click")
-                           sent = Statements(Sub() Click(f, "BtnSave_Click"))
-                       End Using
-                   End Sub, {"tblDI_UIFields", "ID_UI_Fields|ID_AccX:tinyint|ID_ActX:smallint|ID_Acredit:tinyint|ID_Date:tinyint|ID_Group:tinyint|ID_NumType:tinyint|ID_Cur:tinyint|ObsName|RateDate:datetime",
-                             "Acc|1|\N|\N|\N|\N|\N|\N|\N|\N"})
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_Global") AndAlso s.Contains("@GlobalName=N'Shop'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_SourceName") AndAlso s.Contains("@SourceName=N'Daily'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_FileProps") AndAlso s.Contains("@Path=N'/data/daily.txt'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_DataLinks") AndAlso s.Contains("@DataLinkName=N'Main'"))
-        Assert.Contains(sent, Function(s) s.Contains("INSERT INTO tblDI_DataFields") AndAlso s.Contains("@DataLinkName=N'Main'") AndAlso s.Contains("@ID_UI_Fields=N'Acc'") AndAlso s.Contains("@DataFieldName=N'AccCode'"))
-    End Sub
+    Private Shared Function TempDir() As String
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportSettings" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Return dir
+    End Function
 
-    <Fact> Public Sub ImportSettingsImportsTheChosenSource()
-        Dim dir As String = ImportTextFileTests.TempDir(), sent As String() = Nothing
+    ''' <summary>
+    ''' A new set and source with the link firma;account;activity;day;month;year;value, as the window sets them up,
+    ''' saved; then the import of the source's file.
+    ''' </summary>
+    <Fact> Public Sub ASourceSetUpInImportSettingsIsSavedAndItsTextFileImported()
+        Dim dir As String = TempDir(), oldTemp As String = Registration.TempPath
         Dim src As String = IO.Path.Combine(dir, "sales.txt")
         IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5" & vbCrLf)
-        ImportTextFileTests.Import(src, dir, sent, Function()
-                                                       Using f As New frmImport
-                                                           f.Show()
-                                                           ' The table files hold no tblDI_Global: the set is typed.
-                                                           Field(Of ComboBox)(f, "CmbGlobal").Text = "Demo"
-                                                           Click(f, "BtnImport_Click")
-                                                       End Using
-                                                       Return 0
-                                                   End Function)
-        Assert.Equal({"1" & vbTab & "0" & vbTab & "3" & vbTab & "4" & vbTab & "2" & vbTab & "5" & vbTab & "125.5"}, IO.File.ReadAllLines(IO.Path.Combine(dir, "tblDataNumeric.txt"), Text.Encoding.Unicode))
-        Assert.Contains(sent, Function(s) s.StartsWith("BULK INSERT tblDataNumeric"))
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Acredit, ID_Date, ID_Group, ID_NumType, ID_Cur",
+               {"Firma", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Acc", 1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing},
+               {"Act", Nothing, 1, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Date", Nothing, Nothing, Nothing, 1, Nothing, Nothing, Nothing},
+               {"Value", Nothing, Nothing, 2, Nothing, 3, 4, 5})
+        Registration.TempPath = dir
+        Try
+            Using f As New frmImport
+                f.Show()
+                Field(Of ComboBox)(f, "CmbGlobal").Text = "Shop"
+                AnswerDialogs(Sub() Click(f, "BtnAddSource_Click"), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Daily")
+                CType(Field(Of DataGridView)(f, "GridSources").Rows(0).DataBoundItem, DataRowView)("Path") = src
+                AnswerDialogs(Sub() Click(f, "BtnAddLink_Click"), False, Sub(d)
+                                                                          Find(Of TextBox)(d, "txtName").Text = "Main"
+                                                                          Find(Of ComboBox)(d, "CmbIndex").SelectedIndex = 0
+                                                                          Find(Of Button)(d, "BtnOk").PerformClick()
+                                                                      End Sub)
+                Dim fields = {"Firma Firma", "Acc AccCode", "Act ActCode", "Date Day", "Date Month", "Date Year", "Value Value"}
+                For i As Integer = 0 To fields.Length - 1
+                    Click(f, "BtnAddField_Click")
+                    Dim row = CType(Field(Of DataGridView)(f, "GridFields").Rows(i).DataBoundItem, DataRowView)
+                    row("ID_UI_Fields") = fields(i).Split(" "c)(0) : row("DataFieldName") = fields(i).Split(" "c)(1)
+                Next
+                AnswerDialogs(Sub() Click(f, "BtnImport_Click"))
+            End Using
+        Finally
+            Registration.TempPath = oldTemp
+        End Try
+        Assert.Equal({"Shop Daily " & src}, Rows("SELECT * FROM tblDI_FileProps").Select(Function(r) r("GlobalName") & " " & r("SourceName") & " " & r("Path")))
+        Assert.Equal(7, Rows("SELECT * FROM tblDI_DataFields WHERE DataLinkName = 'Main'").Length)
+        ' ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value
+        Assert.Equal({"1 0 3 4 2 5 125.5"}, Rows("SELECT * FROM tblDataNumeric").Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToDecimal(v).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))))
         IO.Directory.Delete(dir, True)
     End Sub
 
     <Fact> Public Sub ImportLinksListsTheUIFieldsOfAKindAndSavesAChangedValue()
-        Dim tree As String() = Nothing, actX As String = Nothing, sent As String() = Nothing
-        WithTables(Sub()
-                       Using f As New FrmUINamesWizzard
-                           f.Show()
-                           Dim items = Field(Of Xceed.SmartUI.Controls.TreeView.SmartTreeView)(f, "SmartTreeView1").Items
-                           tree = items.Cast(Of Xceed.SmartUI.SmartItem).Select(Function(i) i.Text).ToArray
-                           Field(Of Xceed.SmartUI.Controls.TreeView.SmartTreeView)(f, "SmartTreeView1").SelectedItem = items(1)
-                           actX = Field(Of ComboBox)(f, "ComboBoxID_ActX").Text
-                           f.GetType.GetMethod("On_Edit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
-                           Field(Of ComboBox)(f, "ComboBoxID_ActX").SelectedIndex = 1
-                           ' As the click on Save would, the changed box gives its value to the UI field.
-                           f.ValidateChildren()
-                           sent = Statements(Sub() f.GetType.GetMethod("On_Save", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing))
-                       End Using
-                   End Sub,
-                   {"tblDI_UIFields", "ID_UI_Fields:key|ID_AccX:tinyint|ID_ActX:tinyint|ID_Acredit:tinyint|ID_Date:tinyint|ID_Group:tinyint|ID_NumType:tinyint|ID_Cur:tinyint|ObsName|RateDate:datetime",
-                       "Acc|0|\N|\N|\N|\N|\N|\N|\N|\N", "Sales accounts|0|1|\N|\N|\N|\N|\N|\N|\N", "Date|\N|\N|\N|1|\N|\N|\N|\N|\N"},
-                   {"tblIDXAccX", "ID_AccX:tinyint|AccXName", "0|Accounts"},
-                   {"tblIDXActX", "ID_ActX:smallint|ActXName", "1|Activities", "2|Projects"})
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Date", {"Acc", 0, Nothing, Nothing}, {"Sales accounts", 0, 1, Nothing}, {"Date", Nothing, Nothing, 1})
+        Insert("tblIDXAccX", "ID_AccX, AccXName", {0, "Accounts"})
+        Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Activities"}, {2, "Projects"})
+        Dim tree As String(), actX As String
+        Using f As New FrmUINamesWizzard
+            f.Show()
+            Dim view = Field(Of Xceed.SmartUI.Controls.TreeView.SmartTreeView)(f, "SmartTreeView1")
+            tree = view.Items.Cast(Of Xceed.SmartUI.SmartItem).Select(Function(i) i.Text).ToArray
+            view.SelectedItem = view.Items(1)
+            actX = Field(Of ComboBox)(f, "ComboBoxID_ActX").Text
+            f.GetType.GetMethod("On_Edit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+            Field(Of ComboBox)(f, "ComboBoxID_ActX").SelectedIndex = 1
+            ' As the click on Save would, the changed box gives its value to the UI field.
+            f.ValidateChildren()
+            f.GetType.GetMethod("On_Save", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        End Using
         ' Accounts, the first kind: the UI fields that have an AccX.
         Assert.Equal({"Acc", "Sales accounts"}, tree)
         Assert.Equal("Activities", actX)
-        Assert.Contains(sent, Function(s) s.Contains("UPDATE [tblDI_UIFields]") AndAlso s.Contains("Sales accounts") AndAlso s.Contains("=2"))
+        Assert.Equal(2, Convert.ToInt32(Assert.Single(Rows("SELECT ID_ActX FROM tblDI_UIFields WHERE ID_UI_Fields = 'Sales accounts'"))(0)))
     End Sub
 
     <Fact> Public Sub FileConvertWritesNoMoreLinesThanTheLimit()
-        Dim src As String = IO.Path.Combine(ImportTextFileTests.TempDir(), "list.txt")
+        Dim src As String = IO.Path.Combine(TempDir(), "list.txt")
         IO.File.WriteAllText(src, "a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf & "d" & vbCrLf)
         Using f As New frmFileConverse
             Field(Of TextBox)(f, "TextBoxFilePath").Text = src
@@ -89,5 +91,6 @@ Public Class ImportSettingsTests
             Click(f, "ButtonConverse_Click")
         End Using
         Assert.Equal({"a", "b"}, IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetDirectoryName(src), "listUTF-8toUTF-8.txt")))
+        IO.Directory.Delete(IO.Path.GetDirectoryName(src), True)
     End Sub
 End Class

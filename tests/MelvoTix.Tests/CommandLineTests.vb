@@ -1,0 +1,37 @@
+Imports IXRERIA.MelvoTix
+Imports IXRERIA.Melvotix.Registration
+
+''' <summary>The program's command line of a scheduled run, and the main window's error icon.</summary>
+Public Class CommandLineTests
+    Inherits StandInTest
+
+    <Fact>
+    Public Sub TheRunLineRunsTheTaskOnItsDatabaseAndEndsWithoutWindows()
+        ' The licence service's fixed host goes to a closed port of this machine.
+        Net.WebRequest.RegisterPrefix("https://service.example/", New IXRERIA.LicenceService.Route("http://127.0.0.1:9/"))
+        Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "MailRun", #1/1/2030#, "D ", 1, -1})
+        Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName", {1, "MailRun", 0, 11, "Shrink Database"})
+        ' The settings name another database: the line's /DB is the one the task runs on.
+        SQLDBName = "Other" : WriteSqlConnection()
+        Dim app As Object = Activator.CreateInstance(GetType(frmMain1).Assembly.GetType("IXRERIA.MelvoTix.My.MyApplication"), True)
+        Dim args As New ObjectModel.ReadOnlyCollection(Of String)({"/MI", "/DB", Db, "/RUN", "MailRun"})
+        Dim goOn As Boolean = True
+        Dim sent = Statements(Sub() goOn = CBool(app.GetType.GetMethod("OnInitialize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(app, {args})))
+        Assert.False(goOn)
+        Assert.Contains(sent, Function(s) s.Contains("DBCC SHRINKDATABASE ([" & Db & "]"))
+        Assert.Equal("Other", SQLDBName)
+    End Sub
+
+    <Fact>
+    Public Sub TheErrorIconShowsWhileAnErrorIsLogged()
+        IXRERIA.Logs.Msg.MsgLogBox.ErrorFound = True
+        Try
+            Using main As New frmMain1
+                main.Show()
+                Assert.True(Find(Of PictureBox)(main, "PictureBox2").Visible)
+            End Using
+        Finally
+            IXRERIA.Logs.Msg.MsgLogBox.ErrorFound = False
+        End Try
+    End Sub
+End Class
