@@ -57,10 +57,10 @@ Partial Public Class FrmUINamesWizzard
                 cmb.ValueMember = l(2)
                 cmb.DataSource = names
                 ' Mono's ComboBox finds a SelectedValue only of the names' own type (tblDI_UIFields.ID_ActX is
-                ' a Byte, tblIDXActX.ID_ActX an Int16): the value is shown as that type.
+                ' a Byte, tblIDXActX.ID_ActX an Int16), and keeps its item for DBNull: the value is shown as that type, none as Nothing.
                 Dim b As Binding = cmb.DataBindings.Add("SelectedValue", DvData, l(0))
                 AddHandler b.Format, Sub(s As Object, ev As ConvertEventArgs)
-                                         If Not IsDBNull(ev.Value) Then ev.Value = Convert.ChangeType(ev.Value, names.Columns(l(2)).DataType)
+                                         ev.Value = If(IsDBNull(ev.Value), Nothing, Convert.ChangeType(ev.Value, names.Columns(l(2)).DataType))
                                      End Sub
             Next
             TxtDate.DataBindings.Add("Text", DvData, "RateDate")
@@ -81,6 +81,7 @@ Partial Public Class FrmUINamesWizzard
         CmbUserNameFunc.Enabled = Not Editing
         TeldenoEditBar1.BtnCancel.Enabled = Editing
         TeldenoEditBar1.BtnSave.Enabled = Editing
+        If Editing Then TeldenoEditBar1.BtnSave.BringToFront() : TeldenoEditBar1.BtnCancel.BringToFront() Else TeldenoEditBar1.BtnSaveClose.BringToFront() : TeldenoEditBar1.BtnEdit.BringToFront() : TeldenoEditBar1.BtnRename.BringToFront()
         For Each c As Control() In Editors.Values
             c(1).Enabled = Editing
         Next
@@ -123,7 +124,7 @@ Partial Public Class FrmUINamesWizzard
         If DvData.Count > 0 Then rField = DvData(0)
     End Sub
 
-    ''' <summary>A new UI field of the chosen kind, named by the user, with the kind's first values.</summary>
+    ''' <summary>A new UI field of the chosen kind, named by the user, with the first of the values that the kind's filter names.</summary>
     Private Sub On_Add()
         If DvData Is Nothing OrElse CmbUserNameFunc.SelectedIndex < 0 Then Return
         Dim frmName As New IXRERIA.DI_Controls.frmSelectName(LANG.Language.ModLang.TXT("Insert New Name", Nothing))
@@ -132,7 +133,7 @@ Partial Public Class FrmUINamesWizzard
         rField(StrField) = frmName.strText
         For Each col As String In Kinds(CmbUserNameFunc.SelectedIndex).Skip(3)
             Dim cmb As ComboBox = TryCast(Editors(col)(1), ComboBox)
-            If cmb IsNot Nothing AndAlso cmb.Items.Count > 0 Then rField(col) = CType(cmb.DataSource, DataTable).Rows(0)(cmb.ValueMember)
+            If cmb IsNot Nothing AndAlso cmb.Items.Count > 0 AndAlso Kinds(CmbUserNameFunc.SelectedIndex)(1).Contains(col) Then rField(col) = CType(cmb.DataSource, DataTable).Rows(0)(cmb.ValueMember)
         Next
         rField.EndEdit()
         SmartTreeView1.Items.Add(frmName.strText)

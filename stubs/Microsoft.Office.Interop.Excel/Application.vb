@@ -288,9 +288,10 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Enabled As Boolean = True
     End Class
 
+    ''' <summary>Excel's own AutoRecover folder (under the user's application data), which 004's OpenExcel empties.</summary>
     Public Class AutoRecover
         Public Property Enabled As Boolean = True
-        Public Property Path As String = IO.Path.GetTempPath()
+        Public Property Path As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft", "Excel")
     End Class
 
     ''' <summary>An Excel add-in (.xla/.xlam) known to the application.</summary>
