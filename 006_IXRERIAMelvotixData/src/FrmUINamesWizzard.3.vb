@@ -6,14 +6,15 @@ Partial Public Class FrmUINamesWizzard
 
     ''' <summary>
     ''' The kinds that CmbUserNameFunc lists (SelectedType is the position): the name, the filter of their UI
-    ''' fields in tblDI_UIFields (as teldenoWizzard5 filters them), the caption of LabType, and the
-    ''' tblDI_UIFields columns that a UI field of the kind shows.
+    ''' fields in tblDI_UIFields (as teldenoWizzard5 filters them; General's, for the firm fields, name no index),
+    ''' the caption of LabType, and the tblDI_UIFields columns that a UI field of the kind shows.
     ''' </summary>
     Private Shared ReadOnly Kinds As String()() = {
         New String() {"Accounts", "ID_AccX >= 0", "AccX", "ID_AccX", "ID_ActX"},
         New String() {"Activities", "ID_ActX >= 0 AND ID_AccX IS NULL", "", "ID_ActX", "ObsName"},
         New String() {"Dates", "ID_Date >= 0", "Date", "ID_Date"},
-        New String() {"Money", "ID_Cur >= 0 AND ID_NumType >= 0", "Money Types", "ID_NumType", "ID_Group", "ID_Acredit", "ID_Cur", "RateDate"}}
+        New String() {"Money", "ID_Cur >= 0 AND ID_NumType >= 0", "Money Types", "ID_NumType", "ID_Group", "ID_Acredit", "ID_Cur", "RateDate"},
+        New String() {"General", "ID_AccX IS NULL AND ID_ActX IS NULL AND ID_Date IS NULL AND ID_Cur IS NULL", ""}}
 
     ''' <summary>Each tblDI_UIFields column: its label and its control.</summary>
     Private ReadOnly Editors As New Dictionary(Of String, Control())

@@ -385,18 +385,8 @@ Public Class frmImportIDXTik
         End Try
 
     End Sub
-    ''' <summary>
-    ''' Mono's ComboBox doesn't follow the relation that ComboBoxObsNames' DisplayMember names (it lists the ActX
-    ''' rows as "System.Data.DataRowView"): under Mono the OBS names are bound as the current ActX row's child rows.
-    ''' </summary>
     Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxActX.SelectedIndexChanged
-        Dim row As DataRowView = TryCast(ComboBoxActX.SelectedItem, DataRowView)
-        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso row IsNot Nothing Then
-            ComboBoxObsNames.DataSource = Nothing
-            ComboBoxObsNames.DisplayMember = "ObsName"
-            ComboBoxObsNames.ValueMember = "ObsFriendlyName"
-            ComboBoxObsNames.DataSource = row.CreateChildView("tblIDXActXtblIDXObsName")
-        End If
+        IXRERIA.IDX.BindChildRows(ComboBoxActX, ComboBoxObsNames, "tblIDXActXtblIDXObsName", "ObsName", "ObsFriendlyName")
         Try
             DataViewUIFieldsActX.RowFilter = "ID_ActX = " & ComboBoxActX.SelectedValue & " AND ObsName NOT IS NULL"
             If ComboBoxAccX.Text.Length > 0 AndAlso ComboBoxActX.Text.Length > 0 Then

@@ -86,17 +86,8 @@ Public Class frmExportIdxToTik
         Me.Refresh()
     End Sub
 
-    ''' <summary>
-    ''' Mono's ComboBox doesn't follow the relation that ComboBoxObsNames' DisplayMember names (it lists the ActX
-    ''' rows as "System.Data.DataRowView"): under Mono the OBS names are bound as the current ActX row's child rows.
-    ''' </summary>
     Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxActX.SelectedIndexChanged
-        Dim row As DataRowView = TryCast(ComboBoxActX.SelectedItem, DataRowView)
-        If Type.GetType("Mono.Runtime") Is Nothing OrElse row Is Nothing Then Exit Sub
-        ComboBoxObsNames.DataSource = Nothing
-        ComboBoxObsNames.DisplayMember = "ObsName"
-        ComboBoxObsNames.ValueMember = "ObsFriendlyName"
-        ComboBoxObsNames.DataSource = row.CreateChildView("tblIDXActXtblIDXObsName")
+        BindChildRows(ComboBoxActX, ComboBoxObsNames, "tblIDXActXtblIDXObsName", "ObsName", "ObsFriendlyName")
     End Sub
     Private Sub ButtonExportToXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExportToXML.Click
         Me.IDX.WriteXml()

@@ -255,6 +255,7 @@ Partial Public Class frmIndexes
     End Sub
 
     Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxActX.SelectedIndexChanged
+        BindChildRows(ComboBoxActX, ComboBoxObs, "tblIDXActXtblIDXOBSName", "ObsName")
         ComboBoxActX_Changed()
     End Sub
 

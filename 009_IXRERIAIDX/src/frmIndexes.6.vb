@@ -283,6 +283,7 @@ Partial Public Class frmIndexes
                 .DisplayMember = "tblIDXActXtblIDXOBSName.ObsName"
                 .DataSource = Globals.dsIDXs.DsIndexes1.tblIDXActX
             End With
+            BindChildRows(ComboBoxActX, ComboBoxObs, "tblIDXActXtblIDXOBSName", "ObsName")
             Try
                 dvAccounts = New DataView(Globals.dsIDXs.DsIndexes1.tblIDXAccounts)
                 ' selAccX goes into the filter without quotes, so it must be numeric text. If

@@ -45,7 +45,8 @@ Namespace My
                     Registration.WriteSqlConnection()
                 End If
                 Using f As New Global.IXRERIA.Operations.frmRunOperations
-                    f.RunTasks(commandLineArgs(run + 1), Registration.SQLServerName, Registration.SQLDBName, True)
+                    ' The run starts inside the window's modal loop, so that its end (which closes the window) comes after it shows.
+                    AddHandler f.Shown, Sub() f.RunTasks(commandLineArgs(run + 1), Registration.SQLServerName, Registration.SQLDBName, True)
                     f.ShowDialog()
                 End Using
             Finally
