@@ -9,17 +9,19 @@ Public Class CommandLineTests
     Public Sub TheRunLineRunsTheTaskOnItsDatabaseAndEndsWithoutWindows()
         ' The licence service's fixed host goes to a closed port of this machine.
         Net.WebRequest.RegisterPrefix("https://service.example/", New IXRERIA.LicenceService.Route("http://127.0.0.1:9/"))
+        ' The task empties the data tables (EmptyDb).
         Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "MailRun", #1/1/2030#, "D ", 1, -1})
-        Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName", {1, "MailRun", 0, 11, "Shrink Database"})
+        Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName", {1, "MailRun", 0, 2, "Empty DB"})
+        Insert("tblDIFile", "ID_File, Path", {0, "/x/sales.txt"})
         ' The settings name another database: the line's /DB is the one the task runs on.
         SQLDBName = "Other" : WriteSqlConnection()
         Dim app As Object = Activator.CreateInstance(GetType(frmMain1).Assembly.GetType("IXRERIA.MelvoTix.My.MyApplication"), True)
         Dim args As New ObjectModel.ReadOnlyCollection(Of String)({"/MI", "/DB", Db, "/RUN", "MailRun"})
-        Dim goOn As Boolean = True
-        Dim sent = Statements(Sub() goOn = CBool(app.GetType.GetMethod("OnInitialize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(app, {args})))
+        Dim goOn As Boolean = CBool(app.GetType.GetMethod("OnInitialize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(app, {args}))
         Assert.False(goOn)
-        Assert.Contains(sent, Function(s) s.Contains("DBCC SHRINKDATABASE ([" & Db & "]"))
         Assert.Equal("Other", SQLDBName)
+        SQLDBName = Db : WriteSqlConnection()
+        Assert.Empty(Rows("SELECT * FROM tblDIFile"))
     End Sub
 
     <Fact>

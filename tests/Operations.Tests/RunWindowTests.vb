@@ -7,17 +7,15 @@ Public Class RunWindowTests
     End Function
 
     <Fact> Public Sub ANoGuiRunTakesItsHandlersOffTheRunWhenItEnds()
-        Statements(Sub()
-                       Using f As New frmRunOperations
-                           f.RunTasks("Nightly", "server", "db", True)
-                           ' The window closes itself when the run ends.
-                           Dim until = Date.Now.AddSeconds(20)
-                           Do While Not f.IsDisposed AndAlso Date.Now < until
-                               Application.DoEvents()
-                               Threading.Thread.Sleep(50)
-                           Loop
-                       End Using
-                   End Sub)
+        Using f As New frmRunOperations
+            f.RunTasks("Nightly", "server", "db", True)
+            ' The window closes itself when the run ends.
+            Dim until = Date.Now.AddSeconds(20)
+            Do While Not f.IsDisposed AndAlso Date.Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+        End Using
         Assert.Null(Handlers(GetType(RunOperationThread), "EndOperationsEvent"))
         Assert.Null(Handlers(GetType(IXRERIA.Logs.Msg.MsgLogBox), "FatalErrorEventEvent"))
     End Sub
