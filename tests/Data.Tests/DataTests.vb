@@ -31,7 +31,7 @@ Public Class DataTests
         Using f As New frmBackup
             AnswerDialogs(Sub() Click(f, "BtnRun_Click"))
         End Using
-        Assert.NotEqual(0L, New IO.FileInfo(Assert.Single(IO.Directory.GetFiles(folder, Db & "_*_Data.bak"))).Length)
+        Assert.NotEqual(0L, New IO.FileInfo(Assert.Single(IO.Directory.GetFiles(folder, Db & "_Data.bak", IO.SearchOption.AllDirectories))).Length)
         IO.Directory.Delete(folder, True)
     End Sub
 
