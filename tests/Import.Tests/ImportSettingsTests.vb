@@ -9,18 +9,12 @@ Public Class ImportSettingsTests
         Return CType(target.GetType.GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(target), T)
     End Function
 
-    Private Shared Function TempDir() As String
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportSettings" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     ''' <summary>
     ''' A new set and source with the link firma;account;activity;day;month;year;value, as the window sets them up,
     ''' saved; then the import of the source's file.
     ''' </summary>
     <Fact> Public Sub ASourceSetUpInImportSettingsIsSavedAndItsTextFileImported()
-        Dim dir As String = TempDir(), oldTemp As String = Registration.TempPath
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "ImportSettings" & Guid.NewGuid.ToString("N"))).FullName, oldTemp As String = Registration.TempPath
         Dim src As String = IO.Path.Combine(dir, "sales.txt")
         IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5" & vbCrLf)
         Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Acredit, ID_Date, ID_Group, ID_NumType, ID_Cur",
@@ -81,7 +75,7 @@ Public Class ImportSettingsTests
     End Sub
 
     <Fact> Public Sub FileConvertWritesNoMoreLinesThanTheLimit()
-        Dim src As String = IO.Path.Combine(TempDir(), "list.txt")
+        Dim src As String = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "ImportSettings" & Guid.NewGuid.ToString("N"))).FullName, "list.txt")
         IO.File.WriteAllText(src, "a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf & "d" & vbCrLf)
         Using f As New frmFileConverse
             Field(Of TextBox)(f, "TextBoxFilePath").Text = src
