@@ -55,10 +55,12 @@ Public Class frmExportIdxToTik
         ComboBoxAccX.DataSource = Me.IDX.DsIndexes1.tblIDXAccX
         ComboBoxActX.DataSource = Me.IDX.DsIndexes1.tblIDXActX
         ComboBoxObsNames.DataSource = Me.IDX.DsIndexes1.tblIDXActX
+        ComboBoxActX_SelectedIndexChanged(Nothing, EventArgs.Empty)
         Me.StatusBar1.Text = "Ready"
         Me.Cursor = Cursors.Default
         Try
-            Me.ComboBoxAccX.SelectedValue = AccX
+            ' CByte: Mono's ComboBox finds a SelectedValue only of the column's own type (ID_AccX is a Byte).
+            Me.ComboBoxAccX.SelectedValue = CByte(AccX)
             ' ActX has to be set before the observation name. Both combos share tblIDXActX as
             ' their source, so the ObsName list follows the current ActX row.
             Me.ComboBoxActX.SelectedValue = ActX
@@ -84,6 +86,9 @@ Public Class frmExportIdxToTik
         Me.Refresh()
     End Sub
 
+    Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxActX.SelectedIndexChanged
+        BindChildRows(ComboBoxActX, ComboBoxObsNames, "tblIDXActXtblIDXObsName", "ObsName", "ObsFriendlyName")
+    End Sub
     Private Sub ButtonExportToXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExportToXML.Click
         Me.IDX.WriteXml()
     End Sub

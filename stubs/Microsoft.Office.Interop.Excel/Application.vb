@@ -288,6 +288,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Enabled As Boolean = True
     End Class
 
+    ''' <summary>Excel's own AutoRecover folder (under the user's application data), which 004's OpenExcel empties.</summary>
     Public Class AutoRecover
         Public Property Enabled As Boolean = True
         ' Excel's own AutoRecover folder under the user's application data (004's OpenExcel empties it), not the temp folder.
