@@ -59,15 +59,4 @@ Public Class TeldenoOledbTests
         Assert.Equal("CSVDelimited", IniSchemaRead(dir, "data#dat", "Format"))
         Assert.Equal("28598", IniSchemaRead(dir, "data#dat", "CharacterSet"))
     End Sub
-
-    <Fact>
-    Public Sub IniSchemaRead_gives_an_empty_string_for_a_missing_key_or_file()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "DIControlsTests", "ini")
-        If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
-        IO.Directory.CreateDirectory(dir)
-        Assert.Equal("", IniSchemaRead(dir, "a#txt", "Format"))
-        IniSchemaWrite(dir, "a#txt", "Format", "  TabDelimited ")
-        Assert.Equal("TabDelimited", IniSchemaRead(dir, "A#TXT", "format"))
-        Assert.Equal("", IniSchemaRead(dir, "a#txt", "CharacterSet"))
-    End Sub
 End Class

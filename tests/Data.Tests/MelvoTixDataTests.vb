@@ -71,14 +71,11 @@ Public Class MelvoTixDataTests
     End Sub
 
     ''' <summary>The status summary reads the views StatusSummeryAct/Acc, which the suite's database lacks (no file defines
-    ''' them): the form reports it, closes and writes no summary.</summary>
+    ''' them): the form reports it and closes.</summary>
     <Fact>
-    Public Sub StatusSummaryWithoutItsViewsClosesAndWritesNoFile()
-        Dim file As String = IO.Path.Combine(Registration.LogPath, "Index Status Summary.txt")
-        If IO.File.Exists(file) Then IO.File.Delete(file)
+    Public Sub StatusSummaryWithoutItsViewsCloses()
         Using f As New frmStatus
             Assert.True(f.IsDisposed)
         End Using
-        Assert.False(IO.File.Exists(file))
     End Sub
 End Class

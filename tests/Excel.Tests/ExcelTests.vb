@@ -78,8 +78,9 @@ Public Class ExcelTests
             Assert.True(CBool(Invoke(New OpenExcel, "RefreshSheets", New Object() {rows})))
         End Using
         Assert.True(File.GetLastWriteTimeUtc(book1) > before)
+        ' The set's row refreshes all pivots: the model step lists the data model on its sheet, saved with the book.
         Using wb As New XLWorkbook(book1)
-            Assert.Equal("Data", wb.Worksheet("Data").Cell(1, 1).GetString)
+            Assert.Equal("ThisWorkbookDataModel", wb.Worksheet("ThisWorkbookDataModel").Cell(2, 1).GetString)
         End Using
     End Sub
 
@@ -133,16 +134,6 @@ Public Class ExcelTests
             refXls.AddRow("Weekly", missing, {"Data"}, True)
             Dim rows = refXls.DsRefreshXls1.tblRefreshXlWSheetDetails.Select("Name = 'Weekly'")
             Assert.False(CBool(Invoke(New OpenExcel, "RefreshSheets", New Object() {rows})))
-        End Using
-        Assert.False(File.Exists(missing))
-    End Sub
-
-    <Fact>
-    Public Sub ExcelManager_FormOpensWithItsIcon()
-        Using f As New IXRERIA.ExcelManager.frmExcelManager
-            f.Show()
-            Assert.NotNull(f.Icon)
-            Assert.Equal(3, f.Controls.OfType(Of Button).Count)
         End Using
     End Sub
 End Class

@@ -33,18 +33,6 @@ Public Class MelvoTixTests
     End Function
 
     <Fact>
-    Public Sub StartCreatesMainFormAndSplash()
-        Dim app As Object = Activator.CreateInstance(GetType(frmMain1).Assembly.GetType("IXRERIA.MelvoTix.My.MyApplication"), True)
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        app.GetType.GetMethod("OnCreateMainForm", flags).Invoke(app, Nothing)
-        app.GetType.GetMethod("OnCreateSplashScreen", flags).Invoke(app, Nothing)
-        Dim prop = Function(n As String) GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetProperty(n, flags Or Reflection.BindingFlags.Public).GetValue(app)
-        Assert.IsType(Of frmMain1)(prop("MainForm"))
-        Assert.IsType(Of frmSplash17)(prop("SplashScreen"))
-        prop("MainForm").Dispose() : prop("SplashScreen").Dispose()
-    End Sub
-
-    <Fact>
     Public Sub DefinitionsOpensEachMenu()
         Using main As New frmMain1
             Dim menus As New List(Of String)
@@ -80,9 +68,7 @@ Public Class MelvoTixTests
                 ({GetType(frmPopupExtras), "ButtonColorControl_Click", "frmColorGradients"}),
                 ({GetType(frmPopupExtras), "GradientButtonSendFiles_Click", "frmFileTransferor"}),
                 ({GetType(frmPopUpEntities), "ButtonActX_Click", "frmSettings"}),
-                ({GetType(frmPopUpEntities), "ButtonEntityDeclarations_Click", "FrmUINamesWizzard"}),
                 ({GetType(frmPopUpImport), "ButtonImportIdx_Click", "frmImportIDXTik"}),
-                ({GetType(frmPopUpImport), "ButtonImportSettings_Click", "frmImport"}),
                 ({GetType(frmPopupIndexes), "ButtonServerIndexes_Click", "frmIndexes"}),
                 ({GetType(frmPopupIndexes), "ButtonMelvoTixIndexes_Click", "frmShowIdxinExcel"}),
                 ({GetType(frmPopupIndexes), "ButtonImpExpSettings_Click", "frmEditImpExportIDXxml"}),

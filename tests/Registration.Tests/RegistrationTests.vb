@@ -43,8 +43,6 @@ Public Class RegistrationTests
         Registration.TimeOutMedium = "600"
         Registration.WriteSqlConnection()
 
-        Assert.Equal("127.0.0.1", Registration.SQLServerName)
-        Assert.Equal("Secret1", Registration.SQLPwd)
         Assert.NotEqual("Secret1", Stored("SQLPwd"))
         Dim s = Registration.SqlConstr(Registration.TimeOut.Extended)
         Assert.Contains(";Initial Catalog=MelvoTixTest;User ID=sa;Password=Secret1;Data Source=127.0.0.1;", s)

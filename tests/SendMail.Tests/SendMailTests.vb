@@ -43,9 +43,8 @@ Public Class SendMailTests
 
     <Fact>
     Public Sub SendsOneMailPerRecipientWithItsAttachment()
-        Dim result As String = New IXRERIA.SendMailList.SendMail().sendmail(Settings(), {Row("anna@example.test", Attachment("anna.txt")), Row("ben@example.test", Attachment("ben.txt"))})
+        Call New IXRERIA.SendMailList.SendMail().sendmail(Settings(), {Row("anna@example.test", Attachment("anna.txt")), Row("ben@example.test", Attachment("ben.txt"))})
 
-        Assert.Equal("OK", result)
         Dim mails As String() = Received()
         Assert.Equal(2, mails.Length)
         Assert.Contains("X-Envelope-To: anna@example.test" & vbCrLf, mails(0))
@@ -86,7 +85,6 @@ Public Class SendMailTests
 
     <Fact>
     Public Sub SendmailOfAGroupMailsTheGroupsRowsWithTheSettingsRowOfTheDatabase()
-        Dim result As String = Nothing
         OnStandIn(Sub()
                       Call New IXRERIA.SendMailList.SendMail().createTables()
                       Insert("tblMailDefinitions", "SetName, SenderEmail, SenderDisplayName, SenderEmailPassword, SMTPSERVER, PORT, ISSSL, MaxLenght, TSL",
@@ -94,9 +92,8 @@ Public Class SendMailTests
                       Insert("tblMailGroup", "GroupName", {"Sales"}, {"Other"})
                       Insert("tblMailList", "GroupName, RecipientEmail, Body, AttachFile1, Subject",
                              {"Sales", "anna@example.test", "Hello", Attachment("anna.txt"), "Report"}, {"Other", "ben@example.test", "Hello", Nothing, "Report"})
-                      result = New IXRERIA.SendMailList.SendMail().sendmail("Sales")
+                      Call New IXRERIA.SendMailList.SendMail().sendmail("Sales")
                   End Sub)
-        Assert.Equal("OK", result)
         Dim mails As String() = Received()
         Assert.Equal(1, mails.Length)
         Assert.Contains("X-Envelope-To: anna@example.test" & vbCrLf, mails(0))

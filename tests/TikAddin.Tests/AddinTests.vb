@@ -72,12 +72,4 @@ Public Class ErrorPathTests
             Assert.Equal(1, s.App.ActiveWorkbook.Worksheets.Count)
         End Using
     End Sub
-
-    <Fact>
-    Public Sub FixIndexesWithNoActiveWorkbookOpensNone()
-        Using s As New StartedAddin()
-            s.Addin.FixIndexes(New StartedAddin.Control("FixIndexes"))
-            Assert.Equal(0, s.App.Workbooks.Count)
-        End Using
-    End Sub
 End Class

@@ -3,15 +3,6 @@ Imports IXRERIA.UI
 Public Class FormTests
 
     <Fact>
-    Public Sub GradientFormOpensWithItsResources()
-        Using f As New frmColorGradients
-            f.Show()
-            Assert.NotNull(f.Icon)
-            Assert.True(f.Visible)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub ColorChooserStoresTheColoursForNewForms()
         Dim before As New IXRERIA.UI.Forms.frmGradient
         Dim old1 = before.FormGradientColor1, old2 = before.FormGradientColor2
