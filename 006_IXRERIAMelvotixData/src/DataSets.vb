@@ -3,10 +3,11 @@
 ' columns as the designer adapters' table mappings and the callers name them, with the key its FindBy
 ' method reads; a typed getter throws StrongTypingException on DBNull, as the callers expect.
 
-''' <summary>A typed table: columns from "Name:Type|..." (String when no type), primary key from the key names.</summary>
-Public MustInherit Class TypedTable(Of TRow As DataRow)
+''' <summary>A typed table: columns from "Name:Type|..." (String when no type), primary key from the key names.
+''' 011's typed data sets use it too.</summary>
+Public Class TypedTable(Of TRow As DataRow)
     Inherits TypedTableBase(Of TRow)
-    Protected Sub New(ByVal name As String, ByVal schema As String, ByVal ParamArray key As String())
+    Public Sub New(ByVal name As String, ByVal schema As String, ByVal ParamArray key As String())
         TableName = name
         For Each col As String In schema.Split("|"c)
             Dim nameType As String() = col.Split(":"c)

@@ -1,47 +1,6 @@
 ' Written for the build: the typed DataSets dsRunSettings and dsAccXActXObsNames that comOperations
 ' fills are missing from the first commit. Tables, columns and keys come from comOperations' adapter
-' mappings and commands, with only the members that the part calls.
-Imports System.Reflection
-
-''' <summary>
-''' A typed table built from a list of (column name, type) pairs; key names the primary key columns.
-''' </summary>
-Public Class OperationsDataTable(Of TRow As DataRow)
-    Inherits TypedTableBase(Of TRow)
-
-    Public Sub New(ByVal name As String, ByVal key As String(), ParamArray ByVal columns As Object())
-        MyBase.New()
-        TableName = name
-        For i As Integer = 0 To columns.Length - 1 Step 2
-            Me.Columns.Add(CStr(columns(i)), CType(columns(i + 1), Type))
-        Next
-        PrimaryKey = key.Select(Function(k) Me.Columns(k)).ToArray
-    End Sub
-
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return Rows.Count
-        End Get
-    End Property
-
-    Default Public ReadOnly Property Item(ByVal index As Integer) As TRow
-        Get
-            Return CType(Rows(index), TRow)
-        End Get
-    End Property
-
-    Protected Function FindKey(ParamArray ByVal keys As Object()) As TRow
-        Return CType(Rows.Find(keys), TRow)
-    End Function
-
-    Protected Overrides Function NewRowFromBuilder(ByVal builder As DataRowBuilder) As DataRow
-        Return CType(Activator.CreateInstance(GetType(TRow), BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, New Object() {builder}, Nothing), DataRow)
-    End Function
-
-    Protected Overrides Function GetRowType() As Type
-        Return GetType(TRow)
-    End Function
-End Class
+' mappings and commands, with only the members that the part calls; the tables are 006's TypedTable.
 
 ''' <summary>
 ''' The run settings lists of frmOperations: cube sets, import settings and sources, delete sets, refresh
@@ -53,15 +12,15 @@ Public Class dsRunSettings
 
     Public ReadOnly tblCrCCreateCube As New tblCrCCreateCubeDataTable
     Public ReadOnly tblDI_Global As New tblDI_GlobalDataTable
-    Public ReadOnly tblDI_SourceName As New OperationsDataTable(Of tblDI_SourceNameRow)("tblDI_SourceName", {"GlobalName", "SourceName"}, "GlobalName", GetType(String), "SourceName", GetType(String), "ID_SourceType", GetType(Short))
+    Public ReadOnly tblDI_SourceName As New TypedTable(Of tblDI_SourceNameRow)("tblDI_SourceName", "GlobalName|SourceName|ID_SourceType:Int16", "GlobalName", "SourceName")
     Public ReadOnly tblDeleteData As New tblDeleteDataDataTable
-    Public ReadOnly VwRefreshxlsNameList As New OperationsDataTable(Of VwRefreshxlsNameListRow)("VwRefreshxlsNameList", {}, "Name", GetType(String))
-    Public ReadOnly tblRunBatchHeader As New OperationsDataTable(Of tblRunBatchHeaderRow)("tblRunBatchHeader", {"Name"}, "Name", GetType(String))
-    Public ReadOnly tblRefreshPlan As New OperationsDataTable(Of tblRefreshPlanRow)("tblRefreshPlan", {"PageName"}, "PageName", GetType(String), "FolderDestination", GetType(String), "PageNameDestination", GetType(String), "CreateFlatFormat", GetType(Boolean), "Margin", GetType(Byte), "Append", GetType(Boolean))
-    Public ReadOnly tblMailGroup As New OperationsDataTable(Of tblMailGroupRow)("tblMailGroup", {"GroupName"}, "GroupName", GetType(String))
-    Public ReadOnly tblZipXlsHeader As New OperationsDataTable(Of tblZipXlsHeaderRow)("tblZipXlsHeader", {"SetName"}, "SetName", GetType(String))
-    Public ReadOnly tblConvertToPDFHeader As New OperationsDataTable(Of tblConvertToPDFHeaderRow)("tblConvertToPDFHeader", {"SetName"}, "SetName", GetType(String))
-    Public ReadOnly tbltikReports As New OperationsDataTable(Of tbltikReportsRow)("tbltikReports", {"ID"}, "WorkSheet", GetType(String), "ID", GetType(Decimal))
+    Public ReadOnly VwRefreshxlsNameList As New TypedTable(Of VwRefreshxlsNameListRow)("VwRefreshxlsNameList", "Name")
+    Public ReadOnly tblRunBatchHeader As New TypedTable(Of tblRunBatchHeaderRow)("tblRunBatchHeader", "Name", "Name")
+    Public ReadOnly tblRefreshPlan As New TypedTable(Of tblRefreshPlanRow)("tblRefreshPlan", "PageName|FolderDestination|PageNameDestination|CreateFlatFormat:Boolean|Margin:Byte|Append:Boolean", "PageName")
+    Public ReadOnly tblMailGroup As New TypedTable(Of tblMailGroupRow)("tblMailGroup", "GroupName", "GroupName")
+    Public ReadOnly tblZipXlsHeader As New TypedTable(Of tblZipXlsHeaderRow)("tblZipXlsHeader", "SetName", "SetName")
+    Public ReadOnly tblConvertToPDFHeader As New TypedTable(Of tblConvertToPDFHeaderRow)("tblConvertToPDFHeader", "SetName", "SetName")
+    Public ReadOnly tbltikReports As New TypedTable(Of tbltikReportsRow)("tbltikReports", "WorkSheet|ID:Decimal", "ID")
 
     Public Sub New()
         DataSetName = "dsRunSettings"
@@ -73,32 +32,32 @@ Public Class dsRunSettings
     Public Overrides Property SchemaSerializationMode As SchemaSerializationMode = SchemaSerializationMode.IncludeSchema
 
     Public Class tblCrCCreateCubeDataTable
-        Inherits OperationsDataTable(Of tblCrCCreateCubeRow)
+        Inherits TypedTable(Of tblCrCCreateCubeRow)
         Public Sub New()
-            MyBase.New("tblCrCCreateCube", {"SetName"}, "SetName", GetType(String), "Description", GetType(String))
+            MyBase.New("tblCrCCreateCube", "SetName|Description", "SetName")
         End Sub
         Public Function FindBySetName(ByVal SetName As String) As tblCrCCreateCubeRow
-            Return FindKey(SetName)
+            Return FindRow(SetName)
         End Function
     End Class
 
     Public Class tblDI_GlobalDataTable
-        Inherits OperationsDataTable(Of tblDI_GlobalRow)
+        Inherits TypedTable(Of tblDI_GlobalRow)
         Public Sub New()
-            MyBase.New("tblDI_Global", {"GlobalName"}, "GlobalName", GetType(String))
+            MyBase.New("tblDI_Global", "GlobalName", "GlobalName")
         End Sub
         Public Function FindByGlobalName(ByVal GlobalName As String) As tblDI_GlobalRow
-            Return FindKey(GlobalName)
+            Return FindRow(GlobalName)
         End Function
     End Class
 
     Public Class tblDeleteDataDataTable
-        Inherits OperationsDataTable(Of tblDeleteDataRow)
+        Inherits TypedTable(Of tblDeleteDataRow)
         Public Sub New()
-            MyBase.New("tblDeleteData", {"Name"}, "Name", GetType(String))
+            MyBase.New("tblDeleteData", "Name", "Name")
         End Sub
         Public Function FindByName(ByVal Name As String) As tblDeleteDataRow
-            Return FindKey(Name)
+            Return FindRow(Name)
         End Function
     End Class
 
@@ -255,7 +214,7 @@ Public Class dsAccXActXObsNames
 
     Public ReadOnly tblIDXAccX As New tblIDXAccXDataTable
     Public ReadOnly tblIDXActX As New tblIDXActXDataTable
-    Public ReadOnly tblIDXObsName As New OperationsDataTable(Of tblIDXObsNameRow)("tblIDXObsName", {"ID_ActX", "ObsName"}, "ID_ActX", GetType(Short), "ObsName", GetType(String), "ObsFriendlyName", GetType(String))
+    Public ReadOnly tblIDXObsName As New TypedTable(Of tblIDXObsNameRow)("tblIDXObsName", "ID_ActX:Int16|ObsName|ObsFriendlyName", "ID_ActX", "ObsName")
 
     Public Sub New()
         DataSetName = "dsAccXActXObsNames"
@@ -266,22 +225,22 @@ Public Class dsAccXActXObsNames
     Public Overrides Property SchemaSerializationMode As SchemaSerializationMode = SchemaSerializationMode.IncludeSchema
 
     Public Class tblIDXAccXDataTable
-        Inherits OperationsDataTable(Of tblIDXAccXRow)
+        Inherits TypedTable(Of tblIDXAccXRow)
         Public Sub New()
-            MyBase.New("tblIDXAccX", {"ID_AccX"}, "ID_AccX", GetType(Short), "AccXName", GetType(String))
+            MyBase.New("tblIDXAccX", "ID_AccX:Int16|AccXName", "ID_AccX")
         End Sub
         Public Function FindByID_AccX(ByVal ID_AccX As Short) As tblIDXAccXRow
-            Return FindKey(ID_AccX)
+            Return FindRow(ID_AccX)
         End Function
     End Class
 
     Public Class tblIDXActXDataTable
-        Inherits OperationsDataTable(Of tblIDXActXRow)
+        Inherits TypedTable(Of tblIDXActXRow)
         Public Sub New()
-            MyBase.New("tblIDXActX", {"ID_ActX"}, "ID_ActX", GetType(Short), "ActXName", GetType(String))
+            MyBase.New("tblIDXActX", "ID_ActX:Int16|ActXName", "ID_ActX")
         End Sub
         Public Function FindByID_ActX(ByVal ID_ActX As Short) As tblIDXActXRow
-            Return FindKey(ID_ActX)
+            Return FindRow(ID_ActX)
         End Function
     End Class
 

@@ -190,7 +190,7 @@ Public Class WSFileClient
         Try
             FileUploader.Url = _uRL
             With istruct
-                Dim simpDec As New IXRERIA.Encoding.Simple3Des("")
+                Dim simpDec As New IXRERIA.Melvotix.Simple3Des("")
                 simpDec.DecryptText(Me._PassWord)
                 .FileName = Me.DestinationFileName
                 .FileSize = Me.FileSize
