@@ -92,7 +92,7 @@ Class frmSelectFileToZip
                 With it
                     .SetName = insertName
                     .FileName = fileName
-                    ' New entries keep slicers, slicer cache and model by default. The same
+                    ' New entries have slicers, slicer cache and model removed by default. The same
                     ' defaults are used in Add file.
                     .Slicers = True
                     .SlicersCash = True

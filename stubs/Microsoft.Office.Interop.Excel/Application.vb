@@ -23,6 +23,11 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property Requests As New List(Of String)
         Friend Sub Record(what As String)
             Requests.Add(what)
+            Trace.WriteLine("Excel stand-in: " & what)
+        End Sub
+        ''' <summary>The PDF/XPS export of a workbook, sheet or range is Excel's own: recorded only, with its pages.</summary>
+        Friend Sub RecordExport(what As String, Type As Object, Filename As Object, From As Object, [To] As Object)
+            Record("ExportAsFixedFormat " & CStr(Type) & " " & CStr(Filename) & " " & what & If(From Is Nothing, "", " pages " & CStr(From) & "-" & CStr([To])))
         End Sub
 
         Public ReadOnly Property Workbooks As Workbooks

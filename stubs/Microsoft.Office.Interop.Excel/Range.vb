@@ -128,6 +128,11 @@ Namespace Microsoft.Office.Interop.Excel
                 Return ws.Application
             End Get
         End Property
+        Public Sub ExportAsFixedFormat(Type As Object, Optional Filename As Object = Nothing, Optional Quality As Object = Nothing,
+                                       Optional IncludeDocProperties As Object = Nothing, Optional IgnorePrintAreas As Object = Nothing,
+                                       Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional OpenAfterPublish As Object = Nothing)
+            Application.RecordExport("range " & Address(), Type, Filename, From, [To])
+        End Sub
         Public ReadOnly Property Row As Integer
             Get
                 Return Row1

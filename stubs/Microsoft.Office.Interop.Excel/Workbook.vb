@@ -329,11 +329,10 @@ Namespace Microsoft.Office.Interop.Excel
             IO.File.WriteAllBytes(target, ms.ToArray())
         End Sub
 
-        ''' <summary>The PDF/XPS export is Excel's own: recorded only.</summary>
         Public Sub ExportAsFixedFormat(Type As Object, Optional Filename As Object = Nothing, Optional Quality As Object = Nothing,
                                        Optional IncludeDocProperties As Object = Nothing, Optional IgnorePrintAreas As Object = Nothing,
                                        Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional OpenAfterPublish As Object = Nothing)
-            app.Record("ExportAsFixedFormat " & CStr(Type) & " " & CStr(Filename))
+            app.RecordExport("workbook " & Name, Type, Filename, From, [To])
         End Sub
 
         Public Sub Close(Optional SaveChanges As Object = Nothing, Optional Filename As Object = Nothing, Optional RouteWorkbook As Object = Nothing) Implements _Workbook.Close

@@ -172,6 +172,11 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub Calculate()
             Application.Record("Calculate " & Name)
         End Sub
+        Public Sub ExportAsFixedFormat(Type As Object, Optional Filename As Object = Nothing, Optional Quality As Object = Nothing,
+                                       Optional IncludeDocProperties As Object = Nothing, Optional IgnorePrintAreas As Object = Nothing,
+                                       Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional OpenAfterPublish As Object = Nothing)
+            Application.RecordExport("sheet " & Name, Type, Filename, From, [To])
+        End Sub
         Public Sub Unprotect(Optional Password As Object = Nothing)
             Sheet.Unprotect()
         End Sub

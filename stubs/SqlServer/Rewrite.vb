@@ -443,7 +443,8 @@ Module Rewrite
     End Sub
 
     ''' <summary>A column definition: its type unquoted, (max) as (-1), text compared ignoring case (the CI
-    ''' collation), IDENTITY as INTEGER PRIMARY KEY AUTOINCREMENT (identity gets the column's name).</summary>
+    ''' collation), IDENTITY as INTEGER PRIMARY KEY AUTOINCREMENT (identity gets the column's name), its T-SQL type
+    ''' kept in a comment after INTEGER (Store answers it).</summary>
     Private Function ColumnDef(def As List(Of Tok), ByRef identity As String) As List(Of Tok)
         If def.Count < 2 OrElse Not def(1).IsName() OrElse def(1).Word = "AS" Then Return def
         Dim r As New List(Of Tok) From {def(0), New Tok With {.Kind = "w"c, .Text = def(1).Text.ToLowerInvariant()}}
@@ -456,6 +457,7 @@ Module Rewrite
             j = e + 1
             r(2).Space = False
         End If
+        Dim type As String = String.Concat(r.Skip(1).Select(Function(k) k.Text))
         Dim isIdentity As Boolean = False
         While j < def.Count
             If def(j).Word = "IDENTITY" Then
@@ -472,7 +474,7 @@ Module Rewrite
         If isIdentity Then
             identity = def(0).Text
             r.RemoveRange(1, r.Count - 1) ' the type and the rest: NOT NULL and a default go too
-            r.AddRange({Tok.Make("w"c, "INTEGER"), Tok.Make("w"c, "PRIMARY"), Tok.Make("w"c, "KEY"), Tok.Make("w"c, "AUTOINCREMENT")})
+            r.AddRange({Tok.Make("w"c, "INTEGER"), Tok.Make("w"c, "/*" & type & "*/"), Tok.Make("w"c, "PRIMARY"), Tok.Make("w"c, "KEY"), Tok.Make("w"c, "AUTOINCREMENT")})
         ElseIf CharTypes.Contains(r(1).Text) Then
             r.AddRange({Tok.Make("w"c, "COLLATE"), Tok.Make("w"c, "NOCASE")})
         End If

@@ -220,6 +220,14 @@ Class Session
     End Sub
 
     ''' <summary>The first value of a query on the current connection (for the catalog's functions); Nothing for none.</summary>
+    ''' <summary>The T-SQL type of an identity column, kept in a comment of its table's definition (Rewrite.vb); INTEGER
+    ''' for a table made before it was kept.</summary>
+    Private Function IdentityType(table As String, column As String) As String
+        Dim m As Match = Regex.Match(If(CStr(Scalar("SELECT sql FROM sqlite_master WHERE name = @p0", table)), ""),
+                                     "[""\s(,]" & Regex.Escape(column) & "[""]?\s+INTEGER\s*/\*(.+?)\*/", RegexOptions.IgnoreCase)
+        Return If(m.Success, m.Groups(1).Value, "INTEGER")
+    End Function
+
     Function Scalar(sql As String, ParamArray values As Object()) As Object
         Using cmd As New SqliteCommand(sql, Con)
             For i As Integer = 0 To values.Length - 1
@@ -386,8 +394,9 @@ Class Session
                 Dim cols As New List(Of TdsValue.Column)
                 For i As Integer = 0 To names.Count - 1
                     Dim n As Integer = i
-                    Dim c As TdsValue.Column = If(TdsValue.Declared(names(i), decls(i)), TdsValue.FromValues(names(i), rows.Select(Function(v) v(n))))
                     Dim info As DataRow = schema.Rows(i)
+                    If TypeOf info("IsAutoIncrement") Is Boolean AndAlso CBool(info("IsAutoIncrement")) Then decls(i) = IdentityType(CStr(info("BaseTableName")), CStr(info("BaseColumnName")))
+                    Dim c As TdsValue.Column = If(TdsValue.Declared(names(i), decls(i)), TdsValue.FromValues(names(i), rows.Select(Function(v) v(n))))
                     c.Nullable = Not (TypeOf info("AllowDBNull") Is Boolean) OrElse CBool(info("AllowDBNull")) OrElse
                         rows.Any(Function(v) v(n) Is Nothing OrElse TypeOf v(n) Is DBNull)
                     c.Identity = TypeOf info("IsAutoIncrement") Is Boolean AndAlso CBool(info("IsAutoIncrement"))
