@@ -57,7 +57,7 @@ Public Class ZipXlsTests
         Return file
     End Function
 
-    ''' <summary>Each remaining part of the package with what it holds: its XML, or its relationships' targets.</summary>
+    ''' <summary>Each file of the workbook's zip (parts, relationships, [Content_Types].xml) with its text.</summary>
     Private Shared Function Parts(ByVal file As String) As Dictionary(Of String, String)
         Using zip = IO.Compression.ZipFile.OpenRead(file)
             Return zip.Entries.ToDictionary(Function(e) "/" & e.FullName, Function(e)
