@@ -91,10 +91,13 @@ Namespace Microsoft.Office.Interop.Excel
                 Return ws.Sheet.Range(Row1, Col1, Row2, Col2)
             End Get
         End Property
-        ''' <summary>The range's style; for the whole sheet the sheet's own, which every cell takes (not cell by cell).</summary>
+        ''' <summary>The range's style; for the whole sheet the sheet's own, for whole columns (or rows, short of the end of
+        ''' the sheet) theirs, which every cell takes (not cell by cell).</summary>
         Private ReadOnly Property WholeStyle As IXLStyle
             Get
                 If Row1 = 1 AndAlso Col1 = 1 AndAlso Row2 = MaxRows AndAlso Col2 = MaxColumns Then Return ws.Sheet.Style
+                If Row1 = 1 AndAlso Row2 = MaxRows Then Return ws.Sheet.Columns(Col1, Col2).Style
+                If Col1 = 1 AndAlso Col2 = MaxColumns AndAlso Row2 < MaxRows Then Return ws.Sheet.Rows(Row1, Row2).Style
                 Return XL.Style
             End Get
         End Property
@@ -286,7 +289,7 @@ Namespace Microsoft.Office.Interop.Excel
                                          Optional RelativeTo As Object = Nothing) As String
             Get
                 If areaList IsNot Nothing Then Return String.Join(",", areaList.Select(Function(a) a.Address(RowAbsolute, ColumnAbsolute, ReferenceStyle)))
-                Dim ra = RowAbsolute Is Nothing OrElse CBool(RowAbsolute), ca = ColumnAbsolute Is Nothing OrElse CBool(ColumnAbsolute)
+                Dim ra = Not Given(RowAbsolute) OrElse CBool(RowAbsolute), ca = Not Given(ColumnAbsolute) OrElse CBool(ColumnAbsolute)
                 Dim one = Function(r As Integer, c As Integer) If(ca, "$", "") & ColumnLetters(c) & If(ra, "$", "") & r
                 Dim text As String
                 If Row1 = 1 AndAlso Row2 = MaxRows AndAlso (mode = Kind.Columns OrElse Col1 <> 1 OrElse Col2 <> MaxColumns) Then
@@ -298,10 +301,14 @@ Namespace Microsoft.Office.Interop.Excel
                 Else
                     text = one(Row1, Col1) & ":" & one(Row2, Col2)
                 End If
-                If External IsNot Nothing AndAlso CBool(External) Then text = "[" & ws.Parent.Name & "]" & ws.Name & "!" & text
+                If Given(External) AndAlso CBool(External) Then text = "[" & ws.Parent.Name & "]" & ws.Name & "!" & text
                 Return text
             End Get
         End Property
+        ''' <summary>True when an optional argument was passed: not left out, nor Type.Missing as the interop callers pass it.</summary>
+        Friend Shared Function Given(arg As Object) As Boolean
+            Return arg IsNot Nothing AndAlso Not TypeOf arg Is System.Reflection.Missing
+        End Function
         Public ReadOnly Property AddressLocal(Optional RowAbsolute As Object = Nothing, Optional ColumnAbsolute As Object = Nothing,
                                               Optional ReferenceStyle As XlReferenceStyle = XlReferenceStyle.xlA1) As String
             Get
@@ -440,7 +447,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.FirstCell().Style.NumberFormat.Format
             End Get
             Set(value As Object)
-                XL.Style.NumberFormat.Format = CStr(value)
+                WholeStyle.NumberFormat.Format = CStr(value)
                 ws.Parent.Saved = False
             End Set
         End Property
@@ -455,10 +462,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 Select Case Convert.ToInt32(value)
-                    Case XlHAlign.xlHAlignCenter : XL.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Center
-                    Case XlHAlign.xlHAlignRight : XL.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Right
-                    Case XlHAlign.xlHAlignLeft : XL.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Left
-                    Case Else : XL.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.General
+                    Case XlHAlign.xlHAlignCenter : WholeStyle.Alignment.Horizontal = XLAlignmentHorizontalValues.Center
+                    Case XlHAlign.xlHAlignRight : WholeStyle.Alignment.Horizontal = XLAlignmentHorizontalValues.Right
+                    Case XlHAlign.xlHAlignLeft : WholeStyle.Alignment.Horizontal = XLAlignmentHorizontalValues.Left
+                    Case Else : WholeStyle.Alignment.Horizontal = XLAlignmentHorizontalValues.General
                 End Select
             End Set
         End Property
@@ -472,9 +479,9 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 Select Case Convert.ToInt32(value)
-                    Case XlVAlign.xlVAlignTop : XL.Style.Alignment.Vertical = XLAlignmentVerticalValues.Top
-                    Case XlVAlign.xlVAlignCenter : XL.Style.Alignment.Vertical = XLAlignmentVerticalValues.Center
-                    Case Else : XL.Style.Alignment.Vertical = XLAlignmentVerticalValues.Bottom
+                    Case XlVAlign.xlVAlignTop : WholeStyle.Alignment.Vertical = XLAlignmentVerticalValues.Top
+                    Case XlVAlign.xlVAlignCenter : WholeStyle.Alignment.Vertical = XLAlignmentVerticalValues.Center
+                    Case Else : WholeStyle.Alignment.Vertical = XLAlignmentVerticalValues.Bottom
                 End Select
             End Set
         End Property
@@ -483,7 +490,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.FirstCell().Style.Alignment.WrapText
             End Get
             Set(value As Object)
-                XL.Style.Alignment.WrapText = CBool(value)
+                WholeStyle.Alignment.WrapText = CBool(value)
             End Set
         End Property
         Public Property ShrinkToFit As Object
@@ -491,7 +498,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.FirstCell().Style.Alignment.ShrinkToFit
             End Get
             Set(value As Object)
-                XL.Style.Alignment.ShrinkToFit = CBool(value)
+                WholeStyle.Alignment.ShrinkToFit = CBool(value)
             End Set
         End Property
         Public Property ReadingOrder As Integer = -5002
@@ -530,22 +537,44 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
         Public Property Hidden As Object
             Get
-                If mode = Kind.Columns Then Return ws.Sheet.Column(Col1).IsHidden
-                Return ws.Sheet.Row(Row1).IsHidden
+                If mode = Kind.Columns Then Return (ws.ColumnsHiddenFrom > 0 AndAlso Col1 >= ws.ColumnsHiddenFrom) OrElse ws.Sheet.Column(Col1).IsHidden
+                Return (ws.RowsHiddenFrom > 0 AndAlso Row1 >= ws.RowsHiddenFrom) OrElse ws.Sheet.Row(Row1).IsHidden
             End Get
             Set(value As Object)
-                If mode = Kind.Columns Then
-                    If CBool(value) Then ws.Sheet.Columns(Col1, Col2).Hide() Else ws.Sheet.Columns(Col1, Col2).Unhide()
+                Dim cols = mode = Kind.Columns
+                Dim first = If(cols, Col1, Row1), last = If(cols, Col2, Row2), sheetEnd = If(cols, MaxColumns, MaxRows)
+                Dim hiddenFrom = If(cols, ws.ColumnsHiddenFrom, ws.RowsHiddenFrom)
+                Dim hideLines As Action(Of Integer, Integer) = Sub(a, b)
+                                                                   If cols Then ws.Sheet.Columns(a, b).Hide() Else ws.Sheet.Rows(a, b).Hide()
+                                                               End Sub
+                If CBool(value) AndAlso last = sheetEnd Then
+                    ' Rows (or columns) to the end of the sheet stay one range: those in use are hidden and the sheet
+                    ' keeps the rest as hidden from the one after them (ClosedXML would make each one; the saved file
+                    ' doesn't hide those).
+                    Dim used = If(cols, If(ws.Sheet.LastColumnUsed(XLCellsUsedOptions.All)?.ColumnNumber(), 0), If(ws.Sheet.LastRowUsed(XLCellsUsedOptions.All)?.RowNumber(), 0))
+                    Dim inUse = Math.Max(used, first - 1)
+                    If inUse >= first Then hideLines(first, inUse)
+                    hiddenFrom = If(hiddenFrom > 0, Math.Min(hiddenFrom, inUse + 1), inUse + 1)
+                ElseIf CBool(value) Then
+                    hideLines(first, last)
                 Else
-                    If CBool(value) Then
-                        ws.Sheet.Rows(Row1, Row2).Hide()
+                    If hiddenFrom > 0 AndAlso last >= hiddenFrom Then
+                        ' Those of the hidden end before this range stay hidden, one by one.
+                        If first > hiddenFrom Then hideLines(hiddenFrom, first - 1)
+                        hiddenFrom = If(last = sheetEnd, 0, last + 1)
+                    End If
+                    ' Only rows and columns that exist can be hidden: unhiding the others changes nothing.
+                    If cols Then
+                        For Each c In ws.Sheet.Columns().Where(Function(x) x.ColumnNumber >= first AndAlso x.ColumnNumber <= last).ToList()
+                            c.Unhide()
+                        Next
                     Else
-                        ' Only rows that exist can be hidden: unhiding the others changes nothing.
-                        For Each r In ws.Sheet.Rows().Where(Function(x) x.RowNumber >= Row1 AndAlso x.RowNumber <= Row2).ToList()
+                        For Each r In ws.Sheet.Rows().Where(Function(x) x.RowNumber >= first AndAlso x.RowNumber <= last).ToList()
                             r.Unhide()
                         Next
                     End If
                 End If
+                If cols Then ws.ColumnsHiddenFrom = hiddenFrom Else ws.RowsHiddenFrom = hiddenFrom
             End Set
         End Property
         Public Function AutoFit() As Object

@@ -65,6 +65,17 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
         Public ReadOnly Property PageSetup As PageSetup
+        ''' <summary>The first of the hidden rows (columns) that run to the end of the sheet (0: none).</summary>
+        Friend RowsHiddenFrom, ColumnsHiddenFrom As Integer
+        ''' <summary>The sheet shown from right to left (kept in the file's sheet view).</summary>
+        Public Property DisplayRightToLeft As Boolean
+            Get
+                Return Sheet.RightToLeft
+            End Get
+            Set(value As Boolean)
+                Sheet.RightToLeft = value
+            End Set
+        End Property
         Public ReadOnly Property Names As Names
             Get
                 Return wb.Names
@@ -118,7 +129,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range
             Get
-                If Cell2 IsNot Nothing Then
+                If Global.Microsoft.Office.Interop.Excel.Range.Given(Cell2) Then
                     Dim a = ToRange(Cell1), b = ToRange(Cell2)
                     Return New Range(Me, Math.Min(a.Row, b.Row), Math.Min(a.Column, b.Column), Math.Max(a.LastRow, b.LastRow), Math.Max(a.LastColumn, b.LastColumn))
                 End If

@@ -28,6 +28,7 @@ Namespace Xceed.Grid
         Private m_filling As Boolean
         Private m_lastRow As DataRow
         Private m_lastColumn As Column
+        Private ReadOnly m_generated As New HashSet(Of Column)
 
         Public Event CurrentCellChanged As EventHandler
         Public Event CurrentColumnChanged As EventHandler
@@ -234,7 +235,15 @@ Namespace Xceed.Grid
                 End Try
             End If
             If m_list IsNot Nothing Then
-                For Each pd As PropertyDescriptor In ListBindingHelper.GetListItemProperties(m_list)
+                ' A new source replaces the columns made for an earlier source's fields that it lacks.
+                Dim fields As PropertyDescriptorCollection = ListBindingHelper.GetListItemProperties(m_list)
+                For Each col As Column In m_generated.Where(Function(c) fields.Find(c.FieldName, True) Is Nothing).ToList()
+                    m_generated.Remove(col)
+                    Columns.Remove(col)
+                    SortedColumns.Remove(col)
+                    If m_template IsNot Nothing Then m_template.Cells.Remove(m_template.Cells(col))
+                Next
+                For Each pd As PropertyDescriptor In fields
                     If GetType(IList).IsAssignableFrom(pd.PropertyType) Then Continue For
                     Dim col As Column = Columns(pd.Name)
                     If col Is Nothing Then
@@ -250,6 +259,7 @@ Namespace Xceed.Grid
                         col = New DataBoundColumn(pd.Name)
                         col.GridControl = Me
                         Columns.Insert(Columns.Count, col)
+                        m_generated.Add(col)
                     End If
                     col.DataType = If(Nullable.GetUnderlyingType(pd.PropertyType), pd.PropertyType)
                 Next

@@ -58,6 +58,11 @@ Namespace Xceed.SmartUI
             End Try
         End Sub
 
+        ''' <summary>The item that Items.Add(text) adds to the control.</summary>
+        Protected Friend Overridable Function NewItem(ByVal text As String) As SmartItem
+            Return New SmartItem(text)
+        End Function
+
         Protected MustOverride Sub BuildView()
         Protected Overridable Sub ShowSelection()
         End Sub
@@ -116,6 +121,9 @@ Namespace Xceed.SmartUI.Controls.TreeView
             MyBase.New(text, imageIndex)
         End Sub
         Public Property ItemsImageList As ImageList
+        Protected Friend Overrides Function NewItem(ByVal text As String) As SmartItem
+            Return New Node(text)
+        End Function
     End Class
 
     ''' <summary>A tree of nodes, shown in a TreeView.</summary>
@@ -132,6 +140,10 @@ Namespace Xceed.SmartUI.Controls.TreeView
             MyBase.New(container)
             Controls.Add(m_tree)
         End Sub
+
+        Protected Friend Overrides Function NewItem(ByVal text As String) As SmartItem
+            Return New Node(text)
+        End Function
 
         Public Property ShowPlusMinus As Boolean
             Get
@@ -258,37 +270,67 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
         Inherits SmartControl
         Private ReadOnly m_panel As New FlowLayoutPanel() With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .AutoScroll = True}
 
+        ' The pane stands docked at the left unless the designer sets another Dock.
         Public Sub New()
+            Dock = DockStyle.Left
             Controls.Add(m_panel)
         End Sub
         Public Sub New(ByVal container As IContainer)
             MyBase.New(container)
+            Dock = DockStyle.Left
             Controls.Add(m_panel)
         End Sub
 
+        ''' <summary>Shows the entries again. A combo box keeps its own control, which stays in place, as the real pane
+        ''' only repaints (a new one under the mouse would raise MouseEnter again); the other entries are made anew.</summary>
         Protected Overrides Sub BuildView()
             m_panel.SuspendLayout()
-            m_panel.Controls.Clear()
+            Dim shown As New List(Of Control)
             For Each it As SmartItem In Items
-                AddEntry(it, 0)
+                AddEntry(it, 0, shown)
+            Next
+            For Each c As Control In m_panel.Controls.Cast(Of Control)().ToList()
+                If shown.Contains(c) Then Continue For
+                m_panel.Controls.Remove(c)
+                If Not m_hosts.ContainsValue(c) Then c.Dispose()
+            Next
+            For i As Integer = 0 To shown.Count - 1
+                If shown(i).Parent IsNot m_panel Then m_panel.Controls.Add(shown(i))
+                m_panel.Controls.SetChildIndex(shown(i), i)
             Next
             m_panel.ResumeLayout()
         End Sub
 
-        Private Sub AddEntry(ByVal it As SmartItem, ByVal depth As Integer)
+        Private ReadOnly m_hosts As New Dictionary(Of SmartItem, Control)
+
+        Private Sub AddEntry(ByVal it As SmartItem, ByVal depth As Integer, ByVal shown As List(Of Control))
             If Not it.Visible Then Return
             Dim combo As Controls.ToolBar.ComboBoxTool = TryCast(it, Controls.ToolBar.ComboBoxTool)
             If combo IsNot Nothing Then
-                Dim host As New ToolStrip() With {.GripStyle = ToolStripGripStyle.Hidden, .Dock = DockStyle.None, .Margin = New Padding(4 + depth * 12, 2, 4, 2)}
-                host.Items.Add(combo.CreateStripItem())
-                m_panel.Controls.Add(host)
+                Dim host As Control = Nothing
+                If m_hosts.TryGetValue(combo, host) Then
+                    combo.FillCombo()
+                Else
+                    Dim strip As New ToolStrip() With {.GripStyle = ToolStripGripStyle.Hidden, .Dock = DockStyle.None}
+                    strip.Items.Add(combo.CreateStripItem())
+                    host = strip
+                    m_hosts(combo) = host
+                End If
+                host.Margin = New Padding(4 + depth * 12, 2, 4, 2)
+                shown.Add(host)
                 Return
             End If
-            Dim link As New LinkLabel() With {.Text = it.Text, .AutoSize = True, .Tag = it, .Enabled = it.Enabled, .Image = ItemImage(it),
-                                             .ImageAlign = ContentAlignment.MiddleLeft, .Margin = New Padding(4 + depth * 12, 2, 4, 2)}
-            If link.Image IsNot Nothing Then
-                link.Padding = New Padding(link.Image.Width + 2, 0, 0, 0)
+            Dim link As New LinkLabel() With {.Text = it.Text, .AutoSize = True, .Tag = it, .Enabled = it.Enabled, .Margin = New Padding(0)}
+            Dim entry As Control = link
+            Dim image As Image = ItemImage(it)
+            If image IsNot Nothing Then
+                ' The image stands beside the link, not in it: Mono's LinkLabel draws its text under its image and
+                ' takes clicks only past the text's padding.
+                entry = New FlowLayoutPanel() With {.AutoSize = True, .WrapContents = False}
+                entry.Controls.Add(New PictureBox() With {.Image = image, .SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(0, 0, 2, 0)})
+                entry.Controls.Add(link)
             End If
+            entry.Margin = New Padding(4 + depth * 12, 2, 4, 2)
             If it.Items.Count > 0 OrElse TypeOf it Is Group Then
                 link.Font = If(it.Font, New Font(Font, FontStyle.Bold))
                 link.LinkBehavior = LinkBehavior.NeverUnderline
@@ -297,9 +339,9 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
             End If
             Dim item As SmartItem = it
             AddHandler link.LinkClicked, Sub() item.DoClick()
-            m_panel.Controls.Add(link)
+            shown.Add(entry)
             For Each child As SmartItem In it.Items
-                AddEntry(child, depth + 1)
+                AddEntry(child, depth + 1, shown)
             Next
         End Sub
     End Class
@@ -341,6 +383,12 @@ Namespace Xceed.SmartUI.Controls.ToolBar
         Public Sub New(ByVal text As String)
             MyBase.New(text)
         End Sub
+        ''' <summary>A click on the item selects it in its combo box first.</summary>
+        Protected Friend Overrides Sub OnClick(ByVal e As SmartItemClickEventArgs)
+            Dim tool As ComboBoxTool = TryCast(ParentItem, ComboBoxTool)
+            If tool IsNot Nothing AndAlso Enabled Then tool.SelectedItem = Me
+            MyBase.OnClick(e)
+        End Sub
     End Class
 
     ''' <summary>A drop-down list of ComboBoxItems on a toolbar, shown as a ToolStripComboBox.</summary>
@@ -348,6 +396,7 @@ Namespace Xceed.SmartUI.Controls.ToolBar
         Inherits Tool
         Private m_selected As SmartItem
         Private m_combo As ToolStripComboBox
+        Private m_mouseIn As Boolean
         Public Event SelectedItemChanged As EventHandler
         Public Event KeyDown As KeyEventHandler
         Public Event KeyPress As KeyPressEventHandler
@@ -360,6 +409,10 @@ Namespace Xceed.SmartUI.Controls.ToolBar
         End Sub
 
         Public Property Width As Integer = 120
+
+        Protected Friend Overrides Function NewItem(ByVal text As String) As SmartItem
+            Return New ComboBoxItem(text)
+        End Function
 
         Public Property SelectedItem As SmartItem
             Get
@@ -374,16 +427,22 @@ Namespace Xceed.SmartUI.Controls.ToolBar
             End Set
         End Property
 
+        ''' <summary>Shows the items and the selected one in the combo box.</summary>
+        Friend Sub FillCombo()
+            m_combo.Items.Clear()
+            For Each it As SmartItem In Items
+                m_combo.Items.Add(it)
+            Next
+            If m_selected IsNot Nothing Then m_combo.SelectedIndex = Items.IndexOf(m_selected)
+        End Sub
+
         Public Sub ResetText()
             Text = ""
         End Sub
 
         Friend Function CreateStripItem() As ToolStripItem
             m_combo = New ToolStripComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = Width, .Tag = Me}
-            For Each it As SmartItem In Items
-                m_combo.Items.Add(it)
-            Next
-            If m_selected IsNot Nothing Then m_combo.SelectedIndex = Items.IndexOf(m_selected)
+            FillCombo()
             AddHandler m_combo.SelectedIndexChanged, Sub()
                                                          Dim i As Integer = m_combo.SelectedIndex
                                                          If i >= 0 AndAlso i < Items.Count AndAlso Items(i) IsNot m_selected Then
@@ -393,7 +452,17 @@ Namespace Xceed.SmartUI.Controls.ToolBar
                                                      End Sub
             AddHandler m_combo.KeyDown, Sub(s, e) RaiseEvent KeyDown(Me, e)
             AddHandler m_combo.KeyPress, Sub(s, e) RaiseEvent KeyPress(Me, e)
-            AddHandler m_combo.MouseEnter, Sub(s, e) RaiseEvent MouseEnter(Me, e)
+            ' MouseEnter comes once, when the mouse comes in: Mono raises it again each time the pane lays the combo box
+            ' out anew under the mouse, and leaves it while the mouse is still over it.
+            AddHandler m_combo.MouseEnter, Sub(s, e)
+                                               If m_mouseIn Then Return
+                                               m_mouseIn = True
+                                               RaiseEvent MouseEnter(Me, e)
+                                           End Sub
+            AddHandler m_combo.MouseLeave, Sub()
+                                               Dim c As ComboBox = m_combo.ComboBox
+                                               m_mouseIn = c.IsHandleCreated AndAlso c.RectangleToScreen(c.ClientRectangle).Contains(Cursor.Position)
+                                           End Sub
             Return m_combo
         End Function
     End Class

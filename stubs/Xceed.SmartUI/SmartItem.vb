@@ -77,6 +77,7 @@ Namespace Xceed.SmartUI
                 Return m_text
             End Get
             Set(ByVal value As String)
+                If If(value, "") = m_text Then Return
                 m_text = If(value, "")
                 Changed()
             End Set
@@ -86,6 +87,7 @@ Namespace Xceed.SmartUI
                 Return m_visible
             End Get
             Set(ByVal value As Boolean)
+                If value = m_visible Then Return
                 m_visible = value
                 Changed()
             End Set
@@ -95,6 +97,7 @@ Namespace Xceed.SmartUI
                 Return m_enabled
             End Get
             Set(ByVal value As Boolean)
+                If value = m_enabled Then Return
                 m_enabled = value
                 Changed()
             End Set
@@ -104,6 +107,7 @@ Namespace Xceed.SmartUI
                 Return m_expanded
             End Get
             Set(ByVal value As Boolean)
+                If value = m_expanded Then Return
                 m_expanded = value
                 Changed()
             End Set
@@ -113,6 +117,7 @@ Namespace Xceed.SmartUI
                 Return m_image
             End Get
             Set(ByVal value As Image)
+                If value Is m_image Then Return
                 m_image = value
                 Changed()
             End Set
@@ -122,6 +127,7 @@ Namespace Xceed.SmartUI
                 Return m_imageIndex
             End Get
             Set(ByVal value As Integer)
+                If value = m_imageIndex Then Return
                 m_imageIndex = value
                 Changed()
             End Set
@@ -186,6 +192,11 @@ Namespace Xceed.SmartUI
             If c IsNot Nothing Then c.SelectedItem = Me
         End Sub
 
+        ''' <summary>The item that Items.Add(text) adds to this item.</summary>
+        Protected Friend Overridable Function NewItem(ByVal text As String) As SmartItem
+            Return New SmartItem(text)
+        End Function
+
         Public Sub Refresh()
             Changed()
         End Sub
@@ -222,9 +233,11 @@ Namespace Xceed.SmartUI
             Changed()
             Return Count - 1
         End Function
-        ''' <summary>Adds an item with this text.</summary>
-        Public Shadows Function Add(ByVal text As String) As Integer
-            Return Add(New SmartItem(text))
+        ''' <summary>Adds an item with this text, of the kind that its parent holds (a tree's nodes are Nodes).</summary>
+        Public Shadows Function Add(ByVal text As String) As SmartItem
+            Dim item As SmartItem = If(m_parent IsNot Nothing, m_parent.NewItem(text), If(m_control IsNot Nothing, m_control.NewItem(text), New SmartItem(text)))
+            Add(item)
+            Return item
         End Function
         Public Shadows Sub AddRange(ByVal items As Object())
             For Each it As SmartItem In items
