@@ -43,8 +43,20 @@ start_servers() {
   return 1
 }
 
+# start_filetransfer: the file-transfer stand-in (stubs/FileTransferService, 035's Send Logs) on
+# 127.0.0.1:${IXRERIA_FILETRANSFER_PORT:-8740}, for start.sh (the tests start their own).
+FILETRANSFER_EXE=stubs/FileTransferService/bin/Release/FileTransferService.exe
+_filetransfer_pid=""
+start_filetransfer() {
+  _port_answers "${IXRERIA_FILETRANSFER_PORT:-8740}" && return 0
+  [ -f "$FILETRANSFER_EXE" ] || dotnet build stubs/FileTransferService/FileTransferService.vbproj -c Release -nologo -v q -clp:ErrorsOnly >&2
+  mono "$FILETRANSFER_EXE" >>/tmp/ixreria-filetransfer.out 2>&1 &
+  _filetransfer_pid=$!
+}
+
 stop_servers() {
   if [ -n "$_smtp_pid" ]; then kill "$_smtp_pid" 2>/dev/null; wait "$_smtp_pid" 2>/dev/null; _smtp_pid=""; fi
+  if [ -n "$_filetransfer_pid" ]; then kill "$_filetransfer_pid" 2>/dev/null; wait "$_filetransfer_pid" 2>/dev/null; _filetransfer_pid=""; fi
   if [ -n "$_sqlserver_pid" ]; then
     kill "$_sqlserver_pid" 2>/dev/null
     wait "$_sqlserver_pid" 2>/dev/null
@@ -60,13 +72,21 @@ run_sqlserver() {
 
 # seed_settings: points the suite's own SQL Server settings (029's Registration, Mono's registry under
 # HKCU\Software\IXRERIA\MelvoTix 17\SqlServer) at the stand-in, with a SQL login, and gives the TIK add-in its work
-# folder (HKCU\Software\IXRERIA\MelvoTix 17\MDBPath, ~/IXRERIA/Tik; without it the add-in writes the value through
-# advapi32, which Mono lacks), for each value that is empty.
+# folder (HKCU\Software\IXRERIA\MelvoTix 17\MDBPath, ~/IXRERIA/Tik; without it the add-in takes its own folder), for
+# each value that is empty. Beside them go the values that an installer writes: InstallPath (the programs' folder, 003's
+# output), InstallVersion (Major.Minor.Build of 003's assembly), xlTargetVersion (the Excel stand-in's major version)
+# and LocaleXlApp (the machine's culture, as Mono takes it from LC_ALL or LANG: C and POSIX give the invariant culture).
 seed_settings() {
   local server=127.0.0.1 key="$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17"
+  local programs="$PWD/003_IXRERIAMelvoTix/src/bin/Release/" version excel locale="${LC_ALL:-${LANG:-}}"
   [ "$SQLSERVER_PORT" = 1433 ] || server="127.0.0.1,$SQLSERVER_PORT"
+  version=$(monodis --assembly "$programs/IXRERIA.MelvoTix.17.exe" 2>/dev/null | awk '/^Version:/ { split($2, v, "."); print v[1] "." v[2] "." v[3] }')
+  excel=$(sed -n 's/.* Version As String = "\([0-9]*\)\..*/\1/p' stubs/Microsoft.Office.Interop.Excel/Application.vb)
+  locale=${locale%%[.@]*}; [ "$locale" = C ] || [ "$locale" = POSIX ] && locale=
   mkdir -p "$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
+  _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" xlTargetVersion="$excel" \
+    LocaleXlApp="${locale/_/-}"
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"
