@@ -33,10 +33,9 @@ Public Class XlSheetToTextTests
     End Sub
 End Class
 
-''' <summary>ImportIDX against the SQL Server stand-in: the settings of an index workbook and its import into tblIDX*.</summary>
+''' <summary>ImportIDX against the SQL Server stand-in: an index workbook's sheets imported into tblIDX* through the settings it makes.</summary>
 Public Class ImportIdxTests
     Inherits StandInTest
-    Private Const GlobalName As String = "IDX Budget 3 4 Obs1"
 
     ''' <summary>RunImport(book) with the workbook's row in WorkPath\IXRERIA.IDX.Sets.xml; returns its result.</summary>
     Private Shared Function RunImport(ByVal accs As Boolean, ByVal acts As Boolean, ByRef dir As String) As Long
@@ -44,8 +43,9 @@ Public Class ImportIdxTests
         IO.Directory.CreateDirectory(dir)
         Dim book As String = IO.Path.Combine(dir, "Budget.xlsx")
         Using wb As New ClosedXML.Excel.XLWorkbook
-            wb.Worksheets.Add("Accounts").Cell(1, 1).Value = "100"
-            wb.Worksheets.Add("Activities").Cell(1, 1).Value = "C7"
+            Dim accounts = wb.Worksheets.Add("Accounts"), activities = wb.Worksheets.Add("Activities")
+            accounts.Cell(1, 1).Value = "100" : accounts.Cell(1, 2).Value = "Revenue" : accounts.Cell(1, 3).Value = "F1"
+            activities.Cell(1, 1).Value = "C7" : activities.Cell(1, 2).Value = "Marketing" : activities.Cell(1, 3).Value = "F1"
             wb.SaveAs(book)
         End Using
         Dim sets As New IXRERIA.MelvoTix.Data.dsLocalSettings
@@ -62,13 +62,17 @@ Public Class ImportIdxTests
         End Try
     End Function
 
-    <Fact> Public Sub RunImportSavesALinkForEachIncludedSheet()
+    ''' <summary>
+    ''' Each included sheet is written as text beside the book and imported through the link that RunImport defines for
+    ''' it; after the run its settings set is removed, the UI field of the index stays.
+    ''' </summary>
+    <Fact> Public Sub RunImportImportsEachIncludedSheetAndRemovesItsSettings()
         Dim dir As String = Nothing
         Assert.Equal(0L, RunImport(True, True, dir))
-        Assert.Equal(GlobalName, Assert.Single(Rows("SELECT GlobalName FROM tblDI_Global"))(0))
-        Assert.Equal(2, Rows("SELECT ID_SourceType FROM tblDI_SourceName WHERE SourceName = 'Accounts 3'")(0)(0))
-        Assert.Equal(IO.Path.Combine(dir, "Budget.Activities.txt"), Rows("SELECT Path FROM tblDI_FileProps WHERE SourceName = 'Activities 4 Obs1'")(0)(0))
-        Assert.Single(Rows("SELECT * FROM tblDI_UIFields WHERE ID_UI_Fields = '3 4 Obs1'"))
+        Assert.Equal({"3 F1 100 Revenue 4 Obs1"}, Rows("SELECT ID_AccX, Firma, AccCode, AccName, ID_ActX, ObsName FROM tblIDXAccounts").Select(Function(r) String.Join(" ", r.ItemArray)))
+        Assert.Equal({"4 Obs1 F1 C7 Marketing"}, Rows("SELECT ID_ActX, ObsName, Firma, ActCode, ActName FROM tblIDXActivities").Select(Function(r) String.Join(" ", r.ItemArray)))
+        Assert.Empty(Rows("SELECT * FROM tblDI_Global"))
+        Assert.Single(Rows("SELECT * FROM tblDI_UIFields WHERE ID_UI_Fields = '3 4 Obs1' AND ID_AccX = 3 AND ID_ActX = 4 AND ObsName = 'Obs1'"))
         IO.Directory.Delete(dir, True)
     End Sub
 
@@ -77,34 +81,6 @@ Public Class ImportIdxTests
         Assert.Equal(0L, RunImport(False, False, dir))
         Assert.Empty(Rows("SELECT * FROM tblDI_Global"))
         Assert.Empty(Rows("SELECT * FROM tblDI_SourceName"))
-        IO.Directory.Delete(dir, True)
-    End Sub
-
-    ''' <summary>
-    ''' What RunImport does next for each sheet: ImportTextNew on the sheet's link, as CreateSettings defines it,
-    ''' over the text file of the sheet (";" standing for the tab of the real settings).
-    ''' </summary>
-    <Fact> Public Sub TheLinkOfAnActivitiesSheetAddsItsActivitiesToTblIDXActivities()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ImportIdx" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Dim txt As String = IO.Path.Combine(dir, "Budget.Activities.txt"), src As String = "Activities 4 Obs1"
-        IO.File.WriteAllText(txt, "C7;Marketing;F1;CC;" & vbCrLf & "C8;Sales;F1;CC;" & vbCrLf, Text.Encoding.Unicode)
-        Dim field = Function(ui As String, name As String, location As Integer) New Object() {GlobalName, src, src, ui, name, 0, location, "", True}
-        Dim oldTemp As String = Registration.TempPath, result As Long = -1
-        Registration.TempPath = dir
-        Try
-            Insert("tblDI_SourceName", "GlobalName, SourceName, ID_SourceType", {GlobalName, src, 2})
-            Insert("tblDI_FileProps", "GlobalName, SourceName, Path, Encoding, CodePage, GlobalDelimiter, IncludeZer0, CheckLen", {GlobalName, src, txt, 1, 0, ";", True, False})
-            Insert("tblDI_DataLinks", "GlobalName, SourceName, DataLinkName, IncludeIndex", {GlobalName, src, src, 1})
-            Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ObsName", {"<None>", Nothing, Nothing, Nothing}, {"3 4 Obs1", 3, 4, "Obs1"})
-            Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, FunctionUserName, Mandatory",
-                   field("<None>", "Firma", 2), field("3 4 Obs1", "ActCode", 0), field("3 4 Obs1", "ActName", 1), field("3 4 Obs1", "CCName", 3))
-            result = New ImportText().ImportTextNew(GlobalName, src, False)
-        Finally
-            Registration.TempPath = oldTemp
-        End Try
-        Assert.Equal(0L, result)
-        Assert.Equal({"4 Obs1 F1 C7 Marketing", "4 Obs1 F1 C8 Sales"}, Rows("SELECT ID_ActX, ObsName, Firma, ActCode, ActName FROM tblIDXActivities ORDER BY ActCode").Select(Function(r) String.Join(" ", r.ItemArray)))
         IO.Directory.Delete(dir, True)
     End Sub
 End Class

@@ -1,14 +1,12 @@
 Imports IXRERIA.MelvoTix
 Imports IXRERIA.Melvotix.Registration
 
-''' <summary>The program's command line of a scheduled run, and the main window's error icon.</summary>
-Public Class CommandLineTests
-    Inherits StandInTest
+' The program's command line of a scheduled run, and the main window's error icon: part of MelvoTixTests, whose shared
+' set-up (the phrase file in the install folder) must come before the first window translates its texts.
+Partial Public Class MelvoTixTests
 
     <Fact>
     Public Sub TheRunLineRunsTheTaskOnItsDatabaseAndEndsWithoutWindows()
-        ' The licence service's fixed host goes to a closed port of this machine.
-        Net.WebRequest.RegisterPrefix("https://service.example/", New IXRERIA.LicenceService.Route("http://127.0.0.1:9/"))
         ' The task empties the data tables (EmptyDb).
         Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "MailRun", #1/1/2030#, "D ", 1, -1})
         Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName", {1, "MailRun", 0, 2, "Empty DB"})
