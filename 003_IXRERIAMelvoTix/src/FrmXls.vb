@@ -25,60 +25,66 @@ Public Class FrmXls
 
 
     Private Sub BtnRefreshFlatPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRefreshFlatPlan.Click
-        Dim FrmFlatPlan As IXRERIA.FLAT17.frmFlatPlan
         Try
             Me.Visible = False
-            FrmFlatPlan = New IXRERIA.FLAT17.frmFlatPlan
-            FrmFlatPlan.ShowDialog()
+            ShowFlatPlan()
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-            FrmFlatPlan = Nothing
             GC.Collect()
         End Try
     End Sub
 
     Private Sub BtnZipXlsFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnZipXlsFile.Click
-        Dim xlsFileInDir As IXRERIA.XlsPivot.frmSelectFileToZip
         Try
             Me.Visible = False
-            xlsFileInDir = New IXRERIA.XlsPivot.frmSelectFileToZip
-            xlsFileInDir.ShowDialog()
+            ShowSelectFileToZip()
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-            xlsFileInDir = Nothing
             GC.Collect()
         End Try
     End Sub
 
 
     Private Sub BtnConvertXlstoPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnConvertXlstoPDF.Click
-        Dim xl As IXRERIA.XlsPivot.frmExcelToPDFDetails
         Try
             Me.Visible = False
-            xl = New IXRERIA.XlsPivot.frmExcelToPDFDetails
-            xl.ShowDialog()
+            ShowExcelToPDFDetails()
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-            xl = Nothing
             GC.Collect()
         End Try
     End Sub
 
     Private Sub BtnTikReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTikReports.Click
-        Dim RefreshTikReports As IXRERIA.FLAT17.frmReportTik
         Try
             Me.Visible = False
-            RefreshTikReports = New IXRERIA.FLAT17.frmReportTik
-            RefreshTikReports.ShowDialog()
+            ShowReportTik()
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-            RefreshTikReports = Nothing
             GC.Collect()
         End Try
+    End Sub
+
+    ' The WPF windows are built in methods of their own: Mono compiles a whole method before it runs, and one that
+    ' names a WPF type fails there (no PresentationFramework under Mono) before the caller's Try can take the error.
+    Private Sub ShowFlatPlan()
+        Call New IXRERIA.FLAT17.frmFlatPlan().ShowDialog()
+    End Sub
+
+    Private Sub ShowSelectFileToZip()
+        Call New IXRERIA.XlsPivot.frmSelectFileToZip().ShowDialog()
+    End Sub
+
+    Private Sub ShowExcelToPDFDetails()
+        Call New IXRERIA.XlsPivot.frmExcelToPDFDetails().ShowDialog()
+    End Sub
+
+    Private Sub ShowReportTik()
+        Call New IXRERIA.FLAT17.frmReportTik().ShowDialog()
     End Sub
 
     Private Sub BtnMeasuresPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

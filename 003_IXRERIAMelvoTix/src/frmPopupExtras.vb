@@ -141,15 +141,11 @@ Public Class frmPopupExtras
 
     Private Sub BtnMailSettings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnMailSettings.Click
         Me.Visible = False
-        Dim frmMailSetting As IXRERIA.SendMailList.frmMailSettings
         Try
             Me.Visible = False
-            frmMailSetting = New IXRERIA.SendMailList.frmMailSettings
-            frmMailSetting.ShowDialog()
+            ShowMailSettings()
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
-        Finally
-            frmMailSetting = Nothing
         End Try
     End Sub
 
@@ -157,18 +153,24 @@ Public Class frmPopupExtras
         Dim h As Integer = Me.Height
         Dim w As Integer = Me.Width
         Me.Visible = False
-        Dim frmMailList As IXRERIA.SendMailList.MailList
         Try
             Me.Visible = False
-            frmMailList = New IXRERIA.SendMailList.MailList
-            frmMailList.ShowDialog()
+            ShowMailList()
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
-        Finally
-            frmMailList = Nothing
         End Try
         h = Me.Height
         w = Me.Width
+    End Sub
+
+    ' The WPF windows are built in methods of their own: Mono compiles a whole method before it runs, and one that
+    ' names a WPF type fails there (no PresentationFramework under Mono) before the caller's Try can take the error.
+    Private Sub ShowMailSettings()
+        Call New IXRERIA.SendMailList.frmMailSettings().ShowDialog()
+    End Sub
+
+    Private Sub ShowMailList()
+        Call New IXRERIA.SendMailList.MailList().ShowDialog()
     End Sub
 
     Private Sub ButtonShowTables_Click(sender As Object, e As EventArgs) Handles ButtonShowTables.Click

@@ -132,12 +132,18 @@ Public Class frmPopupIndexes
 
     Private Sub btnDateDefinition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDateDefinition.Click
         Try
-            Dim frm As New DateDefinitionControls.frmDateDefinitionWpf
-            frm.Caller = Me.Owner
-            frm.ShowDialog()
+            ShowDateDefinition()
         Catch ex As Exception
             ' Errors here only reach debug output and are never shown to the user.
             Debug.Print(ex.Message)
         End Try
+    End Sub
+
+    ' Built in a method of its own: Mono compiles a whole method before it runs, and one that names a WPF type fails
+    ' there (no PresentationFramework under Mono) before the caller's Try can take the error.
+    Private Sub ShowDateDefinition()
+        Dim frm As New DateDefinitionControls.frmDateDefinitionWpf
+        frm.Caller = Me.Owner
+        frm.ShowDialog()
     End Sub
 End Class

@@ -51,9 +51,17 @@ Public Class frmSettings1
             Popup = create()
             Popup.Location = btn.PointToScreen(New Point(btn.Width, 0))
             AddHandler Popup.Deactivate, Sub(s, e) CType(s, Form).Visible = False
+            ' An error that leaves an item's click (Freeze headers has no Try) makes Mono end the application, where
+            ' .NET offers to go on: while the pop-up lives, such an error is shown and this window stays.
+            AddHandler Application.ThreadException, AddressOf ItemFailed
+            AddHandler Popup.Disposed, Sub() RemoveHandler Application.ThreadException, AddressOf ItemFailed
             Popup.Show(Me)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
+    End Sub
+
+    Private Sub ItemFailed(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        IXRERIA.Logs.Msg.MsgLogBox.MsgBox(e.Exception, False)
     End Sub
 End Class

@@ -147,7 +147,7 @@ Partial Class frmSelectMeasToPivot
         Me.CmbOk.BackColor = System.Drawing.SystemColors.Control
         Me.CmbOk.BorderColor = System.Drawing.SystemColors.ControlText
         Me.CmbOk.BorderFocusColor = System.Drawing.Color.DeepSkyBlue
-        Me.CmbOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.CmbOk.DialogResult = System.Windows.Forms.DialogResult.None
         Me.CmbOk.DownColor1 = System.Drawing.Color.AliceBlue
         Me.CmbOk.DownColor2 = System.Drawing.Color.Lavender
         Me.CmbOk.DownLinearGradientMode = System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal

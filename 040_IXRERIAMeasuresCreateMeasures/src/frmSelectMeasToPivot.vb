@@ -255,7 +255,8 @@ Public Class frmSelectMeasToPivot
     End Sub
 
     Private Sub BtnAllToMeasure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAllToMeasure.Click
-        For Each lv As ListViewItem In Me.ListView1.Items
+        ' Loops over a copy: Mono's ListView enumerator walks the live list, so removing skips every other item.
+        For Each lv As ListViewItem In New ArrayList(Me.ListView1.Items)
             If lv.ImageIndex = 1 Then
                 Dim lviedit As New ListViewItem(lv.Text)
                 lviedit.SubItems.Add(lv.SubItems(0).Text)
@@ -272,7 +273,8 @@ Public Class frmSelectMeasToPivot
     ''' arrives with image index 1.
     ''' </summary>
     Private Sub BtnReturnAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReturnAll.Click
-        For Each lv As ListViewItem In Me.ListMeasure.Items
+        ' A copy, as in BtnAllToMeasure_Click (Mono).
+        For Each lv As ListViewItem In New ArrayList(Me.ListMeasure.Items)
             Dim lviedit As New ListViewItem(lv.Text)
             lviedit.SubItems.Add(lv.SubItems(0).Text)
             lviedit.Tag = lv.Tag
@@ -428,32 +430,33 @@ Public Class frmSelectMeasToPivot
     Private Sub CmbOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbOk.Click
         Try
 
-            ' The Ok button's own DialogResult is OK, so each failed check below resets it to None
-            ' to keep the dialog open. All three checks run before exiting, so every empty field
-            ' is flagged at once.
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+            ' Each failed check below resets the result to None to keep the dialog open. All three
+            ' checks run before exiting, so every empty field is flagged at once. The result is kept
+            ' here, not in the form's DialogResult (nor in the Ok button's): Mono closes a modal form
+            ' as soon as its DialogResult is OK, even when it is set back to None in the same click.
+            Dim result As DialogResult = System.Windows.Forms.DialogResult.OK
 
             If Me.TxtCell.Text.Length < 2 Then
                 ErrorProvider1.SetError(Me.TxtCell, TXT("Insert Cell", Nothing))
-                Me.DialogResult = Windows.Forms.DialogResult.None
+                result = Windows.Forms.DialogResult.None
             End If
 
             If Me.TxtFile.Text.Length < 2 Then
                 ErrorProvider1.SetError(Me.TxtFile, "Select  File")
-                Me.DialogResult = Windows.Forms.DialogResult.None
+                result = Windows.Forms.DialogResult.None
             End If
 
             If Me.TxtPage.Text.Length < 1 Then
                 ErrorProvider1.SetError(Me.TxtFile, "Select Page")
-                Me.DialogResult = Windows.Forms.DialogResult.None
+                result = Windows.Forms.DialogResult.None
             End If
-            If Me.DialogResult = Windows.Forms.DialogResult.None Then Exit Sub
+            If result = Windows.Forms.DialogResult.None Then Exit Sub
 
             Dim Xl As New IXRERIA.XlsPivot.XlsToPivot
 
 
             ' Only items with an image index other than 0 are sent to the pivot builder.
-            For Each itm In Me.ListMeasure.Items
+            For Each itm In New ArrayList(Me.ListMeasure.Items) ' a copy, as in BtnAllToMeasure_Click (Mono)
                 If itm.ImageIndex = 0 Then   'remove cube members
                     itm.Remove()
                 End If
