@@ -62,6 +62,10 @@ Public Class frmStart
         End If
 
         strmr = New StreamReader(xmlFilePath)
+        ' The grid is unbound while the list is read: when the first row reaches the empty list of a
+        ' bound DataGrid, Mono's grid fails half way in setting its current cell and then takes no
+        ' click on another row.
+        DataGrid1.DataSource = Nothing
         Try
             CubeList1.ReadXml(strmr)
         Catch exml As XmlException
@@ -71,6 +75,7 @@ Public Class frmStart
         Catch ex As Exception
             Msg.MsgLogBox.LogWrite(ex)
         End Try
+        DataGrid1.DataSource = CubeList1.NameList
 
         Msg.MsgLogBox.LogWrite("FrmStart.load")
 

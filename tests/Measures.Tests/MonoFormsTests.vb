@@ -61,4 +61,28 @@ Public Class MonoFormsTests
             Registration.LocaleXlApp = If(old, "")
         End Try
     End Sub
+
+    <Fact> Public Sub EditChangesTheConnectionOfTheChosenRow()
+        Dim old As String = Registration.WorkPath
+        Dim dir As String = TempDir(), file As String = IO.Path.Combine(dir, "CubeList.xml")
+        MsgLogBox.LogSilent = True
+        Registration.WorkPath = dir
+        Try
+            IO.File.WriteAllText(file, "<CubeList>" & String.Concat({"First", "Second", "Third"}.Select(Function(n) "<NameList><NameList>" & n & "</NameList><Fname>/data/" & n & ".cub</Fname><CatalogName>C</CatalogName><cubename>C</cubename><ConnectionType>2</ConnectionType></NameList>")) & "</CubeList>")
+            Using f As New frmStart
+                f.Show()
+                CType(Member(f, "DataGrid1"), DataGrid).CurrentRowIndex = 2 ' as a click on the third row
+                WhileModal(Sub() Raise(f, "CmdTskEdit_Click", EventArgs.Empty),
+                           Sub(d)
+                               If Member(d, "TxtName") Is Nothing Then Click(d, DialogResult.OK) : Return ' the catalog list's error
+                               CType(Member(d, "TxtName"), TextBox).Text &= " renamed"
+                               CType(Member(d, "BtnSave"), Button).PerformClick()
+                           End Sub)
+            End Using
+            Assert.Contains("<NameList>Third renamed</NameList>", IO.File.ReadAllText(file))
+            Assert.Contains("<NameList>First</NameList>", IO.File.ReadAllText(file))
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
 End Class
