@@ -547,7 +547,9 @@ SaveSubTasks:
 
             Try
                 Dim runoperations As New frmRunOperations
-                runoperations.RunTasks(TaskName, ServerName, DbName, False)
+                ' The run starts inside the run window's modal loop: Mono's ShowDialog disables the open windows of
+                ' every thread, so a message that the run showed before it could never be answered.
+                AddHandler runoperations.Shown, Sub() runoperations.BeginInvoke(New MethodInvoker(Sub() runoperations.RunTasks(TaskName, ServerName, DbName, False)))
                 Visible = False
                 runoperations.ShowDialog(Me)
                 runoperations.Dispose()
@@ -619,12 +621,14 @@ SaveSubTasks:
                 tn = TreeViewSummary.SelectedNode
                 If IsNothing(tn) Then Exit Sub
             End If
+            ' The index is read before Remove: Mono sets a removed node's Index to 0, .NET keeps it.
+            Dim index As Integer = tn.Index
             Select Case tvd
                 Case TreeViewDirection.Up
                     If tn.Index > 0 Then
                         TreeViewSummary.BeginUpdate()
                         tn.Remove()
-                        TreeViewSummary.Nodes.Insert(tn.Index - 1, tn)
+                        TreeViewSummary.Nodes.Insert(index - 1, tn)
                     Else
                         Beep()
                     End If
@@ -632,7 +636,7 @@ SaveSubTasks:
                     If tn.Index < TreeViewSummary.GetNodeCount(False) - 1 Then
                         TreeViewSummary.BeginUpdate()
                         tn.Remove()
-                        TreeViewSummary.Nodes.Insert(tn.Index + 1, tn)
+                        TreeViewSummary.Nodes.Insert(index + 1, tn)
                     Else
                         Beep()
                     End If
