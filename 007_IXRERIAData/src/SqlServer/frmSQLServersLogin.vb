@@ -80,9 +80,10 @@ Namespace SqlServer
 #Region "Login"
 		''' <summary>
 		''' A checked box means Windows authentication, so the user name and password fields are
-		''' disabled.
+		''' disabled. Also on CheckedChanged: Mono raises no CheckStateChanged when Checked is set
+		''' in code (the constructors set it from the settings).
 		''' </summary>
-		Private Sub chkAuthentication_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAuthentication.CheckStateChanged
+		Private Sub chkAuthentication_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAuthentication.CheckStateChanged, chkAuthentication.CheckedChanged
 			If chkAuthentication.CheckState = System.Windows.Forms.CheckState.Checked Then
 				Frame1.Enabled = False
 				Label1.Enabled = False
