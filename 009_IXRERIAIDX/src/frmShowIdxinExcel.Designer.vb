@@ -82,14 +82,14 @@ Partial Class frmShowIdxinExcel
         '
         Me.ListBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ListBox1.DataSource = Me.DsLocalSettings1
-        Me.ListBox1.DisplayMember = "tblImExportIDX.FilePath"
+        Me.ListBox1.DataSource = Me.DsLocalSettings1.tblImExportIDX
+        Me.ListBox1.DisplayMember = "FilePath"
         Me.ListBox1.Location = New System.Drawing.Point(15, 24)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         Me.ListBox1.Size = New System.Drawing.Size(496, 186)
         Me.ListBox1.TabIndex = 2
-        Me.ListBox1.ValueMember = "tblImExportIDX.FilePath"
+        Me.ListBox1.ValueMember = "FilePath"
         '
         'DsLocalSettings1
         '

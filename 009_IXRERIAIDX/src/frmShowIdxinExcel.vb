@@ -60,10 +60,11 @@ Public Class frmShowIdxinExcel
                 ' Replaces the designer-created dataset with the one returned for SQLDBName; the
                 ' list box still points at the old instance, so it is rebound below.
                 DsLocalSettings1 = Imi.XmlData(SQLDBName)
-                ListBox1.DataSource = DsLocalSettings1
-                ' The path must stay on tblImExportIDX, because ButtonShow_Click casts each
-                ' selected item to that row type.
-                ListBox1.DisplayMember = "tblImExportIDX.FilePath"
+                ' The list is bound to the table itself, here and in the designer: Mono's ListBox
+                ' doesn't resolve a "Table.Column" member of a DataSet source. The table must stay
+                ' tblImExportIDX, because ButtonShow_Click casts each selected item to that row type.
+                ListBox1.DataSource = DsLocalSettings1.tblImExportIDX
+                ListBox1.DisplayMember = "FilePath"
             Catch ex As Exception
             End Try
         Catch ex2 As Exception
