@@ -20,7 +20,10 @@ Public Class frmLocales
             ComboBoxUIXlPivot.Items.Add("")
             ' Each list gets the same tags. Sorted on the combos reorders them, and the blank
             ' entry sorts to the top.
-            For Each culture In Globalization.CultureInfo.GetCultures(Globalization.CultureTypes.InstalledWin32Cultures)
+            Dim cultures = Globalization.CultureInfo.GetCultures(Globalization.CultureTypes.InstalledWin32Cultures)
+            ' Mono lists no InstalledWin32Cultures: there the framework's cultures are offered.
+            If cultures.Length = 0 Then cultures = Globalization.CultureInfo.GetCultures(Globalization.CultureTypes.AllCultures)
+            For Each culture In cultures
                 ComboBoxApp.Items.Add(culture.IetfLanguageTag)
                 ComboBoxXlApp.Items.Add(culture.IetfLanguageTag)
                 ComboBoxXlPivot.Items.Add(culture.IetfLanguageTag)
