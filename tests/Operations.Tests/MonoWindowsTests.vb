@@ -1,3 +1,5 @@
+Imports TaskType = IXRERIA.Operations.RunOperationThread.TaskTypeID
+
 ''' <summary>Jobs of 011's windows that Mono's WinForms once broke (a removed TreeNode's Index, modal loops of two threads).</summary>
 Public Class MonoWindowsTests
     Inherits StandInTest
@@ -27,22 +29,19 @@ Public Class MonoWindowsTests
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
         Try
             ' A task that sends the mail of a group that no table holds: the run's own thread shows the error at once.
-            WithTables(
-                Sub()
-                    Using f As New frmOperations, t As New Timer With {.Interval = 300}
-                        AddHandler t.Tick, Sub()
-                                               For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "frmMsgBox" AndAlso x.Visible).ToArray
-                                                   ' What a click can reach: the window as the X server has it, enabled or not.
-                                                   answerable.Add(CBool(xplat.GetMethod("IsEnabled", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {box.Handle})))
-                                                   box.BeginInvoke(New MethodInvoker(Sub() box.DialogResult = DialogResult.Yes))
-                                               Next
-                                           End Sub
-                        t.Start()
-                        f.GetType.GetMethod("RunTask", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {"Mail"})
-                    End Using
-                End Sub,
-                {"tblOperationsMain", "RunID:smallint|GlobalName|StartDateTime:datetime|RepeatType|RepeatTypeUnits:smallint|RepeatTimes:smallint", "1|Mail|2030-01-02 03:00:00|D |1|-1"},
-                {"tblOperationDetails", "RunID:smallint|GlobalName|OperationOrder:smallint|OperationType:tinyint|OperationName|OperationDetail1|OperationDetail2|OperationDetail3", "1|Mail|0|16|Nobody|||"})
+            Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "Mail", #1/2/2030 3:00:00 AM#, "D ", 1, -1})
+            Insert("tblOperationDetails", "RunID, GlobalName, OperationOrder, OperationType, OperationName, OperationDetail1", {1, "Mail", 0, CByte(TaskType.SendMail), "Nobody", ""})
+            Using f As New frmOperations, t As New Timer With {.Interval = 300}
+                AddHandler t.Tick, Sub()
+                                       For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "frmMsgBox" AndAlso x.Visible).ToArray
+                                           ' What a click can reach: the window as the X server has it, enabled or not.
+                                           answerable.Add(CBool(xplat.GetMethod("IsEnabled", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {box.Handle})))
+                                           box.BeginInvoke(New MethodInvoker(Sub() box.DialogResult = DialogResult.Yes))
+                                       Next
+                                   End Sub
+                t.Start()
+                f.GetType.GetMethod("RunTask", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {"Mail"})
+            End Using
         Finally
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
         End Try
