@@ -23,11 +23,17 @@ Public Class frmSettings
         Table = Me.Settings.DsRates1.Tables(TableName)
         Table.Clear()
         Table.AcceptChanges()
+        ' The rows are put in the field's order once, not through a sorted view: under Mono's DataGridView a
+        ' row that re-sorts while it is edited (a renamed or a new row) throws and makes the grid add rows.
+        Dim read As DataTable = Table.Clone
         Using da As New SqlDataAdapter(Sql, Me.Settings.SqlConnection1)
-            da.Fill(Table)
+            da.Fill(read)
         End Using
+        For Each row As DataRow In read.Select("", Field)
+            Table.ImportRow(row)
+        Next
         AddHandler Table.TableNewRow, AddressOf Table_TableNewRow
-        Grid.DataSource = New DataView(Table, "", Field, DataViewRowState.CurrentRows)
+        Grid.DataSource = Table.DefaultView
     End Sub
 
     Private Sub Table_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)

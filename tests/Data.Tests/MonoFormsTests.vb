@@ -1,6 +1,7 @@
 Imports IXRERIA.Data.SqlServer
+Imports IXRERIA.MelvoTix.Data
 
-''' <summary>Jobs of 007's windows that Mono's WinForms once broke.</summary>
+''' <summary>Jobs of 007's and 002's windows that Mono's WinForms once broke.</summary>
 <Collection("SQL Server stand-in")>
 Public Class MonoFormsTests
     Inherits StandInTest
@@ -11,5 +12,27 @@ Public Class MonoFormsTests
         AnswerDialogs(Sub() SqlLogon.ShowSQLLogonSettings(),
                       fill:=Sub(f) If f.GetType.Name = "frmSQLServersLogin" Then usable = Find(Of TextBox)(f, "txtUsername").Enabled AndAlso Find(Of TextBox)(f, "txtPasswd").Enabled)
         Assert.True(usable)
+    End Sub
+
+    <Fact>
+    Public Sub EntityEditorSavesARenamedRowInTheOrderShown()
+        Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Sales"}, {2, "Cost"}, {3, "Admin"})
+        Using f As New frmSettings("SELECT  tblIDXActX.* FROM tblIDXActX ", "tblIDXActX", "ActXName", "ID_ActX", Nothing)
+            f.Show()
+            Dim grid = f.Controls.OfType(Of DataGridView).First
+            Assert.Equal({"Admin", "Cost", "Sales"}, grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("ActXName").Value)))
+            ' Cost renamed as a user does it: the cell edited, then another row chosen.
+            grid.CurrentCell = grid.Rows(1).Cells("ActXName")
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "Zebra"
+            grid.CurrentCell = grid.Rows(0).Cells("ActXName")
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+            Try
+                AnswerDialogs(Sub() Click(f, "BtnSave_Click"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+            Finally
+                IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            End Try
+        End Using
+        Assert.Equal("Zebra", Rows("SELECT ActXName FROM tblIDXActX WHERE ID_ActX = 2").Single()(0))
     End Sub
 End Class
