@@ -276,7 +276,7 @@ Partial Class frmPopupExtras
         Me.ButtonExcelToText.HoverColor1 = System.Drawing.Color.White
         Me.ButtonExcelToText.HoverColor2 = System.Drawing.Color.AliceBlue
         Me.ButtonExcelToText.HoverLinearGradientMode = System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal
-        Me.ButtonExcelToText.Location = New System.Drawing.Point(0, 0)
+        Me.ButtonExcelToText.Location = New System.Drawing.Point(0, 193)
         Me.ButtonExcelToText.Name = "ButtonExcelToText"
         Me.ButtonExcelToText.NormalColor1 = System.Drawing.Color.Cornsilk
         Me.ButtonExcelToText.NormalColor2 = System.Drawing.Color.WhiteSmoke

@@ -25,9 +25,10 @@ Public Class frmPopupExtras
     End Sub
 
     Private Sub ButtonAdvanced_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonAdvanced.Click
-        ' Expanded height 24 * 8 + 2 = 194 px clears Show Tables, the lowest row, which ends at
-        ' 169 + 24 = 193. With no border, Height equals the client height.
-        Me.Height = (ButtonAdvanced.Height * 8) + 2
+        ' Expanded height 24 * 9 + 2 = 218 px clears Excel To Text, the lowest row, which ends at
+        ' 193 + 24 = 217 (it lay under Mail Settings at 0, reachable only by Alt+E). With no border,
+        ' Height equals the client height.
+        Me.Height = (ButtonAdvanced.Height * 9) + 2
         Dim teldeno As Control
         'Enables tab stops on all buttons
         For Each teldeno In Me.Controls
