@@ -42,6 +42,10 @@ Public Class frmSettings1
             End If
             Me.Controls.Add(btn)
         Next
+        ' An error that leaves a pop-up item's click (Freeze headers has no Try) makes Mono end the application,
+        ' where .NET offers to go on: while this window is open, such an error is shown and the window stays.
+        AddHandler Load, Sub() AddHandler Application.ThreadException, AddressOf ItemFailed
+        AddHandler FormClosed, Sub() RemoveHandler Application.ThreadException, AddressOf ItemFailed
     End Sub
 
     ''' <summary>Shows a new pop-up menu at the right edge of the button; it hides when it loses the focus.</summary>
@@ -51,10 +55,6 @@ Public Class frmSettings1
             Popup = create()
             Popup.Location = btn.PointToScreen(New Point(btn.Width, 0))
             AddHandler Popup.Deactivate, Sub(s, e) CType(s, Form).Visible = False
-            ' An error that leaves an item's click (Freeze headers has no Try) makes Mono end the application, where
-            ' .NET offers to go on: while the pop-up lives, such an error is shown and this window stays.
-            AddHandler Application.ThreadException, AddressOf ItemFailed
-            AddHandler Popup.Disposed, Sub() RemoveHandler Application.ThreadException, AddressOf ItemFailed
             Popup.Show(Me)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
