@@ -25,9 +25,10 @@ Public Class frmPopupExtras
     End Sub
 
     Private Sub ButtonAdvanced_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonAdvanced.Click
-        ' Expanded height 24 * 8 + 2 = 194 px clears Show Tables, the lowest row, which ends at
-        ' 169 + 24 = 193. With no border, Height equals the client height.
-        Me.Height = (ButtonAdvanced.Height * 8) + 2
+        ' Expanded height 24 * 9 + 2 = 218 px clears Excel To Text, the lowest row, which ends at
+        ' 193 + 24 = 217 (it lay under Mail Settings at 0, reachable only by Alt+E). With no border,
+        ' Height equals the client height.
+        Me.Height = (ButtonAdvanced.Height * 9) + 2
         Dim teldeno As Control
         'Enables tab stops on all buttons
         For Each teldeno In Me.Controls
@@ -141,15 +142,11 @@ Public Class frmPopupExtras
 
     Private Sub BtnMailSettings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnMailSettings.Click
         Me.Visible = False
-        Dim frmMailSetting As IXRERIA.SendMailList.frmMailSettings
         Try
             Me.Visible = False
-            frmMailSetting = New IXRERIA.SendMailList.frmMailSettings
-            frmMailSetting.ShowDialog()
+            ShowMailSettings()
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
-        Finally
-            frmMailSetting = Nothing
         End Try
     End Sub
 
@@ -157,18 +154,24 @@ Public Class frmPopupExtras
         Dim h As Integer = Me.Height
         Dim w As Integer = Me.Width
         Me.Visible = False
-        Dim frmMailList As IXRERIA.SendMailList.MailList
         Try
             Me.Visible = False
-            frmMailList = New IXRERIA.SendMailList.MailList
-            frmMailList.ShowDialog()
+            ShowMailList()
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
-        Finally
-            frmMailList = Nothing
         End Try
         h = Me.Height
         w = Me.Width
+    End Sub
+
+    ' The WPF windows are built in methods of their own: Mono compiles a whole method before it runs, and one that
+    ' names a WPF type fails there (no PresentationFramework under Mono) before the caller's Try can take the error.
+    Private Sub ShowMailSettings()
+        Call New IXRERIA.SendMailList.frmMailSettings().ShowDialog()
+    End Sub
+
+    Private Sub ShowMailList()
+        Call New IXRERIA.SendMailList.MailList().ShowDialog()
     End Sub
 
     Private Sub ButtonShowTables_Click(sender As Object, e As EventArgs) Handles ButtonShowTables.Click

@@ -42,6 +42,10 @@ Public Class frmSettings1
             End If
             Me.Controls.Add(btn)
         Next
+        ' An error that leaves a pop-up item's click (Freeze headers has no Try) makes Mono end the application,
+        ' where .NET offers to go on: while this window is open, such an error is shown and the window stays.
+        AddHandler Load, Sub() AddHandler Application.ThreadException, AddressOf ItemFailed
+        AddHandler FormClosed, Sub() RemoveHandler Application.ThreadException, AddressOf ItemFailed
     End Sub
 
     ''' <summary>Shows a new pop-up menu at the right edge of the button; it hides when it loses the focus.</summary>
@@ -55,5 +59,9 @@ Public Class frmSettings1
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
+    End Sub
+
+    Private Sub ItemFailed(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        IXRERIA.Logs.Msg.MsgLogBox.MsgBox(e.Exception, False)
     End Sub
 End Class
