@@ -36,6 +36,7 @@ Public Class MonoFormsTests
                 Next
                 CType(Member(f, "TxtPage"), TextBox).Text = "Pivot"
                 CType(Member(f, "TxtCell"), TextBox).Text = "B3"
+                CType(Member(f, "ChckOverwrite"), CheckBox).Checked = True ' at B3, with no cell dialog
                 Dim ticks As Integer, openAfterEmptyOk As Boolean
                 Dim t As New Timer With {.Interval = 300}
                 AddHandler t.Tick, Sub()

@@ -4,6 +4,11 @@ Imports IXRERIA.MelvoTix
 Public Class MonoWindowsTests
     Inherits StandInTest
 
+    ''' <summary>The phrase file first: 026 never reads it again once a window was translated without it.</summary>
+    Shared Sub New()
+        Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(MelvoTixTests).TypeHandle)
+    End Sub
+
     ''' <summary>
     ''' Excel > PDF (its handler's Try takes the missing WPF) and Excel > Freeze headers (no Try: the error leaves the
     ''' click, as the message loop hands it to Application.OnThreadException): each shows the suite's error box, and the
