@@ -489,7 +489,9 @@ Public Class frmStart
                 drNewRow("CatalogName") = clCubeSet.ConnectionCatalog
                 drNewRow("cubename") = clCubeSet.ConnectionCube
                 drNewRow("ConnectionType") = clCubeSet.ConnectionsType
+                DataGrid1.DataSource = Nothing ' as in CmdTskNew_Click
                 CubeList1.Tables(0).Rows.Add(drNewRow)
+                DataGrid1.DataSource = CubeList1.NameList
                 DataGrid1.Refresh()
 
                 'store info to xml file 
@@ -551,7 +553,11 @@ Public Class frmStart
                 drNewRow("CatalogName") = clCubeSet.ConnectionCatalog
                 drNewRow("cubename") = clCubeSet.ConnectionCube
                 drNewRow("ConnectionType") = clCubeSet.ConnectionsType
+                ' Unbound while the row is added, as in Load: Mono's DataGrid shows no first row added to
+                ' an empty bound list, and a click on the grid then fails in setting its current cell.
+                DataGrid1.DataSource = Nothing
                 CubeList1.Tables(0).Rows.Add(drNewRow)
+                DataGrid1.DataSource = CubeList1.NameList
                 DataGrid1.Refresh()
             End If
 
