@@ -59,11 +59,7 @@ Friend Class frmMsgBox
         Me._OriginalText = Text
         Me.RichTextBox1.Text = Me._OriginalText
         Me.MakeStyle(MsgBoxStyle.OKOnly)
-        If Not IsNothing(OwnerForm) Then
-            Return MyBase.ShowDialog(OwnerForm)
-        Else
-            Return MyBase.ShowDialog()
-        End If
+        Return ShowModal(OwnerForm)
     End Function
     Public Overloads Function ShowDialog(ByVal Text As String, ByVal MsgBoxStyle As MsgBoxStyle, Optional ByVal OwnerForm As System.Windows.Forms.Form = Nothing) As System.Windows.Forms.DialogResult
         Me.Err = Nothing
@@ -71,11 +67,7 @@ Friend Class frmMsgBox
         Me._OriginalText = Text
         Me.RichTextBox1.Text = Me._OriginalText
         Me.MakeStyle(MsgBoxStyle)
-        If Not IsNothing(OwnerForm) Then
-            Return MyBase.ShowDialog(OwnerForm)
-        Else
-            Return MyBase.ShowDialog()
-        End If
+        Return ShowModal(OwnerForm)
     End Function
     Public Overloads Function ShowDialog(ByVal Text As String, ByVal MsgBoxStyle As MsgBoxStyle, ByVal Title As String, Optional ByVal OwnerForm As System.Windows.Forms.Form = Nothing) As System.Windows.Forms.DialogResult
         Me.Err = Nothing
@@ -83,11 +75,7 @@ Friend Class frmMsgBox
         Me._OriginalText = Text
         Me.RichTextBox1.Text = Me._OriginalText
         Me.MakeStyle(MsgBoxStyle)
-        If Not IsNothing(OwnerForm) Then
-            Return MyBase.ShowDialog(OwnerForm)
-        Else
-            Return MyBase.ShowDialog()
-        End If
+        Return ShowModal(OwnerForm)
     End Function
     ''' <summary>
     ''' This is the only overload that catches its own failure. A Nothing exception fails on Message
@@ -103,11 +91,7 @@ Friend Class frmMsgBox
             ' This is set after MakeStyle so that a severity colour in the style never replaces
             ' the error red.
             Me.FormGradientColor2 = Color.Red
-            If Not IsNothing(OwnerForm) Then
-                Return MyBase.ShowDialog(OwnerForm)
-            Else
-                Return MyBase.ShowDialog()
-            End If
+            Return ShowModal(OwnerForm)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -119,11 +103,7 @@ Friend Class frmMsgBox
         Me.RichTextBox1.Text = Me._OriginalText
         Me.MakeStyle(MsgBoxStyle)
         Me.FormGradientColor2 = Color.Red
-        If Not IsNothing(OwnerForm) Then
-            Return MyBase.ShowDialog(OwnerForm)
-        Else
-            Return MyBase.ShowDialog()
-        End If
+        Return ShowModal(OwnerForm)
     End Function
     Public Overloads Function ShowDialog(ByVal Exception As System.Exception, ByVal MsgBoxStyle As MsgBoxStyle, ByVal Title As String, Optional ByVal OwnerForm As System.Windows.Forms.Form = Nothing) As System.Windows.Forms.DialogResult
         Me.Err = Exception
@@ -132,11 +112,20 @@ Friend Class frmMsgBox
         Me.RichTextBox1.Text = Me._OriginalText
         Me.MakeStyle(MsgBoxStyle)
         Me.FormGradientColor2 = Color.Red
-        If Not IsNothing(OwnerForm) Then
-            Return MyBase.ShowDialog(OwnerForm)
-        Else
-            Return MyBase.ShowDialog()
+        Return ShowModal(OwnerForm)
+    End Function
+    ''' <summary>
+    ''' MyBase.ShowDialog. Under Mono a box asked for on another thread (a run's worker) is shown on the thread of
+    ''' the open modal window: Mono's X11 driver lets the worker's own message loop take the X events that the
+    ''' window's thread waits for while it scrolls (XplatUIX11.ScrollWindow), and both threads hang.
+    ''' </summary>
+    Private Function ShowModal(ByVal OwnerForm As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not IsHandleCreated Then
+            Dim ui As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.InvokeRequired)
+            If ui IsNot Nothing Then Return CType(ui.Invoke(New Func(Of DialogResult)(Function() ShowModal(OwnerForm))), DialogResult)
         End If
+        If Not IsNothing(OwnerForm) Then Return MyBase.ShowDialog(OwnerForm)
+        Return MyBase.ShowDialog()
     End Function
     Private Sub MakeStyle(ByVal MsgBoxStyle As MsgBoxStyle)
         Dim sMsgBoxStyle1 As MsgBoxStyle
