@@ -36,6 +36,11 @@ Public Class StandAloneTests
                                    CType(Member(d, "BtnSave"), Button).PerformClick()
                                End Sub)
                     Assert.Contains("<Fname>/data/Sales.cub</Fname>", IO.File.ReadAllText(file))
+                    ' The first row of a list that was empty shows: a click on the grid edits its current cell,
+                    ' whose bounds Mono's grid takes from its rows.
+                    Dim grid As DataGrid = CType(Member(f, "DataGrid1"), DataGrid)
+                    Assert.False(grid.GetCellBounds(0, 0).IsEmpty)
+                    Assert.Equal("Sales cube", grid(0, 0))
                 End Using
 
                 Using f As New frmStart
