@@ -23,17 +23,19 @@ Public Class frmSettings
         Table = Me.Settings.DsRates1.Tables(TableName)
         Table.Clear()
         Table.AcceptChanges()
-        ' The rows are put in the field's order once, not through a sorted view: under Mono's DataGridView a
-        ' row that re-sorts while it is edited (a renamed or a new row) throws and makes the grid add rows.
-        Dim read As DataTable = Table.Clone
         Using da As New SqlDataAdapter(Sql, Me.Settings.SqlConnection1)
-            da.Fill(read)
+            da.Fill(Table)
         End Using
-        For Each row As DataRow In read.Select("", Field)
-            Table.ImportRow(row)
-        Next
         AddHandler Table.TableNewRow, AddressOf Table_TableNewRow
-        Grid.DataSource = Table.DefaultView
+        ' The grid holds its own rows in the field's order, and Save writes them to the table: Mono's DataGridView
+        ' bound to a DataView adds a list row each time its new row is entered, drops its editing row while a cell
+        ' of it is current, and fails on a row that re-sorts while it is edited.
+        For Each column As DataColumn In Table.Columns
+            Grid.Columns(Grid.Columns.Add(column.ColumnName, column.ColumnName)).ValueType = column.DataType
+        Next
+        For Each row As DataRow In Table.Select("", Field)
+            Grid.Rows(Grid.Rows.Add(row.ItemArray)).Tag = row
+        Next
     End Sub
 
     Private Sub Table_TableNewRow(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)
@@ -43,6 +45,19 @@ Public Class frmSettings
 
     Private Sub BtnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnSave.Click
         Grid.EndEdit()
+        For Each gridRow As DataGridViewRow In Grid.Rows
+            If gridRow.IsNewRow Then Continue For
+            Dim row As DataRow = If(CType(gridRow.Tag, DataRow), Table.NewRow)
+            For Each cell As DataGridViewCell In gridRow.Cells
+                If cell.Value IsNot Nothing AndAlso Not Equals(row(cell.ColumnIndex), cell.Value) Then row(cell.ColumnIndex) = cell.Value
+            Next
+            If gridRow.Tag Is Nothing Then Table.Rows.Add(row) : gridRow.Tag = row : gridRow.SetValues(row.ItemArray)
+        Next
+        ' A row deleted in the grid is deleted in the table (Mono's DataGridView raises no UserDeletingRow for it); after the new rows
+        ' took their keys, so that none takes the key of a row deleted only later in the database.
+        For Each row As DataRow In Table.Select()
+            If Not Grid.Rows.Cast(Of DataGridViewRow).Any(Function(gridRow) gridRow.Tag Is row) Then row.Delete()
+        Next
         Settings.SaveSettings()
     End Sub
 End Class

@@ -46,10 +46,12 @@ Public Class MelvoTixDataTests
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
         Try
             Using f As New frmSettings("SELECT  tblIDXActX.* FROM tblIDXActX ", "tblIDXActX", "ActXName", "ID_ActX", Nothing)
-                Dim table As DataTable = DirectCast(f.Controls.OfType(Of DataGridView).First.DataSource, DataView).Table
-                Dim row As DataRow = table.NewRow
-                row("ActXName") = "Sales"
-                table.Rows.Add(row)
+                f.Show()
+                ' Typed into the grid's new row as a user does it.
+                Dim grid = f.Controls.OfType(Of DataGridView).First
+                grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("ActXName")
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = "Sales"
                 AnswerDialogs(Sub() Click(f, "BtnSave_Click"), fill:=Sub(d) d.DialogResult = answer)
             End Using
         Finally

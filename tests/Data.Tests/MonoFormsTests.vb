@@ -15,7 +15,7 @@ Public Class MonoFormsTests
     End Sub
 
     <Fact>
-    Public Sub EntityEditorSavesARenamedRowInTheOrderShown()
+    Public Sub EntityEditorSavesARenamedAndADeletedRowInTheOrderShown()
         Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Sales"}, {2, "Cost"}, {3, "Admin"})
         Using f As New frmSettings("SELECT  tblIDXActX.* FROM tblIDXActX ", "tblIDXActX", "ActXName", "ID_ActX", Nothing)
             f.Show()
@@ -26,6 +26,7 @@ Public Class MonoFormsTests
             grid.BeginEdit(True)
             grid.EditingControl.Text = "Zebra"
             grid.CurrentCell = grid.Rows(0).Cells("ActXName")
+            grid.Rows.RemoveAt(2)
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
             Try
                 AnswerDialogs(Sub() Click(f, "BtnSave_Click"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
@@ -33,6 +34,6 @@ Public Class MonoFormsTests
                 IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
             End Try
         End Using
-        Assert.Equal("Zebra", Rows("SELECT ActXName FROM tblIDXActX WHERE ID_ActX = 2").Single()(0))
+        Assert.Equal({"2 Zebra", "3 Admin"}, Rows("SELECT ID_ActX, ActXName FROM tblIDXActX ORDER BY ID_ActX").Select(Function(r) r(0).ToString & " " & CStr(r(1))))
     End Sub
 End Class
