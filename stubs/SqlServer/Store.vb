@@ -245,32 +245,30 @@ Class Session
     ' ---- batches ----
 
     ''' <summary>Runs a batch (or sp_executesql's statement, inProc, with its parameters) and writes its tokens up to
-    ''' its last statement's DONE; False after an error (written as SQL Server's ERROR).</summary>
+    ''' its last statement's DONE; False after an error.</summary>
     Function Run(sql As String, parameters As Dictionary(Of String, Object), w As BinaryWriter, inProc As Boolean) As Boolean
-        Current = Me
-        Params = parameters : Me.InProc = inProc : Me.W = w
-        Try
-            Reopen()
-            For Each s As Stmt In Rewrite.Parse(sql)
-                RunStatement(s)
-            Next
-            Return True
-        Catch ex As Exception When TypeOf ex Is SqlError OrElse TypeOf ex Is SqliteException
-            Fail(If(TypeOf ex Is SqlError, DirectCast(ex, SqlError), SqlError.From(DirectCast(ex, SqliteException))))
-            Return False
-        End Try
+        Return Guarded(parameters, w, inProc, Sub()
+                                                  For Each s As Stmt In Rewrite.Parse(sql)
+                                                      RunStatement(s)
+                                                  Next
+                                              End Sub)
     End Function
 
     ''' <summary>Runs a stored procedure called by RPC; False after an error.</summary>
     Function RunProcedure(name As String, args As List(Of KeyValuePair(Of String, Object)), w As BinaryWriter) As Boolean
+        Return Guarded(Nothing, w, True, Sub() Procedure(name, args))
+    End Function
+
+    ''' <summary>Runs a request's work with its parameters and writer; False after an error (written as SQL Server's ERROR).</summary>
+    Private Function Guarded(parameters As Dictionary(Of String, Object), w As BinaryWriter, inProc As Boolean, work As Action) As Boolean
         Current = Me
-        Params = Nothing : InProc = True : Me.W = w
+        Params = parameters : Me.InProc = inProc : Me.W = w
         Try
             Reopen()
-            Procedure(name, args)
+            work()
             Return True
         Catch ex As Exception When TypeOf ex Is SqlError OrElse TypeOf ex Is SqliteException
-            Fail(If(TypeOf ex Is SqlError, DirectCast(ex, SqlError), SqlError.From(DirectCast(ex, SqliteException))))
+            Fail(If(TryCast(ex, SqlError), SqlError.From(TryCast(ex, SqliteException))))
             Return False
         End Try
     End Function
