@@ -128,21 +128,6 @@ Public Class SendMail
     End Function
 
     Function sendmail(ByVal groupName As String) As String
-        Dim db As New MailSettingsDataContext(Registration.ConnectionString)
-        Try
-            ' There is no filter or ordering, so with several settings rows the one used is
-            ' whichever the query returns first.
-            Return sendmail((From p In db.tblMailDefinitions Select p).ToList()(0), From l In db.tblMailLists Where l.GroupName = groupName)
-        Catch ex As Exception
-            MsgLogBox.MsgBox(ex, False)
-        End Try
-        Return "OK"
-    End Function
-
-    ''' <summary>
-    ''' The mailing of sendmail(groupName): one message per row of allMails, with the settings in param.
-    ''' </summary>
-    Function sendmail(ByVal param As tblMailDefinition, ByVal allMails As IEnumerable(Of tblMailList)) As String
         Dim ret As String = "OK"
         Dim sendMailSuccess As Boolean = True
         Dim i As Integer
@@ -150,11 +135,19 @@ Public Class SendMail
         Dim CDOMsgConfig As New CDO.Configuration
         Dim CDOMsgFields As ADODB.Fields
         Dim messageBody As Object
+        Dim param As tblMailDefinition
         Dim msgError As Boolean
 
 
+        Dim db As New MailSettingsDataContext(Registration.ConnectionString)
         Dim msg As New MsgOut
         Try
+
+            ' There is no filter or ordering, so with several settings rows the one used is
+            ' whichever the query returns first.
+            param = (From p In db.tblMailDefinitions Select p).ToList()(0)
+
+            Dim allMails = From l In db.tblMailLists Where l.GroupName = groupName
 
             CDOMsgFields = CDOMsgConfig.Fields
             ' sendusing 2 sends over the network to an SMTP port, and smtpauthenticate 1 selects

@@ -20,17 +20,6 @@ Public Class SendMailTests
         Directory.Delete(Dir, True)
     End Sub
 
-    ''' <summary>The settings row, pointed at the stand-in (no SSL: it offers no STARTTLS).</summary>
-    Private Function Settings() As tblMailDefinition
-        Return New tblMailDefinition With {.SetName = "MelvotixMail", .SenderEmail = "logs@melvotix.example", .SenderDisplayName = "Melvotix",
-            .SenderEmailPassword = "plain", .SMTPSERVER = "127.0.0.1", .PORT = Mail.Port.ToString(), .ISSSL = False, .MaxLenght = 10}
-    End Function
-
-    Private Function Row(recipient As String, attachment As String) As tblMailList
-        Return New tblMailList With {.GroupName = "Sales", .RecipientEmail = recipient, .Subject = "Report",
-            .Body = "Hello|see the file", .AttachFile1 = attachment}
-    End Function
-
     Private Function Attachment(name As String) As String
         Dim file As String = Path.Combine(Dir, name)
         IO.File.WriteAllText(file, "data of " & name)
@@ -41,9 +30,37 @@ Public Class SendMailTests
         Return Directory.GetFiles(Mail.Folder, "*.eml").OrderBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToArray()
     End Function
 
+    ''' <summary>Runs the action against the SQL Server stand-in, on a new database.</summary>
+    Private Sub OnStandIn(action As Action)
+        Dim restore As Action = UseStandIn()
+        Try
+            action()
+        Finally
+            restore()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Makes the mail tables in a new database, puts in the settings row (pointed at the stand-in, no SSL: it offers
+    ''' no STARTTLS), the rows of group Sales (recipient, attachment) and one of group Other, and runs
+    ''' sendmail("Sales") as 011's SendMail task does.
+    ''' </summary>
+    Private Sub SendSales(maxLenght As Integer, ParamArray rows As String()())
+        OnStandIn(Sub()
+                      Call New IXRERIA.SendMailList.SendMail().createTables()
+                      Insert("tblMailDefinitions", "SetName, SenderEmail, SenderDisplayName, SenderEmailPassword, SMTPSERVER, PORT, ISSSL, MaxLenght, TSL",
+                             {"MelvotixMail", "logs@melvotix.example", "Melvotix", "plain", "127.0.0.1", Mail.Port.ToString(), False, maxLenght, False})
+                      Insert("tblMailGroup", "GroupName", {"Sales"}, {"Other"})
+                      Insert("tblMailList", "GroupName, RecipientEmail, Body, AttachFile1, Subject",
+                             rows.Select(Function(r) New Object() {"Sales", r(0), "Hello|see the file", r(1), "Report"}).Concat(
+                                 {New Object() {"Other", "carl@example.test", "Hello", Nothing, "Report"}}).ToArray())
+                      Call New IXRERIA.SendMailList.SendMail().sendmail("Sales")
+                  End Sub)
+    End Sub
+
     <Fact>
-    Public Sub SendsOneMailPerRecipientWithItsAttachment()
-        Call New IXRERIA.SendMailList.SendMail().sendmail(Settings(), {Row("anna@example.test", Attachment("anna.txt")), Row("ben@example.test", Attachment("ben.txt"))})
+    Public Sub SendmailOfAGroupMailsEachRowOfTheGroupWithItsAttachment()
+        SendSales(10, {"anna@example.test", Attachment("anna.txt")}, {"ben@example.test", Attachment("ben.txt")})
 
         Dim mails As String() = Received()
         Assert.Equal(2, mails.Length)
@@ -57,7 +74,7 @@ Public Class SendMailTests
 
     <Fact>
     Public Sub SkipsTheRowWhoseAttachmentIsMissing()
-        Call New IXRERIA.SendMailList.SendMail().sendmail(Settings(), {Row("anna@example.test", Path.Combine(Dir, "missing.txt")), Row("ben@example.test", Attachment("ben.txt"))})
+        SendSales(10, {"anna@example.test", Path.Combine(Dir, "missing.txt")}, {"ben@example.test", Attachment("ben.txt")})
 
         Dim mails As String() = Received()
         Assert.Single(mails)
@@ -66,38 +83,9 @@ Public Class SendMailTests
 
     <Fact>
     Public Sub HoldsBackAnAttachmentOverMaxLenghtMegabytes()
-        Dim limited As tblMailDefinition = Settings()
-        limited.MaxLenght = 0
-        Call New IXRERIA.SendMailList.SendMail().sendmail(limited, {Row("anna@example.test", Attachment("anna.txt"))})
+        SendSales(0, {"anna@example.test", Attachment("anna.txt")})
 
         Assert.Empty(Received())
-    End Sub
-
-    ''' <summary>Runs the action against the SQL Server stand-in, on a new database.</summary>
-    Private Sub OnStandIn(action As Action)
-        Dim restore As Action = UseStandIn()
-        Try
-            action()
-        Finally
-            restore()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SendmailOfAGroupMailsTheGroupsRowsWithTheSettingsRowOfTheDatabase()
-        OnStandIn(Sub()
-                      Call New IXRERIA.SendMailList.SendMail().createTables()
-                      Insert("tblMailDefinitions", "SetName, SenderEmail, SenderDisplayName, SenderEmailPassword, SMTPSERVER, PORT, ISSSL, MaxLenght, TSL",
-                             {"MelvotixMail", "logs@melvotix.example", "Melvotix", "plain", "127.0.0.1", Mail.Port.ToString(), False, 10, False})
-                      Insert("tblMailGroup", "GroupName", {"Sales"}, {"Other"})
-                      Insert("tblMailList", "GroupName, RecipientEmail, Body, AttachFile1, Subject",
-                             {"Sales", "anna@example.test", "Hello", Attachment("anna.txt"), "Report"}, {"Other", "ben@example.test", "Hello", Nothing, "Report"})
-                      Call New IXRERIA.SendMailList.SendMail().sendmail("Sales")
-                  End Sub)
-        Dim mails As String() = Received()
-        Assert.Equal(1, mails.Length)
-        Assert.Contains("X-Envelope-To: anna@example.test" & vbCrLf, mails(0))
-        Assert.Contains("filename=anna.txt", mails(0))
     End Sub
 
     <Fact>
