@@ -401,7 +401,8 @@ Module Rewrite
     End Function
 
     ''' <summary>CREATE TABLE name (defs): each column definition in SQLite's form; an IDENTITY column becomes
-    ''' SQLite's INTEGER PRIMARY KEY AUTOINCREMENT, taking the place of a primary key on it alone.</summary>
+    ''' SQLite's INTEGER PRIMARY KEY AUTOINCREMENT, taking the place of a primary key on it alone. Another primary
+    ''' key is clustered, as SQL Server makes it: the table is WITHOUT ROWID, kept and read in the key's order.</summary>
     Private Sub CreateTable(t As List(Of Tok))
         Dim open As Integer = t.FindIndex(Function(k) k.Text = "(" AndAlso k.Kind = "p"c)
         If open < 0 Then Return
@@ -440,6 +441,7 @@ Module Rewrite
         Next
         t.RemoveRange(open + 1, close - open - 1)
         t.InsertRange(open + 1, body)
+        If identity Is Nothing AndAlso body.Any(Function(k) k.Word = "PRIMARY") Then t.InsertRange(open + body.Count + 2, {Tok.Make("w"c, "WITHOUT"), Tok.Make("w"c, "ROWID")})
     End Sub
 
     ''' <summary>A column definition: its type unquoted, (max) as (-1), text compared ignoring case (the CI

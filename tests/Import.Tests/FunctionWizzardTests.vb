@@ -26,4 +26,23 @@ Public Class FunctionWizzardTests
         End Using
         Assert.Equal({"Chain Trim", "Renamed Trim"}, Rows("SELECT FunctionUserName, FunctionName FROM tblDI_Functions ORDER BY FunctionUserName").Select(Function(r) r(0) & " " & r(1)))
     End Sub
+
+    <Fact>
+    Public Sub AFunctionMovedUpStaysMovedAndCanBeDeleted()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""}, {"Chain", 1, "*", "2"}, {"Chain", 2, "RevHeb", ""})
+        Using f As New frmFunctionWizzard
+            f.Show()
+            Dim tree As Xceed.SmartUI.Controls.TreeView.SmartTreeView = Find(Of Control)(f, "SmartTreeView1")
+            tree.SelectedItem = tree.Items(1)
+            Click(f, "BtnMinus_Click")
+        End Using
+        Using f As New frmFunctionWizzard
+            f.Show()
+            Dim tree As Xceed.SmartUI.Controls.TreeView.SmartTreeView = Find(Of Control)(f, "SmartTreeView1")
+            Assert.Equal({"*", "Trim", "RevHeb"}, tree.Items.Select(Function(i) i.Text))
+            tree.SelectedItem = tree.Items(1)
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evDelete"))
+        End Using
+        Assert.Equal({"0 *", "1 RevHeb"}, Rows("SELECT FunctionNesting, FunctionName FROM tblDI_Functions ORDER BY FunctionNesting").Select(Function(r) r(0) & " " & r(1)))
+    End Sub
 End Class
