@@ -85,7 +85,7 @@ Namespace Global.IXRERIA.DI_Controls
     ''' <summary>
     ''' Picks the names of a UI field: its ID_UI_Fields and the index names (tblIDXAccX, tblIDXActX, tblNumAcredit,
     ''' tblDIDateTypes, tblNumGroupNames, tblNumType, tblNumCurNames, tblIDXObsName) that it maps to; read from
-    ''' SQL Server when it loads. SelectUINames copies the chosen IDs into the properties.
+    ''' SQL Server when it is made. SelectUINames copies the chosen IDs into the properties.
     ''' </summary>
     Public Class teldenoSelectUIName
         Inherits IXRERIA.UI.UserControls.UserControlGradient
@@ -115,10 +115,13 @@ Namespace Global.IXRERIA.DI_Controls
             Next
             panel.Controls.Add(RateDatePicker)
             Controls.Add(panel)
+            FillLists()
         End Sub
 
-        Private Sub teldenoSelectUIName_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-            If DesignMode Then Return
+        ''' <summary>Fills the lists when the control is made: frmAddNewUIFields selects its UI field in its own
+        ''' constructor.</summary>
+        Private Sub FillLists()
+            If System.ComponentModel.LicenseManager.UsageMode = System.ComponentModel.LicenseUsageMode.Designtime Then Return
             Try
                 Using cn As New SqlClient.SqlConnection(IXRERIA.Melvotix.Registration.SqlConstr())
                     Dim ui As New DataTable

@@ -1,7 +1,7 @@
 Imports IXRERIA.Melvotix.Data
 Imports IXRERIA.Melvotix
 
-''' <summary>Import > Import Settings (frmImport), Entities > Import Links (FrmUINamesWizzard) and Extras > File Convert.</summary>
+''' <summary>Import > Import Settings (frmImport), Entities > Import Links (FrmUINamesWizzard), its new UI field (frmAddNewUIFields) and Extras > File Convert.</summary>
 Public Class ImportSettingsTests
     Inherits StandInTest
 
@@ -72,6 +72,14 @@ Public Class ImportSettingsTests
         Assert.Equal({"Acc", "Sales accounts"}, tree)
         Assert.Equal("Activities", actX)
         Assert.Equal(2, Convert.ToInt32(Assert.Single(Rows("SELECT ID_ActX FROM tblDI_UIFields WHERE ID_UI_Fields = 'Sales accounts'"))(0)))
+    End Sub
+
+    <Fact> Public Sub AddNewUIFieldsOpensOnTheUIFieldOfTheIndexItIsGiven()
+        Insert("tblDI_UIFields", "ID_UI_Fields", {"Acc"}, {"Act"})
+        Using f As New frmAddNewUIFields(1, "Net")
+            f.Show()
+            Assert.Equal("Act", Field(Of IXRERIA.DI_Controls.teldenoSelectUIName)(f, "TeldenoSelectUIName1").ComboBoxID_UI_Fields.Text)
+        End Using
     End Sub
 
     <Fact> Public Sub FileConvertWritesNoMoreLinesThanTheLimit()
