@@ -261,6 +261,12 @@ Namespace Xceed.SmartUI
                 Changed()
             End If
         End Sub
+        ''' <summary>The item whose Key is key (Nothing when none is).</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal key As String) As SmartItem
+            Get
+                Return Find(Function(it) it.Key = key)
+            End Get
+        End Property
         Public Shadows Sub RemoveAt(ByVal index As Integer)
             Remove(Item(index))
         End Sub
