@@ -71,7 +71,7 @@ Public Class pgNewCombination
     End Sub
 
     Private Sub btnUp_Click(sender As Object, e As RoutedEventArgs)
-
+        MoveRow(sender, -1)
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As RoutedEventArgs)
@@ -80,7 +80,20 @@ Public Class pgNewCombination
     End Sub
 
     Private Sub btnDown_Click(sender As Object, e As RoutedEventArgs)
+        MoveRow(sender, 1)
+    End Sub
 
+    ''' <summary>
+    ''' Moves the item whose row holds sender (a button inside a tvTarget row) one place among its
+    ''' siblings; the first stays first and the last stays last.
+    ''' </summary>
+    Private Sub MoveRow(sender As Object, offset As Integer)
+        Dim container As TreeViewItem = Me.tvTarget.GetNearestContainer(sender)
+        If container Is Nothing Then Return
+        Dim items = TryCast(ItemsControl.ItemsControlFromItemContainer(container)?.ItemsSource, Collections.ObjectModel.ObservableCollection(Of OperationMenuItem))
+        Dim i As Integer = If(items Is Nothing, -1, items.IndexOf(container.DataContext))
+        If i < 0 OrElse i + offset < 0 OrElse i + offset >= items.Count Then Return
+        items.Move(i, i + offset)
     End Sub
 
     ''' <summary>
