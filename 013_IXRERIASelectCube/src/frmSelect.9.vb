@@ -196,8 +196,9 @@ Partial Public Class frmSelect
 #End Region
 
     ''' <summary>
-    ''' Asks for a set name, makes its cube and destination rows (FilterSetName), then copies the
-    ''' current set's dimensions and measures under it through InsertNewSet, which saves and selects it.
+    ''' Asks for a set name, makes its cube and destination rows (FilterSetName), gives the destination the current
+    ''' set's values, then copies the current set's dimensions and measures under it through InsertNewSet, which
+    ''' saves and selects it.
     ''' </summary>
     Private Sub CopySet()
         Dim strsetName As String
@@ -212,6 +213,16 @@ Partial Public Class frmSelect
                         Return If(n.Length = 0, Nothing, n)
                     End Function
         FilterSetName(strsetName)
+        ' The copy's destination, which FilterSetName makes blank, takes the current set's values (cube file, cube
+        ' name, options), as the rest of the set is copied.
+        With DsDefineCube1.tblCrCDestination
+            Dim src As System.Data.DataRow() = .Select("SetName = '" & SetName & "'")
+            For Each dest As System.Data.DataRow In .Select("SetName = '" & strsetName & "'")
+                For Each c As DataColumn In .Columns
+                    If src.Length > 0 AndAlso c IsNot .SetNameColumn Then dest(c) = src(0)(c)
+                Next
+            Next
+        End With
         With DsDefineCube1
             InsertNewSet(names(.tblCrCDateType, "Dim_Name"), names(.tblCrCActivities, "Dim_Name"), names(.tblCrcAccount, "Dim_Name"), names(.tblCrCMeasures, "Name"), names(.tblCrcCalcMeasures, "CalcMeasName"), strsetName)
         End With

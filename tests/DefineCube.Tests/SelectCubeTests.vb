@@ -57,8 +57,14 @@ Public Class SelectCubeTests
     <Fact>
     Public Sub CopySet_InsertsTheSetsRowsUnderTheNewName()
         Dim f As frmSelect = BuilderWithSales()
+        ' Sales' destination: its cube file and cube name, as typed on its Connection page and saved.
+        With Settings(f).tblCrCDestination.Select("SetName = 'Sales'")(0)
+            .Item("Server") = "/cubes/Sales.cub" : .Item("CubeName") = "SalesCube"
+        End With
+        AnswerDialogs(Sub() f.SaveSettings())
         Task(f, "tskCopySet_Click", "Forecast")
         Assert.Equal({"Forecast", "Sales"}, Values("SELECT SetName FROM tblCrCCreateCube ORDER BY SetName"))
+        Assert.Equal({"Forecast /cubes/Sales.cub SalesCube", "Sales /cubes/Sales.cub SalesCube"}, Values("SELECT SetName, Server, CubeName FROM tblCrCDestination ORDER BY SetName"))
         Assert.Contains("Region Forecast", Values("SELECT Dim_Name, SetName FROM tblCrCDimensions"))
         Assert.Equal({"Region Forecast", "Region Sales"}, Values("SELECT Dim_Name, SetName FROM tblCrCActivities ORDER BY SetName"))
         Assert.Equal("Forecast", f.SetName)
