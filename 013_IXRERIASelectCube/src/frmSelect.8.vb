@@ -535,6 +535,16 @@ Partial Public Class frmSelect
     End Sub
 
     Private Sub TskRun_Click(ByVal sender As System.Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TskRun.Click
+        ' Builds the current set's cube as 011's CreateCube task does: 005 builds it at a temporary path and names
+        ' the set's cube file (NameCube), to which it is then renamed.
+        Dim tmpCube As String = "", cube As String = ""
+        Dim clCube As New IXRERIA.MakeCube.RunCube(SetName, True)
+        AddHandler clCube.NameCube, Sub(strTmpPath As String, strDestPath As String)
+                                        tmpCube = strTmpPath
+                                        cube = strDestPath
+                                    End Sub
+        clCube.CreateCube()
+        If IO.File.Exists(tmpCube) Then IXRERIA.MakeCube.ModUtility.RenameFile(tmpCube, cube)
     End Sub
 
     Private Sub SmTrViewCube_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles SmTrViewCube.LostFocus

@@ -57,4 +57,25 @@ Public Class CubeBuildTests
         Assert.False(finished)
         Assert.False(File.Exists(Path.Combine(Work, "Log", "_cube.mdx")))
     End Sub
+
+    ''' <summary>013's Run task builds the set chosen in the Cube Builder's list by the same path, up to SQL Server's error shown for that procedure.</summary>
+    <Fact>
+    Public Sub CubeBuildersRunTask_BuildsTheChosenSetUpToTheMissingObsNumberProcedure()
+        DefineSet()
+        Dim item = Function(f As IXRERIA.SelectCube.frmSelect, name As String) GetType(IXRERIA.SelectCube.frmSelect).GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        Dim shown As String = ""
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+        IXRERIA.Logs.Msg.MsgLogBox.ErrorFound = False
+        Try
+            Dim builder As IXRERIA.SelectCube.frmSelect = Nothing
+            AnswerDialogs(Sub() builder = New IXRERIA.SelectCube.frmSelect())
+            AnswerDialogs(Sub() CType(item(builder, "CmbListCubeSetings"), Xceed.SmartUI.Controls.ToolBar.ComboBoxTool).Items(0).DoClick())
+            AnswerDialogs(Sub() CType(item(builder, "TskRun"), Xceed.SmartUI.SmartItem).DoClick(),
+                          fill:=Sub(d) shown &= String.Join(" ", d.Controls.Find("RichTextBox1", True).Select(Function(c) c.Text)))
+            builder.Dispose()
+        Finally
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        End Try
+        Assert.Contains("createAndUpdatetblIDXOBSNumber", shown)
+    End Sub
 End Class
