@@ -2,7 +2,8 @@
 ' sequence, BEGIN .. END blocks, IF <condition> <statement> [ELSE <statement>]) and rewrites the T-SQL that the
 ' suite sends into SQLite's dialect: dbo. and db.dbo. prefixes, the catalog's sys.X and INFORMATION_SCHEMA.X
 ' names, N'..', TOP n, the column types, IDENTITY and key clauses of CREATE TABLE and ALTER TABLE .. ADD,
-' TRUNCATE TABLE, DELETE without FROM, SELECT .. INTO, ALTER VIEW, string + string, SCOPE_IDENTITY()/@@IDENTITY,
+' TRUNCATE TABLE, DELETE without FROM, SELECT .. INTO, ALTER VIEW, #temp tables (SQLite's TEMP tables of the
+' connection), string + string, SCOPE_IDENTITY()/@@IDENTITY,
 ' and the arguments of CONVERT, CAST and the date functions that name a type or a date part. The T-SQL functions
 ' themselves are SqliteFunction classes (Catalog.vb).
 
@@ -242,7 +243,7 @@ Module Rewrite
     End Function
 
     ''' <summary>db.dbo.X, db..X, dbo.X: X (in the schema that the database is attached as); sys.X and
-    ''' INFORMATION_SCHEMA.X: the catalog views sys_X and INFORMATION_SCHEMA_X.</summary>
+    ''' INFORMATION_SCHEMA.X: the catalog views sys_X and INFORMATION_SCHEMA_X; #X: temp."#X".</summary>
     Private Sub Names(t As List(Of Tok), schema As Func(Of String, String))
         Dim i As Integer = 0
         While i < t.Count
@@ -268,6 +269,8 @@ Module Rewrite
                 name.Add(parts(1))
             ElseIf parts.Count = 2 AndAlso (first = "sys" OrElse first = "information_schema") Then
                 name.Add(Tok.Make("q"c, parts(0).Text & "_" & parts(1).Text))
+            ElseIf parts.Count = 1 AndAlso first.StartsWith("#") Then ' a #temp table: a TEMP table of the connection
+                name.Add(Tok.Make("w"c, "temp." & Tok.Make("q"c, parts(0).Text).ToString()))
             End If
             If name.Count = 0 Then i = j : Continue While
             name(0).Space = t(i).Space

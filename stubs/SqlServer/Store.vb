@@ -129,6 +129,22 @@ Module Databases
         End SyncLock
     End Function
 
+    ''' <summary>Gives a database a new name: its row in sysdatabases and its file (named after it).</summary>
+    Sub Rename(name As String, newName As String)
+        SyncLock Gate
+            Dim file As String = PathOf(name)
+            If file Is Nothing OrElse name.Equals("master", StringComparison.OrdinalIgnoreCase) Then
+                Throw New SqlError(5011, "User does not have permission to alter database '" & name & "', the database does not exist, or the database is not in a state that allows access checks.", 14)
+            End If
+            If PathOf(newName) IsNot Nothing Then Throw New SqlError(1801, "Database '" & newName & "' already exists. Choose a different database name.")
+            Dim newFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(file), newName & IO.Path.GetExtension(file))
+            If IO.File.Exists(newFile) Then Throw New SqlError(5170, "Cannot create file '" & newFile & "' because it already exists. Change the file path or the file name, and retry the operation.")
+            IO.File.Move(file, newFile)
+            OnMaster("UPDATE sysdatabases SET name = @p1, filename = @p2 WHERE name = @p0", name, newName, newFile)
+            Generations(name) = Generation(name) + 1
+        End SyncLock
+    End Sub
+
     ''' <summary>Takes a database off the list (deleting its file when asked).</summary>
     Sub Remove(name As String, deleteFile As Boolean)
         SyncLock Gate
@@ -595,6 +611,7 @@ Class Session
                 Databases.Remove(name, True)
             Case "ALTER DATABASE"
                 Dim name As String = NameAt(t, 2), opt As String = Words(t, 3)
+                If opt.StartsWith("MODIFY NAME ") Then Databases.Rename(name, NameAt(t, 6)) : Done() : Return
                 Dim m As Match = Regex.Match(opt, "^SET (RECOVERY (SIMPLE|FULL|BULK_LOGGED)|ARITHABORT (ON|OFF))$")
                 If Not m.Success Then Throw New SqlError(102, "Incorrect syntax near '" & t(3).Text & "'.", 15)
                 If Databases.PathOf(name) Is Nothing Then Throw New SqlError(5011, "User does not have permission to alter database '" & name & "', the database does not exist, or the database is not in a state that allows access checks.", 14)

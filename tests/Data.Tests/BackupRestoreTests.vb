@@ -28,6 +28,41 @@ Public Class BackupRestoreTests
         Assert.Equal({"/x/before.txt"}, Rows("SELECT Path FROM tblDIFile").Select(Function(r) CStr(r(0))))
     End Sub
 
+    ''' <summary>Runs Copy/Rename on the database with one row, to the name given (first dropped when it is there).</summary>
+    Private Shared Sub CopyOrRename(ByVal rename As Boolean, ByVal name As String)
+        Using con As New SqlClient.SqlConnection(Registration.SqlMasterConstr(Registration.TimeOut.Normal)),
+              cmd As New SqlClient.SqlCommand("IF DB_ID(@p0) IS NOT NULL DROP DATABASE [" & name & "]", con)
+            cmd.Parameters.AddWithValue("@p0", name)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Insert("tblDIFile", "ID_File, Path", {0, "/x/kept.txt"})
+        Using f As New FrmCopyAndRename
+            Dim shown = f.Controls(0).Controls
+            shown.OfType(Of RadioButton)()(If(rename, 1, 0)).Checked = True
+            shown.OfType(Of TextBox).Single.Text = name
+            Click(f, "BtnRun_Click")
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RenameGivesTheDatabaseItsNewNameWithItsRows()
+        CopyOrRename(True, Db & "Renamed")
+        Assert.Equal(Db & "Renamed", Registration.SQLDBName)
+        Assert.Equal({Db & "Renamed"}, Rows("SELECT name FROM sys.databases WHERE name IN (@p0, @p1)", Db, Db & "Renamed").Select(Function(r) CStr(r(0))))
+        Assert.Equal({"/x/kept.txt"}, Rows("SELECT Path FROM tblDIFile").Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub CopyToAFolderNotMadeYetGivesANewDatabaseWithTheRows()
+        Registration.BackUPPath = IO.Path.Combine(IO.Path.GetTempPath(), "backup" & Guid.NewGuid.ToString("N"))
+        CopyOrRename(False, Db & "Copy")
+        Registration.SQLDBName = Db & "Copy"
+        Registration.WriteSqlConnection()
+        Assert.Equal({"/x/kept.txt"}, Rows("SELECT Path FROM tblDIFile").Select(Function(r) CStr(r(0))))
+    End Sub
+
     <Fact>
     Public Sub AttachDetachShowsItsButtonsInsideTheWindow()
         Using f As New frmMantenaince

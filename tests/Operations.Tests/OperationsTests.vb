@@ -105,6 +105,19 @@ Public Class OperationsTests
         End Using
     End Sub
 
+    <Fact> Public Sub ADeleteDataTaskWithAFirmaConditionLeavesTheOtherFirmsRows()
+        Insert("tblDataAttributes", "ID_Data, ID_File", {1, 0}, {2, 0}, {3, 0})
+        Insert("tblDataImportAccX", "ID_Data, ID_File, ID_AccX, Firma", {1, 0, 1, "North"}, {2, 0, 1, "South"}, {3, 0, 1, "North"})
+        ' The set as frmDeleteSettings saves a chosen firm.
+        Insert("tblDeleteData", "Name", {"Old North"})
+        Insert("tblDeleteDataDetails", "Name, TblName, ColumName, tblNameDestination, ColumNameDestination, TypeData, ID_Data1, Prefix1, ID_Data2",
+               {"Old North", "tblDataImportAccX", "Firma", "tblDataImportAccX", "Firma", 0, "North", "=", "'"})
+        Using ops As New comOperations
+            RunTask(Detail(ops, "Nightly", 0, TaskType.DeleteData, "Old North"))
+        End Using
+        Assert.Equal({2}, Rows("SELECT ID_Data FROM tblDataAttributes").Select(Function(r) CInt(r(0))))
+    End Sub
+
     <Fact> Public Sub TheRunWindowRunsANamedTaskAndShowsItsProgress()
         Dim shown As String = ""
         Insert("tblOperationsMain", "RunID, GlobalName, StartDateTime, RepeatType, RepeatTypeUnits, RepeatTimes", {1, "Nightly", #1/2/2030 3:00:00 AM#, "D ", 1, -1})

@@ -48,8 +48,12 @@ Public Class FrmCopyAndRename
                         con.Open()
                         Dim file As Object = cmd.ExecuteScalar
                         If file IsNot Nothing AndAlso Not IsDBNull(file) Then folder = IO.Path.GetDirectoryName(CStr(file))
+                        ' The server makes the backup's folder, as ClDbUtilities.BackUp does.
+                        cmd.CommandText = "EXEC master.dbo.xp_create_subdir @p1"
+                        cmd.Parameters.AddWithValue("@p1", Registration.BackUPPath)
+                        cmd.ExecuteNonQuery()
                         cmd.CommandText = "BACKUP DATABASE @p0 TO DISK = @p1 WITH INIT"
-                        cmd.Parameters.AddWithValue("@p1", IO.Path.Combine(Registration.BackUPPath, OldName & "_Copy.bak"))
+                        cmd.Parameters("@p1").Value = IO.Path.Combine(Registration.BackUPPath, OldName & "_Copy.bak")
                         cmd.CommandTimeout = 0
                         cmd.ExecuteNonQuery()
                     End Using
