@@ -33,11 +33,17 @@ Namespace My
         ''' The command line of a scheduled run, as 011's and 021's Copy give it: /MI /DB "db" /RUN "task" runs
         ''' the task on that database in 011's run window, which closes when the task ends; the program then
         ''' ends without its splash and main window, and the database in the settings is set back.
+        ''' While the licence needs refreshing, only 033's update dialog shows and no task runs.
         ''' </summary>
         Protected Overrides Function OnInitialize(ByVal commandLineArgs As Global.System.Collections.ObjectModel.ReadOnlyCollection(Of String)) As Boolean
             Dim args As List(Of String) = commandLineArgs.Select(Function(a) a.ToUpperInvariant).ToList
             Dim run As Integer = args.IndexOf("/RUN"), db As Integer = args.IndexOf("/DB")
             If run < 0 OrElse run + 1 >= args.Count Then Return MyBase.OnInitialize(commandLineArgs)
+            ' Behind the licence check, as frmMain1's Operations button: the update dialog, then the program ends.
+            If Registration.RefreshLicence Then
+                Call New Global.IXRERIA.Net.frmUpdateSettings().ShowDialog()
+                Return False
+            End If
             Dim oldDB As String = Registration.SQLDBName
             Try
                 If db >= 0 AndAlso db + 1 < args.Count Then
