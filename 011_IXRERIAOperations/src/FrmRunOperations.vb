@@ -549,8 +549,9 @@ Public Class frmRunOperations
                 Beep()
             End Try
             ' Subject to the same OnClosing check: the close is cancelled if the worker thread
-            ' is still alive.
-            Close()
+            ' is still alive. A modal window ends through its DialogResult, as .NET's Close ends it: Mono drops the
+            ' Close while another modal window (033's genuine-check warning) is open.
+            If Modal Then DialogResult = DialogResult.Cancel Else Close()
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try

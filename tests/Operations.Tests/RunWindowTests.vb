@@ -20,6 +20,29 @@ Public Class RunWindowTests
         Assert.Null(Handlers(GetType(IXRERIA.Logs.Msg.MsgLogBox), "FatalErrorEventEvent"))
     End Sub
 
+    <Fact> Public Sub ANoGuiRunEndsItsModalWindowWhileAnotherModalWindowIsOpen()
+        Dim ticks As Integer, stayed As Boolean
+        ' The run's genuine check counts the runs: the count is put back, so that the later tests' runs find it as before.
+        Dim runs As String = IXRERIA.Melvotix.Registration.OpenCntToken
+        Using f As New frmRunOperations, warning As New Form, t As New Timer With {.Interval = 250}
+            ' A window modal over the run window while the run ends, as 033's genuine-check warning is for the /RUN
+            ' line: closed once the run window took its handlers off the run (its end), the run window must then end.
+            AddHandler t.Tick, Sub()
+                                   ticks += 1
+                                   If warning.Visible AndAlso Handlers(GetType(RunOperationThread), "EndOperationsEvent") Is Nothing Then warning.Close()
+                                   If ticks = 40 Then stayed = True : f.Hide()
+                               End Sub
+            AddHandler f.Shown, Sub()
+                                    f.RunTasks("Nightly", "server", "db", True)
+                                    t.Start()
+                                    warning.ShowDialog()
+                                End Sub
+            f.ShowDialog()
+        End Using
+        IXRERIA.Melvotix.Registration.OpenCntToken = runs
+        Assert.False(stayed)
+    End Sub
+
     <Fact> Public Sub TheTaskEditorsCloseAndCopyButtonsAreInsideTheWindow()
         Using f As New frmOperations
             f.Show()
