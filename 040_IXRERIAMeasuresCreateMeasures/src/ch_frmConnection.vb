@@ -240,21 +240,24 @@ Friend Class ch_frmConnection
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
         Try
-            Me.DialogResult = DialogResult.OK
+            ' The result is kept here and set once at the end: Mono closes a modal form as soon as its
+            ' DialogResult is OK, even when a check below sets it back to None.
+            Dim result As DialogResult = DialogResult.OK
 
             ' BtnSave has CausesValidation = False, so the Validating and Validated handlers
             ' do not run on Save; these checks repeat them.
             If Trim(TxtMode1.Text) = "" And Trim(TxtMode2.Text) = "" And Trim(TxtMode3.Text) = "" Then
                 ErrorProvider1.SetError(TxtMode2, "Must Insert  name")
-                Me.DialogResult = DialogResult.None
+                result = DialogResult.None
             End If
-            If Trim(TxtName.Text) = "" Then
+            ' Only where the name box shows: frmSelectMeasToPivot and ClRefresh hide it, asking for a connection alone.
+            If TxtName.Visible And Trim(TxtName.Text) = "" Then
                 ErrorProvider1.SetError(TxtName, "Must Insert  name")
-                Me.DialogResult = DialogResult.None
+                result = DialogResult.None
             End If
             If Trim(CmbCatalog.Text) = "" Then
                 ErrorProvider1.SetError(CmbCatalog, "Must Insert  name")
-                Me.DialogResult = DialogResult.None
+                result = DialogResult.None
             End If
             With clCube
 
@@ -283,9 +286,8 @@ Friend Class ch_frmConnection
 
             End With
 
-            ' This reassigns OK even after a check above set None, so the values saved here
-            ' are kept and the dialog result is OK.
-            Me.DialogResult = DialogResult.OK
+            ' None from a check above keeps the dialog open.
+            Me.DialogResult = result
             MsgLogBox.LogWrite("Save Settings")
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)

@@ -56,6 +56,21 @@ Public Class StandAloneTests
             End Sub)
     End Sub
 
+    <Fact> Public Sub SaveWithNoNameAndNoFileIsRefused()
+        WithWorkPath(
+            Sub(dir)
+                Using f As New frmStart
+                    f.Show()
+                    WhileModal(Sub() Raise(f, "CmdTskNew_Click", EventArgs.Empty),
+                               Sub(d)
+                                   CType(Member(d, "BtnSave"), Button).PerformClick()
+                                   If d.DialogResult = DialogResult.None Then d.DialogResult = DialogResult.Cancel ' refused and still open: cancelled
+                               End Sub)
+                    Assert.Equal(0, Rows(f).Rows.Count)
+                End Using
+            End Sub)
+    End Sub
+
     <Fact> Public Sub AnsweringNoToF12KeepsTheConnection()
         WithWorkPath(
             Sub(dir)
