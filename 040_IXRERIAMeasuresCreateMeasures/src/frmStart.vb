@@ -104,11 +104,11 @@ Public Class frmStart
         ChckEdit()
     End Sub
 
-    Private Sub DataGrid1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub DataGrid1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles DataGrid1.Validating
         ChckEdit()
     End Sub
 
-    Private Sub DataGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.DoubleClick
         ' Taken at the double click, before this form is hidden, and handed to ShowMeasures.
         Dim clPoint As Point = Control.MousePosition
 

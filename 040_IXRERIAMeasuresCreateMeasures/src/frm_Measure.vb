@@ -334,9 +334,12 @@ Public Class frm_Measure
         Dim sXml As String = ""
         Dim fiFile As New FileInfo(ClCubeDef.ConnectionSource.ToString)
         If ClCubeDef.ConnectionsType = SourceTypeCube.XML Then
-            ' sXml starts empty, so XML sources save to "\Measures\<cube>.xml" on the current
-            ' drive, e.g. "\Measures\Sales.xml".
-            sXml = sXml & "\Measures\" & ClCubeDef.ConnectionCube & ".xml"
+            ' The path that FrmMeasure_Load reads and tskSave_Click writes.
+            If g_MelvotixPath Is Nothing Then
+                sXml = ClCubeDef.ConnectionSource.Substring(0, ClCubeDef.ConnectionSource.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
+            Else
+                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.ToString.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
+            End If
         Else
             sXml = g_MelvotixPath.ToString() & "\OlapMeasures\" & ClCubeDef.ConnectionCube & ".xml"
         End If

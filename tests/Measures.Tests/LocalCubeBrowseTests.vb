@@ -59,6 +59,51 @@ Public Class LocalCubeBrowseTests
         End Try
     End Sub
 
+    <Fact> Public Sub ADoubleClickOnTheListShowsTheMeasuresOfTheConnection()
+        Dim old As String = Registration.WorkPath
+        Registration.WorkPath = TempDir()
+        Try
+            IO.File.WriteAllText(IO.Path.Combine(Registration.WorkPath, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
+                                 "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+            Using f As New frmStart
+                f.Show()
+                Dim grid As DataGrid = CType(Member(f, "DataGrid1"), DataGrid)
+                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {EventArgs.Empty})
+                Using shown As Form = Application.OpenForms.OfType(Of ShowMeasures).Single()
+                    Assert.Equal("Sales cube", shown.Text)
+                    Dim tree As TreeMeasures = CType(Member(shown, "Tree"), TreeMeasures)
+                    Assert.Equal({"Twice", "Amount"}, tree.TreeMeas.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                End Using
+            End Using
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
+
+    <Fact> Public Sub TheMeasureEditorsCloseWritesTheTemplatesWhereItsLoadReadsThem()
+        Dim old As String = Registration.WorkPath
+        Registration.WorkPath = TempDir()
+        Try
+            IO.File.WriteAllText(IO.Path.Combine(Registration.WorkPath, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
+                                 "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+            Dim saved As String = Nothing
+            For Each session In {1, 2}
+                Using f As New frmStart
+                    f.Show()
+                    WhileModal(Sub() Raise(f, "CmdTskMeasure_Click", EventArgs.Empty),
+                               Sub(m)
+                                   Dim tree As TreeMeasures = CType(Member(m, "TreeMeasures1"), TreeMeasures)
+                                   If session = 1 Then tree.SaveMeasures("Triple", "[Measures].[Amount]*3", "", "") Else saved = String.Join(" ", tree.TreeMeas.Nodes(2).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                                   Raise(m, "tskClose_Click", Nothing)
+                               End Sub)
+                End Using
+            Next
+            Assert.Equal("Triple", saved)
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
+
     <Fact> Public Sub ASourceThatIsNoLocalCubeListsNoCatalogs()
         MsgLogBox.LogSilent = True
         Using cl As New ClDataSettings With {.ConnectionSource = IO.Path.Combine(TempDir(), "none.cub")}
