@@ -1,9 +1,9 @@
 Imports System.IO
-Imports System.Reflection
 Imports Xunit
 
-''' <summary>030 on the cube text that 005 writes to &lt;WorkPath&gt;\log\_cube.mdx leaves the local cube
-''' file that the text names, holding the cube's definition.</summary>
+''' <summary>030, started as 005 starts it from the programs' folder (&lt;InstallPath&gt;, 003's output), on the cube
+''' text that 005 writes to &lt;WorkPath&gt;\log\_cube.mdx leaves the local cube file that the text names, holding the
+''' cube's definition.</summary>
 Public Class LocalCubeFileTests
     <Fact>
     Public Sub TheCubeTextLeavesItsCubFile()
@@ -14,7 +14,10 @@ Public Class LocalCubeFileTests
                           " CREATECUBE=CREATE CUBE Sales(  DIMENSION [GL],  LEVEL [All] TYPE ALL,  LEVEL [Account] OPTIONS (SORTBYKEY ), MEASURE [Amount]  FUNCTION SUM ) ;" & vbCrLf &
                           " InsertInto=INSERT INTO Sales( [GL].[Account],  [Amount] )  OPTIONS Passthrough " & vbCrLf & " SELECT " & vbCrLf & " AccCode, Value " & vbCrLf & " FROM " & vbCrLf & "tblOlapNumeric")
         Try
-            Assembly.Load("LocalCubeFromText").GetType("LocalCubeFromText.Program").GetMethod("Main", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {New String() {text}})
+            Dim programs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "003_IXRERIAMelvoTix", "src", "bin", "Release")) & Path.DirectorySeparatorChar
+            Using builder As Process = Process.Start(programs & "LocalCubeFromText.exe", """" & text & """")
+                builder.WaitForExit()
+            End Using
             Dim cube As String = File.ReadAllText(Path.Combine(work, "Tmp.Cub"))
             Assert.Contains("CREATE CUBE Sales(  DIMENSION [GL],", cube)
             Assert.DoesNotContain("PWD", cube)
