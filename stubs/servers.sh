@@ -100,7 +100,8 @@ create_default_db() {
 # folder (HKCU\Software\IXRERIA\MelvoTix 17\MDBPath, ~/IXRERIA/Tik; without it the add-in takes its own folder), for
 # each value that is empty. Beside them go the values that an installer writes: InstallPath (the programs' folder, 003's
 # output), InstallVersion (Major.Minor.Build of 003's assembly), xlTargetVersion (the Excel stand-in's major version)
-# and LocaleXlApp (the machine's culture, as Mono takes it from LC_ALL or LANG: C and POSIX give the invariant culture).
+# and LocaleXlApp (the machine's culture, as Mono takes it from LC_ALL or LANG: C and POSIX give the invariant culture),
+# and the key that an installed Excel leaves, HKCU\Software\Microsoft\Office\<version>\Excel\Options (012 writes OPEN there).
 seed_settings() {
   local server=127.0.0.1 key="$HOME/.mono/registry/CurrentUser/software/ixreria/melvotix 17"
   local programs="$PWD/003_IXRERIAMelvoTix/src/bin/Release/" version excel locale="${LC_ALL:-${LANG:-}}"
@@ -112,6 +113,7 @@ seed_settings() {
   _seed_values "$key/values.xml" MDBPath="$HOME/IXRERIA/Tik"
   _seed_values "$key/values.xml" InstallPath="$programs" InstallVersion="$version" xlTargetVersion="$excel" \
     LocaleXlApp="${locale/_/-}"
+  _seed_values "$HOME/.mono/registry/CurrentUser/software/microsoft/office/$excel.0/excel/options/values.xml"
   _seed_values "$key/sqlserver/values.xml" DefaultServer="$server" DefaultDB=MelvoTixDemo NTAuthentication=False \
     SSPIMode=False SSPI= User=sa SQLPwd=stand-in \
     ConnectionString="Persist Security Info=False;Initial Catalog=MelvoTixDemo;User ID=sa;Password=stand-in;Data Source=$server;Pooling='True'"
