@@ -19,6 +19,12 @@ Public Class LocalCubeBrowseTests
         Return file
     End Function
 
+    ''' <summary>The connection list (CubeList.xml in dir) holding the connection "Sales cube" to LocalCube.</summary>
+    Private Shared Sub ListLocalCube(dir As String)
+        IO.File.WriteAllText(IO.Path.Combine(dir, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
+                             "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+    End Sub
+
     <Fact> Public Sub SelectCubeConnectsToTheLocalCubeAndListsItsMeasures()
         Dim file As String = LocalCube()
         Using f As New frmSelectMeasToPivot
@@ -40,8 +46,7 @@ Public Class LocalCubeBrowseTests
         Dim dir As String = TempDir()
         Registration.WorkPath = dir
         Try
-            IO.File.WriteAllText(IO.Path.Combine(dir, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
-                                 "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+            ListLocalCube(dir)
             Dim measures As String = Nothing
             Using f As New frmStart
                 f.Show()
@@ -63,8 +68,7 @@ Public Class LocalCubeBrowseTests
         Dim old As String = Registration.WorkPath
         Registration.WorkPath = TempDir()
         Try
-            IO.File.WriteAllText(IO.Path.Combine(Registration.WorkPath, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
-                                 "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+            ListLocalCube(Registration.WorkPath)
             Using f As New frmStart
                 f.Show()
                 Dim grid As DataGrid = CType(Member(f, "DataGrid1"), DataGrid)
@@ -84,8 +88,7 @@ Public Class LocalCubeBrowseTests
         Dim old As String = Registration.WorkPath
         Registration.WorkPath = TempDir()
         Try
-            IO.File.WriteAllText(IO.Path.Combine(Registration.WorkPath, "CubeList.xml"), "<CubeList><NameList><NameList>Sales cube</NameList><Fname>" & LocalCube() &
-                                 "</Fname><CatalogName>Local</CatalogName><cubename>Sales</cubename><ConnectionType>2</ConnectionType></NameList></CubeList>")
+            ListLocalCube(Registration.WorkPath)
             Dim saved As String = Nothing
             For Each session In {1, 2}
                 Using f As New frmStart
