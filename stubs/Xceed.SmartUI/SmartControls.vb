@@ -174,7 +174,7 @@ Namespace Xceed.SmartUI.Controls.TreeView
                 If Not it.Visible Then Continue For
                 Dim tn As New TreeNode(it.Text) With {.Tag = it, .ImageIndex = it.ImageIndex, .SelectedImageIndex = it.ImageIndex, .ToolTipText = it.ToolTipText}
                 If it.Font IsNot Nothing Then tn.NodeFont = it.Font
-                If Not it.Enabled Then tn.ForeColor = SystemColors.GrayText
+                tn.ForeColor = If(it.Enabled, it.ForeColor, SystemColors.GrayText)
                 target.Add(tn)
                 m_nodes(it) = tn
                 AddNodes(tn.Nodes, it.Items)

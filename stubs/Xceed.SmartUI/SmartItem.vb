@@ -28,6 +28,7 @@ Namespace Xceed.SmartUI
         Private m_expanded As Boolean
         Private m_image As Image
         Private m_imageIndex As Integer = -1
+        Private m_foreColor As Color = Color.Empty
 
         Public Event Click As SmartItemClickEventHandler
 
@@ -62,7 +63,6 @@ Namespace Xceed.SmartUI
         Public Property AccessibleName As String
         Public Property Font As Font
         Public Property OverFont As Font
-        Public Property ForeColor As Color = Color.Empty
         Public Property OverForeColor As Color = Color.Empty
         Public Property Cursor As Cursor
         Public Property FitHeightToLayout As Boolean
@@ -99,6 +99,16 @@ Namespace Xceed.SmartUI
             Set(ByVal value As Boolean)
                 If value = m_enabled Then Return
                 m_enabled = value
+                Changed()
+            End Set
+        End Property
+        Public Property ForeColor As Color
+            Get
+                Return m_foreColor
+            End Get
+            Set(ByVal value As Color)
+                If value = m_foreColor Then Return
+                m_foreColor = value
                 Changed()
             End Set
         End Property

@@ -25,6 +25,9 @@ Public Class Wizzard5Tests
             Dim acc = Find(Of Xceed.SmartUI.Controls.TreeView.SmartTreeView)(w, "SmartTreeView1").Items(0).Items(0)
             Assert.Equal({"Acc"}, acc.Items(0).Items.Select(Function(i) i.Text))
             Assert.Equal({Drawing.Color.Black, Drawing.Color.Red, Drawing.Color.Red}, acc.Items.Select(Function(i) i.ForeColor))
+            ' The tree shows those colours.
+            Dim tree = CType(acc.ParentSmartControl.Controls(0), TreeView)
+            Assert.Equal(acc.Items.Select(Function(i) i.ForeColor), tree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.ForeColor))
         End Using
     End Sub
 End Class
