@@ -125,7 +125,7 @@ Namespace Global.IXRERIA.DI_Controls
             Try
                 Using cn As New SqlClient.SqlConnection(IXRERIA.Melvotix.Registration.SqlConstr())
                     Dim ui As New DataTable
-                    Call New SqlClient.SqlDataAdapter("SELECT ID_UI_Fields FROM tblDI_UIFields", cn).Fill(ui)
+                    Call New SqlClient.SqlDataAdapter("SELECT tblDI_UIFields.*, tblNumCurNames.CurName FROM tblDI_UIFields LEFT JOIN tblNumCurNames ON tblNumCurNames.ID_Cur = tblDI_UIFields.ID_Cur", cn).Fill(ui)
                     ComboBoxID_UI_Fields.DataSource = ui
                     ComboBoxID_UI_Fields.DisplayMember = "ID_UI_Fields"
                     For Each l As String() In Lists
@@ -143,6 +143,15 @@ Namespace Global.IXRERIA.DI_Controls
 
         Private Sub ComboBoxID_UI_Fields_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxID_UI_Fields.SelectedIndexChanged
             If ComboBoxID_UI_Fields.SelectedIndex >= 0 Then RaiseEvent evSelect()
+        End Sub
+
+        ''' <summary>Sets each list to the value of the UI field's row (the currency by its ID_Cur); also on Load, as the
+        ''' lists are bound only when the form holds them, after the field's first selection.</summary>
+        Private Sub ShowUIField(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxID_UI_Fields.SelectedIndexChanged, Me.Load
+            If ComboBoxID_UI_Fields.SelectedIndex < 0 Then Return
+            For Each l As String() In Lists
+                Combos(l(0)).SelectedValue = CType(ComboBoxID_UI_Fields.SelectedItem, DataRowView)(l(0))
+            Next
         End Sub
 
         Public Sub SelectUINames()

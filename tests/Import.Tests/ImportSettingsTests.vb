@@ -82,6 +82,23 @@ Public Class ImportSettingsTests
         End Using
     End Sub
 
+    <Fact> Public Sub AddNewUIFieldsHandsBackTheNamesOfTheUIFieldOfItsIndex()
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Acredit, ID_Date, ID_Group, ID_NumType, ID_Cur, ObsName", {"Acc", 2, 2, 2, 2, 2, 2, 2, "O2"}, {"Net", 1, 1, 1, 1, 1, 1, 1, "O1"})
+        For Each t As String In {"tblIDXAccX ID_AccX, AccXName", "tblIDXActX ID_ActX, ActXName", "tblNumAcredit ID_Acredit, AcreditName", "tblDIDateTypes ID_DateName, DateName",
+                                 "tblNumGroupNames ID_Group, GroupName", "tblNumType ID_NumType, NumTypeName", "tblNumCurNames ID_Cur, CurName", "tblIDXObsName ID_ActX, ObsName"}
+            Insert(t.Split(" "c)(0), t.Substring(t.IndexOf(" "c) + 1), {1, "O1"}, {2, "O2"})
+        Next
+        Dim names As New List(Of String)
+        For i As Integer = 0 To 1
+            Using f As New frmAddNewUIFields(i, "Net")
+                f.Show()
+                f.GetType.GetMethod("TeldenoWizzardBar1_evFinish", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+                names.Add(String.Join(" ", f.ID_AccX, f.ID_ActX, f.ID_Acredit, f.ID_Date, f.ID_group, f.ID_NumType, f.CurName, f.OBSName))
+            End Using
+        Next
+        Assert.Equal({"2 2 2 2 2 2 O2 O2", "1 1 1 1 1 1 O1 O1"}, names)
+    End Sub
+
     <Fact> Public Sub FileConvertWritesNoMoreLinesThanTheLimit()
         Dim src As String = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "ImportSettings" & Guid.NewGuid.ToString("N"))).FullName, "list.txt")
         IO.File.WriteAllText(src, "a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf & "d" & vbCrLf)
