@@ -281,8 +281,9 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
             Controls.Add(m_panel)
         End Sub
 
-        ''' <summary>Shows the entries again. A combo box keeps its own control, which stays in place, as the real pane
-        ''' only repaints (a new one under the mouse would raise MouseEnter again); the other entries are made anew.</summary>
+        ''' <summary>Shows the entries again. Each entry keeps its own control, which stays in place and is updated, as the
+        ''' real pane only repaints (a new combo box under the mouse would raise MouseEnter again, and a new link would
+        ''' lose the click that changed the entries, as 013's tree enables a task when the click takes its focus).</summary>
         Protected Overrides Sub BuildView()
             m_panel.SuspendLayout()
             Dim shown As New List(Of Control)
@@ -320,16 +321,20 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
                 shown.Add(host)
                 Return
             End If
-            Dim link As New LinkLabel() With {.Text = it.Text, .AutoSize = True, .Tag = it, .Enabled = it.Enabled, .Margin = New Padding(0)}
-            Dim entry As Control = link
-            Dim image As Image = ItemImage(it)
-            If image IsNot Nothing Then
+            Dim entry As Control = Nothing
+            If Not m_hosts.TryGetValue(it, entry) Then
                 ' The image stands beside the link, not in it: Mono's LinkLabel draws its text under its image and
                 ' takes clicks only past the text's padding.
                 entry = New FlowLayoutPanel() With {.AutoSize = True, .WrapContents = False}
-                entry.Controls.Add(New PictureBox() With {.Image = image, .SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(0, 0, 2, 0)})
-                entry.Controls.Add(link)
+                entry.Controls.Add(New PictureBox() With {.SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(0, 0, 2, 0)})
+                entry.Controls.Add(New LinkLabel() With {.AutoSize = True, .Tag = it, .Margin = New Padding(0)})
+                Dim item As SmartItem = it
+                AddHandler CType(entry.Controls(1), LinkLabel).LinkClicked, Sub() item.DoClick()
+                m_hosts(it) = entry
             End If
+            Dim link As LinkLabel = CType(entry.Controls(1), LinkLabel), picture As PictureBox = CType(entry.Controls(0), PictureBox)
+            link.Text = it.Text : link.Enabled = it.Enabled
+            picture.Image = ItemImage(it) : picture.Visible = picture.Image IsNot Nothing
             entry.Margin = New Padding(4 + depth * 12, 2, 4, 2)
             If it.Items.Count > 0 OrElse TypeOf it Is Group Then
                 link.Font = If(it.Font, New Font(Font, FontStyle.Bold))
@@ -337,8 +342,6 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
             ElseIf it.Font IsNot Nothing Then
                 link.Font = it.Font
             End If
-            Dim item As SmartItem = it
-            AddHandler link.LinkClicked, Sub() item.DoClick()
             shown.Add(entry)
             For Each child As SmartItem In it.Items
                 AddEntry(child, depth + 1, shown)

@@ -86,4 +86,25 @@ Public Class SelectCubeTests
         Assert.DoesNotContain(Values("SELECT SetName FROM tblCrCDimensions"), Function(v) v = "Sales")
         Assert.Equal("Budget", f.SetName)
     End Sub
+
+    <Fact>
+    Public Sub CopySet_RunsOnTheFirstClickAfterAClickInTheTree()
+        Dim f As frmSelect = BuilderWithSales()
+        With Settings(f).tblCrCDestination.Select("SetName = 'Sales'")(0)
+            .Item("Server") = "/cubes/Sales.cub" : .Item("CubeName") = "SalesCube"
+        End With
+        f.Show()
+        ' A click on Dates in the set tree: the tree keeps the focus, Add New Set is off; the mouse over the sets' list shows the set tasks.
+        Dim tree As Xceed.SmartUI.SmartControl = Find(Of Xceed.SmartUI.SmartControl)(f, "SmTrViewCube")
+        tree.Controls(0).Focus()
+        tree.SelectedItem = tree.Items(1)
+        Click(f, "CmbListCubeSetings_MouseEnter")
+        ' The mouse goes down and up on Copy Set's link: the tree loses the focus, which enables Add New Set, and the task asks for the name.
+        Dim all As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(all(x)))
+        Dim link As LinkLabel = all(f).OfType(Of LinkLabel).First(Function(l) CType(l.Tag, Xceed.SmartUI.SmartItem).Name = "tskCopySet")
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        AnswerDialogs(Sub() Array.ForEach({&H201, &H202}, Sub(m) wndProc.Invoke(link, {Message.Create(link.Handle, m, New IntPtr(If(m = &H201, 1, 0)), New IntPtr((link.Height \ 2) << 16 Or 4))})),
+                      True, Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = "Forecast"))
+        Assert.Equal({"Forecast", "Sales"}, Values("SELECT SetName FROM tblCrCCreateCube ORDER BY SetName"))
+    End Sub
 End Class
