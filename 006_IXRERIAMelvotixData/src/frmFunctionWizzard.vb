@@ -120,13 +120,13 @@ Public Class frmFunctionWizzard
                     ' Define DataAdapter before filling dataset
                     daFunctions.Fill(Me.DsSettings, Me.DsSettings.tblDI_Functions.TableName)
 
-                    dvdata = New DataView(Me.DsSettings.tblDI_Functions)
+                    dvdata = New DataView(Me.DsSettings.tblDI_Functions, "", "FunctionNesting", DataViewRowState.CurrentRows)
 
                     DaFldFunction.Fill(Me.DsSet.tblDI_FldFunction)
                     DaDataIFields.Fill(DsSet.tblDI_DataFields)
                     DvGlobalFuncions = New DataView(Me.DsSet.tblDI_FldFunction) 'Global settings for funciont per field
                     DvDataFields = New DataView(Me.DsSet.tblDI_DataFields)
-                    dvdata = New DataView(Me.DsSettings.tblDI_Functions)
+                    dvdata = New DataView(Me.DsSettings.tblDI_Functions, "", "FunctionNesting", DataViewRowState.CurrentRows)
 
                     ' An empty table gets one seed row with an empty FunctionUserName and nesting
                     ' 0, written at once. The len() > 0 query above keeps it out of the name list.
@@ -1029,7 +1029,7 @@ Public Class frmFunctionWizzard
 
     ''' <summary>
     ''' Rebuilds the tree for the name in StrFilter. It renumbers FunctionNesting 0, 1, 2... in the
-    ''' view's current row order and saves after each row. This closes the gap a deleted function
+    ''' view's FunctionNesting order and saves after each row. This closes the gap a deleted function
     ''' leaves, so every tree index equals its row's FunctionNesting. The filters in
     ''' on_smartTreview, evEdit and evDelete depend on that. Always returns 0.
     ''' </summary>

@@ -45,4 +45,24 @@ Public Class FunctionWizzardTests
         End Using
         Assert.Equal({"0 *", "1 RevHeb"}, Rows("SELECT FunctionNesting, FunctionName FROM tblDI_Functions ORDER BY FunctionNesting").Select(Function(r) r(0) & " " & r(1)))
     End Sub
+
+    <Fact>
+    Public Sub AMovedFunctionStaysMovedWhenItsChainIsChosenAgainAndCanBeDeleted()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""}, {"Chain", 1, "*", "2"}, {"Chain", 2, "RevHeb", ""}, {"Other", 0, "Trim", ""})
+        Using f As New frmFunctionWizzard
+            f.Show()
+            Dim tree As Xceed.SmartUI.Controls.TreeView.SmartTreeView = Find(Of Control)(f, "SmartTreeView1")
+            Dim names As ComboBox = Find(Of ComboBox)(f, "CmbUserNameFunc")
+            names.SelectedItem = "Chain"
+            tree.SelectedItem = tree.Items(1)
+            Click(f, "BtnMinus_Click")
+            names.SelectedItem = "Other"
+            names.SelectedItem = "Chain"
+            Assert.Equal({"*", "Trim", "RevHeb"}, tree.Items.Select(Function(i) i.Text))
+            tree.SelectedItem = tree.Items(1)
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evDelete"))
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evSaveClose"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+        End Using
+        Assert.Equal({"0 *", "1 RevHeb"}, Rows("SELECT FunctionNesting, FunctionName FROM tblDI_Functions WHERE FunctionUserName = 'Chain' ORDER BY FunctionNesting").Select(Function(r) r(0) & " " & r(1)))
+    End Sub
 End Class
