@@ -293,7 +293,6 @@ Namespace Xceed.SmartUI.Controls.ExplorerTaskPane
             For Each c As Control In m_panel.Controls.Cast(Of Control)().ToList()
                 If shown.Contains(c) Then Continue For
                 m_panel.Controls.Remove(c)
-                If Not m_hosts.ContainsValue(c) Then c.Dispose()
             Next
             For i As Integer = 0 To shown.Count - 1
                 If shown(i).Parent IsNot m_panel Then m_panel.Controls.Add(shown(i))
