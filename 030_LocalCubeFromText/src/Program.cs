@@ -25,6 +25,8 @@ namespace LocalCubeFromText
             {
                 // A missing first argument or an unreadable file also lands here.
                 Debug.Print(ex.Message);
+                Console.Error.WriteLine(ex.Message);
+                Environment.ExitCode = 1;
             }
             finally
             {
