@@ -66,9 +66,9 @@ namespace IXRERIA.ExcelManager
         /// </summary>
         public static bool OpenExcel()
         {
-            // IdObj stays the all-zero Guid and is passed by reference as the requested interface
-            // id.
-            Guid IdObj = default(Guid);
+            // IdObj holds the IDispatch interface id and is passed by reference as the requested
+            // interface id.
+            Guid IdObj = new Guid("00020400-0000-0000-C000-000000000046");
             try
             {
                 Application excelApp = null;
