@@ -35,7 +35,7 @@ Public Class OpenExcel
             'these variable are out of scope unless early binding
             Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing   'Excel application
             Dim xlWin As Object = Nothing                        'Excel window
-            Dim Guid As Guid                                    'GUID required for message call
+            Dim Guid As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
             Dim pXL As Object = Nothing             'Application object we need to assign
             Dim hWndXL As IntPtr            'hWnd of the Excel application
             Dim hWndDesk As IntPtr          'hWnd of the desktop window
@@ -99,7 +99,7 @@ Public Class OpenExcel
             'these variable are out of scope unless early binding
             Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing   'Excel application
             Dim xlWin As Object = Nothing                        'Excel window
-            Dim Guid As Guid                                    'GUID required for message call
+            Dim Guid As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
             Dim pXL As Object = Nothing             'Application object we need to assign
             Dim hWndXL As IntPtr            'hWnd of the Excel application
             Dim hWndDesk As IntPtr          'hWnd of the desktop window

@@ -54,7 +54,7 @@ Module OpenxlBook
     ''' Opens an existing instance of Excel 2013 if one is available
     ''' </summary>
     Public Function OpenExcel2013App() As Excel.Application
-        Dim iid As Guid
+        Dim iid As New Guid("{00020400-0000-0000-C000-000000000046}")
         Dim xlApp As Excel.Application = Nothing
         Dim oObj As Object = Nothing
         Dim hWndParent As IntPtr
@@ -117,7 +117,7 @@ Module OpenxlBook
         Try
             iWB = Nothing
             Dim iApp As Excel.Application = Nothing
-            Dim iid As Guid
+            Dim iid As New Guid("{00020400-0000-0000-C000-000000000046}")
             Dim oObj As Object = Nothing
             Dim AddIn_tmp As Object = Nothing
             Dim hWndParent As IntPtr
