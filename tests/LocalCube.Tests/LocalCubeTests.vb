@@ -44,5 +44,8 @@ Public Class LocalCubeTests
     Public Sub WithoutAnArgumentItEndsWithoutAThrowAndOpensNothing()
         Dim recorded As String = WithLog(Sub() RunMain())
         Assert.DoesNotContain("ADODB Open", recorded)
+        ' The failure shows in the exit code, so a caller can tell that no cube was built.
+        Assert.Equal(1, Environment.ExitCode)
+        Environment.ExitCode = 0
     End Sub
 End Class
