@@ -2306,7 +2306,6 @@ Partial Public Class ViewModel
             If IsNothing(Context) = False Then Context.Dispose()
             For Each p In PageHistory
                 p.DataContext = Nothing
-                p.DataContext = Nothing
             Next
 
         Catch ex As Exception
