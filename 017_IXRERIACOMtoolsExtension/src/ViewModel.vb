@@ -2209,7 +2209,7 @@ Public Class ViewModel
 
     Sub GetLastDataSource()
         Try
-            DataSource = CType(ModPublics.IniTikRead("MelvoTix", "LastCubeQueryData"), String)
+            DataSource = ModPublics.IniTikRead("MelvoTix", "LastCubeQueryData")
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
         End Try
@@ -2223,7 +2223,7 @@ Public Class ViewModel
     End Sub
     Sub GetLastPeriodSet()
         Try
-            SelectedPeriodSet = CType(ModPublics.IniTikRead("MelvoTix", "LastCubeQueryPeriods"), String)
+            SelectedPeriodSet = ModPublics.IniTikRead("MelvoTix", "LastCubeQueryPeriods")
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
         End Try
