@@ -76,7 +76,7 @@ Partial Public Module ModMakeDB
         Dim SaveThisFile As String
         Dim FoundRowYT As String
         Dim LstTar As String
-        Dim tarmltrbrfields As Integer
+        Dim marginFieldCount As Integer
         Dim ColumnNumber As Integer
         Dim ColumnLetter As String
         Dim consts_copied_successfully As Boolean
@@ -180,16 +180,16 @@ Partial Public Module ModMakeDB
 1001:
             ModGeneral.Ini(vm, "TmkReadSheet...[" & sourceFileName & "-" & sourceSheetName & "]")
 
-            tarmltrbrfields = vm.TargetMarginFields.Count
+            marginFieldCount = vm.TargetMarginFields.Count
             ' Column n+1, where n is the number of margin fields, is the first data column.
             ' The column-header block runs from there rightwards over rows 1 to n.
-            LstTar = ModPublics.ReturnPosition(tarmltrbrfields + 1)
+            LstTar = ModPublics.ReturnPosition(marginFieldCount + 1)
             With XLApp
                 ' The header check reads offsets from the selection, so A1 must be selected
                 ' first.
                 sourceWorksheet.Range("a1").Select()
 1002:
-                For i = 0 To tarmltrbrfields - 1
+                For i = 0 To marginFieldCount - 1
                     ' The margin titles sit on a diagonal from A1: field i must be in row i+1,
                     ' column i+1, compared without case. With three fields they are A1, B2 and
                     ' C3. Any mismatch stops with 9999 before anything is read.
@@ -219,7 +219,7 @@ Partial Public Module ModMakeDB
 
                 ' Stops when the header area right of the margins, rows 1 to n+1, holds no
                 ' value at all.
-                If .WorksheetFunction.CountA(.ActiveSheet.Range(LstTar & "1:" & highestLetterColumn & CStr(tarmltrbrfields + 1))) = 0.0# Then
+                If .WorksheetFunction.CountA(.ActiveSheet.Range(LstTar & "1:" & highestLetterColumn & CStr(marginFieldCount + 1))) = 0.0# Then
                     ModGeneral.Fini(vm, False)
                     Msg.MsgLogBox.LogWrite("Missing information on sheet...!! [" & sourceFileName & "-" & sourceSheetName & "]")
                     vm.UpdateOperationStatus("Missing information on sheet...!! [" & sourceFileName & "-" & sourceSheetName & "]", True, Nothing)
@@ -233,7 +233,7 @@ Partial Public Module ModMakeDB
                     ' kind of constant is taken. SpecialCells raises an error when nothing
                     ' matches. The catch then leaves consts as Nothing, and the range choice
                     ' below depends on that.
-                    consts = sourceWorksheet.Range(LstTar & "1:" & highestLetterColumn & CStr(tarmltrbrfields)).SpecialCells(XlCellType.xlCellTypeConstants, 23)
+                    consts = sourceWorksheet.Range(LstTar & "1:" & highestLetterColumn & CStr(marginFieldCount)).SpecialCells(XlCellType.xlCellTypeConstants, 23)
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite("ModMakeDB: no cells found constants-columns code line 675")
                     Debug.Print(ex.Message)
@@ -242,7 +242,7 @@ Partial Public Module ModMakeDB
                 Try
                     ' The same search for formula cells. A sheet whose headers are all
                     ' constants leaves formuls as Nothing.
-                    formuls = sourceWorksheet.Range(LstTar & "1:" & highestLetterColumn & CStr(tarmltrbrfields)).SpecialCells(XlCellType.xlCellTypeFormulas, 23)
+                    formuls = sourceWorksheet.Range(LstTar & "1:" & highestLetterColumn & CStr(marginFieldCount)).SpecialCells(XlCellType.xlCellTypeFormulas, 23)
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite("ModMakeDB: no cells found formulas-columns code line 683")
                     Debug.Print(ex.Message)
@@ -327,10 +327,10 @@ Partial Public Module ModMakeDB
                                        "[" & sourceFileName & "-" & sourceSheetName & "]")
 33:
 4:
-                If .WorksheetFunction.CountA(.ActiveSheet.Range("a" & CStr(tarmltrbrfields + 1) & ":" & LstTar & highestNumberColumn)) = 0.0# Then
+                If .WorksheetFunction.CountA(.ActiveSheet.Range("a" & CStr(marginFieldCount + 1) & ":" & LstTar & highestNumberColumn)) = 0.0# Then
                     ModGeneral.Fini(vm, False)
                     Msg.MsgLogBox.LogWrite("Missing information on sheet...(4:)!! [" & sourceFileName & "-" & sourceSheetName & "]")
-                    Msg.MsgLogBox.LogWrite("range(A1" & CStr(tarmltrbrfields + 1) & ":" & LstTar & highestNumberColumn & ")")
+                    Msg.MsgLogBox.LogWrite("range(A1" & CStr(marginFieldCount + 1) & ":" & LstTar & highestNumberColumn & ")")
                     vm.UpdateOperationStatus(vm.SILENTERR, True, Nothing)
                     Return 9999
                 End If
@@ -347,14 +347,14 @@ Partial Public Module ModMakeDB
                 ' .Range here belongs to the application and resolves on the active sheet,
                 ' which must be the source sheet at this point.
                 Try
-                    consts = .Range("a" & CStr(tarmltrbrfields + 1) & ":" & LstTar & highestNumberColumn).SpecialCells(XlCellType.xlCellTypeConstants, 23)
+                    consts = .Range("a" & CStr(marginFieldCount + 1) & ":" & LstTar & highestNumberColumn).SpecialCells(XlCellType.xlCellTypeConstants, 23)
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite("ModMakeDB: no cells found constants-rows code line 783")
                     Debug.Print(ex.Message)
                 End Try
 5520:
                 Try
-                    formuls = .Range("a" & CStr(tarmltrbrfields + 1) & ": " & LstTar & highestNumberColumn).SpecialCells(XlCellType.xlCellTypeFormulas, 23)
+                    formuls = .Range("a" & CStr(marginFieldCount + 1) & ": " & LstTar & highestNumberColumn).SpecialCells(XlCellType.xlCellTypeFormulas, 23)
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite("ModMakeDB: no cells found formulas-rows code line 793")
                     Debug.Print(ex.Message)
@@ -1073,7 +1073,7 @@ Partial Public Module ModMakeDB
                     vm.UpdateOperationStatus("Writing values...[" & sourceFileName & "-" & sourceSheetName & "]", False, XLApp)
                 End If
 
-                NumPosition = ModPublics.ReturnPosition(tarmltrbrfields)
+                NumPosition = ModPublics.ReturnPosition(marginFieldCount)
 3100:
                 targetExcelWorksheet.Columns("A:" & NumPosition).NumberFormat = "@"
                 targetExcelWorksheet.Range("a1").NumberFormat = "@"
@@ -1184,15 +1184,15 @@ Partial Public Module ModMakeDB
                 ' the loop above. Num holds the quantity, Per the period code and Mon the
                 ' flag, and the period columns begin right after Mon. Example: a last field
                 ' column of 6 gives Num 7, Per 8, Mon 9 and periods from column 10.
-                tarmltrbrfields = ColumnNumber
+                marginFieldCount = ColumnNumber
 3112:
-                NumPosition = ModPublics.ReturnPosition(tarmltrbrfields + 1)
+                NumPosition = ModPublics.ReturnPosition(marginFieldCount + 1)
 3113:
-                PerPosition = ModPublics.ReturnPosition(tarmltrbrfields + 2)
+                PerPosition = ModPublics.ReturnPosition(marginFieldCount + 2)
 3114:
-                MonPosition = ModPublics.ReturnPosition(tarmltrbrfields + 3)
+                MonPosition = ModPublics.ReturnPosition(marginFieldCount + 3)
 3115:
-                PeriodStartPosition = ModPublics.ReturnPosition(tarmltrbrfields + 4)
+                PeriodStartPosition = ModPublics.ReturnPosition(marginFieldCount + 4)
 3116:
                 targetExcelWorksheet.Range(NumPosition & "2", targetExcelWorksheet.Range(NumPosition & "2").Offset(LastRowIndex, 0)).Formula = ActionQuantity
 

@@ -205,11 +205,11 @@ Partial Public Module ModMakeDB
                                         Last.Last <> TXTA("-Y") AndAlso
                                         Last.Last <> TXTA("-Th") Then
                                         If Last.Last.ToString.Contains("-") Then
-                                            Dim ssss = Last.Last.ToString.Replace("-", "")
-                                            If Not ssss = TXTA("M") AndAlso
-                                        Not ssss = TXTA("Yth") AndAlso
-                                        Not ssss = TXTA("Y") AndAlso
-                                        Not ssss = TXTA("Th") Then
+                                            Dim codeWithoutDashes = Last.Last.ToString.Replace("-", "")
+                                            If Not codeWithoutDashes = TXTA("M") AndAlso
+                                        Not codeWithoutDashes = TXTA("Yth") AndAlso
+                                        Not codeWithoutDashes = TXTA("Y") AndAlso
+                                        Not codeWithoutDashes = TXTA("Th") Then
                                                 ret = False
                                                 lstWrongMarginForCellAddresses.Add(ColumnLetter(col) & Row)
                                                 Continue For 'is not period
