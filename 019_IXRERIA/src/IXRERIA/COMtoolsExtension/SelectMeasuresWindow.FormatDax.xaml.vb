@@ -186,12 +186,12 @@ Partial Public Class SelectMeasuresWindow
                                 End Select
                                 If showAnyway Then
                                     Try
-                                        Dim stilRand As String = html_obj.style.getAttribute("color").ToString()
+                                        Dim styleColor As String = html_obj.style.getAttribute("color").ToString()
                                         ' Spans with class "parenthesis" always get a fixed grey,
                                         ' whatever colour the style gives.
                                         If html_obj.className.ToLower = "parenthesis" Then
                                             run_color = Color.FromArgb(110, 110, 110)
-                                        ElseIf stilRand.ToLower.Contains("rgb") Then
+                                        ElseIf styleColor.ToLower.Contains("rgb") Then
                                             ' For "rgb(0, 0, 255)" this yields "0", " 0" and "
                                             ' 255". Integer.Parse accepts the leading spaces,
                                             ' giving 0, 0, 255.
@@ -200,7 +200,7 @@ Partial Public Class SelectMeasuresWindow
                                         Else
                                             ' Any other colour value, such as hex or a named
                                             ' colour, is left to ColorTranslator.
-                                            run_color = ColorTranslator.FromHtml(stilRand)
+                                            run_color = ColorTranslator.FromHtml(styleColor)
                                         End If
 
                                         cell(iii, l).Font.Color = ColorTranslator.ToOle(run_color)
