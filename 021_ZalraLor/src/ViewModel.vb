@@ -2229,7 +2229,7 @@ Partial Public Class ViewModel
     Private Sub FillStopUnassignedTree()
         Dim mi As OperationMenuItem
         Dim cmi As OperationMenuItem
-        Dim sosmi As OperationMenuItem
+        Dim obsItem As OperationMenuItem
         Dim gp As OperationGroup
         Try
             If IsNothing(RunOperationThread.Operations) Then RunOperationThread.Operations = New comOperations
@@ -2274,7 +2274,7 @@ Partial Public Class ViewModel
 
                 For Each child In Context.tblIDXObsNames.Where(Function(obs) obs.ID_ActX = ids.ID_ActX).ToList
 
-                    sosmi = New OperationMenuItem With {
+                    obsItem = New OperationMenuItem With {
                         .Name = child.ObsName,
                          .Tag = .Name,
                          .OperationType = RunOperationThread.TaskTypeID.NewAct
@@ -2282,11 +2282,11 @@ Partial Public Class ViewModel
 
 
                     ' ObsFriendlyName replaces the display name only; Tag keeps ObsName.
-                    If Not String.IsNullOrEmpty(child.ObsFriendlyName) Then sosmi.Name = child.ObsFriendlyName
+                    If Not String.IsNullOrEmpty(child.ObsFriendlyName) Then obsItem.Name = child.ObsFriendlyName
 
-                    sosmi.ParentItem = cmi
-                    sosmi.ParentCollection = cmi.ChildItems
-                    cmi.ChildItems.Add(sosmi)
+                    obsItem.ParentItem = cmi
+                    obsItem.ParentCollection = cmi.ChildItems
+                    cmi.ChildItems.Add(obsItem)
                 Next
             Next
         Catch ex As Exception
