@@ -1,5 +1,5 @@
 ' Written again (dsIDX holds the same tables as dsIndexes) for the build: the table and row classes of this typed dataset were missing. Columns and types come from
-' the data adapters' table mappings and parameters in Indexes.3.Designer.vb.
+' the data adapters' table mappings and parameters in Indexes.InitializeComponent.Designer.vb.
 
 Partial Public Class dsIDX
 
