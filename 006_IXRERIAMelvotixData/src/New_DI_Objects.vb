@@ -778,7 +778,6 @@ Friend Class DI_GlobalFldFunctions
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
             sda = Nothing
-            sda = Nothing
         End Try
 
     End Sub
