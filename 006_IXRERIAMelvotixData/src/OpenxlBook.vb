@@ -127,8 +127,7 @@ Module OpenxlBook
             '' Holds a value indicating that book was found and activated
             Dim WorkBookFound As Boolean = False
             If Not _hWndList Is Nothing Then
-                Dim cnt As Integer = _hWndList.Count - 1
-                For i As Integer = 0 To cnt
+                For i As Integer = 0 To _hWndList.Count - 1
                     oObj = Nothing
                     AccessibleObjectFromWindow(_hWndList(i), OBJID_NATIVEOM, iid, oObj)
                     If Not oObj Is Nothing Then
@@ -346,7 +345,7 @@ Module OpenxlBook
         If WS1 = 0 Then
             Exit Function
         Else
-            SendMessage(CType(WS1, System.IntPtr), 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
+            SendMessage(WS1, 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
         End If
     End Function
 

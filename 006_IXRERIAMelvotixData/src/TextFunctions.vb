@@ -155,9 +155,9 @@ functest:
                             Case "RevHeb" : Txt = RevNonLatinOnly(Txt)
                             ' Applies only when both Txt and Prop1 are numeric; otherwise Txt
                             ' passes unchanged. Example: "12.5" with Prop1 "2" gives "25".
-                            Case "*" : If IsNumeric(Trim(Txt)) AndAlso CBool(Trim(CStr(IsNumeric(Tcc(DI_TextFunction.PropID.Prop1))))) Then Txt = CStr(CDbl(Trim(Txt)) * CDbl(Val(Tcc(DI_TextFunction.PropID.Prop1)).ToString))
+                            Case "*" : If IsNumeric(Trim(Txt)) AndAlso IsNumeric(Tcc(DI_TextFunction.PropID.Prop1)) Then Txt = CStr(CDbl(Trim(Txt)) * CDbl(Val(Tcc(DI_TextFunction.PropID.Prop1)).ToString))
                             ' A zero divisor leaves Txt unchanged.
-                            Case "/" : If IsNumeric(Trim(Txt)) AndAlso CBool(Trim(CStr(IsNumeric(Tcc(DI_TextFunction.PropID.Prop1))))) AndAlso Val(Tcc(DI_TextFunction.PropID.Prop1)) <> 0 Then Txt = CStr(CDbl(Trim(Txt)) / CDbl(Val(Tcc(DI_TextFunction.PropID.Prop1)).ToString))
+                            Case "/" : If IsNumeric(Trim(Txt)) AndAlso IsNumeric(Tcc(DI_TextFunction.PropID.Prop1)) AndAlso Val(Tcc(DI_TextFunction.PropID.Prop1)) <> 0 Then Txt = CStr(CDbl(Trim(Txt)) / CDbl(Val(Tcc(DI_TextFunction.PropID.Prop1)).ToString))
                             Case "Left" : Txt = Left(Txt, CInt(Val(Tcc(DI_TextFunction.PropID.Prop1))))
                             Case "Mid" : Txt = Mid(Txt, CInt(Val(Tcc(DI_TextFunction.PropID.Prop1))), CInt(Val(Tcc(DI_TextFunction.PropID.Prop2))))
                             Case "Right" : Txt = Microsoft.VisualBasic.Right(Txt, CInt(Val(Tcc(DI_TextFunction.PropID.Prop1))))

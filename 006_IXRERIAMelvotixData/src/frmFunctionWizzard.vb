@@ -1454,7 +1454,7 @@ Public Class frmFunctionWizzard
     ''' </summary>
     Private Sub BtnMore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMore.Click
         Try
-            SmartTreeView1.Items(CInt(SmartTreeView1.SelectedItem.Index)).Index = SmartTreeView1.SelectedItem.Index + 1
+            SmartTreeView1.Items(SmartTreeView1.SelectedItem.Index).Index = SmartTreeView1.SelectedItem.Index + 1
             SmartTreeView1.Refresh()
             OrderRows(CByte(SmartTreeView1.SelectedItem.Index), 1)
             SmartTreeView1.SelectedItem.DoClick()
@@ -1470,7 +1470,7 @@ Public Class frmFunctionWizzard
     ''' </summary>
     Private Sub BtnMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMinus.Click
         Try
-            SmartTreeView1.Items(CInt(SmartTreeView1.SelectedItem.Index)).Index = SmartTreeView1.SelectedItem.Index - 1
+            SmartTreeView1.Items(SmartTreeView1.SelectedItem.Index).Index = SmartTreeView1.SelectedItem.Index - 1
             SmartTreeView1.Refresh()
             OrderRows(CByte(SmartTreeView1.SelectedItem.Index), -1)
             SmartTreeView1.SelectedItem.DoClick()
