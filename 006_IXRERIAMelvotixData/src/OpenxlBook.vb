@@ -336,16 +336,16 @@ Module OpenxlBook
     'Detecting running EXCEL instances
 
     Friend Function DetectExcel2013() As IntPtr
-        Dim WS1 As IntPtr
+        Dim excelWindow As IntPtr
         Const conClassName As String = "XLMAIN"
         ' Returns the first top-level window of class XLMAIN, or 0 when Excel is not running.
-        WS1 = FindWindow(conClassName, 0)
+        excelWindow = FindWindow(conClassName, 0)
         ' Assigning to the function name sets the return value before the early Exit Function.
-        DetectExcel2013 = WS1          ' saves value to real function
-        If WS1 = 0 Then
+        DetectExcel2013 = excelWindow          ' saves value to real function
+        If excelWindow = 0 Then
             Exit Function
         Else
-            SendMessage(WS1, 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
+            SendMessage(excelWindow, 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
         End If
     End Function
 

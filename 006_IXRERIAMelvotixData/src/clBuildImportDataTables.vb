@@ -190,10 +190,10 @@ Friend Class clBuildImportDataTables
             ' Each table gets its own connection so that all the bulk copies can run at the same
             ' time.
             For Each dc As DataTable In dsDataImportTables.Tables
-                Dim g As New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Extended))
-                cons.Add(g)
-                g.Open()
-                Dim bulkCopy As New SqlBulkCopy(g)
+                Dim connection As New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Extended))
+                cons.Add(connection)
+                connection.Open()
+                Dim bulkCopy As New SqlBulkCopy(connection)
                 bulkCopy.DestinationTableName = dc.TableName
                 ' A timeout of 0 lets a large copy run without a time limit.
                 bulkCopy.BulkCopyTimeout = 0
