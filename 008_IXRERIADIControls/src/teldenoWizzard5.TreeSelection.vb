@@ -16,7 +16,7 @@ Partial Public Class teldenoWizzard5
     ''' the selected item. A final pass over the tag decides EnableButtons.
     ''' </summary>
     Public Sub SmartTreeviwSelectChanged()
-        Dim E5 As String = ""
+        Dim dataFieldsFilter As String = ""
 
         Try
 
@@ -62,18 +62,18 @@ Partial Public Class teldenoWizzard5
             DataFieldName = ""
             ' This filter only tests whether the current GlobalName, SourceName and DataLinkName
             ' have any field rows. If they have none, p_SelectUI is cleared.
-            E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
-            DvDataFields.RowFilter = E5
+            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
+            DvDataFields.RowFilter = dataFieldsFilter
 
             If DvDataFields.Count = 0 Then
                 p_SelectUI = ""
             End If
 
 
-            ' This replaces the test filter. E5 keeps this text for any branch below that does not
+            ' This replaces the test filter. dataFieldsFilter keeps this text for any branch below that does not
             ' build its own filter.
-            E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & "000" & "'"
-            DvDataFields.RowFilter = E5
+            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & "000" & "'"
+            DvDataFields.RowFilter = dataFieldsFilter
 
         Catch ex As Exception
             ' Any failure while saving or filtering throws away the pending edit, and the tree
@@ -92,7 +92,7 @@ Partial Public Class teldenoWizzard5
                     ' gives DataFieldName, and DataFieldNameFilter does the filtering.
                     If TvItem.ParentItem.ParentItem Is NdDatalink Then
                         TeldenoEditBar1.Enabled = True
-                        E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
+                        dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
                         DataFieldName = TvItem.Tag
                         DataFieldNameFilter()
                         If IndexMode = Nothing Then
@@ -148,7 +148,7 @@ Partial Public Class teldenoWizzard5
                             ' MergeRank = 2. CInt rounds a numeric text such as "2.5" to 2.
                             If IsNumeric(SmartTreeView1.SelectedItem.Text) = True And TvItem.ParentItem.ParentItem.ParentItem IsNot Nothing Then
 
-                                E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.ParentItem.Tag & "'" & Space(2) & "AND " & "ID_UI_Fields = " & "'" & TvItem.ParentItem.Text & "'" & Space(2) & "AND " & "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
+                                dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.ParentItem.Tag & "'" & Space(2) & "AND " & "ID_UI_Fields = " & "'" & TvItem.ParentItem.Text & "'" & Space(2) & "AND " & "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
                                 DataFieldName = TvItem.ParentItem.ParentItem.Tag
                                 TeldenoEditBar1.BtnAdd.Enabled = False
                                 txtItem.Text = TvItem.ParentItem.Text
@@ -180,7 +180,7 @@ Partial Public Class teldenoWizzard5
                                                 If TvItem.Items.Count > 0 Then
                                                     txtItem.Text = p_SelectUI
                                                     DataFieldName = TvItem.ParentItem.Tag
-                                                    E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                                     txtItem.Text = TvItem.Text
                                                     EnableButtons(False)
                                                     TeldenoEditBar1.Enabled = True
@@ -196,7 +196,7 @@ Partial Public Class teldenoWizzard5
                                                     txtItem.Text = p_SelectUI
                                                     DataFieldName = TvItem.ParentItem.Tag
                                                     txtItem.Text = TvItem.Text
-                                                    E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                                     EnableButtons(True)
                                                     TeldenoEditBar1.Enabled = True
                                                     With TeldenoEditBar1
@@ -213,7 +213,7 @@ Partial Public Class teldenoWizzard5
                                         If TvItem.Items.Count > 0 Then
                                             txtItem.Text = p_SelectUI
                                             DataFieldName = TvItem.ParentItem.Tag
-                                            E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                             txtItem.Text = TvItem.Text
                                             EnableButtons(False)
                                             TeldenoEditBar1.Enabled = True
@@ -229,7 +229,7 @@ Partial Public Class teldenoWizzard5
                                             txtItem.Text = p_SelectUI
                                             DataFieldName = TvItem.ParentItem.Tag
                                             txtItem.Text = TvItem.Text
-                                            E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                             EnableButtons(True)
                                             TeldenoEditBar1.Enabled = True
                                             With TeldenoEditBar1
@@ -244,7 +244,7 @@ Partial Public Class teldenoWizzard5
                                 Else
                                     ' When IndexMode is not above zero, every edit button is
                                     ' enabled for a leaf.
-                                    E5 = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                     DataFieldName = TvItem.ParentItem.Tag
                                     TeldenoEditBar1.BtnAdd.Enabled = True
                                     txtItem.Text = TvItem.Text
@@ -257,13 +257,13 @@ Partial Public Class teldenoWizzard5
                                 End If
                             End If
 
-                            ' E5 is applied after DataFieldNameFilter, so its filter is the last
-                            ' one set on DvDataFields. For the fixed tags above, E5 still holds
+                            ' dataFieldsFilter is applied after DataFieldNameFilter, so its filter is the last
+                            ' one set on DvDataFields. For the fixed tags above, dataFieldsFilter still holds
                             ' the DataFieldName '000' filter.
                             DataFieldNameFilter()
 
                             Add_Row.Visible = True
-                            DvDataFields.RowFilter = E5
+                            DvDataFields.RowFilter = dataFieldsFilter
 
                             TeldenoEditBar1.Enabled = True
                             MakeList.Visible = True
