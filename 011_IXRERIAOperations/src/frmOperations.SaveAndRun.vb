@@ -326,7 +326,7 @@ SaveSubTasks:
                 .StartDateTime = Now
                 .RepeatTypeUnits = CType(1, Short)
                 .RepeatTimes = CType(1, Short)
-                .RepeatType = CType("N ", String)
+                .RepeatType = "N "
             End With
             Operations.DeleteSet(OperationsMainRow)
 
