@@ -127,8 +127,7 @@ Module OpenxlBook
             '' Holds a value indicating that book was found and activated
             Dim WorkBookFound As Boolean = False
             If Not _hWndList Is Nothing Then
-                Dim cnt As Integer = _hWndList.Count - 1
-                For i As Integer = 0 To cnt
+                For i As Integer = 0 To _hWndList.Count - 1
                     oObj = Nothing
                     AccessibleObjectFromWindow(_hWndList(i), OBJID_NATIVEOM, iid, oObj)
                     If Not oObj Is Nothing Then
@@ -337,16 +336,16 @@ Module OpenxlBook
     'Detecting running EXCEL instances
 
     Friend Function DetectExcel2013() As IntPtr
-        Dim WS1 As IntPtr
+        Dim excelWindow As IntPtr
         Const conClassName As String = "XLMAIN"
         ' Returns the first top-level window of class XLMAIN, or 0 when Excel is not running.
-        WS1 = FindWindow(conClassName, 0)
+        excelWindow = FindWindow(conClassName, 0)
         ' Assigning to the function name sets the return value before the early Exit Function.
-        DetectExcel2013 = WS1          ' saves value to real function
-        If WS1 = 0 Then
+        DetectExcel2013 = excelWindow          ' saves value to real function
+        If excelWindow = 0 Then
             Exit Function
         Else
-            SendMessage(CType(WS1, System.IntPtr), 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
+            SendMessage(excelWindow, 1042, CType(0, System.IntPtr), CType(0, System.IntPtr))
         End If
     End Function
 
