@@ -79,7 +79,7 @@ Public Class frmFileTransferor
     End Sub
 
     Private Sub WsFileClient1_Sent(sender As Object, e As IXRERIA.WSFileTransporter.SendEventArgs) Handles WsFileClient1.Sent
-        ' These values are what btnSend_Click and Form1_Load use to resume. They are written to
+        ' These values are what btnSend_Click and frmFileTransferor_Load use to resume. They are written to
         ' disk only when Save runs.
         My.Settings.LastChunkID = e.ChunkNumber
         My.Settings.LastDestinationFileName = e.DestinationFileName
@@ -144,7 +144,7 @@ Public Class frmFileTransferor
         ofd = Nothing
     End Sub
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFileTransferor_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         My.Settings.LastDestinationFileName = LabelDestinationFileName.Text
         My.Settings.LastFileUploaded = txtFileName.Text
         My.Settings.LastUserID = TextBoxUserID.Text
@@ -153,7 +153,7 @@ Public Class frmFileTransferor
         My.Settings.Save()
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmFileTransferor_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         AppDomain.CurrentDomain.SetPrincipalPolicy(PrincipalPolicy.WindowsPrincipal)
         LabelDestinationFileName.Text = My.Settings.LastDestinationFileName
         txtFileName.Text = My.Settings.LastFileUploaded
