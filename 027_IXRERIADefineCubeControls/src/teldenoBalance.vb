@@ -27,7 +27,7 @@ Public Class teldenoBalance
 
 #End Region
 
-    Private Sub teldenoTarget_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub teldenoBalance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
     Function ChecError() As Long
