@@ -128,7 +128,6 @@ Public Class teldenoMeasures
     Public Function FilterID_CurString() As String
         FilterID_CurString = ""
         Try
-            FilterID_CurString = ""
             ' If no conversion is selected, this forces the first entry, which raises evRateType
             ' before the filter is built. If the list is empty, the call throws and the function
             ' returns "".
