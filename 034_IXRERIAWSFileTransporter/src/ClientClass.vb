@@ -323,7 +323,7 @@ Public Class WSFileClient
                     End If
 
                     ' Chunks are numbered from 1, so chunk 3 of size 20000 starts at offset 40000.
-                    Dim PosOnStream As Integer = CInt(sentChunk.ChunkSize * (sentChunk.ThisChunkNumber - 1))
+                    Dim PosOnStream As Integer = sentChunk.ChunkSize * (sentChunk.ThisChunkNumber - 1)
                     With Me.SourceStream
                         .Seek(PosOnStream, IO.SeekOrigin.Begin)
                         .Read(sentChunk.ChunkData, 0, sentChunk.ChunkData.Length)
