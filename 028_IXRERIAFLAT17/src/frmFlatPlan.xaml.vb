@@ -103,15 +103,15 @@ Public Class frmFlatPlan
 
     Private Sub Button2_Click(sender As Object, e As RoutedEventArgs) Handles Button2.Click
         Dim stringWorksheet As String
-        Dim gwss As Array
+        Dim sheetNames As Array
 
         stringWorksheet = Registration.WorkPath & "\" & "ExcelConsolodate.xlsX"
-        GetListSheets(stringWorksheet, gwss)
-        ' gwss stays Nothing when the workbook cannot be read, and the current list is then left
+        GetListSheets(stringWorksheet, sheetNames)
+        ' sheetNames stays Nothing when the workbook cannot be read, and the current list is then left
         ' as it was.
-        If Not gwss Is Nothing Then
+        If Not sheetNames Is Nothing Then
             ListBoxFlatPlan.Items.Clear()
-            For Each s As String In gwss
+            For Each s As String In sheetNames
                 ListBoxFlatPlan.Items.Add(s.ToString)
             Next
             If ListBoxFlatPlan.Items.Count > 0 Then

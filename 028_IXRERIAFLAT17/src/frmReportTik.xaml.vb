@@ -16,27 +16,27 @@ Public Class frmReportTik
 
     Private Sub BtnRefresh_Click(sender As Object, e As RoutedEventArgs) Handles BtnRefresh.Click
         Dim stringWorksheet As String
-        Dim gwss As Array
+        Dim reportNames As Array
         Dim sheet As String = ""
         Try
             'refresh table tillstr
             ms.tbltikReports.DeleteAllOnSubmit(ms.tbltikReports)
             ms.SubmitChanges()
             stringWorksheet = Registration.WorkPath & "\" & "Indexes.xlsX"
-            gwss = GetListSheets(stringWorksheet)
-            Dim smP As tbltikReport
-            Dim tl As Integer = gwss.GetLength(0)
+            reportNames = GetListSheets(stringWorksheet)
+            Dim newRow As tbltikReport
+            Dim rowCount As Integer = reportNames.GetLength(0)
 
             ' The loop starts at 2, so row 1 is skipped and the array is read as 1-based. For
             ' example, a 5-row array gives rows 2 to 5.
-            For I As Integer = 2 To tl
-                smP = New tbltikReport
+            For I As Integer = 2 To rowCount
+                newRow = New tbltikReport
                 ' Only names that differ from the previous row are stored. For example, A, A, B, A
                 ' gives A, B, A.
-                If Not sheet.Equals(gwss(I, 1).ToString) Then
-                    sheet = gwss(I, 1).ToString
-                    smP.WorkSheet = sheet
-                    ms.tbltikReports.InsertOnSubmit(smP)
+                If Not sheet.Equals(reportNames(I, 1).ToString) Then
+                    sheet = reportNames(I, 1).ToString
+                    newRow.WorkSheet = sheet
+                    ms.tbltikReports.InsertOnSubmit(newRow)
                     ms.SubmitChanges()
                 End If
             Next
@@ -83,11 +83,11 @@ Public Class frmReportTik
 
     Function GetListSheets(ByVal Strname As String) As Array
         Dim OPEXC As New OpenExcel
-        Dim gwms As Array = Nothing
+        Dim reportNames As Array = Nothing
         Try
             OPEXC = New OpenExcel()
 
-            gwms = OPEXC.GetRtportList(Strname)
+            reportNames = OPEXC.GetRtportList(Strname)
 
         Catch ex As Exception
             MsgBox(ex)
@@ -97,7 +97,7 @@ Public Class frmReportTik
 
 
         End Try
-        Return gwms
+        Return reportNames
     End Function
 
     Private Sub Button1_Click(sender As Object, e As RoutedEventArgs) Handles Button1.Click
