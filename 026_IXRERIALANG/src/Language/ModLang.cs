@@ -24,7 +24,7 @@ namespace IXRERIA.LANG.Language
         private static string HelpFilename = Application.StartupPath + @"\MelvoTixHeb.chm";
         private static string sLangCode;
         private static string CodeLang = "";
-        private static bool bLogoutOpened;
+        private static bool bLangFileMissing;
         private static bool bNewLangFileMissing;
         private static DataSet newLangDataSet;
 
@@ -53,7 +53,7 @@ namespace IXRERIA.LANG.Language
             DataSet ds = null;
             // Once the phrase file has been found missing, later calls return null without
             // touching the registry or disk again.
-            if (!bLogoutOpened)
+            if (!bLangFileMissing)
             {
                 try
                 {
@@ -87,9 +87,9 @@ namespace IXRERIA.LANG.Language
                         dsLinesAdd.Tables[0].Columns[2].ColumnName = "he";
                         ds = dsLinesAdd;
                     }
-                    else if (!bLogoutOpened)
+                    else if (!bLangFileMissing)
                     {
-                        bLogoutOpened = true;
+                        bLangFileMissing = true;
                         ds = null;
                     }
                 }
