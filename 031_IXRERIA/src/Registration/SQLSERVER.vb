@@ -31,33 +31,33 @@ Public Class SQLSERVER
 
     Public Shared Property SQLPwd() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd")
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd")
                 ' A missing value is created empty, so later reads find it.
-                If j Is Nothing Then
+                If storedValue Is Nothing Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = ""
                     Return ""
                 Else
-                    If j.ToString.Length > 0 Then
+                    If storedValue.ToString.Length > 0 Then
                         Dim oCry As New Simple3Des
-                        Dim code As String = oCry.DecryptData(j)
+                        Dim code As String = oCry.DecryptData(storedValue)
                         ' An empty decryption result means the stored text is plain. It is
                         ' encrypted and written back, and the plain text is returned this time.
                         If code.Length = 0 Then
-                            Dim code2 As String = oCry.EncryptData(j.ToString)
+                            Dim code2 As String = oCry.EncryptData(storedValue.ToString)
                             WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = code2
                         Else
-                            j = code
+                            storedValue = code
                         End If
                         oCry = Nothing
                     End If
-                    Return j
+                    Return storedValue
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -77,32 +77,32 @@ Public Class SQLSERVER
 
     Public Shared Property SQLUser() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User")
-                If j Is Nothing Then
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User")
+                If storedValue Is Nothing Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = ""
                     Return ""
                 Else
                     ' Same plain-text handling as SQLPwd: the stored name is encrypted on first
                     ' read.
-                    If j.ToString.Length > 0 Then
+                    If storedValue.ToString.Length > 0 Then
                         Dim oCry As New Simple3Des
-                        Dim code As String = oCry.DecryptData(j)
+                        Dim code As String = oCry.DecryptData(storedValue)
                         If code.Length = 0 Then
-                            Dim code2 As String = oCry.EncryptData(j.ToString)
+                            Dim code2 As String = oCry.EncryptData(storedValue.ToString)
                             WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = code2
                         Else
-                            j = code
+                            storedValue = code
                         End If
                         oCry = Nothing
                     End If
-                    Return j
+                    Return storedValue
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -120,20 +120,20 @@ Public Class SQLSERVER
 
     Public Shared Property SQLPersistSecurity() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity")
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity")
                 ' A missing value defaults to "False" and is saved, so the connection string
                 ' always has a value here.
-                If j Is Nothing Then
+                If storedValue Is Nothing Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity") = "False"
-                    j = "False"
+                    storedValue = "False"
                 End If
-                Return j
+                Return storedValue
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -146,19 +146,19 @@ Public Class SQLSERVER
 
     Public Shared Property SQLComandPooling() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling")
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling")
                 ' A missing value defaults to "True" and is written back.
-                If j Is Nothing Then
-                    j = "True"
-                    WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling") = j
+                If storedValue Is Nothing Then
+                    storedValue = "True"
+                    WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling") = storedValue
                 End If
-                Return j
+                Return storedValue
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -171,18 +171,18 @@ Public Class SQLSERVER
 
     Public Shared Property SQLPooling() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling")
-                If j Is Nothing Then
-                    j = "True"
-                    WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling") = j
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling")
+                If storedValue Is Nothing Then
+                    storedValue = "True"
+                    WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling") = storedValue
                 End If
-                Return j
+                Return storedValue
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -195,16 +195,16 @@ Public Class SQLSERVER
 
     Public Shared Property SQLSSPI() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
                 ' A missing value comes back as Nothing, not "". The value is a connection-string
                 ' fragment that the SSPIMode setter writes.
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPI")
-                Return j
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPI")
+                Return storedValue
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -217,7 +217,7 @@ Public Class SQLSERVER
 
     Public Shared Property SQLDBName() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
                 Dim retval As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultDB")
                 If String.IsNullOrEmpty(retval) Then Return ""
@@ -225,7 +225,7 @@ Public Class SQLSERVER
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-            Return i
+            Return result
         End Get
         Set(ByVal value As String)
             Try
@@ -241,56 +241,56 @@ Public Class SQLSERVER
     ''' value not listed below returns "".
     ''' </summary>
     Public Shared Function SqlConstr(tOut As TimeOut) As String
-        Dim i As String = ""
+        Dim result As String = ""
         Select Case tOut
             Case TimeOut.Short
                 ' The enum's numeric value is appended as the timeout in seconds.
-                i &= conStringDB & ";Connect Timeout=" & TimeOut.Short
+                result &= conStringDB & ";Connect Timeout=" & TimeOut.Short
             Case TimeOut.Medium
-                i &= conStringDB & ";Connect Timeout=" & TimeOut.Medium
+                result &= conStringDB & ";Connect Timeout=" & TimeOut.Medium
             Case TimeOut.Long
-                i &= conStringDB & ";Connect Timeout=" & TimeOut.Long
+                result &= conStringDB & ";Connect Timeout=" & TimeOut.Long
         End Select
-        Return i
+        Return result
     End Function
     ''' <summary>
     ''' Returns the stored connection string, decrypted.
     ''' </summary>
     Private Shared ReadOnly Property conStringDB() As String
         Get
-            Dim i As String = ""
+            Dim result As String = ""
             Try
-                Dim j As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString")
+                Dim storedValue As Object = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString")
                 Dim rDes As String = ""
-                ' A missing value leaves j as Nothing, so ToString throws and the catch block
+                ' A missing value leaves storedValue as Nothing, so ToString throws and the catch block
                 ' rebuilds the string.
-                If j.ToString.Length > 0 Then
+                If storedValue.ToString.Length > 0 Then
                     Dim oCry As New Simple3Des
-                    rDes = oCry.DecryptData(j)
+                    rDes = oCry.DecryptData(storedValue)
                     oCry = Nothing
                 Else
-                    i = j
+                    result = storedValue
                 End If
                 ' Stored text that does not decrypt is returned as it is. It is replaced in the
                 ' registry by an encrypted string built from the current settings.
                 If rDes.Length = 0 Then
-                    i = ""
-                    If j.ToString.Length > 0 Then
+                    result = ""
+                    If storedValue.ToString.Length > 0 Then
                         WriteSqlConnection()
-                        i = j
+                        result = storedValue
                     End If
                 Else
-                    i = rDes
+                    result = rDes
                 End If
             Catch ex As Exception
-                i = ""
+                result = ""
                 MsgBox(ex.Message)
                 ' Built from the current settings and saved unencrypted. If a later read cannot
                 ' decrypt it, the branch above re-saves it encrypted.
-                i = ConStringBase()
-                WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString") = i
+                result = ConStringBase()
+                WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString") = result
             End Try
-            Return i
+            Return result
         End Get
     End Property
     Public Shared Function ConnectionString(timeOut As TimeOut) As String
