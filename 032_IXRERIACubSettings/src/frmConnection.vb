@@ -82,11 +82,11 @@ Public Class frmConnection
     ''' Checked is not tested, so this also runs for the radio losing its check; every branch clears
     ''' the boxes.
     ''' </summary>
-    Private Sub CompareKeyCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Mode3.CheckedChanged, Mode2.CheckedChanged, Mode1.CheckedChanged
+    Private Sub Mode_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Mode3.CheckedChanged, Mode2.CheckedChanged, Mode1.CheckedChanged
         Dim Rdb As RadioButton = sender
         ' Matches on control Name, so renaming a radio silently drops its branch.
-        Dim Nname As String = Rdb.Name.ToString
-        Select Case Nname
+        Dim radioName As String = Rdb.Name.ToString
+        Select Case radioName
             Case "Mode1"
                 TxtMode1.Enabled = True
                 TxtMode1.Text = ""
