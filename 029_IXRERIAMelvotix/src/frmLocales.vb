@@ -56,7 +56,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxApp_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxApp.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             ' A neutral tag is widened to a specific culture, so "fr" shows the native name of
             ' fr-FR. Any failure blanks the label instead of raising.
             LabelApp.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxApp.Text).NativeName
@@ -67,7 +66,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxXlApp_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxXlApp.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             LabelExcel.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxXlApp.Text).NativeName
         Catch ex As Exception
             LabelExcel.Text = ""
@@ -76,7 +74,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxXlPivot_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxXlPivot.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             LabelCube.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxXlPivot.Text).NativeName
         Catch ex As Exception
             LabelCube.Text = ""
@@ -85,7 +82,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxUIApp_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxUIApp.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             LabelUIApp.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxUIApp.Text).NativeName
         Catch ex As Exception
             LabelUIApp.Text = ""
@@ -94,7 +90,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxUIXlApp_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxUIXlApp.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             LabelUIExcel.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxUIXlApp.Text).NativeName
         Catch ex As Exception
             LabelUIExcel.Text = ""
@@ -103,7 +98,6 @@ Public Class frmLocales
 
     Private Sub ComboBoxUIXlPivot_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxUIXlPivot.SelectedIndexChanged
         Try
-            Dim culture As Globalization.CultureInfo = Nothing
             LabelUICube.Text = Globalization.CultureInfo.CreateSpecificCulture(ComboBoxUIXlPivot.Text).NativeName
         Catch ex As Exception
             LabelUICube.Text = ""
