@@ -57,18 +57,18 @@ Public Class frmWorkFiles
                 ' Unlike the other Browse buttons, this one writes straight to
                 ' Registration.WorkPath without waiting for Save. It uses its own dialog, not
                 ' FolderBrowserDialog1.
-                Dim a As String = Registration.WorkPath
+                Dim workDir As String = Registration.WorkPath
                 Dim fbd As New FolderBrowserDialog
                 With fbd
-                    If IO.Directory.Exists(a) Then
-                        .SelectedPath = a
+                    If IO.Directory.Exists(workDir) Then
+                        .SelectedPath = workDir
                     Else
                         .RootFolder = Environment.SpecialFolder.MyComputer
                     End If
                     .ShowNewFolderButton = False
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        a = .SelectedPath
-                        Registration.WorkPath = a
+                        workDir = .SelectedPath
+                        Registration.WorkPath = workDir
                     End If
                 End With
 
