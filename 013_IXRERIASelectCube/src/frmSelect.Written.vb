@@ -1,6 +1,6 @@
 ' Written back from frmSelect's callers and its other parts: the constructor (nothing called
 ' InitializeComponent), the loading of the settings (TavlaReader, UpdateDsetfromTAble), the name input
-' box (getInputBox) and FilterAct, the activity counterpart of FilterAcc (frmSelect.4.vb).
+' box (getInputBox) and FilterAct, the activity counterpart of FilterAcc (frmSelect.SetCopyAndAccountFilter.vb).
 Partial Public Class frmSelect
     Inherits System.Windows.Forms.Form
 
