@@ -286,7 +286,6 @@ Partial Public Class frmSelect
                             End With
                             TeldenoAccounts1.GridControl1.Visible = True
                             TeldenoDate1.GridDate.Visible = True
-                            TeldenoDate1.GridDate.Visible = True
                             bOnlyTik = False
                             TeldenoDimNames1.GridControl1.Columns("Caption").ReadOnly = False
                             ' Re-enables the child nodes under Dates (1) and General Ledger

@@ -552,7 +552,6 @@ Partial Public Class frmSelect
                         dvRowview(1) = True
                         dvRowview(2) = ModLang.TXT(ArrCaptionAcc(i).getName, Nothing)
                         dvRowview(3) = strDim
-                        dvRowview(3) = strDim
                         dvRowview(4) = strSet
                         dvRowview(5) = i
                         Select Case i
