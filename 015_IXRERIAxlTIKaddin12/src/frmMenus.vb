@@ -206,7 +206,6 @@ Friend Class frmMenus
     Private Sub frmMenus_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         On Error Resume Next
-        On Error Resume Next
         ' This makes Excel's window the dialog's parent.
         Dim res = SetNewParent(Handle.ToInt32, xlHost.Hwnd)
 
