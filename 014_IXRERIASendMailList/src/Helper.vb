@@ -50,11 +50,11 @@ Public Module Helper
             For i As Integer = 0 To listProc.Count - 1
                 Try
 
-                    Dim userProc As String = listProc(CInt(i)).StartInfo.EnvironmentVariables.Item("USERNAME")
+                    Dim userProc As String = listProc(i).StartInfo.EnvironmentVariables.Item("USERNAME")
                     If user.EndsWith(userProc) OrElse userProc.EndsWith(user) Then
                         ' Passing True makes Shell wait for taskkill to finish before the next
                         ' process is handled.
-                        Shell("taskkill /f /pid " & listProc(CInt(i)).Id, AppWinStyle.Hide, True)
+                        Shell("taskkill /f /pid " & listProc(i).Id, AppWinStyle.Hide, True)
                     End If
                 Catch ex As Exception
                     Debug.Write(ex.Message)
