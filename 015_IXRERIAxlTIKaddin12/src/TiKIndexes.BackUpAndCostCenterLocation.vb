@@ -151,9 +151,9 @@ ErrorHandler:
 
 #Region "Cost Center Refer"
 
-    Private z As String
-    Private v As Date
-    Private w
+    Private cachedBook As String
+    Private listReadAt As Date
+    Private cachedCostCenters
 
     ''' <summary>
     ''' Returns the 1-based row within the list, 0 when not found and -1 on any error.
@@ -163,32 +163,32 @@ ErrorHandler:
             Dim LastRefresh As Date = Date.FromOADate(Val(xlHost.Sheets("Cost Centers").Range("E2").Formula))
 
             Dim CTbook As String = xlHost.ActiveWorkbook.FullName
-            ' A different workbook resets v so its list is read afresh.
-            If StrComp(z, CTbook, CompareMethod.Text) <> 0 Then
-                z = CTbook
-                v = Date.FromOADate(0)
+            ' A different workbook resets listReadAt so its list is read afresh.
+            If StrComp(cachedBook, CTbook, CompareMethod.Text) <> 0 Then
+                cachedBook = CTbook
+                listReadAt = Date.FromOADate(0)
             End If
 
             ' E2 holds an OLE date serial; blank or non-numeric text gives 0 and forces a re-read
             ' every call.
-            If LastRefresh = Date.FromOADate(0) Or LastRefresh > v Then
-                w = xlHost.Sheets("Cost Centers").Range(AnafimAddress()).Formula
-                v = Now
+            If LastRefresh = Date.FromOADate(0) Or LastRefresh > listReadAt Then
+                cachedCostCenters = xlHost.Sheets("Cost Centers").Range(AnafimAddress()).Formula
+                listReadAt = Now
             End If
 
             ' A multi-cell range gives a 1-based 2-D array, while a single cell gives one value.
-            If IsArray(w) Then
+            If IsArray(cachedCostCenters) Then
                 '*********************************************************************BREAKPOINT A
                 Dim NumOfCosts, i As Integer
-                NumOfCosts = UBound(w)
+                NumOfCosts = UBound(cachedCostCenters)
                 For i = 1 To NumOfCosts
-                    If StrComp(CostCenter, w(i, 1), CompareMethod.Text) = 0 Then
+                    If StrComp(CostCenter, cachedCostCenters(i, 1), CompareMethod.Text) = 0 Then
                         CostCenterLocation = i
                         Exit For
                     End If
                 Next i
             Else
-                If StrComp(CostCenter, w, CompareMethod.Text) = 0 Then
+                If StrComp(CostCenter, cachedCostCenters, CompareMethod.Text) = 0 Then
                     CostCenterLocation = 1
                 End If
             End If

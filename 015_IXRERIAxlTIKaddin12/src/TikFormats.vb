@@ -208,17 +208,17 @@ Module TikFormats
     ''' gives "  AB". Empty input, input at least as long as Form, and other non-numeric input come
     ''' back only uppercased.
     ''' </summary>
-    Public Function Format000(ByRef Str_Renamed As Object, ByRef Form As String) As Object
+    Public Function Format000(ByRef Code As Object, ByRef Form As String) As Object
         Dim UStr As Object
         Dim Ustrl As Short, Formatl As Short
-        UStr = UCase(CStr(Str_Renamed))
+        UStr = UCase(CStr(Code))
         Ustrl = Len(UStr)
         Formatl = Len(Form)
 
         If Ustrl = 0 Then Return UStr
         If Ustrl >= Formatl Then Return UStr
 
-        If IsNumeric(Str_Renamed) = True Then
+        If IsNumeric(Code) = True Then
             UStr = StrDup(Formatl - Ustrl, "0"c) & UStr
         ElseIf Ustrl < Len("000") Then
             UStr = StrDup(Formatl - Ustrl, " "c) & UStr
