@@ -148,10 +148,10 @@ Public Class MelvoTixSettings
                 RegStr("MDBPath") = My.Application.Info.DirectoryPath
 
                 t_sKeyName = "Software\IXRERIA\Tik"
-                If CreateUserKey(t_sKeyName, &H80000001) Then
+                If CreateUserKey(t_sKeyName, Win32ApiPublics.HKEY_CURRENT_USER) Then
                     t_sKeyName = "Software\IXRERIA\Tik"
 
-                    t_lKey = OpenUserKey(t_sKeyName, &H80000001)
+                    t_lKey = OpenUserKey(t_sKeyName, Win32ApiPublics.HKEY_CURRENT_USER)
                     ' A nonzero handle counts as an opened key.
                     If t_lKey Then
                         t_sValueName = "LastOpenedPath"

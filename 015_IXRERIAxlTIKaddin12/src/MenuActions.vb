@@ -67,7 +67,7 @@ Module MenuActions
     Public Sub ShowHelp()
         Try
             Dim RetVal As Integer
-            RetVal = Win32ApiDeclare.HtmlHelpLongArg(0, Tik9Globals.HelpFilePath, &HF, 1300)
+            RetVal = Win32ApiDeclare.HtmlHelpLongArg(0, Tik9Globals.HelpFilePath, HH_HELP_CONTEXT, 1300)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex)
         End Try

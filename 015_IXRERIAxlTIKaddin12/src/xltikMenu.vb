@@ -126,7 +126,7 @@ ERR_:       ErrMsg(, " btnChangeSourcePivotOlap_Click", "xltikMenu")
     Private Sub btnHelpPivotOlap_Click(Ctrl As CommandBarButton, ByRef CancelDefault As Boolean)
         Dim n As Integer
 
-        n = HtmlHelpLongArg(0, HelpFilePath, 15, 13005)
+        n = HtmlHelpLongArg(0, HelpFilePath, HH_HELP_CONTEXT, 13005)
     End Sub
 
     Private Sub btnOpenMelvoTix_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) _
