@@ -5,7 +5,7 @@ Partial Public Class frmSelect
     ' lost. Each adapter maps its DsSettings table (036) column for column, and its commands are written
     ' again from those columns, as the designer writes them; the datasets are created here as well.
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeIndexAndFilterAdapters()
         Me.DsDefineCube1 = New IXRERIA.DefineCube.DsSettings()
         Me.DsSettings1 = New IXRERIA.DefineCube.DsSettings()
         '

@@ -522,11 +522,11 @@ Partial Class frmSelect
         '
         Me.SqlUpdateCommand10.CommandText = resources.GetString("SqlUpdateCommand10.CommandText")
         Me.SqlUpdateCommand10.Connection = Me.SqlConnection1
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
-        InitializeComponentPart5()
-        InitializeComponentPart6()
+        InitializeTypeDateAndBalanceAdapters()
+        InitializeActivityAndAccountAdapters()
+        InitializeIndexAndFilterAdapters()
+        InitializeRateAndMeasureAdapters()
+        InitializeMeasureCommandsAndLayout()
     End Sub
 
 End Class

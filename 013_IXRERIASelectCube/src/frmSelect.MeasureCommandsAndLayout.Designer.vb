@@ -3,7 +3,7 @@ Partial Class frmSelect
 
 #Region " Windows Form Designer generated code "
 
-    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart6()
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeMeasureCommandsAndLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSelect))
         '
         'SqlInsertCommand25
