@@ -89,11 +89,11 @@ namespace IXRERIA.ExcelManager
             // 
             // frmExcelManager
             // 
-            AcceptButton = (IButtonControl)ButtonRestore;
+            AcceptButton = ButtonRestore;
             AutoScaleDimensions = new System.Drawing.SizeF(6.0f, 13.0f);
             AutoScaleMode = AutoScaleMode.Font;
             BackColor = Color.White;
-            CancelButton = (IButtonControl)ButtonClose;
+            CancelButton = ButtonClose;
             ClientSize = new System.Drawing.Size(204, 113);
             Controls.Add(ButtonKillExcel);
             Controls.Add(ButtonClose);
@@ -185,7 +185,7 @@ namespace IXRERIA.ExcelManager
                     var myprocesslist = Process.GetProcesses().Where(p => p.ProcessName.ToLower().StartsWith("microsoft excel") || p.ProcessName.ToLower().EndsWith("excel")).ToList();
                     var myusein = new System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity;
 
-                    myusername = Conversions.ToString(myusein.Name);
+                    myusername = myusein.Name;
                     var loopTo = checked((uint)(myprocesslist.Count - 1));
                     for (uint i = 0U; i <= loopTo; i++)
                     {

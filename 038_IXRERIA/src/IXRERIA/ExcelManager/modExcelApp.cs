@@ -74,7 +74,7 @@ namespace IXRERIA.ExcelManager
                 Application excelApp = null;
                 Application excelApp2;
                 object pIDispatch = null;
-                int desktopHwnd = Conversions.ToInteger(Conversions.ToInteger(GetDesktopWindow()));
+                int desktopHwnd = GetDesktopWindow();
                 _hWndList = null;
                 _hWndList = null;
 
@@ -204,7 +204,7 @@ namespace IXRERIA.ExcelManager
                 {
                     // Grows the array by one element, keeping the existing handles. For example, a
                     // length of 2 becomes 3 and the new handle goes at index 2.
-                    _hWndList = (IntPtr[])Utils.CopyArray((Array)_hWndList, new IntPtr[_hWndList.Length + 1]);
+                    _hWndList = (IntPtr[])Utils.CopyArray(_hWndList, new IntPtr[_hWndList.Length + 1]);
                 }
 
                 WindowTextLength = GetWindowTextLength(hwnd);
