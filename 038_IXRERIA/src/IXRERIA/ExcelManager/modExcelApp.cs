@@ -76,7 +76,6 @@ namespace IXRERIA.ExcelManager
                 object pIDispatch = null;
                 int desktopHwnd = GetDesktopWindow();
                 _hWndList = null;
-                _hWndList = null;
 
                 // The enumeration runs synchronously, so _hWndList is complete when this returns.
                 // The callback stops at the first match, so the list holds at most one handle.
