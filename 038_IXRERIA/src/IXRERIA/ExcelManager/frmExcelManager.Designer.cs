@@ -195,19 +195,17 @@ namespace IXRERIA.ExcelManager
                             if (myusername.EndsWith(procuser) || procuser.EndsWith(myusername))
                                 Interaction.Shell("taskkill /f /pid " + myprocesslist[Convert.ToInt32(i)].Id, AppWinStyle.Hide, true, -1);
                         }
-                        catch (Exception exception)
+                        catch (Exception ex)
                         {
-                            ProjectData.SetProjectError(exception);
-                            var ex = exception;
+                            ProjectData.SetProjectError(ex);
                             Debug.Write(ex.Message);
                             ProjectData.ClearProjectError();
                         }
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(exception1);
-                    var ex = exception1;
+                    ProjectData.SetProjectError(ex);
                     Debug.Print(ex.Message);
                     ProjectData.ClearProjectError();
                 }

@@ -72,7 +72,6 @@ namespace IXRERIA.ExcelManager
             try
             {
                 Application excelApp = null;
-                Application excelApp2;
                 object pIDispatch = null;
                 int desktopHwnd = GetDesktopWindow();
                 _hWndList = null;
@@ -82,8 +81,7 @@ namespace IXRERIA.ExcelManager
                 EnumChildWindows((IntPtr)desktopHwnd, new EnumWindowsProc(ListExcelChildWindows), (IntPtr)0);
                 if (_hWndList is object)
                 {
-                    var loopTo = Enumerable.Count(_hWndList) - 1;
-                    for (int i = 0, loopTo1 = loopTo; i <= loopTo1; i++)
+                    for (int i = 0, loopTo = Enumerable.Count(_hWndList) - 1; i <= loopTo; i++)
                     {
                         // pIDispatch is not reset inside the loop. After a failed lookup it can
                         // still hold the object from an earlier iteration.
@@ -107,10 +105,9 @@ namespace IXRERIA.ExcelManager
                                 // next handle.
                                 break;
                             }
-                            catch (Exception exception)
+                            catch (Exception ex)
                             {
-                                ProjectData.SetProjectError(exception);
-                                var ex = exception;
+                                ProjectData.SetProjectError(ex);
                                 Debug.WriteLine(ex.ToString());
                                 Interaction.Beep();
                                 ProjectData.ClearProjectError();
@@ -133,33 +130,30 @@ namespace IXRERIA.ExcelManager
                     }
                 }
 
-                excelApp2 = excelApp;
                 if (excelApp.Workbooks.Count == 0)
                     excelApp.Workbooks.Add(XlSheetType.xlWorksheet);
                 // Failures while setting these properties are shown to the user but do not change
                 // the true result.
                 try
                 {
-                    excelApp2.Interactive = true;
-                    excelApp2.UserControl = true;
-                    excelApp2.EnableEvents = true;
-                    excelApp2.UserControl = true;
-                    excelApp2.Visible = true;
+                    excelApp.Interactive = true;
+                    excelApp.UserControl = true;
+                    excelApp.EnableEvents = true;
+                    excelApp.UserControl = true;
+                    excelApp.Visible = true;
 
-                    excelApp2.ScreenUpdating = true;
-                    excelApp2.WindowState = XlWindowState.xlNormal;
+                    excelApp.ScreenUpdating = true;
+                    excelApp.WindowState = XlWindowState.xlNormal;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(exception1);
-                    var ex = exception1;
+                    ProjectData.SetProjectError(ex);
                     Debug.WriteLine(ex.ToString());
                     Interaction.Beep();
                     Interaction.MsgBox(ex.ToString(), MsgBoxStyle.OkOnly);
                     ProjectData.ClearProjectError();
                 }
 
-                excelApp2 = null;
                 // Releases this process's references to the instance. The spreadsheet program
                 // keeps running because Visible and UserControl were set above.
                 // The Excel stand-in's Application is a plain object, which FinalReleaseComObject refuses ("Value must
@@ -169,10 +163,9 @@ namespace IXRERIA.ExcelManager
                 excelApp = null;
                 return true;
             }
-            catch (Exception exception2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception2);
-                var ex = exception2;
+                ProjectData.SetProjectError(ex);
                 Debug.WriteLine(ex.ToString());
                 Interaction.Beep();
                 ProjectData.ClearProjectError();

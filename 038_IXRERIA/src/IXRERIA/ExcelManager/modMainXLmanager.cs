@@ -65,10 +65,9 @@ namespace IXRERIA.ExcelManager
                     }
                 }
             }
-            catch (Exception exception)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception);
-                var ex = exception;
+                ProjectData.SetProjectError(ex);
                 Debug.WriteLine(ex.ToString());
                 Console.WriteLine(ex.ToString());
                 // Any exception in startup is reported to the user, written to the console and to
