@@ -22,11 +22,11 @@ namespace MIVIBEX.Interop.MSADDNDR {
             System.Runtime.InteropServices.UCOMIConnectionPoint pConnPoint = null;
             // These 16 bytes form the id of the outgoing event interface the container is asked
             // for; changing any byte makes the lookup target a different interface.
-            System.Guid g = new System.Guid(new System.Byte[] { ((System.Byte)(1)), ((System.Byte)(216)), ((System.Byte)(90)), ((System.Byte)(182)), ((System.Byte)(175)), ((System.Byte)(171)), ((System.Byte)(208)), ((System.Byte)(17)), ((System.Byte)(187)), ((System.Byte)(139)), ((System.Byte)(0)), ((System.Byte)(160)), ((System.Byte)(201)), ((System.Byte)(15)), ((System.Byte)(39)), ((System.Byte)(68)) });
+            System.Guid g = new System.Guid(new System.Byte[] { 1, 216, 90, 182, 175, 171, 208, 17, 187, 139, 0, 160, 201, 15, 39, 68 });
             // The host returns the connection point through the out parameter; if it has none for
             // this id the call throws and no state changes.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pConnPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.UCOMIConnectionPoint)(pConnPoint));
+            this.m_ConnectionPoint = pConnPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
