@@ -896,7 +896,6 @@ Public Class ClCubeSet
 
       sdaCubSet.Update(.tblCrCBalances.Select("", "", DataViewRowState.Added))
       .tblCrCBalances.AcceptChanges()
-      .tblCrCBalances.AcceptChanges()
       .TblCrCDimensions.AcceptChanges()
 
     End With
