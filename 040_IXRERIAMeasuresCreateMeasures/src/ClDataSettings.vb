@@ -33,7 +33,6 @@ Imports IXRERIA.Logs.Msg
 
     Public Sub New()
         ConnectionCatalog = ""
-        ConnectionCatalog = ""
         ConnectionPassword = ""
         ConnectionSource = ""
         ' 2 is eLocal in ConTpye.
