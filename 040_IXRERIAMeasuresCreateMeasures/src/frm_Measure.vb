@@ -217,7 +217,7 @@ Public Class frm_Measure
         Try
             Dim ChkClass As New IXRERIA.CubSettings.ClsCheckSyntax
             Me.Cursor = Cursors.WaitCursor
-            If Len(Trim(Me.TxtName.Text.ToString)) = 0 Then
+            If Len(Trim(Me.TxtName.Text)) = 0 Then
                 Me.ErrorProvider1.SetError(Me.TxtName, LANG.Language.ModLang.TXT("Insert Name"))
                 Me.Cursor = Cursors.Default
                 Return 1000
@@ -236,7 +236,7 @@ Public Class frm_Measure
             ' This check runs the expression against the cube over adoCn under the measure name. 0
             ' means valid, 1 means valid but no data returned, and a non-numeric result is a
             ' message to display.
-            chk = ChkClass.CheckSyntaxFunction(ClCubeDef.adoCn, Me.UserQryPane1.txtPane.Text.ToString, Me.TxtName.Text.ToString, ClCubeDef.ConnectionCube.ToString)
+            chk = ChkClass.CheckSyntaxFunction(ClCubeDef.adoCn, Me.UserQryPane1.txtPane.Text, Me.TxtName.Text, ClCubeDef.ConnectionCube.ToString)
             If IsNumeric(chk) Then
                 Select Case CInt(chk)
                     Case 0 ' Syntax is O.K.
@@ -515,7 +515,7 @@ Public Class frm_Measure
 
             With Me.CmbFormat
                 For i = 0 To .Items.Count - 1
-                    If .Items.Item(i) = CStr(sformat) Then
+                    If .Items.Item(i) = sformat Then
                         .SelectedIndex = i
                         bb = True
                         Exit Sub
