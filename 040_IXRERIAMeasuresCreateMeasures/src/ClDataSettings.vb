@@ -36,7 +36,7 @@ Imports IXRERIA.Logs.Msg
         ConnectionPassword = ""
         ConnectionSource = ""
         ' 2 is eLocal in ConTpye.
-        ConnectionsType = 2
+        ConnectionsType = ConTpye.eLocal
         DescriptionSet = ""
     End Sub
 

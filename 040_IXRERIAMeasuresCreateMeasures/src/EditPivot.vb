@@ -213,10 +213,10 @@ Public Class EditPivot
 
         '===========================================gjen masat e krijuara =============================
         If clSet.ConnectionCatalog = clSet.ConnectionCube Then
-            clSet.ConnectionsType = 2
+            clSet.ConnectionsType = SourceTypeCube.XML
             XmlPath = ModPublic.g_MelvotixPath & "\" & fileInfo.Name.ToString.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
-            clSet.ConnectionsType = 1
+            clSet.ConnectionsType = SourceTypeCube.Server
             XmlPath = ModPublic.g_MelvotixPath & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
         End If
 
@@ -355,7 +355,7 @@ Public Class EditPivot
         Dim fileInfo As New System.IO.FileInfo(clSet.ConnectionSource)
         Dim XmlPath As String
 
-        If clSet.ConnectionsType = 2 Then
+        If clSet.ConnectionsType = SourceTypeCube.XML Then
             XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & fileInfo.Name.ToString.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
             XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
