@@ -33,11 +33,10 @@ Imports IXRERIA.Logs.Msg
 
     Public Sub New()
         ConnectionCatalog = ""
-        ConnectionCatalog = ""
         ConnectionPassword = ""
         ConnectionSource = ""
         ' 2 is eLocal in ConTpye.
-        ConnectionsType = 2
+        ConnectionsType = ConTpye.eLocal
         DescriptionSet = ""
     End Sub
 
