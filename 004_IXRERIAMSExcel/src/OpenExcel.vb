@@ -111,7 +111,6 @@ Public Class OpenExcel
             ' the application
             '-------------------------------------
             _hWndList = Nothing
-            _hWndList = Nothing
             EnumChildWindows(hWndDesk, New EnumWindowsProc(AddressOf ListExcelChildWindows), CType(0, IntPtr))
 
             '-------------------------------------
