@@ -91,7 +91,7 @@ Partial Public Class frmSelectPiv_Func
 			' Running ControlBinding twice would attach them twice.
 			For Each cell As Xceed.Grid.Cell In GridFileName.DataRowTemplate.Cells
 				AddHandler cell.ValueChanging, New ValueChangingEventHandler(AddressOf cell_ValueChanging)
-				AddHandler cell.ValueChanged, New EventHandler(AddressOf unitsInStock_ValueChanged)
+				AddHandler cell.ValueChanged, New EventHandler(AddressOf cell_ValueChanged)
 			Next
 
 			For Each cell As Xceed.Grid.Cell In dataRowTemplate1.Cells
@@ -393,9 +393,9 @@ Partial Public Class frmSelectPiv_Func
 		End Try
 	End Sub
 
-	Private Sub unitsInStock_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-		Dim unitsInStock As Cell = CType(sender, Cell)
-		Dim dataRow As CellRow = unitsInStock.ParentRow
+	Private Sub cell_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+		Dim cell As Cell = CType(sender, Cell)
+		Dim dataRow As CellRow = cell.ParentRow
 	End Sub
 
 	Private Sub dataRowTemplate1_SiblingDataRowsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dataRowTemplate1.SiblingDataRowsChanged
