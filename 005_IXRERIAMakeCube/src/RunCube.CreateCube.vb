@@ -379,7 +379,7 @@ Partial Public Class RunCube
 
                 ' The "--" markers become spaces, so every commented column is active in this
                 ' view.
-                Create_View_From_SQL(ViewName, CStr(strSelect.Replace("--", " ") & vbCrLf & strFROM & vbCrLf & strWhere), CBool(False))
+                Create_View_From_SQL(ViewName, strSelect.Replace("--", " ") & vbCrLf & strFROM & vbCrLf & strWhere, False)
                 If CreateTabFile Then
                     RaiseEvent CubeReport(TXT("Writing Tabular Data to file..."))
                     Dim fi As New IO.FileInfo(LocalPath)
@@ -402,7 +402,7 @@ Partial Public Class RunCube
                         ' Unlike the first view, this SQL keeps its "--" lines, so those columns
                         ' stay commented out of the fewer-keys view. The last argument is True
                         ' here, where the first view passed False.
-                        Create_View_From_SQL(CStr(FewerKeysViewName), strSelect & vbCrLf & strFROM & vbCrLf & strWhere, Not CBool(False))
+                        Create_View_From_SQL(FewerKeysViewName, strSelect & vbCrLf & strFROM & vbCrLf & strWhere, True)
                         myviewfile.WriteLine(RunningTotalSQL(FewerKeysViewName))
                         myviewfile.Close()
                     End If
