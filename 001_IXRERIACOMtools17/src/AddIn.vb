@@ -332,10 +332,10 @@ Partial Public Class Addin
 
             ' Server.Connect has several overloads. Only the one taking exactly one String is
             ' wanted, so it is picked by parameter list.
-            Dim connectMenoth = srvType.GetMethods.FirstOrDefault(Function(m) m.Name = "Connect" AndAlso
+            Dim connectMethod = srvType.GetMethods.FirstOrDefault(Function(m) m.Name = "Connect" AndAlso
                                 m.GetParameters.Length = 1 AndAlso
                                 m.GetParameters()(0).ParameterType Is GetType(String))
-            connectMenoth.Invoke(srv, {srvConString})
+            connectMethod.Invoke(srv, {srvConString})
 
             ' The first database of the embedded server is used; an empty collection throws
             ' and ends the method in the outer Catch.
@@ -503,10 +503,10 @@ SUMMARIZECOLUMNS (
             Dim srvType = assAmo.GetType("Microsoft.AnalysisServices.Server")
             Dim srv = Activator.CreateInstance(srvType)
 
-            Dim connectMenoth = srvType.GetMethods.FirstOrDefault(Function(m) m.Name = "Connect" AndAlso
+            Dim connectMethod = srvType.GetMethods.FirstOrDefault(Function(m) m.Name = "Connect" AndAlso
                                 m.GetParameters.Length = 1 AndAlso
                                 m.GetParameters()(0).ParameterType Is GetType(String))
-            connectMenoth.Invoke(srv, {srvConString})
+            connectMethod.Invoke(srv, {srvConString})
 
             Dim db = CType(srvType.GetProperty("Databases").GetValue(srv, Nothing), IList)(0)
 
