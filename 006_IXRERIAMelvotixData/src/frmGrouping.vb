@@ -82,7 +82,7 @@ Public Class frmGrouping
                 .Columns.Item(filecol).Width = 200
 
                 .Columns.Item(nameCol).Title = TXT(nameCol, Nothing)
-                AddHandler combo.SelectedIndexChanged, AddressOf unitsInStock_ValueChanged
+                AddHandler combo.SelectedIndexChanged, AddressOf cell_ValueChanged
 
                 ' Failures while wiring cell handlers are swallowed so that EndInit below still
                 ' runs.
@@ -91,7 +91,7 @@ Public Class frmGrouping
 
                     For Each c As Cell In Me.GridFileName.DataRowTemplate.Cells
                         AddHandler c.ValueChanging, New ValueChangingEventHandler(AddressOf cell_ValueChanging)
-                        AddHandler c.ValueChanged, New EventHandler(AddressOf unitsInStock_ValueChanged)
+                        AddHandler c.ValueChanged, New EventHandler(AddressOf cell_ValueChanged)
                     Next
 
                     For Each c As Cell In Me.dataRowTemplate1.Cells
@@ -189,7 +189,7 @@ Public Class frmGrouping
         End Try
     End Sub
 
-    Private Sub unitsInStock_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cell_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim c As Xceed.Grid.Cell = CType(sender, Xceed.Grid.Cell)
             Dim r As CellRow = c.ParentRow
