@@ -35,7 +35,6 @@ Imports IXRERIA.Logs.Msg
         ConnectionCatalog = ""
         ConnectionPassword = ""
         ConnectionSource = ""
-        ' 2 is eLocal in ConTpye.
         ConnectionsType = ConTpye.eLocal
         DescriptionSet = ""
     End Sub
