@@ -177,7 +177,7 @@ Partial Public Class Addin
         End Try
     End Sub
     Public Sub Application_SheetActivate(ByVal Sh As Object)
-        FreezeHeader(Sh)
+        If TypeOf Sh Is Excel.Worksheet Then FreezeHeader(Sh)
     End Sub
     Public Sub FreezeHeader(Sh As Excel.Worksheet)
         Try
@@ -185,13 +185,14 @@ Partial Public Class Addin
                 ' FreezePanes acts on the active window, so the sheet must be active first.
                 ' This changes the active sheet as a side effect.
                 .Activate()
-                .Application.ActiveWindow.FreezePanes = False
                 ' PrintTitleRows is an address such as "$2:$4". Its row count (3) picks the
                 ' last title row, whose absolute row number is 4. Row 5 is selected, so panes
-                ' freeze below row 4. An empty PrintTitleRows makes Range throw, leaving this
-                ' sheet unfrozen and only logged.
+                ' freeze below row 4. A sheet with an empty PrintTitleRows keeps its panes as
+                ' they are.
+                If String.IsNullOrEmpty(CStr(.PageSetup.PrintTitleRows)) Then Exit Sub
                 Dim lastRowTitle As Integer = .Range(.PageSetup.PrintTitleRows).Rows.Count
                 lastRowTitle = .Range(.PageSetup.PrintTitleRows).Rows(lastRowTitle).Row
+                .Application.ActiveWindow.FreezePanes = False
                 .Rows(lastRowTitle + 1).Select()
 
                 .Application.ActiveWindow.FreezePanes = True
@@ -205,9 +206,9 @@ Partial Public Class Addin
     Public Sub FreezeHeadersAction(control As Office.Core.IRibbonControl)
         Try
             Dim app = xlHost
-            Dim activeSheet As Excel.Worksheet = app.ActiveSheet
-            For Each sh As Excel.Worksheet In app.ActiveWorkbook.Sheets
-                FreezeHeader(sh)
+            Dim activeSheet As Object = app.ActiveSheet
+            For Each sh As Object In app.ActiveWorkbook.Sheets
+                If TypeOf sh Is Excel.Worksheet Then FreezeHeader(sh)
             Next
             ' Each FreezeHeader call activates its sheet, so the sheet active at the start is
             ' restored afterwards.
@@ -225,8 +226,8 @@ Partial Public Class Addin
         Dim strCheckExistance =
             "select min(xlfile) from tblDateDefenitions"
         Try
-            ' The check returns False both when the table was just created and on any SQL
-            ' error, so a fresh table is reported as a wrong path.
+            ' The check returns False when the table was just created, so a fresh table is
+            ' reported as a wrong path.
             bRes = CheckDatesDefinitionTable()
             If bRes Then
                 cnSql = New SqlClient.SqlConnection
@@ -241,6 +242,9 @@ Partial Public Class Addin
                 End If
             End If
             If Not bRes Then Throw New Exception("Wrong excel dates path definition.")
+        Catch ex As SqlException
+            Logs.Msg.MsgLogBox.MsgBox(ex, False)
+            Logs.Msg.MsgLogBox.LogWrite(ex)
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox("Wrong excel dates path definition.", MsgBoxStyle.Critical)
             Logs.Msg.MsgLogBox.LogWrite(ex)
@@ -281,6 +285,7 @@ Partial Public Class Addin
             End If
         Catch ex As Exception
             Debug.Print(ex.Message)
+            Throw
         Finally
             If Not IsNothing(cnSql) AndAlso cnSql.State = ConnectionState.Open Then
                 cnSql.Close()
@@ -296,6 +301,8 @@ Partial Public Class Addin
         Dim asmcF = "EVALUATE FIRSTDATE('נתונים'[אסמכתא תאריך])"
         Dim dtFirst As DateTime = New DateTime
         Dim dtLast As DateTime = New DateTime
+        Dim srvCon As Object = Nothing
+        Dim srv As Object = Nothing
         Try
 
 
@@ -323,12 +330,12 @@ Partial Public Class Addin
             Dim asqAdomC = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.AdomdClient"))
 
             Dim adnConType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdConnection")
-            Dim srvCon = Activator.CreateInstance(adnConType, New Object() {srvConString})
+            srvCon = Activator.CreateInstance(adnConType, New Object() {srvConString})
 
             Dim adnCmdType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
 
             Dim srvType = assAmo.GetType("Microsoft.AnalysisServices.Server")
-            Dim srv = Activator.CreateInstance(srvType)
+            srv = Activator.CreateInstance(srvType)
 
             ' Server.Connect has several overloads. Only the one taking exactly one String is
             ' wanted, so it is picked by parameter list.
@@ -401,8 +408,6 @@ Partial Public Class Addin
             End Using
             srvCon.Close()
 
-            dtFirst = #1/1/2017#
-            dtLast = #12/20/2020#
             Dim cn = xlHost.ActiveWorkbook.Connections("Excel Date").OLEDBConnection
             ' In Excel OLE DB SQL, Date$ names the worksheet "Date". Dates go between # signs
             ' in yyyy-MM-dd form; for example, 5 March 2019 gives #2019-03-05#.
@@ -412,6 +417,13 @@ Partial Public Class Addin
 
         Catch ex As Exception
             Debug.Print(ex.Message)
+        Finally
+            Try
+                If Not IsNothing(srvCon) AndAlso srvCon.State = 1 Then srvCon.Close()
+                If Not IsNothing(srv) AndAlso srv.Connected Then srv.Disconnect()
+            Catch ex As Exception
+                Debug.Print(ex.Message)
+            End Try
         End Try
 
     End Sub
@@ -436,6 +448,7 @@ SUMMARIZECOLUMNS (
 ), [keys count]<>1 ) 
 "
         Dim sbInnerDax As StringBuilder
+        Dim srv As Object = Nothing
 
         Try
             SendKeys.SendWait("{TAB}")
@@ -451,7 +464,7 @@ SUMMARIZECOLUMNS (
             ' name, and column 2 holds the mark "2" that selects a table.
             data = daxTab.Range("A1:D1").CurrentRegion.Value2
             For i = 2 To data.GetUpperBound(0)
-                If data(i, 2).ToString.Trim = "2" Then
+                If data(i, 2) IsNot Nothing AndAlso data(i, 2).ToString.Trim = "2" Then
                     Dim tblColumSet As New TableColumnSet
                     tblColumSet.Table = data(i, 1)
                     columnsSet.ColumnsPerTable.Add(tblColumSet)
@@ -501,7 +514,7 @@ SUMMARIZECOLUMNS (
             Dim adnCmdType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
 
             Dim srvType = assAmo.GetType("Microsoft.AnalysisServices.Server")
-            Dim srv = Activator.CreateInstance(srvType)
+            srv = Activator.CreateInstance(srvType)
 
             Dim connectMethod = srvType.GetMethods.FirstOrDefault(Function(m) m.Name = "Connect" AndAlso
                                 m.GetParameters.Length = 1 AndAlso
@@ -610,6 +623,12 @@ SUMMARIZECOLUMNS (
         Catch ex As Exception
             Debug.Print(ex.Message)
             System.Windows.MessageBox.Show(ex.Message)
+        Finally
+            Try
+                If Not IsNothing(srv) AndAlso srv.Connected Then srv.Disconnect()
+            Catch ex As Exception
+                Debug.Print(ex.Message)
+            End Try
         End Try
 
     End Sub
@@ -688,13 +707,15 @@ SUMMARIZECOLUMNS (
             ' The file name is fixed, so every run targets the same path under WorkPath.
             Dim newWbPath = IO.Path.Combine(Registration.WorkPath, "ExcelConsolodate.xlsX")
             Dim newWb = ComToolsFlatExtension.ModXLApp.GetExcelWorkbook(modelView, newWbPath, False)
-            ' Alerts are turned off for the whole Excel application and are not restored in
-            ' this method.
+            ' Alerts are turned off for the whole Excel application while the new workbook is
+            ' shown, and the previous setting is put back afterwards.
+            Dim prevAlerts As Boolean = newWb.Application.DisplayAlerts
             newWb.Application.DisplayAlerts = False
 
             newWb.Application.Interactive = True
             newWb.Activate()
             newWb.Windows(1).WindowState = XlWindowState.xlMaximized
+            newWb.Application.DisplayAlerts = prevAlerts
 
         Catch ex As Exception
             Logs.Msg.MsgLogBox.LogWrite(ex)
