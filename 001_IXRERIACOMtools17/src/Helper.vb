@@ -363,14 +363,14 @@ Public Module Helper
 
                                 Next
 
-                                If Not IsNothing(sortDialog) Then
+                                If Not (IsNothing(sortDialog) OrElse sortDialog.Equals(IntPtr.Zero)) Then
                                     Try
                                         Dim PPhhwnd2 As IntPtr
                                         Dim hPP As AutomationElement
                                         Dim eFPP As WindowPattern
 
                                         'closing window Power Pivot
-                                        PPhhwnd2 = General.FindWindow(Nothing, PP_TXT(xlWb.Application, "Power Pivot for Excel"))
+                                        PPhhwnd2 = General.FindWindow(Nothing, PP_TXT(xlWb.Application, "Power Pivot for Excel") + " - " + IO.Path.GetFileName(strWkbName))
                                         If Not (IsNothing(PPhhwnd2) OrElse PPhhwnd2.Equals(IntPtr.Zero)) Then
 
                                             'storing column not sorted
@@ -432,6 +432,7 @@ Public Module Helper
                 General.SetForegroundWindow(xlW.Hwnd)
                 Thread.Sleep(1000)
                 Msg.MsgLogBox.MsgBox("Finished.", MsgBoxStyle.OkOnly, "Success")
+                SortByKeys = True
 
             Else
                 General.SetForegroundWindow(xlW.Hwnd)
@@ -440,7 +441,9 @@ Public Module Helper
             End If
 
         Catch ex As Exception
-            General.SetForegroundWindow(xlW.Hwnd)
+            If Not IsNothing(xlW) Then
+                General.SetForegroundWindow(xlW.Hwnd)
+            End If
             Msg.MsgLogBox.MsgBox(ex.Message, MsgBoxStyle.Critical, "Failed")
 
         Finally
