@@ -108,7 +108,7 @@ Module Main
             Dim UserDirCubeTemp As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData).ToString + "\IXRERIA\Melvotix17\CubeTemplate.xml"
             ' Collapses the doubled separator when TemplatePath already ends with a backslash,
             ' e.g. "C:\T\" + "\" gives "C:\T\\".
-            DefaultDirCubeTemp = Replace(DefaultDirCubeTemp, "\\", "\")
+            DefaultDirCubeTemp = Left(DefaultDirCubeTemp, 1) + Replace(DefaultDirCubeTemp.Substring(1), "\\", "\")
             UserDirCubeTemp = Replace(UserDirCubeTemp, "\\", "\")
 
             ' Overwrites the user's copy on every start; any failure, such as a missing source
