@@ -36,6 +36,8 @@ Public Class frmRunOperations
     Private RunTasksThread As Thread
     ' used to dump and show info  in form
     Private InfoBuffer As String
+    ' operations data used by the worker and the grids, released when the form handle goes
+    Private RunOperations As comOperations
 
     Public Sub New()
 
@@ -156,10 +158,10 @@ Public Class frmRunOperations
             Catch ex As Exception
                 Logs.Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                ' The Finally runs on success and on failure alike. TasksOperation is disposed
-                ' half a second after the thread is started.
+                ' The Finally runs on success and on failure alike. TasksOperation is kept
+                ' for the worker and the grids and disposed when the form handle is destroyed.
                 Thread.Sleep(500)
-                TasksOperation.Dispose()
+                RunOperations = TasksOperation
             End Try
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex, False)
@@ -211,7 +213,7 @@ Public Class frmRunOperations
             Catch ex As Exception
                 Logs.Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                TasksOperation.Dispose()
+                RunOperations = TasksOperation
             End Try
         Catch ex As Exception
             Logs.Msg.MsgLogBox.MsgBox(ex, False)
@@ -666,8 +668,10 @@ Public Class frmRunOperations
                     Logs.Msg.MsgLogBox.MsgBox(ex, False)
                 End Try
             Else
-                RunTasksThread.Resume()
-                ProcesInformation("RunTasksThread.Resume()")
+                If (RunTasksThread.ThreadState And System.Threading.ThreadState.Suspended) <> 0 Then
+                    RunTasksThread.Resume()
+                    ProcesInformation("RunTasksThread.Resume()")
+                End If
             End If
         End If
     End Sub
@@ -686,10 +690,16 @@ Public Class frmRunOperations
         Catch ex As Exception
             ' dead thread
         End Try
+        MyBase.OnClosing(e)
     End Sub
 
     ' Clean up any resources being used.
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        RemoveHandler Logs.Msg.MsgLogBox.FatalErrorEvent, AddressOf FatalErrorHandler
+        If Timer IsNot Nothing Then
+            Timer.Stop()
+            Timer.Dispose()
+        End If
         GC.Collect()
     End Sub
 
@@ -716,6 +726,11 @@ Public Class frmRunOperations
             End If
         Catch ex As Exception
         End Try
+        If RunOperations IsNot Nothing Then
+            RunOperations.Dispose()
+            RunOperations = Nothing
+        End If
+        MyBase.OnHandleDestroyed(e)
     End Sub
 #End Region
 #Region "Handle Form Load"
