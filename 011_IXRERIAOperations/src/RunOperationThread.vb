@@ -169,6 +169,9 @@ Public Class RunOperationThread
     Private Shared _NewActsCount As Long
     Private Shared _NewAccsCount As Long
     Protected Friend Shared Sub RunTasks(ByVal tblOperationsMainDataTable As dsOperationSchedules.tblOperationsMainDataTable)
+        ' _Stop False means a run is already active, so this call returns here before changing
+        ' any state.
+        If _Stop = False Then Exit Sub
 
         ' Priority is raised to High for the whole run and set back to Normal in the Finally at
         ' the end.
@@ -191,9 +194,6 @@ Public Class RunOperationThread
             DelayedSync = False
             NextType = TaskTypeID.None
             Logs.Msg.MsgLogBox.ErrorFound = False
-            ' _Stop False means a run is already active, so this call returns here. The resets
-            ' above still take effect.
-            If _Stop = False Then Exit Sub
             _Stop = False
             _Pause = False
             _NewAccsCount = 0
@@ -233,7 +233,7 @@ Public Class RunOperationThread
             Dim timeForBackup As DateTime = Now
             For Each mainrec As dsOperationSchedules.tblOperationsMainRow In tblOperationsMainDataTable
                 Dim L As New List(Of Threading.Tasks.Task)
-                RaiseEvent Info(New StringBuilder("=", 20).ToString)
+                RaiseEvent Info(New String("="c, 20))
                 RaiseEvent Info(LANG.Language.ModLang.TXT("Next Task named '") _
                                 & mainrec.GlobalName _
                                 & LANG.Language.ModLang.TXT("' is scheduled at ") _
@@ -1221,7 +1221,7 @@ rightName = "Fnc.cub" Then
             Operations.daDI_DL.Fill(Operations.DsRunSettings1.tblDI_SourceName)
             ' The first column of tblDI_SourceName holds the global name compared here.
             Dim rdc As dsRunSettings.tblDI_SourceNameRow = (From r As dsRunSettings.tblDI_SourceNameRow In Operations.DsRunSettings1.tblDI_SourceName Where r(0) = GlobalName).FirstOrDefault
-            ID_SourceType = rdc.ID_SourceType
+            If rdc IsNot Nothing Then ID_SourceType = rdc.ID_SourceType
             If (ID_SourceType = 1 OrElse
                 ID_SourceType = 5) AndAlso
     MSExcel.Helper.DetectExcel() Then
@@ -1302,7 +1302,9 @@ rightName = "Fnc.cub" Then
                     RemoveHandler clIDT.DeleteDataTable, AddressOf RaiseInfoEvent
                     RemoveHandler clIDT.ProgressPercent, AddressOf ProgressPercentProgress
                     clIDT = Nothing
-                    RemoveHandler ReimportIdx.Info, AddressOf RaiseInfoEvent
+                    If ReimportIdx IsNot Nothing Then
+                        RemoveHandler ReimportIdx.Info, AddressOf RaiseInfoEvent
+                    End If
                     ReimportIdx = Nothing
                     Try
                         If IsArray(dtConvert) Then
@@ -1463,7 +1465,7 @@ rightName = "Fnc.cub" Then
         Filename:=PathXml,
         LoadOption:=Microsoft.Office.Interop.Excel.XlXmlLoadOption.xlXmlLoadImportToList
         )
-            CType(objBook.ActiveSheet, Excel.Worksheet).Name = Sheet
+            If Not String.IsNullOrEmpty(Sheet) Then CType(objBook.ActiveSheet, Excel.Worksheet).Name = Sheet
             objBook.CheckCompatibility = False
             objBook.Windows.Item(1).WindowState = Excel.XlWindowState.xlNormal
             objBook.SaveAs(Filename:=ws("Path2Json"), FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
@@ -1881,7 +1883,7 @@ rightName = "Fnc.cub" Then
                 ' converting that to the UInteger loop bound throws an OverflowException.
                 For i As UInteger = 0 To lst.Count - 1
                     Try
-                        Dim user As String = lst(i).StartInfo.EnvironmentVariables("USERNAME")
+                        Dim user As String = GetProcessUser(lst(i))
                         Logs.Msg.MsgLogBox.LogWrite("process user: " & user)
                         Logs.Msg.MsgLogBox.LogWrite("current user: " & current)
                         Logs.Msg.MsgLogBox.LogWrite("domain: " & Environment.UserDomainName)
@@ -1909,6 +1911,29 @@ rightName = "Fnc.cub" Then
         ' OK is returned even if single processes could not be killed. Those errors are only
         ' logged.
         Return returnStatus
+    End Function
+
+    <DllImport("advapi32.dll", SetLastError:=True)>
+    Private Shared Function OpenProcessToken(ByVal ProcessHandle As IntPtr, ByVal DesiredAccess As Integer, ByRef TokenHandle As IntPtr) As Boolean
+    End Function
+
+    <DllImport("kernel32.dll", SetLastError:=True)>
+    Private Shared Function CloseHandle(ByVal hObject As IntPtr) As Boolean
+    End Function
+
+    Private Shared Function GetProcessUser(ByVal proc As Process) As String
+        Const TOKEN_QUERY As Integer = 8
+        Dim token As IntPtr = IntPtr.Zero
+        Try
+            If Not OpenProcessToken(proc.Handle, TOKEN_QUERY, token) Then
+                Throw New System.ComponentModel.Win32Exception()
+            End If
+            Using wi As New WindowsIdentity(token)
+                Return wi.Name
+            End Using
+        Finally
+            If token <> IntPtr.Zero Then CloseHandle(token)
+        End Try
     End Function
 
     ''' <summary>
