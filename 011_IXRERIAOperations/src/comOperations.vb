@@ -36,6 +36,7 @@ Public Class comOperations
             ' If the first attempt fails, only a connection test is retried, with the longer
             ' timeout. The helper tables are not created again. If the test succeeds, this
             ' longer-timeout string becomes the component's connection string.
+            If Not sqlConnection1 Is Nothing Then sqlConnection1.Dispose()
             strConn = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.OneMinute)
             Try
                 sqlConnection1 = New SqlClient.SqlConnection(strConn)
@@ -202,7 +203,7 @@ Public Class comOperations
 
                 Dim mRunID As Integer
                 For Each row As dsOperationSchedules.tblOperationsMainRow In DsOperationSchedules1.tblOperationsMain.Rows
-                    Dim ts As TimeSpan
+                    Dim ts As TimeSpan = TimeSpan.Zero
                     ' D or blank means days, H hours, M minutes and S seconds. Any other type
                     ' leaves the interval at zero, so every occurrence gets the same start time.
                     Select Case Trim(row.RepeatType).ToUpper
@@ -361,6 +362,10 @@ Public Class comOperations
                 ' untouched by the six batches above.
                 DsOperationSchedules1.AcceptChanges()
             Catch ex1 As DBConcurrencyException
+                If Not trns Is Nothing Then
+                    trns.Rollback()
+                    trns = Nothing
+                End If
                 MsgLogBox.MsgBox(ex1.ToString)
             Catch ex As Exception
                 If Not trns Is Nothing Then
@@ -378,9 +383,9 @@ Public Class comOperations
                 MsgLogBox.LogWrite(daOperationsDetails.DeleteCommand.Connection.DataSource & " daOperationsDetails.DeleteCommand TimeOut: " & daOperationsDetails.DeleteCommand.CommandTimeout)
                 Throw ex
             Finally
-                ' Commit happens here, not in the Try. It runs after a full success and also after
-                ' a DBConcurrencyException. The general Catch rolls back and clears trns first, so
-                ' nothing is committed on that path.
+                ' Commit happens here, not in the Try. It runs only after a full success. Both
+                ' Catch blocks roll back and clear trns first, so nothing is committed on those
+                ' paths.
                 If Not trns Is Nothing Then
                     trns.Commit()
                     trns = Nothing
@@ -422,10 +427,10 @@ Public Class comOperations
             With DsOperationSchedules1.tblOperationsMain
                 .BeginInit()
                 If Not dr Is Nothing Then
-                    If Not OperationsMainRow.StartDateTime.Equals(dr.StartDateTime) Then OperationsMainRow.StartDateTime = dr.StartDateTime
-                    If Not OperationsMainRow.RepeatTimes.Equals(dr.RepeatTimes) Then OperationsMainRow.RepeatTimes = dr.RepeatTimes
-                    If Not OperationsMainRow.RepeatType.Equals(dr.RepeatType) Then OperationsMainRow.RepeatType = dr.RepeatType
-                    If Not OperationsMainRow.RepeatTypeUnits.Equals(dr.RepeatTypeUnits) Then OperationsMainRow.RepeatTypeUnits = dr.RepeatTypeUnits
+                    If Not OperationsMainRow.StartDateTime.Equals(dr.StartDateTime) Then dr.StartDateTime = OperationsMainRow.StartDateTime
+                    If Not OperationsMainRow.RepeatTimes.Equals(dr.RepeatTimes) Then dr.RepeatTimes = OperationsMainRow.RepeatTimes
+                    If Not OperationsMainRow.RepeatType.Equals(dr.RepeatType) Then dr.RepeatType = OperationsMainRow.RepeatType
+                    If Not OperationsMainRow.RepeatTypeUnits.Equals(dr.RepeatTypeUnits) Then dr.RepeatTypeUnits = OperationsMainRow.RepeatTypeUnits
                 Else
                     .AddtblOperationsMainRow(OperationsMainRow)
                 End If
@@ -445,9 +450,9 @@ Public Class comOperations
             With DsOperationSchedules1.tblOperationDetails
                 .BeginInit()
                 If Not dr Is Nothing Then
-                    If Not OperationDetailsRow.OperationDetail1.Equals(dr.OperationDetail1) Then OperationDetailsRow.OperationDetail1 = dr.OperationDetail1
-                    If Not OperationDetailsRow.OperationDetail2.Equals(dr.OperationDetail2) Then OperationDetailsRow.OperationDetail2 = dr.OperationDetail2
-                    If Not OperationDetailsRow.OperationDetail3.Equals(dr.OperationDetail3) Then OperationDetailsRow.OperationDetail3 = dr.OperationDetail3
+                    If Not OperationDetailsRow.OperationDetail1.Equals(dr.OperationDetail1) Then dr.OperationDetail1 = OperationDetailsRow.OperationDetail1
+                    If Not OperationDetailsRow.OperationDetail2.Equals(dr.OperationDetail2) Then dr.OperationDetail2 = OperationDetailsRow.OperationDetail2
+                    If Not OperationDetailsRow.OperationDetail3.Equals(dr.OperationDetail3) Then dr.OperationDetail3 = OperationDetailsRow.OperationDetail3
                 Else
                     .AddtblOperationDetailsRow(OperationDetailsRow)
                 End If
