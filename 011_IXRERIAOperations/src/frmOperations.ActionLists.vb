@@ -91,10 +91,10 @@ Partial Public Class frmOperations
             Me.ButtonRunScheduledTasks.Enabled = False
             Me.ButtonRunCurrentTask.Enabled = False
             Me.ButtonRunSelection.Enabled = False
-            MsgBox(TXT("Limited user right found" & vbNewLine &
+            MsgBox(TXT("Limited user right found") & vbNewLine &
                                     TXT("This can cause failures executing this program when basic read\write functions are being denied") & vbNewLine &
                                     TXT("Some features are disabled like running Operation Tasks") & vbNewLine &
-                                    TXT("Please consult the system administrator when needed")), MsgBoxStyle.Exclamation)
+                                    TXT("Please consult the system administrator when needed"), MsgBoxStyle.Exclamation)
         End If
 
     End Sub
