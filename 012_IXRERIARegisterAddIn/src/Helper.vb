@@ -49,12 +49,13 @@ Public Module Helper
         For i As Byte = 0 To 2
             ' A failure for one add-in is logged and the rest still run.
             Try
-                Dim key As Object = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Office\Excel\Addins\" & addinArray(i))
-                key.SetValue("FriendlyName", friendlynameArray(i))
-                key.SetValue("Description", keyDesriptionArray(i))
-                ' 3 loads the add-in when the application starts.
-                key.SetValue("LoadBehavior", 3)
-                key.SetValue("CommandLineSafe", "0")
+                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Office\Excel\Addins\" & addinArray(i))
+                    key.SetValue("FriendlyName", friendlynameArray(i))
+                    key.SetValue("Description", keyDesriptionArray(i))
+                    ' 3 loads the add-in when the application starts.
+                    key.SetValue("LoadBehavior", 3)
+                    key.SetValue("CommandLineSafe", "0")
+                End Using
             Catch ex As Exception
                 Msg.LogWrite(ex)
             End Try
