@@ -524,6 +524,9 @@ Public Class RegAddin
             RegAddIn("Excel", PROGID_C2021, FRIENDLYNAME_C2021, DESCRIPTION_C2021, True, Local)
             RegAddIn("Excel", PROGID_C2021_1, FRIENDLYNAME_C2021_1, DESCRIPTION_C2021_1, True, Local)
 
+            Registry.CurrentUser.DeleteSubKey(sRegKey & "\" & PROGIDPPTXL, False)
+            UnRegAddInPpt()
+
         Catch ex As Exception
             Registry.CurrentUser.DeleteSubKey(sRegKey & "\" & PROGIDPPTXL, False)
             UnRegAddInPpt()
@@ -594,7 +597,7 @@ Public Class RegAddin
 
         Catch ex As Exception
         Finally
-            addKey.Close()
+            If addKey IsNot Nothing Then addKey.Close()
             addKey = Nothing
         End Try
 
@@ -621,7 +624,7 @@ Public Class RegAddin
 
         Catch ex As Exception
         Finally
-            addKey.Close()
+            If addKey IsNot Nothing Then addKey.Close()
             addKey = Nothing
         End Try
 
@@ -932,7 +935,7 @@ Public Class RegAddin
                             WorkPath = MyFolderBrowser.SelectedPath
                         Else
                             Dim Result As Integer = MsgLogBox.MsgBox("Save [" & MyFolderBrowser.SelectedPath & "] while having file(s) missing?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.Critical)
-                            If Result <> 0 Then
+                            If Result = MsgBoxResult.Ok Then
                                 WorkPath = MyFolderBrowser.SelectedPath
                             End If
                         End If
