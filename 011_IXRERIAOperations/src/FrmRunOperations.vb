@@ -646,7 +646,7 @@ Public Class frmRunOperations
                             ' rest of the loop.
                             Try
                                 Dim processUser As String
-                                processUser = allexcels(i).StartInfo.EnvironmentVariables.Item("USERNAME")
+                                processUser = RunOperationThread.GetProcessUser(allexcels(i))
                                 If claimedUser.EndsWith(processUser) OrElse processUser.EndsWith(claimedUser) Then
                                     ' taskkill /f ends the process by PID without a window.
                                     ' The True argument makes Shell wait for taskkill to
@@ -701,6 +701,7 @@ Public Class frmRunOperations
             Timer.Dispose()
         End If
         GC.Collect()
+        MyBase.OnClosed(e)
     End Sub
 
     Protected Overrides Sub OnHandleDestroyed(ByVal e As System.EventArgs)

@@ -1921,7 +1921,7 @@ rightName = "Fnc.cub" Then
     Private Shared Function CloseHandle(ByVal hObject As IntPtr) As Boolean
     End Function
 
-    Private Shared Function GetProcessUser(ByVal proc As Process) As String
+    Friend Shared Function GetProcessUser(ByVal proc As Process) As String
         Const TOKEN_QUERY As Integer = 8
         Dim token As IntPtr = IntPtr.Zero
         Try

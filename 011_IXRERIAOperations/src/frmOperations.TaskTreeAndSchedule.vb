@@ -217,10 +217,12 @@ Partial Public Class frmOperations
                 SaveTreeView(TreeViewSummary, ComboBoxTaskName.Text)
             End If
         End If
+        MyBase.OnClosing(e)
     End Sub
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         GC.Collect()
         GC.WaitForPendingFinalizers()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub ComboBoxTaskName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBoxTaskName.KeyDown
