@@ -49,6 +49,22 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub FreezeHeaders_KeepsTheUsersFreezeOnASheetWithoutPrintTitles()
+        Dim app As New Excel.Application
+        Dim wb = app.Workbooks.Add()
+        Dim plain As Excel.Worksheet = wb.Worksheets(1)
+        plain.Name = "Plain"
+        plain.Range("A4").Select()
+        app.ActiveWindow.FreezePanes = True
+        Connect(app).FreezeHeadersAction(Nothing)
+        Dim path = IO.Path.Combine(Dir, "kept.xlsx")
+        wb.SaveCopyAs(path)
+        Using x As New XLWorkbook(path)
+            Assert.Equal(3, x.Worksheet("Plain").SheetView.SplitRow)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OpenFileActiveCell_OpensTheWorkbookNamedInTheCell()
         Dim target = WriteBook("target.xlsx")
         Dim app As New Excel.Application
