@@ -57,6 +57,27 @@ Public Class OperationsTests
         End Using
     End Sub
 
+    <Fact> Public Sub AddingASetThatIsStoredTakesItsNewScheduleAndTexts()
+        Using ops As New comOperations
+            AddMain(ops, "Nightly", #1/2/2030 3:00:00 AM#, "D ", 1, -1)
+            Dim main = ops.DsOperationSchedules1.tblOperationsMain.FindByRunIDGlobalName(-1, "Nightly")
+            ops.AddSet(main, Detail(ops, "Nightly", 0, TaskType.Import, "Sales", "2029"))
+            ops.SaveChanges()
+        End Using
+        Using ops As New comOperations
+            ops.FilldaOperations("Nightly")
+            Dim edited = ops.DsOperationSchedules1.tblOperationsMain.NewtblOperationsMainRow
+            edited.RunID = -1 : edited.GlobalName = "Nightly" : edited.StartDateTime = #1/3/2030 4:00:00 AM#
+            edited.RepeatType = "D " : edited.RepeatTypeUnits = 1 : edited.RepeatTimes = 5
+            ops.AddSet(edited, Detail(ops, "Nightly", 0, TaskType.Import, "Sales", "2030"))
+            ops.SaveChanges()
+        End Using
+        Dim stored = Assert.Single(Rows("SELECT StartDateTime, RepeatTimes FROM tblOperationsMain"))
+        Assert.Equal(#1/3/2030 4:00:00 AM#, CDate(stored(0)))
+        Assert.Equal(5, CInt(stored(1)))
+        Assert.Equal("2030", Assert.Single(Rows("SELECT OperationDetail1 FROM tblOperationDetails"))(0))
+    End Sub
+
     <Fact> Public Sub TheFormSavesTheCheckedOperationsAsANamedTask()
         Using f As New frmOperations
             f.Show()
