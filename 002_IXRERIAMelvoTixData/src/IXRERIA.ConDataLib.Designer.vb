@@ -50,15 +50,16 @@ Partial Public Class RatesSettings
 
                 Catch ex As Exception
                     IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex.ToString)
+                    SavetblSettings = 1
                 Finally
-                    Me.DsRates1.AcceptChanges()
+                    If SavetblSettings = 0 Then Me.DsRates1.AcceptChanges()
                     Me.SqlConnection1.Close()
                 End Try
 
 
             End If
             DsRatesChanges = Nothing
-            Return 0
+            Exit Function
 
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
@@ -196,6 +197,7 @@ Partial Public Class RatesSettings
                         iTraing = Nothing
                     End If
                     IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex.ToString)
+                    SaveSettings = 1
                 Finally
                     If Not iTraing Is Nothing Then
                         If IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Commit Changes?", Nothing), MsgBoxStyle.YesNo) = System.Windows.Forms.DialogResult.Yes Then
@@ -210,7 +212,7 @@ Partial Public Class RatesSettings
 
             End If
             DsRatesChanges = Nothing
-            Return 0
+            Exit Function
 
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
