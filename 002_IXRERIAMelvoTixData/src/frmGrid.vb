@@ -41,19 +41,18 @@ Public Class frmGrid
             End With
         Catch ex As Exception
             MsgBox(ex, False)
-            If Con.State Then
+            If Con IsNot Nothing AndAlso Con.State Then
                 Con.Close()
                 dsTables.Clear()
             End If
-            MsgBox(ex, False)
         Finally
         End Try
         Refresh()
     End Sub
 
     Private Sub ViewDb_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewDb.Click
+        Dim sFill As String = cmbDatabases.Text
         Try
-            Dim sFill As String = cmbDatabases.Text
             If sFill.Length = 0 Then Return
             Con = New System.Data.SqlClient.SqlConnection(registration.SqlConstr(registration.TimeOut.[Short]))
             ' Closing brackets are doubled so the name stays one quoted identifier; for example,
@@ -63,6 +62,7 @@ Public Class frmGrid
             Dim Cb As New System.Data.SqlClient.SqlCommandBuilder(Da)
             ' Ds keeps each filled table under its own name, so cmdUpdate can find it again by the
             ' name in txtLocation.
+            If Ds.Tables.Contains(sFill) Then Ds.Tables(sFill).Clear()
             Da.Fill(Ds, sFill)
             With GridControl1
                 .DataSource = Ds.Tables(sFill)
@@ -73,8 +73,7 @@ Public Class frmGrid
         Catch ex As Exception
             MsgBox(ex, False)
             Con.Close()
-            Ds.Clear()
-            MsgBox(ex, False)
+            If Ds.Tables.Contains(sFill) Then Ds.Tables(sFill).Clear()
         Finally
         End Try
         Refresh()
@@ -114,6 +113,7 @@ Public Class frmGrid
             Da = New System.Data.SqlClient.SqlDataAdapter("SELECT * FROM " & tblName, Con)
             ' The builder writes the UPDATE, INSERT and DELETE that cmdUpdate sends.
             Dim Cb As New System.Data.SqlClient.SqlCommandBuilder(Da)
+            If Ds.Tables.Contains(tblName) Then Ds.Tables(tblName).Clear()
             Da.Fill(Ds, tblName)
             With GridControl1
                 .DataSource = Ds.Tables(tblName)
@@ -123,8 +123,7 @@ Public Class frmGrid
         Catch ex As Exception
             MsgBox(ex, False)
             Con.Close()
-            Ds.Clear()
-            MsgBox(ex, False)
+            If Ds.Tables.Contains(tblName) Then Ds.Tables(tblName).Clear()
         Finally
         End Try
     End Sub
