@@ -27,13 +27,16 @@ Public Class frmStatus
             daStatusSumAcc.Fill(DsStatusSumary1.StatusSummeryAcc)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Error most possible caused by outdated database, run script '0.2.0.8 CountStatus.sql' for patch", Nothing) & vbCrLf & vbCrLf & ex.ToString())
-            Me.Close()
+            AddHandler Me.Shown, AddressOf CloseAfterShown
         End Try
     End Sub
 
 #Region "Form Events"
 
     Private Sub ButtonClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
+        Me.Close()
+    End Sub
+    Private Sub CloseAfterShown(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
     Private Sub ButtonGotoIdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonGotoIdx.Click

@@ -73,10 +73,12 @@ Public Class MelvoTixDataTests
     End Sub
 
     ''' <summary>The status summary reads the views StatusSummeryAct/Acc, which the suite's database lacks (no file defines
-    ''' them): the form reports it and closes.</summary>
+    ''' them): the form reports it, and closes once it is shown.</summary>
     <Fact>
     Public Sub StatusSummaryWithoutItsViewsCloses()
         Using f As New frmStatus
+            f.Show()
+            Application.DoEvents()
             Assert.True(f.IsDisposed)
         End Using
     End Sub
