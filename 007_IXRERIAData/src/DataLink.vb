@@ -48,8 +48,7 @@ Public Class DataLink
             'connstring= -- SQLNCLI10; On SQL Sever 2008
             '              SQLNCLI; sql(2000-2005)
             oConn.ConnectionString = "Provider=SQLOLEDB.1;Integrated Security=SSPI;Persist Security Info=False;"
-            d.PromptEdit(oConn)
-            If oConn Is Nothing Then
+            If Not d.PromptEdit(oConn) OrElse oConn Is Nothing Then
                 d = Nothing
                 oConn = Nothing
                 Exit Sub
@@ -66,15 +65,19 @@ Public Class DataLink
 
             ' For "...;Initial Catalog=Sales;Data Source=SRV1", ind1 points just past '=' and ind2
             ' at the next ';', which gives "Sales".
-            Dim ind1 As Integer = strConToSQLDb.IndexOf(strIniCat) + strIniCat.Length
-            Dim ind2 As Integer = strConToSQLDb.IndexOfAny(";", ind1)
-            ' With no ';' after the catalog, the value runs to the end of the string.
-            If ind2 < 1 Then
-                strSqlDestinationDB = strConToSQLDb.Substring(ind1, strConToSQLDb.Length - ind1)
-            Else
-                strSqlDestinationDB = strConToSQLDb.Substring(ind1, ind2 - ind1)
+            Dim ind1 As Integer = strConToSQLDb.IndexOf(strIniCat)
+            Dim ind2 As Integer
+            If ind1 >= 0 Then
+                ind1 += strIniCat.Length
+                ind2 = strConToSQLDb.IndexOfAny(";", ind1)
+                ' With no ';' after the catalog, the value runs to the end of the string.
+                If ind2 < 1 Then
+                    strSqlDestinationDB = strConToSQLDb.Substring(ind1, strConToSQLDb.Length - ind1)
+                Else
+                    strSqlDestinationDB = strConToSQLDb.Substring(ind1, ind2 - ind1)
+                End If
+                strSqlDestinationDB = Trim(strSqlDestinationDB)
             End If
-            strSqlDestinationDB = Trim(strSqlDestinationDB)
 
             'Getter for DataHost name
             If InStr(strConToSQLDb, strDataSource, CompareMethod.Text) > 0 Then
