@@ -118,6 +118,7 @@ Public Class AutoScript
                         ' script is never repeated even when it sorts above the threshold.
                         If iScriptDbResults = 0 Then
 
+                            If Not SR Is Nothing Then SR.Close()
                             SR = System.IO.File.OpenText(fl(iX).FileName)
 
                             RaiseEvent AutoScriptStatus(ModLang.TXT("Run:", Nothing) & " " & System.IO.Path.GetFileNameWithoutExtension(fl(iX).FileName))
@@ -129,8 +130,8 @@ Public Class AutoScript
                             intScriptsUpdated = intScriptsUpdated + 1
 
                             ' A batch is executed only when a line reading GO (any case,
-                            ' surrounding blanks ignored) is met. Text after the last GO is
-                            ' cleared by the reset below and never runs.
+                            ' surrounding blanks ignored) is met. Text after the last GO runs
+                            ' as a final batch once the whole file is read.
                             While SR.Peek <> -1
                                 sLine = SR.ReadLine.Trim
                                 If String.Compare("GO", sLine, True) = 0 Then
@@ -150,6 +151,14 @@ Public Class AutoScript
                                     SQLcmd.CommandText = SQLcmd.CommandText & sLine & " " & vbCrLf
                                 End If
                             End While
+                            If Trim(SQLcmd.CommandText) <> "" Then
+                                iScriptsInserted += 1
+                                Try
+                                    SQLcmd.ExecuteNonQuery()
+                                Catch ex As Exception
+                                    Throw New Exception(ModLang.TXT("Error executing: ", Nothing) & SQLcmd.CommandText & " in " & fl(iX).FileName, ex)
+                                End Try
+                            End If
                             Dim fInfo1 As New System.IO.FileInfo(fl(iX).FileName)
 
 
@@ -200,7 +209,8 @@ Public Class AutoScript
         Catch ex As Exception
             Msg.LogSilent = False
             ' Any error ends the whole run, later scripts are skipped, and the function returns
-            ' False because its value was never set.
+            ' True because scripts may remain unrecorded.
+            RunAutoScript = True
             Msg.MsgBox(ex, False)
         Finally
             fInfo = Nothing
