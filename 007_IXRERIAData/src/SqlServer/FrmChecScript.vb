@@ -159,10 +159,14 @@ Public Class FrmChecScript
             Try
                 If System.IO.File.Exists(strMyLog) Then
                     frpt = New frmReport("")
-                    With frpt
-                        .LoadFiles(strMyLog)
-                        .ShowDialog()
-                    End With
+                    Try
+                        With frpt
+                            .LoadFiles(strMyLog)
+                            .ShowDialog()
+                        End With
+                    Finally
+                        frpt.Dispose()
+                    End Try
                     frpt = Nothing
                 End If
 
