@@ -12,6 +12,8 @@ Namespace SqlServer
         MsgLogBox.MsgBox(ex, False)
         ' Rethrown after being shown and logged, so the caller still sees the failure.
         Throw ex
+       Finally
+        .Dispose()
        End Try
       End With
  End Sub
@@ -24,6 +26,8 @@ Namespace SqlServer
       Catch ex As Exception
          MsgLogBox.MsgBox(ex, False)
          Throw ex
+      Finally
+         .Dispose()
       End Try
      End With
  End Sub
