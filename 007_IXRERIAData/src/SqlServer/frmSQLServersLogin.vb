@@ -313,7 +313,7 @@ Namespace SqlServer
 					MsgLogBox.MsgBox(ex)
 
 				Finally
-					Scr.Dispose()
+					If Scr IsNot Nothing Then Scr.Dispose()
 					Scr = Nothing
 				End Try
 
@@ -345,7 +345,7 @@ Namespace SqlServer
 
 					With txtServer
 						.BeginUpdate()
-						.Items.RemoveAt(1)
+						.Items.RemoveAt(.SelectedIndex)
 
 						Dim i As Integer
 						' Collection is 1-based. Empty names and the current server are skipped.
@@ -405,14 +405,15 @@ Namespace SqlServer
 	''' The connection text is reloaded whether the dialog succeeds or fails.
 	''' </summary>
 	Private Sub BtnAdvanced_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnAdvanced.Click
-		Dim fr As frmConnectionSetting
+		Dim fr As frmConnectionSetting = Nothing
 		Try
 			fr = New frmConnectionSetting
 			fr.ShowDialog()
 
 		Catch ex As Exception
-
+			MsgLogBox.MsgBox(ex)
 		Finally
+			If fr IsNot Nothing Then fr.Dispose()
 			fr = Nothing
 			TxtConnection.ReadOnly = False
 			TxtConnection.Text = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal)
