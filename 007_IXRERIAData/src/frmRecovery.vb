@@ -39,7 +39,7 @@ Public Class frmRecovery
             Label2.Text = cl.RecoveryModel
 
         Catch ex As Exception
-
+            MsgBox(ex, False)
         Finally
             ' Restored here so a failed change never leaves the wait cursor.
             Me.Cursor = Cursors.Default
