@@ -72,7 +72,7 @@ Public Class frmGrid
             txtLocation.Text = sFill
         Catch ex As Exception
             MsgBox(ex, False)
-            Con.Close()
+            If Con IsNot Nothing Then Con.Close()
             If Ds.Tables.Contains(sFill) Then Ds.Tables(sFill).Clear()
         Finally
         End Try
@@ -122,7 +122,7 @@ Public Class frmGrid
             txtLocation.Text = tblName
         Catch ex As Exception
             MsgBox(ex, False)
-            Con.Close()
+            If Con IsNot Nothing Then Con.Close()
             If Ds.Tables.Contains(tblName) Then Ds.Tables(tblName).Clear()
         Finally
         End Try
