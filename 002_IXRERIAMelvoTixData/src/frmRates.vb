@@ -314,7 +314,7 @@ Public Class frmRates
             Dim Sql = "SELECT  tblNumCurNames.* FROM tblNumCurNames "
             Dim Frm As New frmSettings(Sql, "tblNumCurNames", "CurName", "ID_Cur", dsData)
             Frm.ShowDialog()
-            Frm.Close()
+            Frm.Dispose()
             Frm = Nothing
 
         Catch ex As Exception
