@@ -909,6 +909,7 @@ Public Class frmDeleteSettings
             Catch ex As Exception
                 MsgBoxLog.MsgBox(ex, False)
             Finally
+                SelData.Dispose()
                 SelData = Nothing
             End Try
 
