@@ -41,6 +41,19 @@ Public Class MelvoTixDataTests
         Assert.Equal({"1 Retail", "3 Services"}, Rows("SELECT ID_ActX, ActXName FROM tblIDXActX ORDER BY ID_ActX").Select(Function(r) r(0).ToString & " " & CStr(r(1))))
     End Sub
 
+    <Fact>
+    Public Sub GridShowsATableViewedTwiceWithEachRowOnce()
+        Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Sales"}, {2, "Admin"})
+        Using f As New frmGrid
+            f.Show()
+            Dim tables = Find(Of ComboBox)(f, "cmbDatabases")
+            tables.SelectedIndex = tables.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r("name")) = "tblIDXActX")
+            Click(f, "ViewDb_Click")
+            Click(f, "ViewDb_Click")
+            Assert.Equal(2, Find(Of Xceed.Grid.GridControl)(f, "GridControl1").DataRows.Count)
+        End Using
+    End Sub
+
     ''' <summary>003's Entities menu: frmSettings on a lookup table, a new row, Save, "Commit Changes?" answered.</summary>
     Private Shared Sub SaveNewActivity(ByVal answer As DialogResult)
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
