@@ -59,6 +59,29 @@ Public Class DataTests
         Assert.Equal("0,10", Rows("SELECT Name FROM tblDeleteData")(0)("Name"))
     End Sub
 
+    ''' <summary>Script 1.0.0.2 written again with no GO after its last batch: that batch runs as well.</summary>
+    <Fact>
+    Public Sub AutoScriptRunsTheLastBatchWithNoGoAfterIt()
+        WriteScripts()
+        IO.File.WriteAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Scripts", "UpdateDB", "1.0.0.2.sql"), "UPDATE tblDeleteData SET Name = Name + ',2'" & vbLf)
+        Using a As New AutoScript
+            a.CheckScript(True)
+        End Using
+        Assert.Equal("0,1,2,10", Rows("SELECT Name FROM tblDeleteData")(0)("Name"))
+    End Sub
+
+    ''' <summary>A script that fails: CheckScript answers True (scripts left unrecorded), which shows the error icon.</summary>
+    <Fact>
+    Public Sub AutoScriptAnswersTrueWhenAScriptFails()
+        WriteScripts()
+        IO.File.WriteAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Scripts", "UpdateDB", "1.0.0.2.sql"), "UPDATE tblNoSuchTable SET Name = 'x'" & vbLf & "GO" & vbLf)
+        Dim failed As Boolean
+        Using a As New AutoScript
+            AnswerDialogs(Sub() failed = a.CheckScript(True))
+        End Using
+        Assert.True(failed)
+    End Sub
+
     <Fact>
     Public Sub SqlLogonGoesBackToThePreviousDatabaseWhenTheChosenOneIsNotCompatible()
         Dim server As String = Registration.SQLServerName
@@ -103,5 +126,15 @@ Public Class DataTests
                       fill:=Sub(f) f.Controls.OfType(Of TextBox).First.Text = "Provider=SQLOLEDB.1;Initial Catalog=Sales;Data Source=SRV1")
         Assert.Equal("SRV1", Registration.SQLServerName)
         Assert.Equal("Sales", Registration.SQLDBName)
+    End Sub
+
+    <Fact>
+    Public Sub DataLinkKeepsTheServerAndDatabaseWhenTheDialogIsCancelled()
+        Dim server As String = Registration.SQLServerName
+        AnswerDialogs(Sub()
+                          Dim chosen = New DataLink().ConnectionString
+                      End Sub)
+        Assert.Equal(server, Registration.SQLServerName)
+        Assert.Equal(Db, Registration.SQLDBName)
     End Sub
 End Class
