@@ -11,6 +11,7 @@ Namespace Data.SqlServer
                     DBCon = New Connections()
                 Catch ex As Exception
                     Msg.MsgLogBox.MsgBox(ex)
+                    Throw
                 End Try
 
                 ' Any failure of the DMO login falls back to the MDAC login.
