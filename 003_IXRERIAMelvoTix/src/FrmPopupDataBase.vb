@@ -57,6 +57,7 @@ Public Partial Class frmPopupDataBase
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
+                If form IsNot Nothing Then form.Dispose()
                 form = Nothing
             End Try
         Catch ex As Exception
@@ -97,6 +98,7 @@ Public Partial Class frmPopupDataBase
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
+                If FrmGrid IsNot Nothing Then FrmGrid.Dispose()
                 FrmGrid = Nothing
             End Try
         Catch ex As Exception
@@ -124,8 +126,9 @@ Public Partial Class frmPopupDataBase
     Private Sub ButtonDetach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDetach.Click
         Try
             Me.Visible = False
-            Dim Form As New frmMantenaince()
-            Form.ShowDialog()
+            Using Form As New frmMantenaince()
+                Form.ShowDialog()
+            End Using
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
@@ -143,6 +146,7 @@ Public Partial Class frmPopupDataBase
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
+            If FrmBackup IsNot Nothing Then FrmBackup.Dispose()
             FrmBackup = Nothing
         End Try
     End Sub
@@ -177,7 +181,7 @@ Public Partial Class frmPopupDataBase
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            u.Dispose()
+            If u IsNot Nothing Then u.Dispose()
             u = Nothing
         End Try
 
@@ -209,6 +213,7 @@ Public Partial Class frmPopupDataBase
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
+            If u IsNot Nothing Then u.Dispose()
             u = Nothing
         End Try
     End Sub
@@ -222,7 +227,7 @@ Public Partial Class frmPopupDataBase
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            u.Dispose()
+            If u IsNot Nothing Then u.Dispose()
             u = Nothing
         End Try
 
