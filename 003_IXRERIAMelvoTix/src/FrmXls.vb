@@ -19,6 +19,7 @@ Public Class FrmXls
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
+            If frmXls IsNot Nothing Then frmXls.Dispose()
             frmXls = Nothing
         End Try
     End Sub
@@ -125,9 +126,8 @@ Public Class FrmXls
 
             If Not IsNothing(parent) Then parent.Activate()
         Catch ex As Exception
-            ' Unlike the other handlers, errors here go only to debug output and are not shown to
-            ' the user.
-            System.Diagnostics.Debug.Print(ex.Message)
+            ' As in the other handlers, errors here are shown to the user.
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 End Class
