@@ -122,10 +122,11 @@ Public Class frmMain1
                 System.Windows.Forms.Application.Exit()
             Else
 
-                Dim frmOper As New IXRERIA.Operations.frmOperations()
-                With frmOper
-                    .ShowDialog(Me)
-                End With
+                Using frmOper As New IXRERIA.Operations.frmOperations()
+                    With frmOper
+                        .ShowDialog(Me)
+                    End With
+                End Using
             End If
 
         Catch ex As Exception
@@ -140,6 +141,7 @@ Public Class frmMain1
             Me.Visible = False
             Dim frm As New frmSettings1
             Dim res As DialogResult = frm.ShowDialog(Me)
+            frm.Dispose()
             ' Cancel in the settings dialog ends the whole application, not just the dialog.
             If res = Windows.Forms.DialogResult.Cancel Then
                 Application.Exit()
@@ -214,11 +216,12 @@ Public Class frmMain1
 
             Try
                 If IO.File.Exists(logFileName) Then
-                    Dim frmRep As New IXRERIA.Utilities.frmReport("")
-                    With frmRep
-                        .LoadFiles(logFileName)
-                        .ShowDialog()
-                    End With
+                    Using frmRep As New IXRERIA.Utilities.frmReport("")
+                        With frmRep
+                            .LoadFiles(logFileName)
+                            .ShowDialog()
+                        End With
+                    End Using
                 End If
                 ' Hidden even when no log file exists.
                 Me.PictureBox2.Visible = False
