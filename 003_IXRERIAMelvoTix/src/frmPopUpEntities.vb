@@ -47,6 +47,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -72,6 +73,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -98,6 +100,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex.ToString, MsgBoxStyle.Critical, "Select Money Set")
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -122,6 +125,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -168,6 +172,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -195,6 +200,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -222,6 +228,7 @@ Public Class frmPopUpEntities
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If settingsForm IsNot Nothing Then settingsForm.Dispose()
                 settingsForm = Nothing
                 ratesSet = Nothing
             End Try
@@ -246,7 +253,7 @@ Public Class frmPopUpEntities
             Finally
                 ' A form shown with ShowDialog is not disposed when it closes, so it is released
                 ' here.
-                fEntities.Dispose()
+                If fEntities IsNot Nothing Then fEntities.Dispose()
             End Try
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
