@@ -75,7 +75,7 @@ Public Class frmPopUpLanguage
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            frm.Dispose()
+            If frm IsNot Nothing Then frm.Dispose()
             frm = Nothing
         End Try
     End Sub
