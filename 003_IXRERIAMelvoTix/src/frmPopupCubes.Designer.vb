@@ -24,7 +24,8 @@ Partial Class frmPopupCubes
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.ButtonCubeBuilder = New IXRERIA.UI.Buttons.GradientButton()
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.ButtonShowPivot = New IXRERIA.UI.Buttons.GradientButton()
         Me.ButtonAdvanced = New IXRERIA.UI.Buttons.GradientButton()
         Me.SuspendLayout()
