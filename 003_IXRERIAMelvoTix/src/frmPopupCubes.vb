@@ -74,6 +74,7 @@ Public Class frmPopupCubes
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
+                frmSQ.Dispose()
                 frmSQ = Nothing
             End Try
         Catch ex As Exception
