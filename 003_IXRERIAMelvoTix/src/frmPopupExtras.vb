@@ -51,10 +51,11 @@ Public Class frmPopupExtras
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                frmxldata.Dispose()
                 frmxldata = Nothing
             End Try
         Catch ex As Exception
-
+            Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 
@@ -80,6 +81,7 @@ Public Class frmPopupExtras
             Dim frmX As New IXRERIA.UI.frmColorGradients
             Me.Visible = False
             frmX.ShowDialog()
+            frmX.Dispose()
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
         End Try
@@ -185,6 +187,7 @@ Public Class frmPopupExtras
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                If frmconn IsNot Nothing Then frmconn.Dispose()
                 frmconn = Nothing
             End Try
         Catch ex As Exception
