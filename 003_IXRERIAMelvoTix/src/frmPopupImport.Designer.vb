@@ -125,9 +125,9 @@ Partial Class frmPopUpImport
     Me.BackColor = System.Drawing.SystemColors.Control
     Me.ClientSize = New System.Drawing.Size(200, 48)
     Me.ControlBox = False
+    Me.Controls.Add(Me.ButtonAdvanced)
     Me.Controls.Add(Me.ButtonImportIdx)
     Me.Controls.Add(Me.ButtonImportSettings)
-    Me.Controls.Add(Me.ButtonAdvanced)
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
     HelpProv.SetHelpKeyword(Me, "Main1230.htm")
     Me.MaximizeBox = False
