@@ -40,7 +40,7 @@ Public Class frmPopUpImport
       Catch ex As Exception
         IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
       Finally
-        Importidx = Nothing
+        Importidx.Dispose() : Importidx = Nothing
       End Try
     Catch ex As Exception
       IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
