@@ -57,9 +57,10 @@ Public Class frmPopupIndexes
         Try
             Try
                 Me.Cursor = Cursors.WaitCursor
-                Dim ft As New frmShowIdxinExcel
-                Me.Visible = False
-                ft.ShowDialog()
+                Using ft As New frmShowIdxinExcel
+                    Me.Visible = False
+                    ft.ShowDialog()
+                End Using
 
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
@@ -134,8 +135,9 @@ Public Class frmPopupIndexes
         Try
             ShowDateDefinition()
         Catch ex As Exception
-            ' Errors here only reach debug output and are never shown to the user.
+            ' Errors here reach debug output and are shown to the user.
             Debug.Print(ex.Message)
+            Msg.MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 
