@@ -116,6 +116,7 @@ Public Partial Class frmPopupDataBase
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
+                If use IsNot Nothing Then use.Dispose()
                 use = Nothing
             End Try
         Catch ex As Exception

@@ -122,6 +122,7 @@ Public Class FrmXls
                 Dim AddIn As New IXRERIA.RegisterAddIn.RegAddin
                 AddIn.IsCloseAfterAction = False
                 AddIn.ShowDialog()
+                AddIn.Dispose()
             End If
 
             If Not IsNothing(parent) Then parent.Activate()

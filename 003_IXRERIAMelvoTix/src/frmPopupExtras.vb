@@ -70,6 +70,7 @@ Public Class frmPopupExtras
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
+                FileConverse.Dispose()
                 FileConverse = Nothing
             End Try
         Catch ex As Exception
@@ -134,6 +135,7 @@ Public Class frmPopupExtras
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
         Finally
+            If frmFileTransferor IsNot Nothing Then frmFileTransferor.Dispose()
             frmFileTransferor = Nothing
         End Try
     End Sub

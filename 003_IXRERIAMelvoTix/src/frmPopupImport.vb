@@ -62,7 +62,8 @@ Public Class frmPopUpImport
         Catch ex As Exception
           IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-          ImportSettings.Dispose() : ImportSettings = Nothing
+          If ImportSettings IsNot Nothing Then ImportSettings.Dispose()
+          ImportSettings = Nothing
         End Try
       Catch ex As Exception
         IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)

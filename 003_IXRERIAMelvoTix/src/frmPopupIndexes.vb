@@ -41,7 +41,7 @@ Public Class frmPopupIndexes
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                fIdxMan.Dispose()
+                If fIdxMan IsNot Nothing Then fIdxMan.Dispose()
                 ' This blocks until pending finalizers have run, after the dialog is disposed.
                 GC.Collect()
                 GC.WaitForPendingFinalizers()
