@@ -161,4 +161,23 @@ Public Class MelvoTixTests
             Assert.Equal(dialog, Opened(Sub() Click(popup, handler)).FirstOrDefault)
         End Using
     End Sub
+
+    <Theory>
+    <InlineData(GetType(frmMain1), "PictureBox2_DoubleClick")>
+    <InlineData(GetType(frmPopupDataBase), "ButtonBackup_Click")>
+    <InlineData(GetType(frmPopupDataBase), "ButtonTimeOut_Click")>
+    <InlineData(GetType(frmPopupExtras), "ButtonExcelToText_Click")>
+    <InlineData(GetType(frmPopupExtras), "ButtonFileConvert_Click")>
+    <InlineData(GetType(frmPopUpEntities), "ButtonActX_Click")>
+    <InlineData(GetType(frmPopUpImport), "ButtonImportIdx_Click")>
+    <InlineData(GetType(frmPopupIndexes), "ButtonMelvoTixIndexes_Click")>
+    <InlineData(GetType(frmPopupCubes), "ButtonShowPivot_Click")>
+    <InlineData(GetType(FrmXls), "BtnRefresh_Click")>
+    Public Sub MenuButtonDisposesItsDialog(ByVal menu As Type, ByVal handler As String)
+        Using popup As Form = CType(Activator.CreateInstance(menu), Form)
+            Dim dialog As Form = Nothing
+            AnswerDialogs(Sub() Click(popup, handler), False, Sub(f) If dialog Is Nothing Then dialog = f)
+            Assert.True(dialog IsNot Nothing AndAlso dialog.IsDisposed)
+        End Using
+    End Sub
 End Class
