@@ -123,6 +123,7 @@ Public Class RefreshPlan
                 SqlRefreshPlan.DeleteCommand.Connection = SqlConnection1
                 SqlRefreshPlan.UpdateCommand.Connection = SqlConnection1
 
+                DsRefreshPlan1.tblRefreshPlan.Clear()
                 SqlRefreshPlan.Fill(DsRefreshPlan1)
             Catch exp As Exception
                 Msg.MsgLogBox.MsgBox(exp, False)
@@ -139,6 +140,7 @@ Public Class RefreshPlan
         Try
             If SqlConnection1.State <> ConnectionState.Open Then SqlConnection1.Open()
             TR = SqlConnection1.BeginTransaction
+            SqlRefreshPlan.AcceptChangesDuringUpdate = False
             SqlRefreshPlan.InsertCommand.Transaction = TR
             SqlRefreshPlan.UpdateCommand.Transaction = TR
             SqlRefreshPlan.DeleteCommand.Transaction = TR
@@ -150,6 +152,10 @@ Public Class RefreshPlan
             ' Marks every row unchanged so the next save does not send the same changes again.
             DsRefreshPlan1.AcceptChanges()
         Catch exp As DBConcurrencyException
+            If Not TR Is Nothing Then
+                TR.Rollback()
+                TR = Nothing
+            End If
             MsgLogBox.MsgBox(exp.ToString)
         Catch ex As Exception
             If Not TR Is Nothing Then
@@ -171,14 +177,16 @@ Public Class RefreshPlan
     Public Function AddRows(ByVal Arr As Array) As Boolean
         Dim Row As DsRefreshPlan.tblRefreshPlanRow
         Try
-            ' Every row in the database table is deleted before the new names are written, so the
-            ' list replaces the stored plan rather than adding to it.
-            CleanRows()
+            ' Every stored row is marked deleted and saved with the new names in one transaction,
+            ' so the list replaces the stored plan rather than adding to it.
             LoadData()
+            For Each oldRow As DataRow In DsRefreshPlan1.tblRefreshPlan.Select()
+                oldRow.Delete()
+            Next
             With DsRefreshPlan1.tblRefreshPlan
                 .BeginInit()
                 ' Each element must convert to String. PageName is the table's primary key, so a
-                ' name repeated in Arr fails on insert and the error is only shown.
+                ' name repeated in Arr fails on insert, the error is shown and False is returned.
                 For Each column As String In Arr
                     Row = DsRefreshPlan1.tblRefreshPlan.NewRow
                     Row.PageName = column.ToString
@@ -191,9 +199,9 @@ Public Class RefreshPlan
 
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
+            Return False
         Finally
             Row = Nothing
-            AddRows = True
         End Try
     End Function
     ''' <summary>
