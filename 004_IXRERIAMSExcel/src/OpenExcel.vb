@@ -396,7 +396,7 @@ Public Class OpenExcel
                     Else
                         ' Any path that does not point to an existing file leads here.
                         IXRERIA.Logs.Msg.MsgLogBox.LogWrite(IXRERIA.LANG.Language.ModLang.TXT("Create new workbook: ") & WorkBookPath)
-                        myXLWb = .Workbooks.Add(Microsoft.Office.Interop.Excel.XlWindowType.xlWorkbook)
+                        myXLWb = .Workbooks.Add(Microsoft.Office.Interop.Excel.XlWBATemplate.xlWBATWorksheet)
 
                         IXRERIA.Melvotix.Registration.xlAppUsedVersion = myExcel.Version
 
@@ -428,8 +428,8 @@ Public Class OpenExcel
                 Try
                     System.Windows.Forms.Application.DoEvents()
                     If Not myExcel Is Nothing Then
-                        myExcel = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(myExcel)
+                        myExcel = Nothing
                     End If
                     myExcel = Nothing
                 Catch iex As Exception
@@ -517,10 +517,10 @@ Public Class OpenExcel
                 Dim counter As Integer = 0
                 Dim found As Boolean = False
                 Try
-                    mySheet.Range("C1").Formula = "Last check: " & Now.ToString("yyyy-MM-dd hh:mm:ss")
+                    mySheet.Range("C1").Formula = "Last check: " & Now.ToString("yyyy-MM-dd HH:mm:ss")
                     counter = 1
                     rgWBCol.Offset(counter, 0).Formula = myWorkBook.Model.Name
-                    rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd hh:mm:ss")
+                    rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
 
                     If ModelExists Then
                         found = False
@@ -1996,6 +1996,7 @@ Public Class OpenExcel
                         'refresh sql
 
                         RaiseEvent StrInfo("Processing model table - " & mdlSheet(iR, 1))
+                        pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
                         General.SetForegroundWindow(pidRefreshSQLptr)
 
                         xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)

@@ -260,6 +260,12 @@ Namespace Microsoft.Office.Interop.Excel
         xlVAlignCenter = -4108
         xlVAlignTop = -4160
     End Enum
+    Public Enum XlWBATemplate
+        xlWBATChart = -4109
+        xlWBATExcel4IntlMacroSheet = 4
+        xlWBATExcel4MacroSheet = 3
+        xlWBATWorksheet = -4167
+    End Enum
     Public Enum XlWindowState
         xlMaximized = -4137
         xlMinimized = -4140

@@ -40,7 +40,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>A new workbook: one sheet for XlSheetType.xlWorksheet, or a copy of a template file.</summary>
+        ''' <summary>A new workbook: one sheet for XlWBATemplate.xlWBATWorksheet, or a copy of a template file.</summary>
         Public Function Add(Optional Template As Object = Nothing) As Workbook
             Dim wb As Workbook
             If TypeOf Template Is String AndAlso IO.File.Exists(CStr(Template)) Then
