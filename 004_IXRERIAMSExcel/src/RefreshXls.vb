@@ -160,7 +160,7 @@ Public Class RefreshXls
             Catch ex As Exception
                 MsgBox(ex, False)
             Finally
-                If SqlConnection1.State = ConnectionState.Closed Then SqlConnection1.Close()
+                If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
             End Try
         Catch ex As Exception
             MsgBox(ex, False)
@@ -229,6 +229,7 @@ Public Class RefreshXls
                 DsRefreshXls1.EnforceConstraints = False 'End relation for time of saving
                 Try
                     txSql = SqlConnection1.BeginTransaction
+                    SqlDataXWsheet.AcceptChangesDuringUpdate = False
                     SqlDataXWsheet.InsertCommand.Transaction = txSql
                     SqlDataXWsheet.UpdateCommand.Transaction = txSql
                     SqlDataXWsheet.DeleteCommand.Transaction = txSql
@@ -240,7 +241,12 @@ Public Class RefreshXls
                     SqlDataXWsheet.Update(DsRefreshXls1.tblRefreshXlWSheetDetails.Select("", "", DataViewRowState.Deleted))
                     DsRefreshXls1.EnforceConstraints = True
                 Catch exConc As DBConcurrencyException
+                    If Not txSql Is Nothing Then
+                        txSql.Rollback()
+                        txSql = Nothing
+                    End If
                     MsgBox("DBConcurrencyException")
+                    Throw
                 Catch ex As Exception
                     If Not txSql Is Nothing Then
                         txSql.Rollback()
@@ -253,9 +259,8 @@ Public Class RefreshXls
                     Throw ex
                 Finally
 
-                    ' The generic catch sets txSql to Nothing after rolling back, so only the
-                    ' success path and a DBConcurrencyException reach this commit. In the
-                    ' concurrency case, whatever was sent before the exception is committed.
+                    ' Both catches set txSql to Nothing after rolling back, so only the
+                    ' success path reaches this commit.
                     If Not txSql Is Nothing Then
                         txSql.Commit()
                         txSql = Nothing
@@ -264,6 +269,7 @@ Public Class RefreshXls
                         If DsRefreshXls1.HasChanges() Then DsRefreshXls1.AcceptChanges()
                     End If
                     If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
+                    DsRefreshXls1.EnforceConstraints = True
                 End Try
 
                 Return 0
@@ -295,6 +301,8 @@ Public Class RefreshXls
 
             MsgBox(ex, False)
 
+        Finally
+            If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
         End Try
     End Sub
 
@@ -312,6 +320,8 @@ Public Class RefreshXls
 
             MsgBox(ex, False)
 
+        Finally
+            If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
         End Try
     End Sub
 
@@ -323,9 +333,9 @@ Public Class RefreshXls
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 Dim crit As String
-                crit = .NameColumn.ColumnName & " ='" & Name & "'" & _
+                crit = .NameColumn.ColumnName & " ='" & Replace(Name, "'", "''") & "'" & _
                        " AND " & _
-                       .XlFileColumn.ColumnName & " ='" & File & "'"
+                       .XlFileColumn.ColumnName & " ='" & Replace(File, "'", "''") & "'"
                 rows = .Select(crit)
 
                 Dim r As Integer
@@ -635,8 +645,8 @@ Public Class RefreshXls
                             Dim ex As New Exception(TXT("File: ") & WSheet(u) & TXT(" Not found"))
                             Throw ex
                         End If
-                        strCriteria = .NameColumn.ColumnName & " = '" & Name & "'"
-                        strCriteria += " AND " & .XlFileColumn.ColumnName & " = '" & WSheet(u) & "'"
+                        strCriteria = .NameColumn.ColumnName & " = '" & Replace(Name, "'", "''") & "'"
+                        strCriteria += " AND " & .XlFileColumn.ColumnName & " = '" & Replace(fileName, "'", "''") & "'"
 
                         rows = .Select(strCriteria)
 
