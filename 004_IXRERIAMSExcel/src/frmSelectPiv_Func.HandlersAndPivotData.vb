@@ -149,19 +149,25 @@ Partial Public Class frmSelectPiv_Func
 				Dim filename As String
 				filename = CType(sender, Xceed.Grid.DataCell).ParentRow.Cells.Item("XlFile").Value.ToString()
 				GridFileName.BeginInit()
-				RefXls.ReValueFunction(CmbNames.SelectedItem.Text, filename, e.NewValue, False)
-				GridFileName.EndInit()
+				Try
+					RefXls.ReValueFunction(CmbNames.SelectedItem.Text, filename, e.NewValue, False)
+				Finally
+					GridFileName.EndInit()
+				End Try
 			End If
 
 			If CType(sender, Xceed.Grid.DataCell).AccessibleName = "RefreshLiks" Then
 				Dim filename As String = CType(CType(sender, Xceed.Grid.DataCell).ParentRow.Cells.Item("XlFile").Value, String)
 				GridFileName.BeginInit()
-				RefXls.ReValueFunction(CmbNames.SelectedItem.Text, filename, e.NewValue, True)
-				GridFileName.EndInit()
+				Try
+					RefXls.ReValueFunction(CmbNames.SelectedItem.Text, filename, e.NewValue, True)
+				Finally
+					GridFileName.EndInit()
+				End Try
 			End If
 
 		Catch ex As Exception
-			Dim x As Exception = ex
+			MsgBox(ex, False)
 		End Try
 	End Sub
 
@@ -321,7 +327,7 @@ Partial Public Class frmSelectPiv_Func
 			' The InputBox returns an empty string on cancel; invalid characters are checked
 			' first, then emptiness.
 			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & sender, MsgBoxStyle.Critical)
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
 
@@ -369,7 +375,12 @@ Partial Public Class frmSelectPiv_Func
 			value = InputBox(TXT("Add New Name", Nothing))
 
 			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & sender, MsgBoxStyle.Critical)
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
+				Exit Sub
+			End If
+
+			If value.Length = 0 Then
+				MsgBox(TXT("Select Name for this Set", Nothing), MsgBoxStyle.Information)
 				Exit Sub
 			End If
 
@@ -378,12 +389,12 @@ Partial Public Class frmSelectPiv_Func
 				' name is then added, saved and selected.
 				If RefXls.ReName(CmbNames.SelectedItem.Text, value) Then
 					CmbNames.Items.Remove(CmbNames.SelectedItem)
-				End If
 
-				CmbNames.Items.Add(value)
-				RefXls.SaveSettings()
-				If CmbNames.Items.Count > 0 Then
-					CmbNames.SelectedItem = CmbNames.Items(CmbNames.Items.Count - 1)
+					CmbNames.Items.Add(value)
+					RefXls.SaveSettings()
+					If CmbNames.Items.Count > 0 Then
+						CmbNames.SelectedItem = CmbNames.Items(CmbNames.Items.Count - 1)
+					End If
 				End If
 
 			End If
@@ -481,7 +492,7 @@ Partial Public Class frmSelectPiv_Func
 			Dim value As String
 			value = InputBox(TXT("Add New Name", Nothing))
 			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & sender, MsgBoxStyle.Critical)
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
 
