@@ -82,10 +82,9 @@ Public Class FrmCopyCube
             ' Turned off so that a file which does not exist yet can be chosen as the copy target.
             .CheckFileExists = False
             .Title = "Select File"
-            .ShowDialog()
-            ' The path box takes whatever FileName the dialog holds, however it was closed. If
+            ' The path box takes the FileName the dialog holds only when it was closed with OK. If
             ' that value is empty, the path error is raised.
-            Me.TxtPath.Text = .FileName
+            If .ShowDialog() = DialogResult.OK Then Me.TxtPath.Text = .FileName
         End With
     End Sub
 
