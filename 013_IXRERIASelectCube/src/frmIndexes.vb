@@ -149,10 +149,12 @@ Partial Public Class frmIndexes
 
                     Case "tblIDXActivities"  'ACTIVIDADES
                         ' Only an ActCode cell sets a member, always at level 10. Any other column
-                        ' keeps the previous values, yet the dialog still closes with OK.
+                        ' leaves the dialog open.
                         If GridControl1.CurrentCell.ParentColumn.FieldName = "ActCode" Then
                             p_iLevel = 10
                             p_strMember = GridControl1.CurrentCell.Value
+                        Else
+                            Exit Sub
                         End If
 
 
@@ -195,20 +197,22 @@ Partial Public Class frmIndexes
                     Case "PL"
                         p_iLevel = 5
                         p_strMember = GridControl1.CurrentCell.Value
+                    Case Else
+                        Exit Sub
 
                 End Select
 
 
             End If
 
-            ' OK is returned even when the clicked column matched no case, so callers get whatever
-            ' values were set before.
+            ' For the default accounts table, OK is returned even when the clicked column is not
+            ' AccCode, so callers get whatever values were set before.
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
 
             Me.Close()
         Catch ex As Exception
-
+            MsgLogBox.MsgBox(ex, False)
         End Try
     End Sub
 
