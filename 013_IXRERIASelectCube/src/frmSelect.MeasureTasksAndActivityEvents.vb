@@ -57,6 +57,7 @@ Partial Public Class frmSelect
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         an = .ARRMEAS
                     Else
+                        EP.Dispose()
                         EP = Nothing
                         DRV_Set = Nothing
                         Exit Sub
@@ -117,6 +118,7 @@ Partial Public Class frmSelect
                 Msg.MsgBox(ex, False)
             Finally
 
+                If Not EP Is Nothing Then EP.Dispose()
                 EP = Nothing
                 DRV_Set = Nothing
             End Try
@@ -158,7 +160,8 @@ Partial Public Class frmSelect
 
 
             End If
-        Catch
+        Catch ex As Exception
+            Msg.MsgBox(ex, False)
         End Try
     End Sub
 
@@ -278,10 +281,16 @@ Partial Public Class frmSelect
         If dvAccList Is Nothing Then
 
 
-            SqlConnection1.Open()
-            DaAccount.Fill(DsDefineCube1)
-            dvAccList = New DataView(DsDefineCube1.tblIDXAccounts)
-            SqlConnection1.Close()
+            Try
+                SqlConnection1.Open()
+                DaAccount.Fill(DsDefineCube1)
+                dvAccList = New DataView(DsDefineCube1.tblIDXAccounts)
+            Catch ex As Exception
+                Msg.MsgBox(ex.ToString, MsgBoxStyle.Critical, "Show Indexes")
+                Exit Sub
+            Finally
+                SqlConnection1.Close()
+            End Try
         End If
 
         Try
@@ -307,10 +316,13 @@ Partial Public Class frmSelect
             If dvActList Is Nothing Then
 
 
-                SqlConnection1.Open()
-                DaActivity.Fill(DsDefineCube1)
-                dvActList = New DataView(DsDefineCube1.tblIDXActivities)
-                SqlConnection1.Close()
+                Try
+                    SqlConnection1.Open()
+                    DaActivity.Fill(DsDefineCube1)
+                    dvActList = New DataView(DsDefineCube1.tblIDXActivities)
+                Finally
+                    SqlConnection1.Close()
+                End Try
             End If
             frmActivities = New frmIndexes(dvActList, congr, True)
 
@@ -334,10 +346,13 @@ Partial Public Class frmSelect
 
             If dvObs Is Nothing Then
 
-                SqlConnection1.Open()
-                DatblIDXOBS.Fill(DsDefineCube1)
-                dvObs = New DataView(DsDefineCube1.tblIDXOBS)
-                SqlConnection1.Close()
+                Try
+                    SqlConnection1.Open()
+                    DatblIDXOBS.Fill(DsDefineCube1)
+                    dvObs = New DataView(DsDefineCube1.tblIDXOBS)
+                Finally
+                    SqlConnection1.Close()
+                End Try
 
             End If
             frmObs = New frmIndexes(dvObs, congr, True)
@@ -394,11 +409,16 @@ Partial Public Class frmSelect
         Dim congr As String = " ID_AccX =" & TeldenoAccounts1.CmbAccx.SelectedItem.ROW.itemarray(0)
 
         If dvAccountsData Is Nothing Then
-            SqlConnection1.Open()
-            DaAccount.Fill(DsDefineCube1)
-            dvAccountsData = New DataView(DsDefineCube1.tblIDXAccounts)
-
-            SqlConnection1.Close()
+            Try
+                SqlConnection1.Open()
+                DaAccount.Fill(DsDefineCube1)
+                dvAccountsData = New DataView(DsDefineCube1.tblIDXAccounts)
+            Catch ex As Exception
+                Msg.MsgBox(ex.ToString, MsgBoxStyle.Critical, "Show Accounts")
+                Exit Sub
+            Finally
+                SqlConnection1.Close()
+            End Try
         End If
 
         Try
