@@ -27,9 +27,12 @@ Partial Public Class frmSelect
             ' afterwards. The connection is open just for that fill.
             If dvSumGroup Is Nothing Then
                 SqlConnection1.Open()
-                DaSumGroup.Fill(DsDefineCube1)
-                dvSumGroup = New DataView(DsDefineCube1.VWSumGroup)
-                SqlConnection1.Close()
+                Try
+                    DaSumGroup.Fill(DsDefineCube1)
+                    dvSumGroup = New DataView(DsDefineCube1.VWSumGroup)
+                Finally
+                    SqlConnection1.Close()
+                End Try
             End If
             Try
                 frmSumGroups = New frmIndexes(CType(dvSumGroup, DataView), Filter, False)
@@ -269,6 +272,7 @@ Partial Public Class frmSelect
 
         End If
         ' Cleared so a later call that assigns no dialog cannot show this one again.
+        frmFilter.Dispose()
         frmFilter = Nothing
     End Sub
 #End Region
@@ -476,7 +480,6 @@ Partial Public Class frmSelect
                 End With
             Next
             TeldenoDimNames1.GridControl1.Columns("Original_Name").ReadOnly = True
-            TeldenoDimNames1.GridControl1.EndInit()
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
