@@ -491,7 +491,7 @@ Public Class OpenExcel
                             .Tab.Color = System.ConsoleColor.Green
                             .Range("A1").Formula = "Name"
                             .Range("B1").Formula = "Use=1;Skip=0"
-                            .Range("C1").Formula = "Created by Melvotix: " & Now.ToString("yyyy-MM-dd hh:mm:ss")
+                            .Range("C1").Formula = "Created by Melvotix: " & Now.ToString("yyyy-MM-dd HH:mm:ss")
                             .Range("D1").Formula = "Info"
                             With .Range("A1:D1")
                                 .Font.Bold = True
@@ -531,7 +531,7 @@ Public Class OpenExcel
                                 found = True
                                 If sInfo(i, 2) = "1" OrElse sInfo(i, 2) = "2" Then
                                     rgWBCol.Offset(counter, 1).Formula = sInfo(i, 2)
-                                    rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd hh:mm:ss")
+                                    rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                                     rgWBCol.Offset(counter, 3).Formula = "Found"
                                 Else
                                     rgWBCol.Offset(counter, 1).Formula = "0"
@@ -563,7 +563,7 @@ Public Class OpenExcel
                         ss = model.Name
                         rgWBCol.Offset(counter, 0).Formula = ss
                         rgWBCol.Offset(counter, 1).Formula = "1"
-                        rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd hh:mm:ss")
+                        rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                         found = False
                         If ModelExists Then
                             For i As Integer = 1 To sInfo.GetUpperBound(0)
@@ -571,7 +571,7 @@ Public Class OpenExcel
                                     found = True
                                     If sInfo(i, 2) = "1" OrElse sInfo(i, 2) = "2" Then
                                         rgWBCol.Offset(counter, 1).Formula = sInfo(i, 2)
-                                        rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd hh:mm:ss")
+                                        rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                                         rgWBCol.Offset(counter, 3).Formula = "Found"
                                     Else
                                         RaiseEvent StrInfo("Refresh ModelTable; " & ss & " skipped.")
