@@ -380,14 +380,14 @@ Public Class RefreshXls
         Try
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 Dim crit As String
-                crit = .NameColumn.ColumnName & " ='" & Name & "'"
+                crit = .NameColumn.ColumnName & " ='" & Replace(Name, "'", "''") & "'"
                 rows = .Select(crit)
                 ' A name already in use aborts the copy. The exception is shown here and not
                 ' passed to the caller.
                 If rows Is Nothing OrElse rows.Length > 0 Then
                     Throw New Exception("Name exists. Please select a new name")
                 Else
-                    crit = .NameColumn.ColumnName & " ='" & oldName & "'"
+                    crit = .NameColumn.ColumnName & " ='" & Replace(oldName, "'", "''") & "'"
                     rows = .Select(crit)
                     .BeginInit()
                     For Each row In rows
@@ -518,7 +518,7 @@ Public Class RefreshXls
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 .BeginInit()
                 Dim crit As String
-                crit = .NameColumn.ColumnName & " ='" & Name & "'"
+                crit = .NameColumn.ColumnName & " ='" & Replace(Name, "'", "''") & "'"
                 rows = .Select(crit)
                 If Not rows Is Nothing Then
                     For Each row In rows
@@ -549,7 +549,7 @@ Public Class RefreshXls
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 .BeginInit()
                 Dim crit As String
-                crit = .NameColumn.ColumnName & " ='" & oldName & "'"
+                crit = .NameColumn.ColumnName & " ='" & Replace(oldName, "'", "''") & "'"
                 rows = .Select(crit)
                 If Not rows Is Nothing Then
                     For Each row In rows
@@ -581,9 +581,9 @@ Public Class RefreshXls
             With DsRefreshXls1.tblRefreshXlWSheetDetails
                 .BeginInit()
                 Dim crit As String
-                crit = .NameColumn.ColumnName & " ='" & Name & "'" & _
+                crit = .NameColumn.ColumnName & " ='" & Replace(Name, "'", "''") & "'" & _
                        " AND " & _
-                       .XlFileColumn.ColumnName & " ='" & File & "'"
+                       .XlFileColumn.ColumnName & " ='" & Replace(File, "'", "''") & "'"
                 rows = .Select(crit)
                 If Not rows Is Nothing Then
                     ' linkMode True changes RefreshLiks; False changes RefreshFunction.
