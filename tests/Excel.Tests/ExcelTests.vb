@@ -95,12 +95,33 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
+    Public Sub RefreshData_AWorkbookWithAnApostropheInItsPath_Refreshes()
+        Dim book1 = Book("O'Neil.xlsx", "Data")
+        Dim failed As New List(Of String)
+        Using refXls As New RefreshXls
+            refXls.AddRow("Daily", book1, {"Data"}, True)
+            refXls.SaveSettings()
+            Assert.True(refXls.RefreshData("Daily", failed))
+        End Using
+        Assert.Empty(failed)
+    End Sub
+
+    <Fact>
     Public Sub GetSheetNamesPlan_ListsTheSheetsAndStoresThemInThePlan()
         Dim file = Book("plan.xlsx", "North", "South")
         Dim names As Array = Nothing
         names = New OpenExcel().GetSheetNamesPlan(file)
         Assert.Equal({"North", "South"}, names.Cast(Of String))
         Assert.Equal({"North", "South"}, Rows("SELECT PageName FROM tblRefreshPlan ORDER BY PageName").Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub RefreshPlan_AddRowsAgain_ReplacesTheStoredPlan()
+        Using plan As New Global.IXRERIA.RefreshPlan
+            Assert.True(plan.AddRows({"North", "South"}))
+            Assert.True(plan.AddRows({"North", "West"}))
+        End Using
+        Assert.Equal({"North", "West"}, Rows("SELECT PageName FROM tblRefreshPlan ORDER BY PageName").Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>
