@@ -107,4 +107,18 @@ Public Class SelectCubeTests
                       True, Sub(d) d.Controls.OfType(Of TextBox).ToList.ForEach(Sub(t) t.Text = "Forecast"))
         Assert.Equal({"Forecast", "Sales"}, Values("SELECT SetName FROM tblCrCCreateCube ORDER BY SetName"))
     End Sub
+
+    <Fact>
+    Public Sub Indexes_ToFilterOnANameColumn_GivesNoFilter()
+        Dim t As New DataTable("tblIDXAccounts")
+        For Each c In {"ID_AccX", "AccCode", "AccName"} : t.Columns.Add(c) : Next
+        t.Rows.Add("1", "4000", "Sales")
+        Using f As New frmIndexes(New DataView(t), "", False)
+            f.Show()
+            Dim grid = Find(Of Xceed.Grid.GridControl)(f, "GridControl1")
+            grid.CurrentCell = grid.DataRows(0).Cells("AccName")
+            Click(f, "BtnToFilter_Click")
+            Assert.NotEqual(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
 End Class
