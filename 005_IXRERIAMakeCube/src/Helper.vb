@@ -8,16 +8,14 @@ Public Module Helper
             Dim prs As Process() = Process.GetProcesses()
             Dim xx As Object = (From p In prs Where p.ProcessName.ToLower.StartsWith("microsoft excel") OrElse
                         p.ProcessName.ToLower.EndsWith("excel")).ToList
-            Dim crUser As Object = New WindowsPrincipal(WindowsIdentity.GetCurrent).Identity.Name
             For i As UInteger = 0 To xx.Count - 1
                 ' A failure on one process is only written to debug output, so the remaining
                 ' processes are still checked.
                 Try
-                    Dim prUser As Object = xx(i).StartInfo.EnvironmentVariables("USERNAME")
+                    Dim prSession As Integer = xx(i).SessionId
 
-                    ' Matching by suffix in either direction lets a domain-qualified name such
-                    ' as DOMAIN\bob match a bare bob.
-                    If crUser.EndsWith(prUser) OrElse prUser.EndsWith(crUser) Then
+                    ' Only processes running in the current user's own session are matched.
+                    If prSession = Process.GetCurrentProcess().SessionId Then
                         Shell("taskkill /f /pid " & xx(i).Id, AppWinStyle.Hide, True)
                     End If
                 Catch ex As Exception
