@@ -83,7 +83,7 @@ Partial Public Class RunCube
             For k = 0 To DvActX.Count - 1
 
                 DvActX.Sort = "Filter_Actx,Filter_Obs"
-                If oldobs = DvActX.Item(0)("Filter_Obs") And oldActX = DvActX.Item(0)("Filter_Actx") Then
+                If oldobs = DvActX.Item(k)("Filter_Obs") And oldActX = DvActX.Item(k)("Filter_Actx") Then
                     If k <> 0 Then
                         ' Rows are read by column position, not by name, so Item(2) and Item(3)
                         ' depend on the column order of tblCrCActivities.
@@ -94,8 +94,8 @@ Partial Public Class RunCube
 
                 Else
 
-                    oldobs = DvActX.Item(0)("Filter_Obs")
-                    oldActX = DvActX.Item(0)("Filter_Actx")
+                    oldobs = DvActX.Item(k)("Filter_Obs")
+                    oldActX = DvActX.Item(k)("Filter_Actx")
                     If k <> 0 Then
                         strActXObsNameFilter += " OR (" & tblOBS & ".ID_ActX = " & DvActX.Item(k).Item(2) & ") AND (" & tblOBS & ".ObsName = '" & SqlText(DvActX.Item(k).Item(3)) & "')"
                     Else
@@ -281,8 +281,8 @@ Partial Public Class RunCube
     ''' </summary>
     Private Function ReturnTopOBsLEvel_TIK() As Long
 
+        Dim sqlBTIK1 As New SqlConnection
         Try
-            Dim sqlBTIK1 As New SqlConnection
             ObsHeaders.Clear()
             sqlBTIK1.ConnectionString = ClSetCube.ConnectionString
             sqlBTIK1.Open()
@@ -315,6 +315,7 @@ Partial Public Class RunCube
 
 
         Catch ex As Exception
+            sqlBTIK1.Close()
             Return 1
         End Try
 
