@@ -15,8 +15,8 @@ Partial Public Class RunCube
 #Region "Olap Tables"
 
     ''' <summary>
-    ''' Returns 0 when the queued procedures ran, and 1 when the inner block failed and the error
-    ''' was logged. An exception reaching the outer catch leaves the default 0.
+    ''' Returns 0 when the queued procedures ran, and 1 when one of them or the inner block failed
+    ''' and the error was logged. An exception reaching the outer catch leaves the default 0.
     ''' </summary>
     Function CreateOlapTables() As Long
 
@@ -79,7 +79,7 @@ Partial Public Class RunCube
                 If Not ReadFromData Then
                     t1 = Now
 
-                    strReport = vbCrLf & spc & "--------------------------------"
+                    strReport &= vbCrLf & spc & "--------------------------------"
                     strReport &= vbCrLf & spc & "Run Procedure :" & "UpdateEmptyAccountName"
 
                     strReport &= vbCrLf & spc & "Starting: " & t1
@@ -105,11 +105,11 @@ Partial Public Class RunCube
                     ' Strongs = 0 selects the activities for the Stronger2 account pass. Strongs =
                     ' 1, set below, selects the activity pass. Both are limited to the current
                     ' set.
-                    .DefaultView.RowFilter = " Strongs = 0 AND SetName ='" & Setname & "'"
+                    .DefaultView.RowFilter = " Strongs = 0 AND SetName ='" & Replace(Setname, "'", "''") & "'"
                     If .DefaultView.Count > 0 Then
                         t1 = Now
 
-                        strReport = vbCrLf & spc & "--------------------------------"
+                        strReport &= vbCrLf & spc & "--------------------------------"
                         strReport &= vbCrLf & spc & "Run Procedure :" & "FilltblOlapAccStronger2"
 
                         strReport &= vbCrLf & spc & "Starting: " & t1
@@ -130,7 +130,7 @@ Partial Public Class RunCube
 
                         t1 = Now
                         If Not ReadFromData Then
-                            strReport = vbCrLf & spc & "--------------------------------"
+                            strReport &= vbCrLf & spc & "--------------------------------"
                             strReport &= vbCrLf & spc & "Running : " & "UpdateEmptyAccStrongerName"
 
                             strReport &= vbCrLf & spc & "Starting: " & t1
@@ -152,13 +152,13 @@ Partial Public Class RunCube
                     End If
 
                     'FilltblOlapActStronger2GL2
-                    .DefaultView.RowFilter = " Strongs = 1 AND SetName ='" & Setname & "'"
+                    .DefaultView.RowFilter = " Strongs = 1 AND SetName ='" & Replace(Setname, "'", "''") & "'"
                     If .DefaultView.Count > 0 Then
                         If UseGl2Mode Then
                             ' Stays 0 when the set has no account rows.
                             Dim FirstAccX As Object = 0
 
-                            strReport = vbCrLf & spc & "--------------------------------"
+                            strReport &= vbCrLf & spc & "--------------------------------"
                             ' The unassigned activity code is the first column of the first global
                             ' settings row. If there is no row, this throws, and the method
                             ' returns 1.
@@ -174,7 +174,7 @@ Partial Public Class RunCube
                             cmd.Parameters.Add(New SqlParameter("@UnAsignedActCode", SqlDbType.NVarChar)).Value = ClSetCube.DsSetts.tblCrcGlobalSettings.DefaultView.Item(0).Item(0)
 
                             With ClSetCube.DsSetts.tblCrcAccount.DefaultView
-                                .RowFilter = "SetName = '" & Setname & "'"
+                                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
                                 If .Count > 0 Then
                                     ' Ascending sort puts the smallest Filter_AccX first. This
                                     ' filter and sort remain on the shared DefaultView afterwards.
@@ -190,7 +190,7 @@ Partial Public Class RunCube
                             ExecuteNonQueryAsyncronic1.CommandDetails.Add(New CommandInfo("FilltblOlapActStronger2GL2", LANG.Language.ModLang.TXT("FilltblOlapActStronger2GL2", Nothing), parm))
 
                         Else
-                            strReport = vbCrLf & spc & "--------------------------------"
+                            strReport &= vbCrLf & spc & "--------------------------------"
                             strReport += vbCrLf & spc & "Run Procedure :" & "FilltblOlapActStronger2(" & ClSetCube.DsSetts.tblCrcGlobalSettings.DefaultView.Item(0).Item(0) & ")"
 
                             t1 = Now
@@ -215,7 +215,7 @@ Partial Public Class RunCube
                         strReport &= vbCrLf & spc & "Elapsed Time: " & TimeSerial(elapsedTime.Hours, elapsedTime.Minutes, elapsedTime.Seconds)
 
                         If Not ReadFromData Then
-                            strReport = vbCrLf & spc & "--------------------------------"
+                            strReport &= vbCrLf & spc & "--------------------------------"
                             strReport &= vbCrLf & spc & "Running : " & "UpdateEmptyActStrongerName"
                             t1 = Now
                             strReport &= vbCrLf & spc & "Starting: " & t1
@@ -236,7 +236,7 @@ Partial Public Class RunCube
                     End If
                 End With
                 ' FilltblOlapNumeric
-                strReport = vbCrLf & spc & "--------------------------------"
+                strReport &= vbCrLf & spc & "--------------------------------"
                 strReport &= vbCrLf & spc & "Running : " & "FilltblOlapNumeric"
                 ' This time span covers running both queues, not just FilltblOlapNumeric.
                 t1 = Now
@@ -269,7 +269,7 @@ Partial Public Class RunCube
                 Catch ex As ThreadAbortException
                     Throw ex
                 Catch ex As Exception
-                    Msg.MsgLogBox.MsgBox(ex, False)
+                    Throw
                 Finally
                     cmd.Dispose()
                     cmd = Nothing
@@ -278,7 +278,7 @@ Partial Public Class RunCube
                 ' Raised through updateStatusBar, so it goes to the script or the form depending
                 ' on bScriptMode.
                 updateStatusBar("Finishing : " & "FilltblOlapxxxx")
-                CreateOlapTables = 0
+                CreateOlapTables = If(ExecuteNonQueryAsyncronic1.Failed OrElse ExecuteNonQueryAsyncronic2.Failed, 1, 0)
             Catch ex As ThreadAbortException
                 Throw ex
             Catch ex As Exception
@@ -322,19 +322,21 @@ Partial Public Class RunCube
     ''' </summary>
     Function CompareGroupInMeasures() As Integer
         Try
-            Dim cn As New SqlClient.SqlConnection(Registration.SqlConstr(Registration.TimeOut.Normal))
-            If cn.State = ConnectionState.Closed Then cn.Open()
-            Dim comm As New SqlClient.SqlCommand
-            comm.CommandType = CommandType.Text
-            comm.Connection = cn
-            comm.CommandText = "SELECT  COUNT( DISTINCT MoneyGroup) AS Expr1  FROM tblCrCMeasures  WHERE   (SetName = @SetName)"
-            ' A Nothing set name is sent as an empty string, because a parameter whose value is
-            ' Nothing is not sent to the server at all.
-            comm.Parameters.AddWithValue("@SetName", If(Setname, String.Empty))
-            ' Option Strict Off lets the Object from ExecuteScalar convert to Integer implicitly.
-            Dim ReturnCode As Integer = comm.ExecuteScalar
-            cn.Close()
-            Return ReturnCode
+            Using cn As New SqlClient.SqlConnection(Registration.SqlConstr(Registration.TimeOut.Normal))
+                If cn.State = ConnectionState.Closed Then cn.Open()
+                Using comm As New SqlClient.SqlCommand
+                    comm.CommandType = CommandType.Text
+                    comm.Connection = cn
+                    comm.CommandText = "SELECT  COUNT( DISTINCT MoneyGroup) AS Expr1  FROM tblCrCMeasures  WHERE   (SetName = @SetName)"
+                    ' A Nothing set name is sent as an empty string, because a parameter whose value is
+                    ' Nothing is not sent to the server at all.
+                    comm.Parameters.AddWithValue("@SetName", If(Setname, String.Empty))
+                    ' Option Strict Off lets the Object from ExecuteScalar convert to Integer implicitly.
+                    Dim ReturnCode As Integer = comm.ExecuteScalar
+                    cn.Close()
+                    Return ReturnCode
+                End Using
+            End Using
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
             Return 0

@@ -695,6 +695,8 @@ Partial Public Class RunCube
     Private Class ExecuteNonQueryAsyncronic
         Public Event Info(ByVal Info As String)
         Public CommandDetails As New ArrayList
+        ' Set when a procedure fails on its thread, so the caller can tell the queue did not fill.
+        Public Failed As Boolean
 
         ''' <summary>
         ''' Runs every CommandInfo in CommandDetails as a stored procedure, each on its own thread,
@@ -793,8 +795,9 @@ Partial Public Class RunCube
 
 
             Catch exp As Exception
-                ' The error is logged and shown but not rethrown. ExecuteNonQueries still joins
-                ' this thread and reports all threads finished.
+                ' The error is logged and shown but not rethrown; Failed tells the caller. ExecuteNonQueries
+                ' still joins this thread and reports all threads finished.
+                Failed = True
                 MsgLogBox.LogWrite(exp)
                 ' This message box is raised on the worker thread, not the UI thread.
                 MsgLogBox.MsgBox(TXT("Error") & ": " & CommandDetail.Info & vbCrLf & exp.ToString)
