@@ -389,7 +389,12 @@ Partial Public Class RunCube
                     ' Each "--" becomes a line break plus a space, which activates the commented
                     ' columns in the CSV export.
                     Dim gSelect As String = strSelect.Replace("--", vbCrLf & " ")
-                    SQLtoFile(gSelect & strFROM & strWhere, fi.DirectoryName & "\" & dname & "\" & dname & "-tab.csv", False)
+                    ' A failed export is shown, and the union scripts below are still written.
+                    Try
+                        SQLtoFile(gSelect & strFROM & strWhere, fi.DirectoryName & "\" & dname & "\" & dname & "-tab.csv", False)
+                    Catch ex As Exception
+                        MsgLogBox.MsgBox(ex, False)
+                    End Try
                 End If
 
                 If IsCubePivot() Then

@@ -340,6 +340,7 @@ Partial Public Class RunCube
             Dim st As New StackTrace(ex, True)
             Dim Linenumber As String = Right(st.ToString, 5)
             IXRERIA.Logs.Msg.MsgLogBox.LogWrite("error line " & Linenumber)
+            Throw
 
         Finally
             ' Each cleanup step has its own Try so that one failure does not skip the rest.
