@@ -264,7 +264,7 @@ Partial Public Class RunCube
             ' from this process or the dates view is skipped.
             sCmd = command.ExecuteScalar()
 
-            If String.IsNullOrEmpty(sCmd) OrElse Not System.IO.File.Exists(sCmd) Then
+            If IsDBNull(sCmd) OrElse String.IsNullOrEmpty(sCmd) OrElse Not System.IO.File.Exists(sCmd) Then
                 RaiseEvent WriteStatus(Language.ModLang.TXT("Skipped. File not exists or not set.", Nothing))
                 Exit Sub
             End If
@@ -479,7 +479,7 @@ Partial Public Class RunCube
 
 
         Finally
-            If Not cmd.Connection Is Nothing And cmd.Connection.State = ConnectionState.Open Then
+            If Not cmd.Connection Is Nothing AndAlso cmd.Connection.State = ConnectionState.Open Then
                 cmd.Connection.Close()
             End If
         End Try
