@@ -176,13 +176,15 @@ Partial Public Class RunCube
             Else
                 RaiseEvent WriteToForm("Create Cube")
             End If
-            ' The AccX, Dates and GeneralDimensions exits return 4 or 5 without raising Finish.
+            ' The AccX, Dates and GeneralDimensions exits return 4 or 5 and raise Finish(False).
             If AccX_MDX() > 0 Then
                 CreateCube = 4
+                RaiseEvent Finish(False)
                 Exit Function
             End If
             If Dates_MDX() > 0 Then
                 CreateCube = 5
+                RaiseEvent Finish(False)
                 Exit Function
             End If
 
@@ -196,6 +198,7 @@ Partial Public Class RunCube
 
             If GeneralDimensions_MDX() > 0 Then
                 CreateCube = 5
+                RaiseEvent Finish(False)
                 Exit Function
             End If
 
@@ -363,6 +366,7 @@ Partial Public Class RunCube
                 Catch ex As Exception
                 End Try
             End If
+            Dim myviewfile As StreamWriter = Nothing
             Try
                 Dim UnionFile As Object = sPathMDXLog & Path.GetFileNameWithoutExtension(LocalPath) & "-Union.sql"
                 Try
@@ -375,7 +379,7 @@ Partial Public Class RunCube
                     MsgLogBox.LogWrite("Can't delete " & UnionFile)
                     MsgLogBox.LogWrite(ex)
                 End Try
-                Dim myviewfile As New StreamWriter(CStr(UnionFile), False, Encoding.UTF8, 512)
+                myviewfile = New StreamWriter(CStr(UnionFile), False, Encoding.UTF8, 512)
 
                 ' The "--" markers become spaces, so every commented column is active in this
                 ' view.
@@ -415,6 +419,8 @@ Partial Public Class RunCube
                 End If
             Catch ex As Exception
                 MsgLogBox.LogWrite(ex.Message)
+            Finally
+                If myviewfile IsNot Nothing Then myviewfile.Close()
             End Try
 
             If CreateCubeScriptsOnly Then
@@ -444,6 +450,7 @@ Partial Public Class RunCube
                         ' Blocks this thread until the builder exits. cubedatefinished is set only
                         ' on this path.
                         CubeBuilder.WaitForExit()
+                        If CubeBuilder.ExitCode <> 0 Then Throw New ArgumentException("Failed create .cub")
 
                         cubedatefinished = Now
                     Catch tex As Threading.ThreadAbortException
