@@ -216,6 +216,8 @@ Partial Public Class RunCube
         Catch exc As Exception
             MsgLogBox.MsgBox(exc.ToString())
             ReturnOBSColsNAndNames_TIK = 0
+        Finally
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
     End Function
     Private Sub ReturnAccXNames()
