@@ -340,8 +340,15 @@ Partial Public Class RunCube
                     End If
                 Else
                     ' If the general dimensions left tblOlapAccounts as the last join, it is
-                    ' reused and only its ID_AccX is filtered.
+                    ' reused and only its ID_AccX is filtered. A suffixed alias is joined to
+                    ' it on ID_Data and ID_File first.
                     If strLastTblJoin = "tblOlapAccounts" Then
+                        If AccXTbl <> strLastTblJoin Then
+                            strFROM += " INNER JOIN "
+                            strFROM += " tblOlapAccounts " & AccXTbl
+                            strFROM += " ON tblOlapAccounts.ID_Data = " & AccXTbl & ".ID_Data"
+                            strFROM += " AND tblOlapAccounts.ID_File = " & AccXTbl & ".ID_File"
+                        End If
                         strLastTblJoin = AccXTbl
                         If Len(strWhere.Trim) = 0 Then
                             strWhere += " WHERE "
@@ -370,11 +377,11 @@ Partial Public Class RunCube
             Else
                 'Check save member and dimension
                 If AccXchng = True Then
-                    strFROM += " INNER JOIN "
 
                     ' Further account tables in Gl2 mode are matched on ID_Data and ID_File to
                     ' the previously joined alias, which chains the joins.
                     If UseGl2Mode = True Then
+                        strFROM += " INNER JOIN "
                         If strLastTblJoin = "tblOlapAccounts" Then
                             strFROM += " tblOlapAccounts " & AccXTbl
                             strFROM += " ON tblOlapAccounts.ID_Data = " & AccXTbl & ".ID_Data"
@@ -398,7 +405,14 @@ Partial Public Class RunCube
 
             ' Adds the level filter under the current alias, e.g. tblOlapAccounts2.Sumcode1 =
             ' 100. An empty filter adds nothing.
-            If AccXFilt.Length > 1 Then strWhere += " AND (" & AccXTbl & AccXFilt & ")"
+            If AccXFilt.Length > 1 Then
+                If Len(strWhere.Trim) = 0 Then
+                    strWhere += " WHERE "
+                Else
+                    strWhere += " AND "
+                End If
+                strWhere += "(" & AccXTbl & AccXFilt & ")"
+            End If
         Next
 
         Return 0
