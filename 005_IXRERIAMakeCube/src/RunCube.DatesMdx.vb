@@ -122,7 +122,7 @@ Partial Public Class RunCube
             strCubeStruc += " DIMENSION [" & DatesDims.Item(intx).getname & "] TYPE TIME,"
 
             ' All sorts first, so the ALL level is written whenever it was chosen.
-            If DatesFields.Item(0).getName = "All" Then
+            If DatesFields.Count > 0 AndAlso DatesFields.Item(0).getName = "All" Then
                 strCubeStruc += "  LEVEL [" & DatesFields.Item(0).getCaption & "] TYPE ALL,"
             End If
 
@@ -301,6 +301,7 @@ Partial Public Class RunCube
                         ' level's type and format derive the member from it. The alias reads
                         ' "<dimension> <caption>".
                         strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & "', "
+                        strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & " NAME', "
 
 
                     Case "WeekNumber"
@@ -310,6 +311,7 @@ Partial Public Class RunCube
                         strInsertInto += "[" & DatesDims.Item(intx).getname & "].[" & DatesFields.Item(j).getCaption & "].NAME,"
 
                         strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & "', "
+                        strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & " NAME', "
 
                     Case "WeekDay"
 
@@ -319,6 +321,7 @@ Partial Public Class RunCube
                         strInsertInto += "[" & DatesDims.Item(intx).getname & "].[" & DatesFields.Item(j).getCaption & "].NAME,"
 
                         strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & "', "
+                        strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & " NAME', "
 
                     Case "DAY"
                         strCubeStruc += "  LEVEL [" & DatesFields.Item(j).getCaption & "] TYPE " & strLevelType & " " & strFormatLevel & " OPTIONS (SORTBYKEY, UNIQUE_KEY),"
@@ -327,6 +330,7 @@ Partial Public Class RunCube
                         strInsertInto += "[" & DatesDims.Item(intx).getname & "].[" & DatesFields.Item(j).getCaption & "].NAME,"
 
                         strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & "', "
+                        strSelect += " tblDataDates" & intLastId_DateType & ".Dates AS '" & DatesDims.Item(intx).getname & " " & DatesFields.Item(j).getCaption & " NAME', "
 
                     Case "All"
 
