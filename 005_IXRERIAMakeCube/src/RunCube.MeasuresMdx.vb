@@ -5,7 +5,8 @@ Partial Public Class RunCube
 #Region "Measures_MDX"
     ''' <summary>
     ''' Appends the measure definitions to the cube structure, insert list, select, from and where
-    ''' text. Returns 2 when the measure rows cannot be read, and the default 0 otherwise.
+    ''' text. Returns 2 when the measure rows cannot be read or the measure text cannot be built,
+    ''' and the default 0 otherwise.
     ''' </summary>
     Private Function Measures_MDX(ByVal TikMode As Boolean) As Long
         Dim Sda As DateTime
@@ -69,6 +70,7 @@ Partial Public Class RunCube
             For i = 0 To iCountMsr
 
                 If IsDBNull(Dv(i)("DateRate")) Then
+                    Sda = Nothing
                 Else
                     Sda = Dv(i)("DateRate")
                 End If
@@ -193,6 +195,7 @@ Partial Public Class RunCube
                             strSelect += tbl_Origin_Name & ".Value "
                         End If
                     Case 1
+                        Dim decUnitRate As Decimal? = Nothing
                         If IsComare = True Then
                             Dim DvRates As System.Data.DataView = ClSetCube.DsSetts.tblNumRates.DefaultView
                             DvRates.RowFilter = ""
@@ -202,10 +205,10 @@ Partial Public Class RunCube
                             DvRates.RowFilter = strfilt
                             ' Takes the first ID_Acredit = 2 rate of the destination currency
                             ' whose RateDate equals the measure date exactly, time part included.
-                            ' If no row matches, intUnitCur keeps the value it already held.
+                            ' If no row matches, decUnitRate stays empty and the multiplier is NULL.
                             For k As Integer = 0 To DvRates.Count - 1
                                 If mdatRate = DvRates(k)("RateDate") Then
-                                    intUnitCur = DvRates(k)("Rate")
+                                    decUnitRate = CDec(DvRates(k)("Rate"))
                                     Exit For
                                 End If
                             Next
@@ -225,24 +228,25 @@ Partial Public Class RunCube
                             DvRates.RowFilter = strfilt
                             For k As Integer = 0 To DvRates.Count - 1
                                 If mdatRate = DvRates(k)("RateDate") Then
-                                    intUnitCur = DvRates(k)("Rate")
+                                    decUnitRate = CDec(DvRates(k)("Rate"))
                                     Exit For
                                 End If
                             Next
                             DvRates = Nothing
                         End If
 
-                        ' Rows with ID_Acredit 0 or 1 are multiplied by intUnitCur / Rate. The
+                        Dim strUnitRate As String = If(decUnitRate.HasValue, decUnitRate.Value.ToString(System.Globalization.CultureInfo.InvariantCulture), "NULL")
+                        ' Rows with ID_Acredit 0 or 1 are multiplied by decUnitRate / Rate. The
                         ' Rate comes from tblNumRates for the same date and destination currency;
-                        ' for example, intUnitCur 100 and Rate 4 give Value * 25. All other rows
+                        ' for example, decUnitRate 100 and Rate 4 give Value * 25. All other rows
                         ' pass through unchanged. The scalar subquery must find at most one row,
                         ' because SQL Server raises an error on more and returns NULL on none.
                         strSelect += " CASE WHEN  " & tbl_Origin_Name & ".ID_Acredit = 0 THEN "
-                        strSelect += tbl_Origin_Name & ".Value  * (SELECT    " & CStr(intUnitCur) & " / dbo.tblNumRates.Rate"
+                        strSelect += tbl_Origin_Name & ".Value  * (SELECT    " & strUnitRate & " / dbo.tblNumRates.Rate"
                         strSelect += " FROM dbo.tblNumRates "
                         strSelect += " WHERE  dbo.tblNumRates.ID_Acredit = 2 AND  dbo.tblNumRates.RateDate = " & strStartDate & " AND  dbo.tblNumRates.ID_Cur IN( " & CStr(CType(Measures(i), StructMeasures).getID_Cur_Dest) & " )) "
                         strSelect += "  WHEN  " & tbl_Origin_Name & ".ID_Acredit=1 THEN "
-                        strSelect += tbl_Origin_Name & ".Value  * (SELECT    " & CStr(intUnitCur) & " / dbo.tblNumRates.Rate"
+                        strSelect += tbl_Origin_Name & ".Value  * (SELECT    " & strUnitRate & " / dbo.tblNumRates.Rate"
                         strSelect += " FROM dbo.tblNumRates "
                         strSelect += " WHERE  dbo.tblNumRates.ID_Acredit = 2 AND  dbo.tblNumRates.RateDate = " & strStartDate & " AND  dbo.tblNumRates.ID_Cur IN ( " & CStr(CType(Measures(i), StructMeasures).getID_Cur_Dest) & " )) "
                         strSelect += " ELSE  " & tbl_Origin_Name & ".Value "
@@ -347,6 +351,7 @@ Partial Public Class RunCube
             strSelect = strSelect.Substring(0, strSelect.Length - 1)
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            Measures_MDX = 2
 
         End Try
     End Function
