@@ -314,12 +314,14 @@ Partial Public Class RunCube
                 Return 5
             End If
 
-            If Obs_MDX_TIK() > 0 Then
-                Exit Function
+            Dim stepRet As Long = Obs_MDX_TIK()
+            If stepRet > 0 Then
+                Return stepRet
             End If
 
-            If Measures_MDX(True) > 0 Then
-                Exit Function
+            stepRet = Measures_MDX(True)
+            If stepRet > 0 Then
+                Return stepRet
             End If
 
             ' References to tblDataDates0 produced by the helpers are redirected to tblDataDates
@@ -390,7 +392,7 @@ Partial Public Class RunCube
                     MDXcube = MDXcube.Replace(" CREATECUBE", vbCrLf & " CREATECUBE")
                     MDXcube = MDXcube.Replace(" InsertInto", vbCrLf & " InsertInto")
 
-                    srtmMDXCreate.WriteLine(MDXcube)
+                    srtmMDXCreate.WriteLine(MDXcube.Replace("PWD=" & SQLPwd & ";", "PWD=****;"))
                     srtmMDXCreate.Close()
                 Catch ex As Exception
                     MsgBox(ex, False)
