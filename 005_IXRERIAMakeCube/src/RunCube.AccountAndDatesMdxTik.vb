@@ -71,7 +71,7 @@ Partial Public Class RunCube
                 Beep()
                 LogWrite("Error\NOT FOUND ;" & DV.RowFilter)
                 LogWrite(ex)
-                Return 0
+                Return 5
             End Try
             DV.RowFilter = "SetName = '" & Setname & "'"
             DV = Nothing
@@ -134,7 +134,7 @@ Partial Public Class RunCube
             If DVFIRM.Count > 0 Then
                 Dim filter As String = ""
                 filter += DVFIRM(A)("FilterSyntax")
-                filter = filter.Trim
+                filter = String.Join(",", Array.ConvertAll(filter.Split(","c), Function(s As String) s.Trim()))
                 filter = filter.Replace("'", "''")
                 filter = filter.Replace(",", "','")
                 filter = "('" & filter & "')"
