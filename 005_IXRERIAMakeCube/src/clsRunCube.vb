@@ -90,6 +90,9 @@ Partial Public Class RunCube
         Catch exp As Exception
             MsgLogBox.LogWrite(exp.Message)
         End Try
+
+        sqlCom.Connection.Dispose()
+        sqlCom.Dispose()
     End Sub
 
 
@@ -803,7 +806,7 @@ Partial Public Class RunCube
                 MsgLogBox.MsgBox(TXT("Error") & ": " & CommandDetail.Info & vbCrLf & exp.ToString)
 
             Finally
-
+                SqlConCommand.Dispose()
             End Try
         End Sub
 
