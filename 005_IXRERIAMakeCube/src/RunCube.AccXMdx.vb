@@ -23,7 +23,7 @@ Partial Public Class RunCube
         Dim arrFields() As String
 
         With ClSetCube.DsSetts.tblCrcAccount.DefaultView
-            .RowFilter = "SetName = '" & Setname & "'"
+            .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             If .Count > 0 Then
                 ' The first row after sorting has the lowest Filter_AccX. In Gl2 mode a
                 ' nonzero value picks a suffixed table, e.g. AccX 3 gives tblOlapAccounts3.
@@ -40,7 +40,7 @@ Partial Public Class RunCube
 
         With ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView
             Try
-                .RowFilter = "SetName = '" & Setname & "'"
+                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
                 ' Cleared so a repeated call does not add the same dimensions twice.
                 GeneralDims.Clear()
                 For field = 0 To .Count - 1
@@ -91,7 +91,7 @@ Partial Public Class RunCube
             strLastTblJoin = "tblOlapAccounts"
 
             With ClSetCube.DsSetts.tblCrCGeneralDimFilter.DefaultView
-                .RowFilter = "SetName = '" & Setname & "' AND Dim_Name = 'Firma'"
+                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name = 'Firma'"
                 If .Count > 0 Then
                     Dim filt2 = ""
                     ' j stays 0 here, so only the first matching filter row is read.
@@ -118,7 +118,7 @@ Partial Public Class RunCube
 
             Try
                 Dim levelX As Integer
-                .RowFilter = "SetName = '" & Setname & "'"
+                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
                 ' With no account settings the general dimensions stay in the query and the
                 ' call still reports success.
                 If .Count = 0 Then Return 0
@@ -181,7 +181,7 @@ Partial Public Class RunCube
             With ClSetCube.DsSetts.tblCrCAccountFields.DefaultView
                 Try
                     Dim levelAccX As Integer
-                    .RowFilter = "SetName = '" & Setname & "' AND Dim_Name = '" & AccXSettings(kk).getDim_Name & "'"
+                    .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name = '" & AccXSettings(kk).getDim_Name & "'"
                     .Sort = "Order_ID"
                     AccXFields.Clear()
                     'Load fields' names

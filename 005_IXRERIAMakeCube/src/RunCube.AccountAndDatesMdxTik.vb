@@ -64,7 +64,7 @@ Partial Public Class RunCube
             strSelect &= " tblOlapAccounts.Firma,tblOlapAccounts.PL,"
             Dim DV As DataView = ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView
             Dim IncGenAtt As Boolean
-            DV.RowFilter = "SetName = '" & Setname & "' AND   Dim_Name ='GenAtt'"
+            DV.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND   Dim_Name ='GenAtt'"
             Try
                 IncGenAtt = DV(0)("Include")
             Catch ex As Exception
@@ -73,7 +73,7 @@ Partial Public Class RunCube
                 LogWrite(ex)
                 Return 5
             End Try
-            DV.RowFilter = "SetName = '" & Setname & "'"
+            DV.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             DV = Nothing
             If IncGenAtt = True Then
                 strSelect &= " ISNULL(dbo.tblDataAttributes.GenAtt,'-'),"
@@ -88,7 +88,7 @@ Partial Public Class RunCube
             Dim fltrOP As String
             Dim ColSum As String
 
-            DV1.RowFilter = "SetName = '" & Setname & "'"
+            DV1.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             If Len(DV1(0)("Filter_Member")) = 0 Then
                 ColSum = ""
             Else
@@ -130,7 +130,7 @@ Partial Public Class RunCube
                 End If
             End If
             Dim DVFIRM As DataView = ClSetCube.DsSetts.tblCrCGeneralDimFilter.DefaultView
-            DVFIRM.RowFilter = "SetName = '" & Setname & "' AND Dim_Name = 'Firma'"
+            DVFIRM.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name = 'Firma'"
             If DVFIRM.Count > 0 Then
                 Dim filter As String = ""
                 filter += DVFIRM(A)("FilterSyntax")
@@ -161,13 +161,13 @@ Partial Public Class RunCube
 
         Dim DV3 As DataView = ClSetCube.DsSetts.tblCrCDateType.DefaultView
         Try
-            DV3.RowFilter = "SetName = '" & Setname & "'"
+            DV3.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             Dim FromDate As Date = DV3(0)("FromDate")
             Dim ToDate As Date = DV3(0)("ToDate")
-            DV3.RowFilter = "SetName = '" & Setname & "'"
+            DV3.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
 
             TikDateType = DV3(0)(2)
-            ClSetCube.DsSetts.tblCrCDatesFields.DefaultView.RowFilter = "SetName = '" & Setname & "' AND  NAME ='DAY' "
+            ClSetCube.DsSetts.tblCrCDatesFields.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND  NAME ='DAY' "
 
             If ClSetCube.DsSetts.tblCrCDatesFields.DefaultView.Count > 0 Then
                 IncDay = ClSetCube.DsSetts.tblCrCDatesFields.DefaultView(0)("Include")

@@ -29,7 +29,7 @@ Partial Public Class RunCube
         Dim intId_DateType As Integer
 
         Dim Rows As DataView = ClSetCube.DsSetts.tblCrCDateType.DefaultView
-        Rows.RowFilter = "SetName = '" & Setname & "'"
+        Rows.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
         Dim i As Integer
 
         Dim dtMin As Date
@@ -37,7 +37,7 @@ Partial Public Class RunCube
 
         Try
 
-            Rows.RowFilter = "SetName = '" & Setname & "'"
+            Rows.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             ' Sorting by ID_DateType keeps dimensions with the same date type next to each other.
             ' The join logic below only compares each dimension with the one before it.
             Rows.Sort = "ID_DateType"
@@ -52,7 +52,7 @@ Partial Public Class RunCube
                     DatesDims.Add(New StructDate(intId_DateType, CStr(Rows.Item(i).Item("Dim_Name")), CBool(Rows.Item(i).Item("chkDates")), dtMin, dtMax, CBool(Rows.Item(i).Item("LimitSlicers"))))
                 Next
 
-                ClSetCube.DsSetts.tblCrCDateType.DefaultView.RowFilter = "SetName = '" & Setname & "'"
+                ClSetCube.DsSetts.tblCrCDateType.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
                 ClSetCube.DsSetts.tblCrCDateType.DefaultView.Sort = "ID_DateType"
                 ' Seeding with the first dimension's type means dimension 0 is never treated as a
                 ' new type.
@@ -87,7 +87,7 @@ Partial Public Class RunCube
             Dim Rows1 As DataView = ClSetCube.DsSetts.tblCrCDatesFields.DefaultView
             Try
 
-                Rows1.RowFilter = "SetName = '" & Setname & "' AND Dim_Name = '" & DatesDims.Item(intx).getname & "'"
+                Rows1.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name = '" & DatesDims.Item(intx).getname & "'"
                 For j = 0 To Rows1.Count - 1
                     ' Column 0 marks a level as chosen, so only chosen levels are kept. A null
                     ' format in column 6 is treated as no format.

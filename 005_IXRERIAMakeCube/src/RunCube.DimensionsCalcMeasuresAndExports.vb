@@ -21,7 +21,7 @@ Partial Public Class RunCube
         With ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView
             Try
 
-                .RowFilter = "SetName = '" & Setname & "'"
+                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
 
                 'General Dimensions Stucture Add CubeStructure
                 GeneralDims.Clear()
@@ -94,7 +94,7 @@ Partial Public Class RunCube
             ' With no general dimensions, tblDataAttributes is still joined when the set has rows
             ' in tblCrCGeneralDimFilter.
             drGenDimFilter = ClSetCube.DsSetts.tblCrCGeneralDimFilter.DefaultView
-            drGenDimFilter.RowFilter = "SetName = '" & Setname & "'"
+            drGenDimFilter.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             If drGenDimFilter.Count > 0 Then
                 If strFROM Is Nothing Or Len(strFROM) = 0 Then
                     strFROM += " FROM tblDataAttributes "
@@ -271,7 +271,7 @@ Partial Public Class RunCube
 
 
             With ClSetCube.DsSetts.tblCrcCalcMeasures.DefaultView
-                .RowFilter = "SetName = '" & Setname & "'"
+                .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
                 ' Rows are read in Order_ID order, and the same value becomes each measure's
                 ' SOLVE_ORDER.
                 .Sort = "Order_ID"
@@ -481,7 +481,7 @@ Partial Public Class RunCube
 
         End With
         With ClSetCube.DsSetts.tblCrCActivities.DefaultView
-            .RowFilter = "SetName = '" & Setname & "'"
+            .RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             If .Count = 0 Then
                 MsgBox("Not Valid Activities")
             Else

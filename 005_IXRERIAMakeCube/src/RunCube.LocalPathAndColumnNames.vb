@@ -28,7 +28,7 @@ Partial Public Class RunCube
         Dim Dv As DataView
         Dv = ClSetCube.DsSetts.tblCrCDestination.DefaultView
         Try
-            Dv.RowFilter = "SetName = '" & Setname & "'"
+            Dv.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             ' Item(0) throws when no row matches the filter. This is the "Set Not Found" case.
             strFile = Dv.Item(0).Item(1)
             strCube = Dv.Item(0).Item(3)
@@ -104,7 +104,7 @@ Partial Public Class RunCube
         Dv = ClSetCube.DsSetts.tblCrCBalances.DefaultView
         Try
             Dv.RowFilter = ""
-            Dv.RowFilter = "SetName = '" & Setname & "'"
+            Dv.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             Dim strResultName As String
             Dim i As Integer
             ' Dv is the same DefaultView, so this count is already limited by the SetName filter.

@@ -46,7 +46,7 @@ Partial Public Class RunCube
 
         Dim DvActX As DataView
         DvActX = ClSetCube.DsSetts.tblCrCActivities.DefaultView
-        DvActX.RowFilter = "SetName = '" & Setname & "'"
+        DvActX.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
         If DvActX.Count = 0 Then
             ' With no activity row for the set, the activity-stronger table is used.
             TikAccActStrong = True
@@ -69,7 +69,7 @@ Partial Public Class RunCube
 
 
         DvActX = ClSetCube.DsSetts.tblCrCActivities.DefaultView
-        DvActX.RowFilter = "SetName = '" & Setname & "'"
+        DvActX.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
 
 
         If DvActX.Count = 0 Then
@@ -224,12 +224,12 @@ Partial Public Class RunCube
 
         If TikReport = True Then
             Dim DSView2 As DataView = ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView
-            DSView2.RowFilter = "SetName = '" & Setname & "' AND   Dim_Name ='GenAtt'"
+            DSView2.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND   Dim_Name ='GenAtt'"
             ' Throws if the set has no GenAtt caption row. The filter is reset next because
             ' DefaultView is shared with other readers.
             Dim Include As Boolean = DSView2.Item(0).Item("Include")
 
-            DSView2.RowFilter = "SetName = '" & Setname & "'"
+            DSView2.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "'"
             DSView2 = Nothing
 
 
@@ -332,12 +332,12 @@ Partial Public Class RunCube
 
         DSView = ClSetCube.DsSetts.tblCrCGeneralDimFilter.DefaultView
 
-        DSView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'Extra' "
+        DSView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'Extra' "
 
         If DSView.Count > 0 Then
             ' Throws if a filter exists without a matching caption row. The captions view stays
             ' filtered on the last dimension found.
-            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'Extra' "
+            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'Extra' "
 
             ' Item(6) equal to "<>", in any case, turns the filter into NOT IN.
             If StrComp(ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.Item(0).Item(6), "<>", vbTextCompare) = 0 Then
@@ -361,10 +361,10 @@ Partial Public Class RunCube
 
         End If
 
-        DSView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'GenAtt' "
+        DSView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'GenAtt' "
         If DSView.Count > 0 Then
 
-            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'GenAtt' "
+            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'GenAtt' "
             If StrComp(ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.Item(0).Item(6), "<>", vbTextCompare) = 0 Then
                 txt = " NOT "
             Else
@@ -382,9 +382,9 @@ Partial Public Class RunCube
         End If
 
 
-        DSView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'OpenBalance' "
+        DSView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'OpenBalance' "
         If DSView.Count > 0 Then
-            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'OpenBalance' "
+            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'OpenBalance' "
             If StrComp(ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.Item(0).Item(6), "<>", vbTextCompare) = 0 Then
                 txt = " NOT "
             Else
@@ -403,9 +403,9 @@ Partial Public Class RunCube
         End If
 
 
-        DSView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'Money Group' "
+        DSView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'Money Group' "
         If DSView.Count > 0 Then
-            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Setname & "' AND Dim_Name =  'Money Group' "
+            ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.RowFilter = "SetName = '" & Replace(Setname, "'", "''") & "' AND Dim_Name =  'Money Group' "
             If StrComp(ClSetCube.DsSetts.tblCrCGeneralDimensionsCaptions.DefaultView.Item(0).Item(6), "<>", vbTextCompare) = 0 Then
                 txt = " NOT "
             Else
