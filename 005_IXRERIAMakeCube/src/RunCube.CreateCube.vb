@@ -188,9 +188,8 @@ Partial Public Class RunCube
                 Exit Function
             End If
 
-            ' On this exit and the Measures_MDX one, the return value stays at its default 0, and
-            ' the failure shows only through Finish(False).
             If Obs_MDX_2() > 0 Then
+                CreateCube = 5
                 RaiseEvent Finish(False)
                 Exit Function
             End If
@@ -203,6 +202,7 @@ Partial Public Class RunCube
             End If
 
             If Measures_MDX(False) > 0 Then
+                CreateCube = 5
                 RaiseEvent Finish(False)
                 Exit Function
             End If
