@@ -258,7 +258,7 @@ Partial Public Class RunCube
                     ' Replacing "--" turns every commented-out column in the cube's SELECT into an
                     ' active one.
                     Cube = Cube.Replace("--", " ")
-                    myHistoryFile.WriteLine(Cube)
+                    myHistoryFile.WriteLine(Cube.Replace("PWD=" & SQLPwd & ";", "PWD=****;"))
                     myHistoryFile.Close()
                 Catch ex As Exception
                     MsgLogBox.MsgBox(ex, False)
@@ -362,7 +362,7 @@ Partial Public Class RunCube
 
             If Not CreateCubeScriptsOnly Then
                 Try
-                    MsgLogBox.LogWrite(Cube & vbCrLf & strSelect & vbCrLf & strFROM & vbCrLf & strWhere)
+                    MsgLogBox.LogWrite(Cube.Replace("PWD=" & SQLPwd & ";", "PWD=****;") & vbCrLf & strSelect & vbCrLf & strFROM & vbCrLf & strWhere)
                 Catch ex As Exception
                 End Try
             End If
