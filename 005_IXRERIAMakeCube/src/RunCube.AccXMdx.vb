@@ -96,10 +96,10 @@ Partial Public Class RunCube
                     Dim filt2 = ""
                     ' j stays 0 here, so only the first matching filter row is read.
                     filt2 += .Item(j).Item("FilterSyntax")
-                    filt2 = filt2.Trim
+                    filt2 = String.Join(",", Array.ConvertAll(filt2.Split(","c), Function(s As String) s.Trim()))
                     ' Quotes are doubled before commas are expanded, otherwise the added
                     ' quotes would be doubled too. Example: A1,B'2 becomes ('A1','B''2'), and
-                    ' "A, B" keeps the space as ('A',' B').
+                    ' "A, B" becomes ('A','B').
                     filt2 = filt2.Replace("'", "''")
                     filt2 = filt2.Replace(",", "','")
                     filt2 = "('" & filt2 & "')"
