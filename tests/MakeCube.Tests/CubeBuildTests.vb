@@ -58,6 +58,30 @@ Public Class CubeBuildTests
         Assert.False(File.Exists(Path.Combine(Work, "Log", "_cube.mdx")))
     End Sub
 
+    ''' <summary>
+    ''' The accounts' part of the cube query (AccX_MDX, which CreateCube runs after the stored procedures) for the set
+    ''' with a level filter, Sumcode1 = 100, and no general dimensions: the filter opens the WHERE clause, so the query runs.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountQuery_WithALevelFilterAndNoGeneralDimensions_Runs()
+        DefineSet()
+        Dim settings As New IXRERIA.DefineCube.ClCubeSet With {.ConnectionString = Registration.SqlConstr(Registration.TimeOut.Fast)}
+        settings.CreateDataSet()
+        Dim account As DataRow = settings.DsSetts.tblCrcAccount.Select("SetName = 'Sales'")(0)
+        account("Filter_Level") = 1
+        account("Filter_Member") = "100"
+        Dim rc As New RunCube("Sales", True)
+        Dim field = Function(name As String) GetType(RunCube).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        field("ClSetCube").SetValue(rc, settings)
+        ' As CreateCube starts the query's parts.
+        For Each part As String In {"strCubeStruc", "strInsertInto", "strSelect", "strFROM", "strWhere"}
+            field(part).SetValue(rc, "")
+        Next
+        Assert.Equal(0L, CLng(GetType(RunCube).GetMethod("AccX_MDX", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rc, Nothing)))
+        Dim query As String = "SELECT COUNT(*) AS N " & CStr(field("strFROM").GetValue(rc)) & CStr(field("strWhere").GetValue(rc))
+        Assert.Equal(0L, CLng(Rows(query)(0)("N")))
+    End Sub
+
     ''' <summary>013's Run task builds the set chosen in the Cube Builder's list by the same path, up to SQL Server's error shown for that procedure.</summary>
     <Fact>
     Public Sub CubeBuildersRunTask_BuildsTheChosenSetUpToTheMissingObsNumberProcedure()
