@@ -15,10 +15,12 @@ Friend Class txtNumericTable
 
     ''' <summary>
     ''' Any exception is logged and swallowed. A failure partway through leaves the earlier
-    ''' fields set and the later ones at their previous values.
+    ''' fields set and the later ones at their previous values, except that a failure before
+    ''' Value is assigned leaves it at the "noNum" marker.
     ''' </summary>
     Public Sub FillMe(ByVal inLine As String, ByVal UI As DI_UI_Field, ByVal GlobalDelimiter As String)
         Try
+            Me.m_Value = "noNum"
             Me.ID_Group = UI.ID_Group
             Me.ID_NumType = UI.ID_NumType
             Me.ID_Acredit = UI.ID_Acredit
@@ -119,8 +121,9 @@ Friend Class txtNumericTable
                 End If
 
             Catch ex As Exception
-                ' On any exception, e.g. CDec overflowing the Decimal range, m_Value keeps its
-                ' previous content.
+                ' On any exception, e.g. CDec overflowing the Decimal range, m_Value becomes the
+                ' "noNum" marker.
+                Me.m_Value = "noNum"
                 IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
             End Try
         End Set
