@@ -68,8 +68,10 @@ Partial Public Class FrmUINamesWizzard
             ' This runs on success and after RejectChanges alike, so a failed save still leaves
             ' DsSet with no pending changes.
             DsSet.AcceptChanges()
-            If m_cnn.State <> ConnectionState.Closed Then m_cnn.Close()
-            m_cnn.Dispose()
+            If m_cnn IsNot Nothing Then
+                If m_cnn.State <> ConnectionState.Closed Then m_cnn.Close()
+                m_cnn.Dispose()
+            End If
             m_cnn = Nothing
         End Try
         ' Reached only when DsSet has no changes, so "nothing to save" returns 0 just like a
@@ -124,7 +126,9 @@ Partial Public Class FrmUINamesWizzard
             frmName.ShowDialog()
             If frmName.DialogResult = Windows.Forms.DialogResult.OK Then
                 strNewCode = frmName.strText
+                frmName.Dispose()
             Else
+                frmName.Dispose()
                 MsgBox(TXT("Insert Name"), MsgBoxStyle.Critical)
                 ' A cancelled dialog counts as an abort, so pending edits are cancelled as well.
                 CancelData()
@@ -206,7 +210,9 @@ Partial Public Class FrmUINamesWizzard
             frmName.ShowDialog()
             If frmName.DialogResult = Windows.Forms.DialogResult.OK Then
                 strNewCode = frmName.strText
+                frmName.Dispose()
             Else
+                frmName.Dispose()
                 MsgBox("Insert Name", MsgBoxStyle.Critical)
                 Exit Function
             End If
