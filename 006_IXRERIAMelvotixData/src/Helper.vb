@@ -46,8 +46,8 @@ Public Module Helper
     ''' <param name="newFileName">Path to new file.</param>
     ''' <param name="sourceEnc">Encoding of the source file. Leave blank to use the system default.</param>
     Public Sub SaveAsANSI(ByVal fileName As String, ByVal newFileName As String, Optional ByVal sourceEnc As System.Text.Encoding = Nothing)
-        ' Every error, including the null check below, is only printed to debug output. The caller
-        ' gets no signal.
+        ' Every error, including the null check below, is printed to debug output and then passed
+        ' on to the caller.
         Try
             If IsNothing(fileName) Then Throw New ArgumentNullException("fileName")
             Dim ansi As System.Text.Encoding = System.Text.Encoding.GetEncoding("Windows-1255")
@@ -82,6 +82,7 @@ Public Module Helper
             End If
         Catch ex As Exception
             Debug.Print(ex.Message)
+            Throw
         End Try
     End Sub
 #End Region
