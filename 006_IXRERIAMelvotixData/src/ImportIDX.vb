@@ -350,9 +350,8 @@ Public Class ImportIDX
                                             SelectStr = UI_FieldsName
                                             DataFieldName = "SumName3"
                                             Location = 6
-                                            ' SumName3 is looked up here but is not followed by an
-                                            ' UpdateUI_Fields call, unlike the other fields.
                                             drTblDI_DataFields = DI_sets.DsDI_Settings1.tblDI_DataFields.FindByGlobalNameSourceNameDataLinkNameID_UI_FieldsDataFieldNameMergeRank(pGlobal, FileProp_SourceName, FileProp_SourceName, SelectStr, DataFieldName, 0)
+                                            UpdateUI_Fields(drTblDI_DataFields, FileProp_SourceName, SelectStr, DataFieldName, Location)
 
                                         End If
 
