@@ -44,9 +44,13 @@ Friend Class clBuildImportDataTables
     ''' <param name="dcDates">Table dates to update</param>
     ''' <remarks></remarks>
     Public Sub Add(ID_Data As Long, ID_File As Long, dcAttribute As txtAttributesTable, dcNumerics As txtNumericTables, dcDates As txtDatesTables, dcAccXs As txtAccXTables, dcActXs As txtActXTables, dcAccXActX As txtAccXActXTable)
+        Dim counts As New Dictionary(Of DataTable, Integer)
         Try
             ' BeginInit and EndInit bracket the row additions made by one Add call.
             dsDataImportTables.BeginInit()
+            For Each t As DataTable In dsDataImportTables.Tables
+                counts(t) = t.Rows.Count
+            Next
             Dim dr As dsImportDataTables.tblDataImportActXRow
             For index = 0 To dcActXs.Count - 1
                 ' Only items flagged IsValid produce rows, and an empty collection adds nothing.
@@ -98,14 +102,14 @@ Friend Class clBuildImportDataTables
                         Dim DataArray() As String = Split(dcDates.Item(index).SqlBulkTxtDate, "/")
                         ' The date text is read as month/day/year, so "03/15/2021" becomes New
                         ' Date(2021, 3, 15). Non-numeric parts turn into 0 through Val, New Date
-                        ' then throws, and the outer Catch logs it, so no later rows from this
-                        ' call are added.
+                        ' then throws, and the outer Catch logs it and removes the rows this
+                        ' call had added.
                         .Dates = New Date(CInt(Val(DataArray(2))), CInt(Val(DataArray(0))), CInt(Val(DataArray(1))))
                         .EndEdit()
                         ' This flag zeroes the opening balance on dcAttribute. The dates loop must
                         ' therefore run before the attributes row copies OpeningBalance further
                         ' down.
-                        If (dcDates.Item(index).OpeningBalanceDate) Then
+                        If (dcDates.Item(index).OpeningBalanceDate) AndAlso dcAttribute IsNot Nothing Then
                             dcAttribute.OpeningBalance = 0
                         End If
 
@@ -135,7 +139,7 @@ Friend Class clBuildImportDataTables
                                 .Value = 1D
                             End If
                         Catch ex As Exception
-                            Debugger.Break()
+                            Throw
                         End Try
                         .EndEdit()
                     End With
@@ -164,9 +168,15 @@ Friend Class clBuildImportDataTables
                 dsDataImportTables.tblDataAttributes.Rows.Add(dr2)
 
             End If
-            dsDataImportTables.EndInit()
         Catch ex As Exception
+            For Each kv As KeyValuePair(Of DataTable, Integer) In counts
+                While kv.Key.Rows.Count > kv.Value
+                    kv.Key.Rows.RemoveAt(kv.Key.Rows.Count - 1)
+                End While
+            Next
             MsgLogBox.MsgBox(ex, False)
+        Finally
+            If dsDataImportTables IsNot Nothing Then dsDataImportTables.EndInit()
         End Try
     End Sub
     ''' <summary>
@@ -184,9 +194,9 @@ Friend Class clBuildImportDataTables
         End Try
     End Sub
     Sub WriteToDBBulkAsinc()
+        Dim cons As New List(Of SqlConnection)()
         Try
             Dim tasks As New List(Of Task)()
-            Dim cons As New List(Of SqlConnection)()
             ' Each table gets its own connection so that all the bulk copies can run at the same
             ' time.
             For Each dc As DataTable In dsDataImportTables.Tables
@@ -209,13 +219,13 @@ Friend Class clBuildImportDataTables
             ' off copies still running. A failed copy surfaces here as an AggregateException and
             ' goes to the Catch.
             System.Threading.Tasks.Task.WaitAll(tasks.ToArray)
-
-            For Each c As SqlConnection In cons
-                c.Close()
-            Next
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
             Debug.Print(ex.Message)
+        Finally
+            For Each c As SqlConnection In cons
+                c.Close()
+            Next
         End Try
     End Sub
     ''' <summary>
