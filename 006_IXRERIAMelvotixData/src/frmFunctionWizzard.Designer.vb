@@ -354,7 +354,7 @@ Partial Class frmFunctionWizzard
         '
         Me.CmbOperator.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CmbOperator.Items.AddRange(New Object() {"=", ">", ">=", "<>", "<", ",="})
+        Me.CmbOperator.Items.AddRange(New Object() {"=", ">", ">=", "<>", "<", "<="})
         Me.CmbOperator.Location = New System.Drawing.Point(352, 40)
         Me.CmbOperator.Name = "CmbOperator"
         Me.CmbOperator.Size = New System.Drawing.Size(371, 21)
