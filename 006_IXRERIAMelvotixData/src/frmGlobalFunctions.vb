@@ -40,6 +40,7 @@ Public Class frmGlobalFunctions
         Dim i As Integer
         Try
 
+            DvGlobalFunction.RowFilter = ""
             If DvGlobalFunction.Count > 0 Then
                 ' The view keeps this filter afterwards, and cmb.Tag must equal a DataFieldName
                 ' value. If no row matches, indexing row 0 throws, and the error is logged.
@@ -117,14 +118,14 @@ Public Class frmGlobalFunctions
         Try
             SqlConnection1.Open()
             DaFldFuction.Update(dsSetting.tblDI_FldFunction)
+            ' This runs only when Update succeeded, so failed edits stay pending.
+            dsSetting.tblDI_FldFunction.AcceptChanges()
 
         Catch myex As ConstraintException
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(myex.ToString)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex.ToString)
         Finally
-            ' This runs even when Update failed, so the table then reports no pending changes.
-            dsSetting.tblDI_FldFunction.AcceptChanges()
             SqlConnection1.Close()
         End Try
     End Sub
@@ -228,6 +229,7 @@ Public Class frmGlobalFunctions
             Me.Visible = False
             frmfld.SetIsUsername = True
             frmfld.ShowDialog()
+            frmfld.Dispose()
             frmfld = Nothing
             Me.Visible = True
             ' This reload picks up functions added in the editor. Selections come back from the
