@@ -131,6 +131,7 @@ Public Class frmGrouping
 
                 dcGroup.SaveSettings()
             Catch ex As Exception
+                MsgLogBox.MsgBox(ex, False)
             End Try
 
 
