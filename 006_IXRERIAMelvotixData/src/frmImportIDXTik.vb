@@ -125,7 +125,7 @@ Public Class frmImportIDXTik
             Me.CheckBoxIncludeActs.Enabled = True
             Me.CheckBoxIncludeObs.Enabled = True
             Me.CheckBoxIncludeSSGs.Enabled = True
-            Me.LoadFastIDXSettings()
+            If ScriptMode Then Me.LoadFastIDXSettings()
         Catch ex As Exception
             Me.OnMsg("Missing ActX and\or AccX!!" & vbCrLf & ex.ToString)
         End Try
@@ -388,7 +388,7 @@ Public Class frmImportIDXTik
     Private Sub ComboBoxActX_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxActX.SelectedIndexChanged
         IXRERIA.IDX.BindChildRows(ComboBoxActX, ComboBoxObsNames, "tblIDXActXtblIDXObsName", "ObsName", "ObsFriendlyName")
         Try
-            DataViewUIFieldsActX.RowFilter = "ID_ActX = " & ComboBoxActX.SelectedValue & " AND ObsName NOT IS NULL"
+            DataViewUIFieldsActX.RowFilter = "ID_ActX = " & ComboBoxActX.SelectedValue & " AND ObsName IS NOT NULL"
             If ComboBoxAccX.Text.Length > 0 AndAlso ComboBoxActX.Text.Length > 0 Then
                 ButtonCreateSettings.Enabled = True
             End If
@@ -429,8 +429,11 @@ Public Class frmImportIDXTik
                     ' closed, so a connection the caller already opened is left open.
                     If .Connection.State = ConnectionState.Closed Then
                         .Connection.Open()
-                        .ExecuteNonQuery()
-                        .Connection.Close()
+                        Try
+                            .ExecuteNonQuery()
+                        Finally
+                            .Connection.Close()
+                        End Try
                     Else
                         .ExecuteNonQuery()
                     End If
@@ -565,7 +568,7 @@ Public Class frmImportIDXTik
         ComboBoxAccX.SelectedValue = CType(sender, BindingManagerBase).Current
     End Sub
     Private Sub ObsBindingManagerBase_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs)
-        ComboBoxObsNames.Text = CType(CType(sender, BindingManagerBase).Current, String)
+        ComboBoxObsNames.Text = Convert.ToString(CType(sender, BindingManagerBase).Current)
     End Sub
     Private Sub ComboBoxFastSelect_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxFastSelect.SelectedIndexChanged
         Try
@@ -656,7 +659,7 @@ Public Class frmImportIDXTik
         End With
         Try
             If CheckBoxIncludeAccs.Checked OrElse CheckBoxIncludeActs.Checked OrElse CheckBoxIncludeObs.Checked OrElse CheckBoxIncludeSSGs.Checked Then
-                If IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Start Importing the Index file?", Nothing), MsgBoxStyle.DefaultButton2) = DialogResult.OK Then
+                If IXRERIA.Logs.Msg.MsgLogBox.MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Start Importing the Index file?", Nothing), MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2) = DialogResult.OK Then
 
                 Else
                     Return 1
@@ -672,7 +675,7 @@ Public Class frmImportIDXTik
             RunImportNew = 0
             Me.StatusBar1.Text = IXRERIA.LANG.Language.ModLang.TXT("Finished", Nothing)
         Catch ex As Exception
-
+            OnMsg(ex.ToString)
         Finally
             ' Restores the progress bar and status bar on every path, including a cancelled
             ' prompt.
