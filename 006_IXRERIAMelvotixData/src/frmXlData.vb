@@ -84,7 +84,9 @@ Partial Public Class frmXlData
 
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            Return
         Finally
+            ProgressBar1.Visible = False
             xlSh2Txt = Nothing
             System.GC.Collect()
             System.GC.WaitForPendingFinalizers()
