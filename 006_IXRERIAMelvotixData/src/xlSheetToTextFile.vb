@@ -136,12 +136,12 @@ Public Class xlSheetToTextFile
         Dim thread As Threading.Thread = Threading.Thread.CurrentThread
         Dim cinfo As System.Globalization.CultureInfo = thread.CurrentCulture
         Dim sheetNames() As String = Nothing
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             RaiseEvent Statusbar("Finding Excel...")
             ' Excel calls run under Registration.LocaleXlApp. The caller's culture is restored in
             ' Finally, also when an error occurs.
             thread.CurrentCulture = New Globalization.CultureInfo(Registration.LocaleXlApp)
-            Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
             Dim xlWB As Microsoft.Office.Interop.Excel.Workbook = Nothing
             Dim xlWS As Microsoft.Office.Interop.Excel.Worksheet = Nothing
             xlApp = New Microsoft.Office.Interop.Excel.Application
@@ -207,6 +207,15 @@ Public Class xlSheetToTextFile
             End Try
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            If xlApp IsNot Nothing Then
+                Try
+                    xlApp.Quit()
+                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+                Catch exQuit As Exception
+                    MsgLogBox.LogWrite(exQuit)
+                End Try
+                xlApp = Nothing
+            End If
         Finally
             thread.CurrentCulture = cinfo
             System.GC.Collect()
@@ -301,7 +310,7 @@ Public Class xlSheetToTextFile
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
             If Not IsNothing(xlApp) Then
-                System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
+                If xlWS IsNot Nothing Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
                 xlWS = Nothing
                 For Each xlWB In xlApp.Workbooks
                     xlWB.Close(False)
@@ -476,7 +485,7 @@ Public Class xlSheetToTextFile
             End Try
             RaiseEvent Statusbar("Open " & FilePath & "...")
             xlWB = OpenxlBook.OpenBook(FilePath)
-            xlApp = xlWB.Application
+            If xlWB IsNot Nothing Then xlApp = xlWB.Application
             Dim SheetName As String
             For Each SheetName1 In SheetNames
                 SheetName = SheetName1.ToString
@@ -498,6 +507,7 @@ Public Class xlSheetToTextFile
                             Dim A = xlWS.Range("ACCS1").Value2
                             ArrToText(CurrentFolder & "." & SheetName & ".txt", A, Col)
                         Catch ex As Exception
+                            MsgLogBox.MsgBox(ex, False)
                         End Try
                     Case "Activities"
                         Try
@@ -643,7 +653,7 @@ Public Class xlSheetToTextFile
             trow = New System.IO.StreamWriter(FileName, False, UnicodeEncoding, 512)
             Dim rCount As Long
             Dim rMax As Long
-            Dim cIndx As Byte
+            Dim cIndx As Short
             Try : rMax = UBound(xlArr, 1)
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex.ToString & vbCrLf _
@@ -657,7 +667,7 @@ Public Class xlSheetToTextFile
             Dim Percent As Byte
             ' Rows start at 1 because Value2 arrays are 1-based.
             For rCount = 1 To rMax
-                ' cIndx is a Byte, so column indices in ColArr must stay within 0 to 255.
+                ' cIndx is a Short, the same type as the column indices in ColArr.
                 For Each cIndx In ColArr
                     Try
                         If Not IsNothing(xlArr(rCount, cIndx)) = True Then
