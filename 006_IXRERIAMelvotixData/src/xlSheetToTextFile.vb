@@ -628,9 +628,8 @@ Public Class xlSheetToTextFile
         If xlArr Is Nothing = True OrElse IsArray(xlArr) = False Then Exit Sub
         Try
             ' The column count is derived from a 1-based Value2 array. With 5 columns UBound is 5,
-            ' NumOfColumns is 4, and ColArr becomes {1,2,3,4,5}. Past 256 columns CByte overflows;
-            ' the error is logged and no file is written.
-            Dim NumOfColumns As Short = CByte(UBound(xlArr, 2) - 1)
+            ' NumOfColumns is 4, and ColArr becomes {1,2,3,4,5}.
+            Dim NumOfColumns As Short = CShort(UBound(xlArr, 2) - 1)
             Dim ColArr(NumOfColumns) As Short
             Dim i As Short
             For i = 0 To NumOfColumns
