@@ -466,7 +466,7 @@ Public Class xlSheetToTextFile
                 CurrentFolder = IO.Path.GetDirectoryName(FilePath) & "\" & IO.Path.GetFileNameWithoutExtension(FilePath)
                 RaiseEvent Statusbar("Finding " & FilePath & "...")
                 xlWB = OpenxlBook.OpenBook(FilePath)
-                xlApp = xlWB.Application
+                If xlWB IsNot Nothing Then xlApp = xlWB.Application
                 With xlApp
                     .Visible = False
                     .UserControl = False
