@@ -284,7 +284,7 @@ Public Class xlSheetToTextFile
                     For Each xlWB In xlApp.Workbooks
                         xlWB.Close(False)
                     Next
-                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
+                    If xlWS IsNot Nothing Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
                     xlWS = Nothing
                     System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWB)
                     xlWB = Nothing
@@ -579,7 +579,7 @@ Public Class xlSheetToTextFile
                     For Each xlWB In xlApp.Workbooks
                         xlWB.Close(False)
                     Next
-                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
+                    If xlWS IsNot Nothing Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWS)
                     System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWB)
                     xlWS = Nothing
                     xlWB = Nothing
