@@ -516,6 +516,7 @@ Public Class xlSheetToTextFile
                             Dim A = xlWS.Range("ACTS1").Value2
                             ArrToText(CurrentFolder & "." & SheetName & ".txt", A, Col)
                         Catch ex As Exception
+                            MsgLogBox.MsgBox(ex, False)
                         End Try
                     Case "Summary Groupings"
                         Try
@@ -524,6 +525,7 @@ Public Class xlSheetToTextFile
                             Dim A = xlWS.Range("SaifimNumNamQid").Value2
                             ArrToText(CurrentFolder & "." & SheetName & ".txt", A, Col)
                         Catch ex As Exception
+                            MsgLogBox.MsgBox(ex, False)
                         End Try
                     Case "Super Summary Groupings"
                         Try
@@ -536,12 +538,14 @@ Public Class xlSheetToTextFile
                             Dim A = xlWS.Range("SSRNG1").Value
                             ArrToText(CurrentFolder & "." & SheetName & "1.txt", A, Col)
                         Catch ex As Exception
+                            MsgLogBox.MsgBox(ex, False)
                         End Try
                         Try
                             Dim Col() As Short = {1, 2, 3}
                             Dim A = xlWS.Range("SSRNG2").Value2
                             ArrToText(CurrentFolder & "." & SheetName & "2.txt", A, Col)
                         Catch ex As Exception
+                            MsgLogBox.MsgBox(ex, False)
                         End Try
                     Case Else
                         Try
@@ -560,6 +564,7 @@ Public Class xlSheetToTextFile
                                     Dim A = rng.Value2
                                     ArrToText(CurrentFolder & "." & SheetName & ".txt", A, Col)
                                 Catch ex As Exception
+                                    MsgLogBox.MsgBox(ex, False)
                                 End Try
                             Else
                                 Try
