@@ -1200,7 +1200,9 @@ Public Class frmFunctionWizzard
                 b.ShowDialog()
                 If b.DialogResult = DialogResult.OK Then
                     NewName = b.strText
+                    b.Dispose()
                 Else
+                    b.Dispose()
                     MsgLogBox.MsgBox("Insert Name", MsgBoxStyle.Critical)
                     Exit Function
                 End If
@@ -1258,7 +1260,9 @@ Public Class frmFunctionWizzard
                 b.ShowDialog()
                 If b.DialogResult = DialogResult.OK Then
                     NewName = b.strText
+                    b.Dispose()
                 Else
+                    b.Dispose()
                     MsgLogBox.MsgBox("Insert Name", MsgBoxStyle.Critical)
                     Exit Function
                 End If
