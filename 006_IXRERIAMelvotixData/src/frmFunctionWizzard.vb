@@ -1384,8 +1384,10 @@ Public Class frmFunctionWizzard
             ' Runs on every path, also after RejectChanges. Afterwards the data set reports no
             ' pending changes, so nothing from this call is left marked for a later save.
             Me.DsSet.AcceptChanges()
-            If Not cn.State = ConnectionState.Closed Then cn.Close()
-            cn.Dispose()
+            If cn IsNot Nothing Then
+                If Not cn.State = ConnectionState.Closed Then cn.Close()
+                cn.Dispose()
+            End If
             cn = Nothing
         End Try
         Return 0
