@@ -3657,8 +3657,11 @@ ReadNextDone:
                 ' open.
                 If .Connection.State = ConnectionState.Closed Then
                     .Connection.Open()
-                    .ExecuteNonQuery()
-                    .Connection.Close()
+                    Try
+                        .ExecuteNonQuery()
+                    Finally
+                        .Connection.Close()
+                    End Try
                 Else
                     .ExecuteNonQuery()
                 End If
