@@ -31,6 +31,30 @@ Public Class XlSheetToTextTests
                      IO.File.ReadAllLines(IO.Path.Combine(dir, "Book.Data.txt"), Text.Encoding.Unicode))
         IO.Directory.Delete(dir, True)
     End Sub
+
+    <Fact> Public Sub ASheetOfMoreThan255ColumnsIsWrittenWhole()
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "XlSheet" & Guid.NewGuid.ToString("N"))).FullName
+        Dim book As String = IO.Path.Combine(dir, "Book.xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook
+            Dim ws = wb.Worksheets.Add("Wide")
+            For c As Integer = 1 To 300
+                ws.Cell(1, c).Value = c
+            Next
+            wb.SaveAs(book)
+        End Using
+        Dim locale As String = Registration.LocaleXlApp
+        Registration.LocaleXlApp = "en-US"
+        Try
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(xlSheetToTextFile).GetMethod("GetSheetNames", flags).Invoke(New xlSheetToTextFile, {book})
+            GetType(xlSheetToTextFile).GetMethod("xlSheetToFile", flags).Invoke(New xlSheetToTextFile, {book, New String() {"Wide"}})
+        Finally
+            If locale IsNot Nothing Then Registration.LocaleXlApp = locale
+        End Try
+        Assert.Equal({String.Join(vbTab, Enumerable.Range(1, 300)) & vbTab}, IO.File.ReadAllLines(IO.Path.Combine(dir, "Book.Wide.txt"), Text.Encoding.Unicode))
+        IO.Directory.Delete(dir, True)
+    End Sub
 End Class
 
 ''' <summary>ImportIDX against the SQL Server stand-in: an index workbook's sheets imported into tblIDX* through the settings it makes.</summary>
