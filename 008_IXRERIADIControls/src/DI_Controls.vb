@@ -86,7 +86,7 @@ Public Module ModRecordOperations
 			End If
 			Return 0
 		Catch ex As Exception
-			MsgBox(ex)
+			MsgBox(ex.Message)
 			Return 1111 'cannot delete
 		End Try
 	End Function
@@ -96,7 +96,7 @@ Public Module ModRecordOperations
 			Dim drv As DataRowView
 			Dv.RowFilter = strFilter
 			If Dv.Count > 0 Then
-				Dim oldVal As String = Dv.Item(0)(colName)
+				Dim oldVal As String = Convert.ToString(Dv.Item(0)(colName))
 				Dim dRowsArr(Dv.Count) As DataRowView
 				For i = 0 To Dv.Count - 1
 					dRowsArr(i) = Dv.Item(i)
@@ -114,7 +114,7 @@ Public Module ModRecordOperations
 			End If
 			Return 0
 		Catch ex As Exception
-			MsgBox(ex)
+			MsgBox(ex.Message)
 			Return 1111 'cannot find table
 		End Try
 	End Function
@@ -123,7 +123,7 @@ Public Module ModRecordOperations
 			Dim drv As DataRowView
 			Dv.RowFilter = strFilter
 			If Dv.Count > 0 Then
-				Dim oldVal As String = Dv.Item(0)(colName)
+				Dim oldVal As String = Convert.ToString(Dv.Item(0)(colName))
 				' Runs backwards because the new value may drop a row out of the filter and shift
 				' later indices.
 				For j As Integer = Dv.Count - 1 To 0 Step -1
@@ -137,7 +137,7 @@ Public Module ModRecordOperations
 			End If
 			Return 0
 		Catch ex As Exception
-			MsgBox(ex)
+			MsgBox(ex.Message)
 			Return 1111 'cannot find table
 		End Try
 	End Function
@@ -147,7 +147,7 @@ Public Module ModRecordOperations
 			Dim drv As DataRowView
 			Dv.RowFilter = strFilter
 			If Dv.Count > 0 Then
-				Dim oldVal As String = Dv.Item(0)(colName)
+				Dim oldVal As String = Convert.ToString(Dv.Item(0)(colName))
 				Dim dRowsArr(Dv.Count) As DataRowView
 				For i = 0 To Dv.Count - 1
 					dRowsArr(i) = Dv.Item(i)
@@ -168,7 +168,7 @@ Public Module ModRecordOperations
 			End If
 			Return 0
 		Catch ex As Exception
-			MsgBox(ex)
+			MsgBox(ex.Message)
 			Return 1111 'cannot find table
 		End Try
 	End Function
@@ -195,10 +195,13 @@ Public Module Helper
 				File.Copy(fileName, OldFileName)
 				File.Delete(fileName)
 				' dump file content, this time with no BOM
-				File.WriteAllBytes(fileName, File.ReadAllBytes(OldFileName).Skip(3).ToArray)
+				Dim content As Byte() = File.ReadAllBytes(OldFileName)
+				If content.Length >= 3 AndAlso content(0) = &HEF AndAlso content(1) = &HBB AndAlso content(2) = &HBF Then content = content.Skip(3).ToArray
+				File.WriteAllBytes(fileName, content)
 			End If
 		Catch OuterEx As Exception
 			Debug.Print(OuterEx.Message)
+			Throw
 		End Try
 	End Sub
 	''' <summary>
@@ -233,6 +236,7 @@ Public Module Helper
 			End If
 		Catch OuterEx As Exception
 			Debug.Print(OuterEx.Message)
+			Throw
 		End Try
 	End Sub
 End Module
