@@ -145,6 +145,7 @@ Public Class FrmWizzard
                 End If
                 dvTmp = Nothing
             Catch ex As Exception
+                MsgBox(ex.ToString)
             End Try
 
         End If
@@ -195,7 +196,7 @@ Public Class FrmWizzard
                         MsgBox("There are ID_UI_Fields selecetd for this name" & vbCrLf & vbCrLf & "Check your import settings and try again", MsgBoxStyle.Critical)
                         TeldenoEditBar1.BtnSaveClose.BringToFront()
                         TeldenoEditBar1.BtnCancel.Enabled = False
-                        Exit Try
+                        Return 1
                     End If
                 End If
                 If ModRecordOperations.DelRecord(DvData, strDelete) = 0 Then
@@ -220,7 +221,7 @@ Public Class FrmWizzard
                 End If
             End If
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
 
@@ -237,7 +238,7 @@ Public Class FrmWizzard
                 Return 0
             End If
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -246,7 +247,7 @@ Public Class FrmWizzard
         Try
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -255,7 +256,7 @@ Public Class FrmWizzard
         Try
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -294,7 +295,7 @@ Public Class FrmWizzard
             TeldenoEditBar1.OrderButtons(0)
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -302,13 +303,12 @@ Public Class FrmWizzard
     Protected Function CancelData() As Long
         Try
             If Not (rField Is Nothing) Then rField.CancelEdit()
-            ' OriginalRows shows rows as last accepted: deleted rows reappear and added rows are
-            ' hidden.
-            DvData.RowStateFilter = DataViewRowState.OriginalRows
+            ' CurrentRows shows the rows as they now stand, including added and deleted rows.
+            DvData.RowStateFilter = DataViewRowState.CurrentRows
             CancelData = 0
             SmartTreeView1.Enabled = True
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -330,9 +330,8 @@ Public Class FrmWizzard
                 End If
             End With
 
-            ' The rows are found by StrField but the new name is written to the FunctionUserName
-            ' column.
-            If ModRecordOperations.RenameRows(DvData, StrField & "='" & oldName & "'", Name, "FunctionUserName") = 0 Then
+            ' The rows are found by StrField and the new name is written to that same column.
+            If ModRecordOperations.RenameRows(DvData, StrField & "='" & oldName & "'", Name, StrField) = 0 Then
                 With CmbUserNameFunc
                     ' The old entry is removed and the new name appended, so the renamed set moves
                     ' to the end of the list.
@@ -347,7 +346,7 @@ Public Class FrmWizzard
 
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -356,7 +355,7 @@ Public Class FrmWizzard
         Try
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
@@ -376,7 +375,7 @@ Public Class FrmWizzard
             Me.DialogResult = DialogResult.OK
             Return 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.ToString)
             Return 1
         End Try
     End Function
