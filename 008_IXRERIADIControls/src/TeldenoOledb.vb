@@ -327,7 +327,7 @@ Public Class TeldenoOledb
     End Sub
 
     Private Sub BtnSqlEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnSqlEdit.Click
-        Dim frmsql As frmSqlEdit
+        Dim frmsql As frmSqlEdit = Nothing
         Try
             Dim Constr As String = ""
 
@@ -376,6 +376,7 @@ Public Class TeldenoOledb
         Catch t As Exception
             MsgBox(t)
         Finally
+            If frmsql IsNot Nothing Then frmsql.Dispose()
             frmsql = Nothing
         End Try
     End Sub
@@ -398,8 +399,8 @@ Public Class TeldenoOledb
     Private Sub SetSchemaDelimeter()
         Try
             Dim constr = New OleDbConnectionStringBuilder(TxtConnection.Text)
-            Dim varName As String = Path.GetDirectoryName(CmbTbl.Text.Replace("#", "."))
-            If varName.ToLower.Contains(".xls") Then Return
+            Dim varName As String = CmbTbl.Text.Trim("["c, "]"c)
+            If varName.Replace("#", ".").ToLower.Contains(".xls") Then Return
 
             Dim strtmp As Object = constr.DataSource
             ' A custom ";" is written as "Delimited(;)" and a comma as "CSVDelimited"; a blank
@@ -409,9 +410,9 @@ Public Class TeldenoOledb
             ElseIf ComboBoxDelimiter.Text.ToLower.Contains("custom") AndAlso Not String.IsNullOrEmpty(TxtDelimiter.Text.Trim) Then
                 If TxtDelimiter.Text.Trim = "," Then
 
-                    ModPublics.IniSchemaWrite(Path.GetDirectoryName(CType(strtmp, String)), Path.GetFileName(varName), "Format", "CSVDelimited")
+                    ModPublics.IniSchemaWrite(CType(strtmp, String), Path.GetFileName(varName), "Format", "CSVDelimited")
                 Else
-                    ModPublics.IniSchemaWrite(Path.GetDirectoryName(CType(strtmp, String)), Path.GetFileName(varName), "Format", "Delimited(" & TxtDelimiter.Text.Trim & ")")
+                    ModPublics.IniSchemaWrite(CType(strtmp, String), Path.GetFileName(varName), "Format", "Delimited(" & TxtDelimiter.Text.Trim & ")")
                 End If
             End If
 
@@ -420,14 +421,14 @@ Public Class TeldenoOledb
         End Try
     End Sub
     Private Sub TxtDelimiter_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TxtDelimiter.TextChanged
-        ' A single character does not reach SetSchemaDelimeter from here; tabs and line feeds are
+        ' Every entry reaches SetSchemaDelimeter from here; tabs and line feeds are
         ' removed from longer entries.
         If TxtDelimiter.Text.Length > 1 Then
             TxtDelimiter.Text = TxtDelimiter.Text.Replace(vbTab, "")
             TxtDelimiter.Text = TxtDelimiter.Text.Replace(vbLf, "")
 
-            SetSchemaDelimeter()
         End If
+        SetSchemaDelimeter()
     End Sub
     Private Sub TxtTimeOut_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TxtTimeOut.TextChanged
         ' An empty box becomes "0"; that assignment raises this handler again, now with a numeric
@@ -466,7 +467,7 @@ Public Class TeldenoOledb
                     If strExt.ToLower.StartsWith(("xls")) Then
                         ' Excel uses the file itself as Data Source; HDR=YES takes the first row
                         ' as column names and IMEX=1 reads mixed columns as text.
-                        TxtConnection.Text = String.Format("Provider={0};Data Source={1};Extended Properties=""Excel 12.0 Xml;HDR=YES;IMEX=1"";", "Microsoft.ACE.OLEDB.12.0;", fna)
+                        TxtConnection.Text = String.Format("Provider={0};Data Source={1};Extended Properties=""{2};HDR=YES;IMEX=1"";", "Microsoft.ACE.OLEDB.12.0;", fna, If(strExt.ToLower = "xls", "Excel 8.0", "Excel 12.0 Xml"))
                     Else
                         Dim varDir = Path.GetDirectoryName(fna)
                         Dim srcName = Path.GetFileNameWithoutExtension(fna)
@@ -483,7 +484,7 @@ Public Class TeldenoOledb
                         ' The text driver names a table after its file with "#" in place of the
                         ' dot, so "orders.csv" becomes section "orders#csv"; FillList builds the
                         ' same name for the table list.
-                        srcName = srcName + ("#" & strExt)
+                        srcName = srcName + ("#" & varExt)
                         Dim outbits
                         ' CSVDelimited is only the default; the tab or custom choice below
                         ' overwrites the Format key of the same section.
@@ -568,7 +569,7 @@ Public Class TeldenoOledb
                     sqlStr = ""
                     ChckSql.Checked = False
                 Else
-                    MsgBox(TXT("SQL not changed, remember to check yourself including 'FROM' clause!", 48))
+                    MsgBox(TXT("SQL not changed, remember to check yourself including 'FROM' clause!"), MsgBoxStyle.Exclamation)
                 End If
 
             End If

@@ -55,8 +55,8 @@ Public Class TeldenoOledbTests
         Dim copy As String = IO.Path.Combine(dir, "data.csv")
         Assert.Equal(Hebrew.GetBytes(text), IO.File.ReadAllBytes(copy))
         Assert.Equal("data.dat", IniSchemaRead(dir, "FileNames", "data.csv"))
-        Assert.Equal("True", IniSchemaRead(dir, "data#dat", "ColNameHeader"))
-        Assert.Equal("CSVDelimited", IniSchemaRead(dir, "data#dat", "Format"))
-        Assert.Equal("28598", IniSchemaRead(dir, "data#dat", "CharacterSet"))
+        Assert.Equal("True", IniSchemaRead(dir, "data#csv", "ColNameHeader"))
+        Assert.Equal("CSVDelimited", IniSchemaRead(dir, "data#csv", "Format"))
+        Assert.Equal("28598", IniSchemaRead(dir, "data#csv", "CharacterSet"))
     End Sub
 End Class
