@@ -193,7 +193,7 @@ Partial Class ctlfuncList
         TreeNode7.ImageIndex = 1
         TreeNode7.Name = "SPACE"
         TreeNode7.SelectedImageIndex = 1
-        TreeNode7.Tag = "13"
+        TreeNode7.Tag = "32"
         TreeNode7.Text = "SPACE"
         TreeNode8.ImageIndex = 1
         TreeNode8.Name = "NEWLINE"
@@ -222,10 +222,10 @@ Partial Class ctlfuncList
         TreeNode12.ImageIndex = 1
         TreeNode12.Name = "CLEANCHAR"
         TreeNode12.SelectedImageIndex = 1
-        TreeNode12.Tag = "CLEANCHAR(txt as Text,CharToClean as text)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "-Replace in speci" &
-    "fied String , the Selected Character by an empty String"
+        TreeNode12.Tag = "CLEANCHAR(txt as Text,CharToClean as text)"
         TreeNode12.Text = "CLEANCHAR"
-        TreeNode12.ToolTipText = "CLEANCHAR(txt as Text,CharToClean as text)"
+        TreeNode12.ToolTipText = "CLEANCHAR(txt as Text,CharToClean as text)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "-Replace in speci" &
+    "fied String , the Selected Character by an empty String"
         TreeNode13.ImageIndex = 1
         TreeNode13.Name = "CLEANUCFORMATS"
         TreeNode13.SelectedImageIndex = 1
@@ -304,6 +304,7 @@ Partial Class ctlfuncList
         TreeNode24.ImageIndex = 1
         TreeNode24.Name = "RTRIM"
         TreeNode24.SelectedImageIndex = 1
+        TreeNode24.Tag = " RTRIM( Expression )"
         TreeNode24.Text = "RTRIM"
         TreeNode24.ToolTipText = "RTRIM(any value as text) " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "- Clean Spaces from  right"
         TreeNode25.ImageIndex = 1
