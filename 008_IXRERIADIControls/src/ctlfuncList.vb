@@ -17,7 +17,7 @@ Public Class ctlfuncList
         ' A match needs one whitespace character before the name, with an optional "(" in between,
         ' so a name at the very start of the text is not found. This is why most tree tags begin
         ' with a space.
-        Chkfunc = New Regex("\s\(?" & funcString, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
+        Chkfunc = New Regex("\s\(?" & funcString & "\b", RegexOptions.Compiled Or RegexOptions.IgnoreCase)
         fontsize = RichTextFORMULA.Font.Size
         ' Add any initialization after the InitializeComponent() call.
         RichTextFORMULA.AllowDrop = True
@@ -81,8 +81,7 @@ Public Class ctlfuncList
                 ' colouring is rebuilt there.
                 RichTextFORMULA.Text = strvalue
                 RichTextFORMULA.Refresh()
-            End If
-            If e.Data.GetDataPresent(DataFormats.Rtf, True) Then
+            ElseIf e.Data.GetDataPresent(DataFormats.Rtf, True) Then
                 strvalue = RichTextFORMULA.Text.Insert(s, e.Data.GetData(DataFormats.Text))
                 RichTextFORMULA.Text = strvalue
                 RichTextFORMULA.Refresh()
