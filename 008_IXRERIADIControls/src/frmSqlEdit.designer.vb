@@ -119,7 +119,7 @@ Partial Class frmSqlEdit
         '
         Me.btnSaveAsText.BorderColor = System.Drawing.Color.Black
         Me.btnSaveAsText.BorderFocusColor = System.Drawing.Color.DeepSkyBlue
-        Me.btnSaveAsText.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnSaveAsText.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSaveAsText.DownColor1 = System.Drawing.Color.AliceBlue
         Me.btnSaveAsText.DownColor2 = System.Drawing.Color.Lavender
         Me.btnSaveAsText.DownLinearGradientMode = System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal
@@ -143,7 +143,7 @@ Partial Class frmSqlEdit
         '
         Me.BtnSaveXML.BorderColor = System.Drawing.Color.Black
         Me.BtnSaveXML.BorderFocusColor = System.Drawing.Color.DeepSkyBlue
-        Me.BtnSaveXML.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtnSaveXML.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BtnSaveXML.DownColor1 = System.Drawing.Color.AliceBlue
         Me.BtnSaveXML.DownColor2 = System.Drawing.Color.Lavender
         Me.BtnSaveXML.DownLinearGradientMode = System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal
