@@ -191,9 +191,9 @@ Public Class frmSqlEdit
                     dr.EndEdit()
                     If k > 0 Then
                         ' The row is added before this test, so with Top = 100 the loop leaves
-                        ' after the row read while J = 100, keeping 101 rows. A Top of 0, a
+                        ' after the row read while J = 99, keeping 100 rows. A Top of 0, a
                         ' negative number or non-numeric text reads every row.
-                        If k = J Then
+                        If k = J + 1 Then
                             Exit Do
                         End If
                         J = J + 1
@@ -212,7 +212,7 @@ Public Class frmSqlEdit
                 Panel2.Refresh()
                 ChkData = True
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
                 ChkData = False
             Finally
                 Me.Cursor = Cursors.Default
@@ -284,7 +284,7 @@ Public Class frmSqlEdit
                     Next
                     dr.EndEdit()
                     If k > 0 Then
-                        If k = J Then
+                        If k = J + 1 Then
                             Exit Do
                         End If
                         J = J + 1
@@ -301,7 +301,7 @@ Public Class frmSqlEdit
                 Panel2.Refresh()
                 ChkDataOdbc = True
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
                 ChkDataOdbc = False
             Finally
                 Me.Cursor = Cursors.Default
@@ -362,7 +362,7 @@ Public Class frmSqlEdit
                 End If
             End With
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -430,11 +430,10 @@ Public Class frmSqlEdit
                     Exit Sub
                 End If
             End With
-            ' The button carries DialogResult.Cancel from the designer, which would close the
-            ' dialog after the click. Resetting it to None keeps the dialog open.
+            ' The dialog stays open after a save.
             DialogResult = DialogResult.None
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -497,18 +496,17 @@ Public Class frmSqlEdit
                         Throw New ApplicationException("Exception while converting query data to text file", ex)
                     Finally
                         objReader.Close()
-                        MsgBox(TXT("Finished") + " " + TXT("writing") + " " + FileName)
                     End Try
+                    MsgBox(TXT("Finished") + " " + TXT("writing") + " " + FileName)
                 Else
                     Exit Sub
                 End If
 
             End With
-            ' Reset for the same reason as the XML save: the button's designer result would
-            ' otherwise close the dialog.
+            ' The dialog stays open after a save.
             DialogResult = DialogResult.None
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
 
 
