@@ -273,6 +273,10 @@ Public Class teldenoEditBar
                 BtnRename.Enabled = False
                 BtnSave.Enabled = True
                 BtnSave.BringToFront()
+            Case 6
+                BtnCancel.Enabled = True
+                BtnEdit.Enabled = False
+                BtnSave.Enabled = True
         End Select
         RaiseEvent evEdit()
     End Sub
