@@ -93,6 +93,7 @@ Public Class teldenoGlobal
                 End With
 
             Catch ex As Exception
+                SqlConnection1.Close()
                 MsgBox(ex.ToString)
             End Try
         Loop
