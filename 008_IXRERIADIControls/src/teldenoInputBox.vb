@@ -30,6 +30,7 @@ Public Class teldenoInputBox
     Private Sub TxtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtName.TextChanged
         ' TextChanged fires on every edit, so a message box appears at each keystroke while the
         ' text stays invalid.
+        BtnOK.Enabled = False
         If MivibexStrings.FindInvalidChars(TxtName.Text).Length > 0 Then
             MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & TxtName.Text, MsgBoxStyle.Critical)
         Else
