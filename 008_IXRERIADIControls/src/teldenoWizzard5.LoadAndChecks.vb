@@ -116,7 +116,7 @@ Partial Public Class teldenoWizzard5
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
 
         End Try
 
@@ -133,7 +133,7 @@ Partial Public Class teldenoWizzard5
 
             ' The filter stays on DvDataFields after this method returns, so later checks such as
             ' the Edit button state in loadData see only this link's rows.
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & val & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(val, "'", "''") & "'"
 
             If DvDataFields.Count > 0 Then
                 If DvDataFields.Count > 0 Then
