@@ -65,7 +65,7 @@ Partial Public Class teldenoWizzard5
                 Exit Sub
             End If
             saveSettings() 'save the table.
-            If IsNumeric(SmartTreeView1.SelectedItem.Tag) Then ''this means that theres more than one item on that UI on that field. rename the multiple fields.
+            If IsNumeric(SmartTreeView1.SelectedItem.Text) Then ''this means that theres more than one item on that UI on that field. rename the multiple fields.
                 Dim iCont As Integer
                 With SmartTreeView1.SelectedItem
                     sFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'  AND  DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " & _
