@@ -12,6 +12,7 @@ Partial Public Class teldenoWizzard5
         Dim MoneyCnt As Integer
         Dim iMoneyType As Integer
         Dim rDataField As DataRowView
+        Dim ss As String = Nothing
 
         ' Captured before the edit below can overwrite p_SelectUI.
         strIndexValue = p_SelectUI
@@ -104,7 +105,7 @@ Partial Public Class teldenoWizzard5
 
                 ' DataView.Find needs the view sorted on the searched column. The caller's sort is
                 ' kept and put back once the check passes.
-                Dim ss As String = DvUIFields.Sort
+                ss = DvUIFields.Sort
                 DvUIFields.Sort = "ID_UI_Fields"
 
                 Dim searchTerms(0) As Object
@@ -150,6 +151,7 @@ Partial Public Class teldenoWizzard5
 
                 End If
                 DvUIFields.Sort = ss
+                ss = Nothing
 
             End If
 
@@ -241,7 +243,7 @@ Partial Public Class teldenoWizzard5
                                     If MergeValue > 0 Then
                                         SmartTreeView1.Enabled = True
 
-                                        SmartTreeView1.SelectedItem.Items.Item(SmartTreeView1.SelectedItem.ParentItem.Items.Count - 1).Select()
+                                        SmartTreeView1.SelectedItem.ParentItem.Items.Item(SmartTreeView1.SelectedItem.ParentItem.Items.Count - 1).Select()
                                         For Each item As SmartItem In SmartTreeView1.SelectedItem.Items
                                             item.Tag = item.Text
                                         Next
@@ -307,7 +309,7 @@ Partial Public Class teldenoWizzard5
                     ' Only the first child is renamed, because the loop returns on its first pass.
                     If SmartTreeView1.SelectedItem.Items.Count > 0 Then
                         For i = 0 To SmartTreeView1.SelectedItem.Items.Count - 1
-                            SmartTreeView1.SelectedItem.Items(i).Text = indexTxt
+                            SmartTreeView1.SelectedItem.Items(i).Text = TxtInputValue
                             SmartTreeView1.Enabled = True
                             rFields = Nothing
                             SmartTreeView1.SelectedItem.Items.Item(i).Select()
@@ -360,9 +362,9 @@ Partial Public Class teldenoWizzard5
             MsgBox(ex.ToString)
             If rFields IsNot Nothing Then
                 rFields.CancelEdit()
-                DsSettings.RejectChanges()
 
             End If
+            DsSettings.RejectChanges()
             rFields = Nothing
             EnableButtons(False)
             Me.Cursor = Cursors.Default
@@ -385,6 +387,7 @@ Partial Public Class teldenoWizzard5
 
             TeldenoFunctions.CmbIndex.SelectedIndex = iSaveFunctionsIndex
             rFields = Nothing
+            If ss IsNot Nothing Then DvUIFields.Sort = ss
             Me.Cursor = Cursors.Default
 
         End Try
