@@ -107,13 +107,14 @@ Partial Public Class teldenoWizzard5
 
                 End If
             Next
+            DvUIFields.RowFilter = ""
             saveSettings()
 
 
 
             RenewFields = 0
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
             RenewFields = 1
         End Try
         DvDataFields.RowFilter = SaveFilter
@@ -537,10 +538,11 @@ Partial Public Class teldenoWizzard5
                     rw("Location") = -1
                 End If
             End If
-            ' The function is replaced only when the row already has one. A DBNull
-            ' FunctionUserName stays DBNull.
+            ' The selected function is written to the row. A DBNull FunctionUserName stays
+            ' DBNull while no function is selected.
             If Me.TeldenoFunctions.CmbIndex.Items.Count > 0 Then
                 If IsDBNull(rw.Item("FunctionUserName")) = True Then
+                    If TeldenoFunctions.CmbIndex.SelectedValue IsNot Nothing Then rFields("FunctionUserName") = TeldenoFunctions.CmbIndex.SelectedValue
                 Else
                     If StrComp(rw.Item("FunctionUserName"), TeldenoFunctions.CmbIndex.SelectedValue, CompareMethod.Text) = 0 Then
 
