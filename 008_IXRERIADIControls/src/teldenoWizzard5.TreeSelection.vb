@@ -76,8 +76,9 @@ Partial Public Class teldenoWizzard5
             DvDataFields.RowFilter = dataFieldsFilter
 
         Catch ex As Exception
-            ' Any failure while saving or filtering throws away the pending edit, and the tree
-            ' update below still runs.
+            ' Any failure while saving or filtering is shown and throws away the pending edit, and
+            ' the tree update below still runs.
+            MsgBox(ex.Message)
             If rFields IsNot Nothing Then
                 rFields.Row.RejectChanges()
                 rFields.CancelEdit()
@@ -146,7 +147,7 @@ Partial Public Class teldenoWizzard5
                             ' merge rank. For example, item "2" under parent "X", whose parent has
                             ' tag "F", filters on DataFieldName 'F', ID_UI_Fields 'X' and
                             ' MergeRank = 2. CInt rounds a numeric text such as "2.5" to 2.
-                            If IsNumeric(SmartTreeView1.SelectedItem.Text) = True And TvItem.ParentItem.ParentItem.ParentItem IsNot Nothing Then
+                            If IsNumeric(SmartTreeView1.SelectedItem.Text) = True AndAlso TvItem.ParentItem.ParentItem IsNot Nothing AndAlso TvItem.ParentItem.ParentItem.ParentItem IsNot Nothing Then
 
                                 dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.ParentItem.Tag & "'" & Space(2) & "AND " & "ID_UI_Fields = " & "'" & TvItem.ParentItem.Text & "'" & Space(2) & "AND " & "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
                                 DataFieldName = TvItem.ParentItem.ParentItem.Tag
@@ -325,6 +326,7 @@ Partial Public Class teldenoWizzard5
                 If IndexMode = 2 Then
                     txtItem.Text = p_SelectUI
                 End If
+                Exit Sub
             End If
 
             ' This pass runs after the branches above and sets the final EnableButtons state. The
