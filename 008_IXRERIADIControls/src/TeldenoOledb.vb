@@ -176,7 +176,7 @@ Public Class TeldenoOledb
                 End If
 
             Catch t As Exception
-                MsgBox(t)
+                MsgBox(t.Message)
             Finally
 
             End Try
@@ -282,7 +282,7 @@ Public Class TeldenoOledb
 
 
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         Finally
             If Cn IsNot Nothing Then
                 If Cn.State <> ConnectionState.Closed Then
@@ -374,7 +374,7 @@ Public Class TeldenoOledb
                 End If
             End With
         Catch t As Exception
-            MsgBox(t)
+            MsgBox(t.Message)
         Finally
             If frmsql IsNot Nothing Then frmsql.Dispose()
             frmsql = Nothing
@@ -554,7 +554,7 @@ Public Class TeldenoOledb
                 End If
             End With
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub ChckSql_CheckedChanged(sender As Object, e As EventArgs) Handles ChckSql.CheckedChanged

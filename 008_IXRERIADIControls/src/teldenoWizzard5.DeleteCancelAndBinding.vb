@@ -55,7 +55,7 @@ Partial Public Class teldenoWizzard5
                     End If
                 End If
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
             End Try
             DvDataFields.RowFilter = ""
             iRes = DelRecord(DvDataFields, sFilter) ''delete the selection
@@ -107,7 +107,7 @@ Partial Public Class teldenoWizzard5
             RaiseEvent btnEnable(True)
             SmartTreeView1.Enabled = True
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
             EnableButtons(True)
             SmartTreeView1.Enabled = True
             ' Drops a half-finished MergeRank edit if renumbering failed partway.
@@ -145,7 +145,7 @@ Partial Public Class teldenoWizzard5
             UpdateMergeNode()
 
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
             If rFields Is Nothing = False Then
                 rFields.CancelEdit()
                 DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
@@ -300,7 +300,7 @@ Partial Public Class teldenoWizzard5
             Me.SmartTreeView1.Items.Item(0).DoClick()
             RaiseEvent btnEnable(True)
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -359,7 +359,7 @@ Partial Public Class teldenoWizzard5
             ChkMandatory.DataBindings.Clear()
             ChkMandatory.DataBindings.Add("Checked", DvDataFields, "Mandatory")
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

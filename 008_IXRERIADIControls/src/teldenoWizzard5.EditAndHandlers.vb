@@ -191,7 +191,7 @@ Partial Public Class teldenoWizzard5
 
             End If
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
             If rFields Is Nothing = False Then rFields.CancelEdit()
         End Try
     End Sub
@@ -234,7 +234,7 @@ Partial Public Class teldenoWizzard5
         Try
             SmartTreeviwSelectChanged()
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -242,7 +242,7 @@ Partial Public Class teldenoWizzard5
         Try
             SmartTreeviwSelectChanged()
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -321,7 +321,7 @@ Partial Public Class teldenoWizzard5
                 If rFields Is Nothing = False Then If rFields.DataView.Count > 0 Then If IsDBNull(rFields.Item("Lenght")) = False Then rFields.Item("Lenght") = DBNull.Value
             End If
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -351,7 +351,7 @@ Partial Public Class teldenoWizzard5
             Else
             End If
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -472,7 +472,7 @@ Partial Public Class teldenoWizzard5
 
             CheckEmpty()
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -555,7 +555,7 @@ Partial Public Class teldenoWizzard5
             rw = Nothing
 
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
 
     End Function

@@ -64,7 +64,7 @@ Partial Public Class teldenoWizzard5
          Me.DvViewFunctions = New System.Data.DataView(Me.DsSettings.VWtblDI_Functions)
          SqlConnection1.Close()
       Catch ex As Exception
-         MsgBox(ex)
+         MsgBox(ex.Message)
          If SqlConnection1.State <> ConnectionState.Open Then
             SqlConnection1.Close()
          End If
@@ -190,7 +190,7 @@ Partial Public Class teldenoWizzard5
 
          ItemTree = Nothing
       Catch ex As Exception
-         MsgBox(ex)
+         MsgBox(ex.Message)
          If (rFields IsNot Nothing) Then
             rFields.CancelEdit()
          End If
@@ -249,7 +249,7 @@ Partial Public Class teldenoWizzard5
          End If
 
       Catch ex As Exception
-         MsgBox(ex)
+         MsgBox(ex.Message)
       End Try
    End Sub
 
