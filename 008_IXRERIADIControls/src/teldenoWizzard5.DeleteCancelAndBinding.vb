@@ -35,19 +35,19 @@ Partial Public Class teldenoWizzard5
                                         ' Tag holds the data field name and its parent's text
                                         ' holds the UI field, so the filter targets that single
                                         ' merged row.
-                                        sFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'  AND  DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " &
+                                        sFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND  DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " &
                                              "ID_UI_Fields = '" & .ParentItem.Text & "'  AND " &
                                              "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
                                     Else
                                         ' A non-numeric leaf is a UI field node. Its parent's Tag
                                         ' holds the data field name.
-                                        sFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'  AND  DataFieldName= '" & .ParentItem.Tag & "'  AND " &
+                                        sFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND  DataFieldName= '" & .ParentItem.Tag & "'  AND " &
                                          "ID_UI_Fields = '" & .Text & "'"
                                     End If
                                 Else
                                     ' This node has children, so the data field name is taken from
                                     ' the parent's Text rather than its Tag.
-                                    sFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'  AND  DataFieldName= '" & .ParentItem.Text & "' " & _
+                                    sFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND  DataFieldName= '" & .ParentItem.Text & "' " & _
                                               " AND ID_UI_Fields = '" & .Text & "'"
                                 End If
                             End If
@@ -68,7 +68,7 @@ Partial Public Class teldenoWizzard5
             If IsNumeric(SmartTreeView1.SelectedItem.Text) Then ''this means that theres more than one item on that UI on that field. rename the multiple fields.
                 Dim iCont As Integer
                 With SmartTreeView1.SelectedItem
-                    sFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'  AND  DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " & _
+                    sFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND  DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " & _
                                             "ID_UI_Fields = '" & .ParentItem.Text & "'"
                 End With
                 DvDataFields.RowFilter = sFilter
@@ -134,7 +134,7 @@ Partial Public Class teldenoWizzard5
             DsSettings.RejectChanges()
             ' Restores the view to the current link's rows so the tree rebuild and the bound
             ' controls see the same set.
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
 
             SmartTreeView1.Enabled = True
             RaiseEvent btnEnable(True)
@@ -148,7 +148,7 @@ Partial Public Class teldenoWizzard5
             MsgBox(ex.Message)
             If rFields Is Nothing = False Then
                 rFields.CancelEdit()
-                DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
+                DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
             End If
             RaiseEvent btnEnable(True)
             rFields = Nothing
@@ -173,7 +173,7 @@ Partial Public Class teldenoWizzard5
                                                                "Firma", "Extra", "GenAtt", _
                                                                "Year", "Month", "Day", "value"}
 
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
             ' Defaults are copied only when this link has no mappings and the UI field list holds
             ' fewer than two rows in total.
             If DvDataFields.Count = 0 Then
@@ -183,7 +183,7 @@ Partial Public Class teldenoWizzard5
                     '' copy default fields.
                 End If
                 ' Reapplied so the view is scoped to this link again before the tree is built.
-                DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
+                DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
             End If
 
             txtItem.Text = ""
@@ -229,7 +229,7 @@ Partial Public Class teldenoWizzard5
                         DvDataFields.RowFilter = ""
                         ' The filter is cleared first, then narrowed to one data field, so each
                         ' field node only collects its own mappings.
-                        DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "' AND  DataFieldName ='" & NdData.Items(FieldCont).Tag & "'"
+                        DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "' AND  DataFieldName ='" & NdData.Items(FieldCont).Tag & "'"
 
                         For ix = 0 To DvDataFields.Count - 1 Step 1
                             ssDatafield = DvDataFields(ix)("ID_UI_Fields")
@@ -271,7 +271,7 @@ Partial Public Class teldenoWizzard5
                     Next FieldCont
                 Next NdData
             End With
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND  SourceName= '" & SourceName & "' AND  DataLinkName= '" & DataLinkName & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND  SourceName= '" & Replace(SourceName, "'", "''") & "' AND  DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
 
             ' Edit is offered only when this link already has mappings. Add is always offered.
             If DvDataFields.Count > 0 Then

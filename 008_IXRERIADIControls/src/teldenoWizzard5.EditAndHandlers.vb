@@ -142,18 +142,18 @@ Partial Public Class teldenoWizzard5
                         ' Numeric leaf: a merge-rank node. Its grandparent holds the data field,
                         ' its parent holds the target field, and its own text holds the rank.
                         If IsNumeric(SmartTreeView1.SelectedItem.Text) Then
-                            QUERY = "GlobalName= '" & GlobalName & "' AND " & _
-                                    " SourceName= '" & SourceName & "' AND " & _
-                                    " DataLinkName= '" & DataLinkName & "'  AND " & _
+                            QUERY = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                    " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                    " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND " & _
                                     " DataFieldName= '" & .ParentItem.ParentItem.Tag & "'  AND " & _
                                     "ID_UI_Fields = '" & .ParentItem.Text & "'  AND " & _
                                     "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
                         Else
                             ' Non-numeric leaf: a target field with no merges, which is always
                             ' rank 0.
-                            QUERY = "GlobalName= '" & GlobalName & "' AND " & _
-                                 " SourceName= '" & SourceName & "' AND " & _
-                                 " DataLinkName= '" & DataLinkName & "'  AND " & _
+                            QUERY = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                 " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                 " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND " & _
                                  " DataFieldName= '" & .ParentItem.Tag & "'  AND " & _
                                  "ID_UI_Fields = '" & .Text & "'  AND " & _
                                  "MergeRank = " & 0
@@ -161,9 +161,9 @@ Partial Public Class teldenoWizzard5
                         DvDataFields.RowFilter = QUERY
                     Else
                         ' A target field with merge children edits its rank-0 row.
-                        QUERY = "GlobalName= '" & GlobalName & "' AND " & _
-                                  " SourceName= '" & SourceName & "' AND " & _
-                                  " DataLinkName= '" & DataLinkName & "'  AND " & _
+                        QUERY = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                  " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                  " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'  AND " & _
                                   " DataFieldName= '" & .ParentItem.Tag & "'  AND " & _
                             "ID_UI_Fields = '" & .Text & "'  AND " & _
                                   "MergeRank = " & 0
@@ -385,9 +385,9 @@ Partial Public Class teldenoWizzard5
             Dim ncrMer As Integer
             Dim dyDataFieldView As DataView
 
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND " & _
-                                   " SourceName= '" & SourceName & "' AND " & _
-                                   " DataLinkName= '" & DataLinkName & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                   " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                   " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
             SmartTreeView1.ShowPlusMinus = True
             Dim Nodx As Xceed.SmartUI.SmartItem
 
@@ -398,9 +398,9 @@ Partial Public Class teldenoWizzard5
                 If NodDatafields.Text = DataFieldName Then
 
                     NodDatafields.Items.Clear()
-                    DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND " & _
-                                             " SourceName= '" & SourceName & "' AND " & _
-                                             " DataLinkName= '" & DataLinkName & "' AND " & _
+                    DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                             " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                             " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "' AND " & _
                                              " DataFieldName ='" & NodDatafields.Tag & "'"
                     For I = 0 To DvDataFields.Count - 1
                         SCompare = dyDataFieldView(I).Item("ID_UI_Fields")
@@ -450,9 +450,9 @@ Partial Public Class teldenoWizzard5
             Next
             ' Counts all mappings of this data link. "Add Merge" is enabled only when at least one
             ' exists.
-            DvDataFields.RowFilter = "GlobalName= '" & GlobalName & "' AND " & _
-                                  " SourceName= '" & SourceName & "' AND " & _
-                                  " DataLinkName= '" & DataLinkName & "'"
+            DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
+                                  " SourceName= '" & Replace(SourceName, "'", "''") & "' AND " & _
+                                  " DataLinkName= '" & Replace(DataLinkName, "'", "''") & "'"
             If DvDataFields.Count > 0 Then
                 With TeldenoEditBar1
                     .BtnAdd.Enabled = True

@@ -216,9 +216,9 @@ Partial Public Class teldenoWizzard5
 
          '--Getting Datarows
 
-         DvDataFields.RowFilter = ("GlobalName= '" + GlobalName + "' AND " +
-                                   " SourceName = '" + SourceName + "' AND " +
-                                   " DataLinkName = '" + DataLinkName + "' AND " +
+         DvDataFields.RowFilter = ("GlobalName= '" + Replace(GlobalName, "'", "''") + "' AND " +
+                                   " SourceName = '" + Replace(SourceName, "'", "''") + "' AND " +
+                                   " DataLinkName = '" + Replace(DataLinkName, "'", "''") + "' AND " +
                                    " DataFieldName = '" & SmartTreeView1.SelectedItem.ParentItem.ParentItem.Tag & "' AND " &
                                    " ID_UI_Fields = " &
                                    "'" & SmartTreeView1.SelectedItem.ParentItem.Text & "'")

@@ -101,7 +101,7 @@ Partial Public Class teldenoWizzard5
             End If
             If SmartTreeView1.SelectedItem.ParentItem.Tag = "Value" Or SmartTreeView1.SelectedItem.ParentItem.Tag = "Money" Then
                 Dim dvl As New DataView(DsSettings.tblDI_DataFields)
-                dvl.RowFilter = "GlobalName= " & "'" + GlobalName + "'" & " AND " & " SourceName= " & "'" + SourceName + "'" & " AND " & " DataLinkName= " & "'" + DataLinkName + "'" & "  AND  DataFieldName= " & "'" + "Value" + "'"
+                dvl.RowFilter = "GlobalName= " & "'" + Replace(GlobalName, "'", "''") + "'" & " AND " & " SourceName= " & "'" + Replace(SourceName, "'", "''") + "'" & " AND " & " DataLinkName= " & "'" + Replace(DataLinkName, "'", "''") + "'" & "  AND  DataFieldName= " & "'" + "Value" + "'"
 
                 ' DataView.Find needs the view sorted on the searched column. The caller's sort is
                 ' kept and put back once the check passes.
@@ -173,7 +173,7 @@ Partial Public Class teldenoWizzard5
                 ' Re-links every field of this link to the new index, except rows marked "<None>".
                 ' Example: rows A, B and Firma; A and B get p_SelectUI and Firma stays "<None>". A
                 ' second save then persists the re-link.
-                DvDataFields.RowFilter = "GlobalName= " & "'" + GlobalName + "'" & " AND " & " SourceName= " & "'" + SourceName + "'" & " AND " & " DataLinkName= " & "'" + DataLinkName + "'"
+                DvDataFields.RowFilter = "GlobalName= " & "'" + Replace(GlobalName, "'", "''") + "'" & " AND " & " SourceName= " & "'" + Replace(SourceName, "'", "''") + "'" & " AND " & " DataLinkName= " & "'" + Replace(DataLinkName, "'", "''") + "'"
 
                 If DvDataFields.Count > 0 Then
                     For i = 0 To DvDataFields.Count - 1

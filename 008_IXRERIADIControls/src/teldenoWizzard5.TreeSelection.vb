@@ -62,7 +62,7 @@ Partial Public Class teldenoWizzard5
             DataFieldName = ""
             ' This filter only tests whether the current GlobalName, SourceName and DataLinkName
             ' have any field rows. If they have none, p_SelectUI is cleared.
-            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
+            dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'"
             DvDataFields.RowFilter = dataFieldsFilter
 
             If DvDataFields.Count = 0 Then
@@ -72,7 +72,7 @@ Partial Public Class teldenoWizzard5
 
             ' This replaces the test filter. dataFieldsFilter keeps this text for any branch below that does not
             ' build its own filter.
-            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & "000" & "'"
+            dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & "000" & "'"
             DvDataFields.RowFilter = dataFieldsFilter
 
         Catch ex As Exception
@@ -93,7 +93,7 @@ Partial Public Class teldenoWizzard5
                     ' gives DataFieldName, and DataFieldNameFilter does the filtering.
                     If TvItem.ParentItem.ParentItem Is NdDatalink Then
                         TeldenoEditBar1.Enabled = True
-                        dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'"
+                        dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'"
                         DataFieldName = TvItem.Tag
                         DataFieldNameFilter()
                         If IndexMode = Nothing Then
@@ -149,7 +149,7 @@ Partial Public Class teldenoWizzard5
                             ' MergeRank = 2. CInt rounds a numeric text such as "2.5" to 2.
                             If IsNumeric(SmartTreeView1.SelectedItem.Text) = True AndAlso TvItem.ParentItem.ParentItem IsNot Nothing AndAlso TvItem.ParentItem.ParentItem.ParentItem IsNot Nothing Then
 
-                                dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.ParentItem.Tag & "'" & Space(2) & "AND " & "ID_UI_Fields = " & "'" & TvItem.ParentItem.Text & "'" & Space(2) & "AND " & "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
+                                dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.ParentItem.Tag & "'" & Space(2) & "AND " & "ID_UI_Fields = " & "'" & TvItem.ParentItem.Text & "'" & Space(2) & "AND " & "MergeRank = " & CInt(SmartTreeView1.SelectedItem.Text)
                                 DataFieldName = TvItem.ParentItem.ParentItem.Tag
                                 TeldenoEditBar1.BtnAdd.Enabled = False
                                 txtItem.Text = TvItem.ParentItem.Text
@@ -181,7 +181,7 @@ Partial Public Class teldenoWizzard5
                                                 If TvItem.Items.Count > 0 Then
                                                     txtItem.Text = p_SelectUI
                                                     DataFieldName = TvItem.ParentItem.Tag
-                                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                                    dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                                     txtItem.Text = TvItem.Text
                                                     EnableButtons(False)
                                                     TeldenoEditBar1.Enabled = True
@@ -197,7 +197,7 @@ Partial Public Class teldenoWizzard5
                                                     txtItem.Text = p_SelectUI
                                                     DataFieldName = TvItem.ParentItem.Tag
                                                     txtItem.Text = TvItem.Text
-                                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                                    dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                                     EnableButtons(True)
                                                     TeldenoEditBar1.Enabled = True
                                                     With TeldenoEditBar1
@@ -214,7 +214,7 @@ Partial Public Class teldenoWizzard5
                                         If TvItem.Items.Count > 0 Then
                                             txtItem.Text = p_SelectUI
                                             DataFieldName = TvItem.ParentItem.Tag
-                                            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                            dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                             txtItem.Text = TvItem.Text
                                             EnableButtons(False)
                                             TeldenoEditBar1.Enabled = True
@@ -230,7 +230,7 @@ Partial Public Class teldenoWizzard5
                                             txtItem.Text = p_SelectUI
                                             DataFieldName = TvItem.ParentItem.Tag
                                             txtItem.Text = TvItem.Text
-                                            dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                            dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & " " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                             EnableButtons(True)
                                             TeldenoEditBar1.Enabled = True
                                             With TeldenoEditBar1
@@ -245,7 +245,7 @@ Partial Public Class teldenoWizzard5
                                 Else
                                     ' When IndexMode is not above zero, every edit button is
                                     ' enabled for a leaf.
-                                    dataFieldsFilter = "GlobalName= " & "'" & GlobalName & "'" & " " & "AND " & " " & "SourceName= " & "'" & SourceName & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & DataLinkName & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
+                                    dataFieldsFilter = "GlobalName= " & "'" & Replace(GlobalName, "'", "''") & "'" & " " & "AND " & " " & "SourceName= " & "'" & Replace(SourceName, "'", "''") & "'" & " " & "AND " & " " & "DataLinkName= " & "'" & Replace(DataLinkName, "'", "''") & "'" & " " & " " & "AND " & " " & "DataFieldName= " & "'" & TvItem.ParentItem.Tag & "'" & " " & " " & "AND " & "ID_UI_Fields = " & "'" & TvItem.Text & "'"
                                     DataFieldName = TvItem.ParentItem.Tag
                                     TeldenoEditBar1.BtnAdd.Enabled = True
                                     txtItem.Text = TvItem.Text
