@@ -33,6 +33,16 @@ Public Class RecordOperationsTests
     End Sub
 
     <Fact>
+    Public Sub Rows_whose_column_is_empty_are_copied_and_renamed()
+        Dim dv As DataView = Fields()
+        dv.Table.Rows.Add(DBNull.Value, "Month")
+        Assert.Equal(0L, CopyRows(dv, "DataFieldName = 'Month'", "F3", "FunctionUserName"))
+        Assert.Equal({"Month"}, dv.Table.Select("FunctionUserName = 'F3'").Select(Function(r) CStr(r("DataFieldName"))).ToArray)
+        Assert.Equal(0L, RenameRows(dv, "FunctionUserName IS NULL", "F4", "FunctionUserName"))
+        Assert.Single(dv.Table.Select("FunctionUserName = 'F4'"))
+    End Sub
+
+    <Fact>
     Public Sub A_name_that_matches_no_row_returns_555_and_changes_nothing()
         Dim dv As DataView = Fields()
         Assert.Equal(555L, CopyRows(dv, "FunctionUserName = 'none'", "F3", "FunctionUserName"))

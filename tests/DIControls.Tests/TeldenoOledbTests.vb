@@ -59,4 +59,17 @@ Public Class TeldenoOledbTests
         Assert.Equal("CSVDelimited", IniSchemaRead(dir, "data#csv", "Format"))
         Assert.Equal("28598", IniSchemaRead(dir, "data#csv", "CharacterSet"))
     End Sub
+
+    <Fact>
+    Public Sub Saving_without_byte_order_mark_keeps_the_content_of_a_file_that_has_none()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath, "DIControlsTests")
+        IO.Directory.CreateDirectory(dir)
+        Dim file As String = IO.Path.Combine(dir, "plain.csv")
+        IO.File.WriteAllText(file, "Name,Amount" & vbCrLf, New System.Text.UTF8Encoding(False))
+        SaveAsUTF8WithoutByteOrderMark(file)
+        Assert.Equal("Name,Amount" & vbCrLf, IO.File.ReadAllText(file))
+        IO.File.WriteAllText(file, "Name,Amount" & vbCrLf, New System.Text.UTF8Encoding(True))
+        SaveAsUTF8WithoutByteOrderMark(file)
+        Assert.Equal(System.Text.Encoding.ASCII.GetBytes("Name,Amount" & vbCrLf), IO.File.ReadAllBytes(file))
+    End Sub
 End Class
