@@ -105,7 +105,7 @@ Partial Public Class CreateTikIdx
             Finally
                 ' The local xlWb shadows the field. This releases the last workbook the loop
                 ' reached and leaves the field as it was.
-                Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWb)
+                If xlWb IsNot Nothing Then Runtime.InteropServices.Marshal.FinalReleaseComObject(xlWb)
                 xlWb = Nothing
                 xlApp.Quit()
                 Thread.Sleep(1000)
@@ -130,10 +130,9 @@ Partial Public Class CreateTikIdx
             End If
 
             xlWb = OpenxlBookCopy.OpenBook(FileName)
-            xlApp = xlWb.Application
 
             If Not IsNothing(xlWb) Then
-
+                xlApp = xlWb.Application
             Else
                 xlWb = xlApp.Workbooks.Open(FileName)
             End If
@@ -205,11 +204,11 @@ Partial Public Class CreateTikIdx
             Dim index As Short
             Dim lastColumn As Short
             Dim restColumns As Short
-            ' These are the rows per column of a 12-column grid. CShort rounds the quotient, and
+            ' These are the rows per column of a 12-column grid. The quotient is rounded down, and
             ' while nextColumn is below restColumns a column takes one extra row. With 25 names,
             ' lastColumn = 2 and restColumns = 1, so column 0 holds 3 names and columns 1 to 11
             ' hold 2 each.
-            lastColumn = CShort(Math.Abs((Obs.GetUpperBound(0) + 1) / 12))
+            lastColumn = CShort(Math.Floor(Math.Abs((Obs.GetUpperBound(0) + 1) / 12)))
             restColumns = CShort((Obs.GetUpperBound(0) + 1) Mod 12)
 
 
@@ -536,7 +535,7 @@ Partial Public Class CreateTikIdx
             ' An upper bound of 1000 or more means more than 1000 rows. Exactly 1000 passes and
             ' fills 100 rows of each triple, within the 120 the grid holds.
             If SSG3.GetUpperBound(0) >= 1000 Then
-                Msg.MsgLogBox.MsgBox("Found " & SSG3.GetUpperBound(0) & " Summaries but Tik allows not more then 1000")
+                Msg.MsgLogBox.MsgBox("Found " & (SSG3.GetUpperBound(0) + 1) & " Summaries but Tik allows not more then 1000")
                 Exit Sub
             End If
             ' The first lastColumn triples get reszero + 1 rows and the rest get reszero rows.
@@ -584,7 +583,7 @@ Partial Public Class CreateTikIdx
             If UpdateSheets Then
                 MivibexTikOlap.UpdateSS3Sheet()
             Else
-                xlSh.Range("B5:D65536").ClearContents()
+                xlSh.Range("B5:E65536").ClearContents()
 
                 ' Columns B to E take running number, code, name and unit, one row per summary
                 ' starting at row 6.
