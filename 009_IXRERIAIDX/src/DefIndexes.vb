@@ -71,6 +71,7 @@ Partial Public Class DefIndexes
                 .DaCrcActivities.Fill(dataset)
                 .UI_DataFields.Fill(dataset)
             End With
+            dataset.EnforceConstraints = True
         Catch ex As Exception
             LogWrite(ex)
             ' Logged here, then rethrown so the caller still sees that the load failed.
