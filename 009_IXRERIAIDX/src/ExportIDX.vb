@@ -207,8 +207,9 @@ Public Class ExportIDX
 					End If
 				Catch ex As Exception
 					MsgBox(ex)
+					Exit Sub
 				End Try
-				If FilePath.EndsWith(".xlsx", StringComparison.OrdinalIgnoreCase) And Not IO.File.Exists(FilePath) And IO.File.Exists(FilePath.Substring(1, FilePath.Length - 1)) Then
+				If FilePath.EndsWith(".xlsx", StringComparison.OrdinalIgnoreCase) And Not IO.File.Exists(FilePath) And IO.File.Exists(FilePath.Substring(0, FilePath.Length - 1)) Then
                     Dim doc As New System.Xml.XmlDocument()
                     doc.Load(XmlPath)
 					Dim root As System.Xml.XmlNode = doc.DocumentElement
@@ -322,7 +323,7 @@ Public Class ExportIDX
                 ' vbDefaultButton2 makes Cancel the default, so pressing Enter does not overwrite
                 ' the file.
                 If MsgBox("Overwrite excisting " & Settings.FilePath & "?", _
-                    vbOKCancel + vbCritical + vbQuestion + vbDefaultButton2, "Overwrite?") _
+                    vbOKCancel + vbCritical + vbDefaultButton2, "Overwrite?") _
                     = vbCancel Then
                     MsgBox("Canceled Operation by user...")
                     Exit Sub
@@ -344,7 +345,12 @@ Public Class ExportIDX
             dbf.UpdateSheets = False
 
             RaiseEvent Status(Language.ModLang.TXT("Open Excel"))
-            dbf.OpenIdxWb(Settings.FilePath, xlVisible, CreateObj, Not ScriptMode)
+            Try
+                dbf.OpenIdxWb(Settings.FilePath, xlVisible, CreateObj, Not ScriptMode)
+            Catch
+                dbf.Dispose()
+                Throw
+            End Try
             Try
                 dbf.Cells("DataBase") = strBase
                 If CBool(Settings.IncludeObs) Then
