@@ -75,10 +75,10 @@ Public Class frmAccountEdit
 
                 ' These bindings make type, company and group follow the current DistinctAccounts
                 ' row.
-                ComboAccX.DataBindings.Add("SelectedValue", .DistinctAccounts, t.ID_AccXColumn.ColumnName)
-                ComboFirma.DataBindings.Add("SelectedValue", .DistinctAccounts, t.FirmaColumn.ColumnName)
+                ComboAccX.DataBindings.Add("SelectedValue", .DistinctAccounts, t.ID_AccXColumn.ColumnName, False, DataSourceUpdateMode.Never)
+                ComboFirma.DataBindings.Add("SelectedValue", .DistinctAccounts, t.FirmaColumn.ColumnName, False, DataSourceUpdateMode.Never)
 
-                ComboSG3.DataBindings.Add("SelectedValue", .DistinctAccounts, t.SumCode3Column.ColumnName)
+                ComboSG3.DataBindings.Add("SelectedValue", .DistinctAccounts, t.SumCode3Column.ColumnName, False, DataSourceUpdateMode.Never)
 
             End With
 
@@ -129,6 +129,7 @@ Public Class frmAccountEdit
 
     Private Sub AddUpdateAccount()
         Dim RowFilter As String = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.DefaultView.RowFilter
+        Dim addedRows As New System.Collections.ArrayList
         Try
             ' CByte throws for values outside 0 to 255, which ends in the catch with a Cancel
             ' result.
@@ -170,6 +171,7 @@ Public Class frmAccountEdit
                     ' One account row is created per observation name.
                     For i = 0 To Globals.dsIDXs.DsIndexes1.tblIDXObsName.DefaultView.Count - 1
                         drv = .AddNew
+                        addedRows.Add(drv)
 
                         drv.Item("ID_AccX") = ID_AccX
                         drv.Item("Firma") = Firma
@@ -222,6 +224,14 @@ Public Class frmAccountEdit
 
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            Dim added As DataRowView
+            For Each added In addedRows
+                If added.IsNew Then
+                    added.CancelEdit()
+                ElseIf added.Row.RowState = DataRowState.Added Then
+                    added.Row.Delete()
+                End If
+            Next
             Me.DialogResult = DialogResult.Cancel
         End Try
         'Viser ReturnVal ved at skifte OK til Cancel eller omvendt
@@ -248,8 +258,8 @@ Public Class frmAccountEdit
         Try
             ' Column names are taken from tblIDXAccounts, so VwAccounts must have AccCode and
             ' AccName columns of the same names. CStr of Nothing gives an empty string.
-            Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccCodeColumn.ColumnName & " = '" & CStr(ComboAccCode.SelectedValue).ToString & "' AND " & _
-            Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccNameColumn.ColumnName & " = '" & CStr(ComboAccName.SelectedValue).ToString & "'"
+            Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccCodeColumn.ColumnName & " = '" & CStr(ComboAccCode.SelectedValue).ToString.Replace("'", "''") & "' AND " & _
+            Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccNameColumn.ColumnName & " = '" & CStr(ComboAccName.SelectedValue).ToString.Replace("'", "''") & "'"
 
         Catch ex As Exception
 
@@ -297,8 +307,8 @@ Public Class frmAccountEdit
 
     Private Sub ComboAccName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAccName.SelectedIndexChanged
         Try
-            Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccCodeColumn.ColumnName & " = '" & CStr(ComboAccCode.SelectedValue).ToString & "' AND " & _
-    Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccNameColumn.ColumnName & " = '" & CStr(ComboAccName.SelectedValue).ToString & "'"
+            Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccCodeColumn.ColumnName & " = '" & CStr(ComboAccCode.SelectedValue).ToString.Replace("'", "''") & "' AND " & _
+    Globals.dsIDXs.DsIndexes1.tblIDXAccounts.AccNameColumn.ColumnName & " = '" & CStr(ComboAccName.SelectedValue).ToString.Replace("'", "''") & "'"
         Catch ex As Exception
 
         End Try
