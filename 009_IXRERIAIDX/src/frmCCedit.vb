@@ -61,7 +61,13 @@ Partial Public Class frmCCedit
     '=======================================================================
     Private Sub cboSG3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSG3.TextChanged
         ' Codes are kept upper case so they match the keys this form stores.
-        cboSG3.Text = cboSG3.Text.ToUpper()
+        Dim upperText As String = cboSG3.Text.ToUpper()
+        If cboSG3.Text <> upperText Then
+            Dim caretPos As Integer = cboSG3.SelectionStart
+            cboSG3.Text = upperText
+            cboSG3.SelectionStart = caretPos
+            Return
+        End If
         SG3Changed()
 
     End Sub
@@ -101,12 +107,11 @@ Partial Public Class frmCCedit
             Dim SG3R As dsIndexes.tblIDXSumGroup3Row = dsIDXs.DsIndexes1.tblIDXSumGroup3. _
                     FindByID_AccXSumCode3(selAccX, cboSG3.Text)
 
-            ' Find returns Nothing for a missing group, so reading its name throws and the empty
-            ' Catch stops here; names are filled in order 1, 2, 3, so a missing level-1 group
-            ' leaves levels 2 and 3 blank even when they exist.
-            txbSG1name.Text = SG1R.SumName1.ToString()
-            txbSG2name.Text = SG2R.SumName2.ToString()
-            txbSG3name.Text = SG3R.SumName3.ToString()
+            ' Find returns Nothing for a missing group, so each level's name is filled only when
+            ' its row exists; a missing level-1 group does not hide the names of levels 2 and 3.
+            If SG1R IsNot Nothing Then txbSG1name.Text = SG1R.SumName1.ToString()
+            If SG2R IsNot Nothing Then txbSG2name.Text = SG2R.SumName2.ToString()
+            If SG3R IsNot Nothing Then txbSG3name.Text = SG3R.SumName3.ToString()
 
         Catch ee As Exception
 
