@@ -117,11 +117,13 @@ Public Class frmEditImpExportIDXxml
                         ButtonReturn.Focus()
 
                         MsgLogBox.MsgBox(Msg, MsgBoxStyle.Exclamation)
+                        .EndInit()
                         Exit Sub
                     End If
                 Catch ex As Exception
 
                     MsgLogBox.MsgBox(ex, False)
+                    .EndInit()
                     Exit Sub
                 End Try
 
@@ -147,7 +149,7 @@ Public Class frmEditImpExportIDXxml
                     .DisplayMember = DsInd.tblIDXActX.ActXNameColumn.ColumnName
                 End With
 
-                AddHandler comboAccX.SelectedIndexChanged, AddressOf Editor_ValueChanging
+                AddHandler comboActX.SelectedIndexChanged, AddressOf Editor_ValueChanging
 
                 .Columns("ActX").CellEditor = comboActX
                 .Columns("ActX").CellViewer = comboActX
@@ -283,7 +285,7 @@ Public Class frmEditImpExportIDXxml
 
                     ' Limits the ObsName list to the chosen activity, e.g. ActX 7 gives "ID_ActX =
                     ' 7". An empty value gives an invalid filter, which throws and is reported.
-                    Me.DsInd.tblIDXObsName.DefaultView.RowFilter = "ID_ActX = " & DirectCast(sender, Cell).Value
+                    Me.DsInd.tblIDXObsName.DefaultView.RowFilter = "ID_ActX = " & e.NewValue
 
             End Select
         Catch ex As Exception
@@ -300,7 +302,7 @@ Public Class frmEditImpExportIDXxml
         Try
             Select Case DirectCast(sender, GridComboBox).ValueMember
                 Case "ID_ActX"
-                    Me.DsInd.tblIDXObsName.DefaultView.RowFilter = "ID_ActX = " & DirectCast(sender, Cell).Value
+                    Me.DsInd.tblIDXObsName.DefaultView.RowFilter = "ID_ActX = " & DirectCast(sender, GridComboBox).SelectedValue
             End Select
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
@@ -335,8 +337,9 @@ Public Class frmEditImpExportIDXxml
 
                     row(1) = DsInd.tblIDXAccX.DefaultView.Item(0).Item(0)
                     row(2) = DsInd.tblIDXActX.DefaultView.Item(0).Item(0)
-                    ' DefaultView honours the last ActX filter, so this is the first name visible
-                    ' under it.
+                    ' DefaultView is filtered to the chosen ActX, so this is the first name of
+                    ' that activity.
+                    DsInd.tblIDXObsName.DefaultView.RowFilter = "ID_ActX = " & row(2)
                     row(3) = DsInd.tblIDXObsName.DefaultView.Item(0).Item(1)
                     row(5) = True
                     row(6) = True
