@@ -23,10 +23,9 @@ Partial Public Class frmIndexes
                         ' left untouched.
                         For j = .SelectedRows.Count - 1 To 0 Step -1
                             R = .SelectedRows(j)
-                            ' A numeric current name on any selected row cancels the edit and
-                            ' stops the loop. Rows already passed to RenameAct are not rolled back
-                            ' here.
-                            If IsNumeric(R.Cells("ActXName").Value) Then
+                            ' A numeric new name cancels the edit and stops the loop. Rows already
+                            ' passed to RenameAct are not rolled back here.
+                            If IsNumeric(e.NewValue) Then
                                 Msg.MsgBox("this field name Cann't be numeric")
                                 e.Cancel = True
                                 Exit Sub
@@ -41,13 +40,16 @@ Partial Public Class frmIndexes
                         For j = .SelectedRows.Count - 1 To 0 Step -1
                             R = .SelectedRows(j)
                             R.BeginEdit()
-                            ' The ActX and name passed here are the first two ItemArray values of
-                            ' the row selected in ComboBoxActX. This throws if that combo has no
-                            ' selection, and the Catch then reports the exception.
-                            If dsIDXs.RenameObs(ComboBoxActX.SelectedItem.row.itemarray(0), ComboBoxActX.SelectedItem.row.itemarray(1), R.Cells("ObsName").Value, e.NewValue) Then
-                                Exit Sub
-                            End If
-                            R.EndEdit()
+                            Try
+                                ' The ActX and name passed here are the first two ItemArray values of
+                                ' the row selected in ComboBoxActX. This throws if that combo has no
+                                ' selection, and the Catch then reports the exception.
+                                If dsIDXs.RenameObs(ComboBoxActX.SelectedItem.row.itemarray(0), ComboBoxActX.SelectedItem.row.itemarray(1), R.Cells("ObsName").Value, e.NewValue) Then
+                                    Exit Sub
+                                End If
+                            Finally
+                                R.EndEdit()
+                            End Try
                         Next
                     End With
                 Case ActiveFrm.AccX
@@ -88,8 +90,9 @@ Partial Public Class frmIndexes
                     End If
             End Select
         Catch ex As Exception
-            ' Any exception is only shown. e.Cancel stays unset, so the grid keeps whatever
-            ' e.NewValue held at that point.
+            ' Any exception is shown and the edit is cancelled, so the grid keeps its previous
+            ' value.
+            e.Cancel = True
             Msg.MsgBox(ex)
         End Try
     End Sub
@@ -312,9 +315,8 @@ Partial Public Class frmIndexes
             ' per-cell condition.
             Dim cf As String = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX
             Dim cc As String = CurrentGrid.CurrentColumn.FieldName
-            ' Assigning the cell value to a String throws for a DBNull cell, and the Catch then
-            ' reports it before any filter is reset.
-            Dim cv As String = CurrentGrid.CurrentCell.Value
+            ' The cell value is read as text; an empty (DBNull) cell gives an empty string.
+            Dim cv As String = Convert.ToString(CurrentGrid.CurrentCell.Value)
             dvSG1s.RowFilter = cf
             dvSG2s.RowFilter = cf
             dvSG3s.RowFilter = cf
