@@ -356,6 +356,7 @@ Partial Public Class frmIndexes
             MsgLogBox.MsgBox(ex, False)
         Finally
             Me.Visible = True
+            frm.Dispose()
         End Try
     End Sub
 #End Region
