@@ -108,7 +108,7 @@ Partial Public Class frmIndexes
             ShowSelectUpdateForm(dv, Globals.dsIDXs.DsIndexes1.tblIDXAccounts.SumCode3Column.ColumnName, Globals.dsIDXs.DsIndexes1.tblIDXAccounts.SumCode3Column.ColumnName)
           Case Globals.dsIDXs.DsIndexes1.tblIDXAccounts.CCnameColumn.ColumnName
             dv = New DataView(Globals.dsIDXs.DsIndexes1.tblIDXObs)
-            dv.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & ComboBoxObs.SelectedValue.item(1) & "'"
+            dv.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & Replace(ComboBoxObs.SelectedValue.item(1) & "", "'", "''") & "'"
             ShowSelectUpdateForm(dv, Globals.dsIDXs.DsIndexes1.tblIDXAccounts.CCnameColumn.ColumnName, Globals.dsIDXs.DsIndexes1.tblIDXAccounts.CCnameColumn.ColumnName)
           Case Globals.dsIDXs.DsIndexes1.tblIDXAccounts.PLColumn.ColumnName
             dt = New DataTable("tblPL")
@@ -280,7 +280,7 @@ Partial Public Class frmIndexes
           Else
             GridCell.BackColor = Nothing
             ' Only an "Unassigned" description is removed, so other row errors stay visible.
-            If GridCell.ParentRow.ErrorDescription.Length > 0 AndAlso
+            If Len(GridCell.ParentRow.ErrorDescription) > 0 AndAlso
             GridCell.ParentRow.ErrorDescription = TXT("Unassigned") Then
               GridCell.ParentRow.ErrorDescription = Nothing
             End If
