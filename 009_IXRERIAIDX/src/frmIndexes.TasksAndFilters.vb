@@ -63,9 +63,9 @@ Partial Public Class frmIndexes
 
                 For intLoop = 0 To arrDelAccts.Count - 1
                     If intLoop < arrDelAccts.Count Then
-                        ' AccName has its quotes doubled, so a name such as Joe's is matched as
-                        ' 'Joe''s'. ID_AccX goes in unquoted as a number.
-                        .RowFilter = "ID_AccX =" & arrDelAccts(intLoop).getID_AccX & " AND Firma ='" & arrDelAccts(intLoop).getFirma & "'" & " AND AccCode ='" & arrDelAccts(intLoop).getAccNum & "'" & " AND AccName ='" & arrDelAccts(intLoop).getAccName.Replace("'", "''") & "'"
+                        ' Firma, AccCode and AccName have their quotes doubled, so a name such as
+                        ' Joe's is matched as 'Joe''s'. ID_AccX goes in unquoted as a number.
+                        .RowFilter = "ID_AccX =" & arrDelAccts(intLoop).getID_AccX & " AND Firma ='" & arrDelAccts(intLoop).getFirma.Replace("'", "''") & "'" & " AND AccCode ='" & arrDelAccts(intLoop).getAccNum.Replace("'", "''") & "'" & " AND AccName ='" & arrDelAccts(intLoop).getAccName.Replace("'", "''") & "'"
 
                         For Each tblIDXAccountRv In tblIDXAccount
                             tblIDXAccountRw = tblIDXAccountRv
@@ -76,7 +76,7 @@ Partial Public Class frmIndexes
                                     .BeginEdit()
                                     ' Assigning only on a difference keeps rows that already hold
                                     ' RetVal from firing the cascade.
-                                    If .Item(UpdatedColName) <> RetVal Then .Item(UpdatedColName) = RetVal   'Event cascades
+                                    If IsDBNull(.Item(UpdatedColName)) OrElse .Item(UpdatedColName) <> RetVal Then .Item(UpdatedColName) = RetVal   'Event cascades
 
                                     .EndEdit()
                                 End With
@@ -335,11 +335,11 @@ Partial Public Class frmIndexes
             dvSG3s.RowFilter = RowFilter
             If selStatus <= 0 Then
                 With Globals.dsIDXs.DsIndexes1.tblIDXAccounts
-                    RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                    RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                 End With
             Else
                 With Globals.dsIDXs.DsIndexes1.tblIDXAccounts
-                    RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & .StatusColumn.ColumnName & " = " & selStatus
+                    RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & .StatusColumn.ColumnName & " = " & selStatus
                 End With
             End If
             dvAccounts.RowFilter = RowFilter
@@ -351,20 +351,20 @@ Partial Public Class frmIndexes
 
             'Obs
             With Globals.dsIDXs.DsIndexes1.tblIDXObsName
-                RowFilter = .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                RowFilter = .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
             End With
             dvObs.RowFilter = RowFilter
 
             If selStatus <= 0 Then
                 With Globals.dsIDXs.DsIndexes1.tblIDXObsName
-                    RowFilter = .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                    RowFilter = .ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                 End With
             Else
                 With Globals.dsIDXs.DsIndexes1
                     ' The Status column name comes from tblIDXActivities, but the other names come
                     ' from tblIDXObsName, so the activities table must carry columns with those
                     ' names too.
-                    RowFilter = .tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & .tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus
+                    RowFilter = .tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & .tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & .tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus
                 End With
             End If
             dvActivities.RowFilter = RowFilter
@@ -389,6 +389,7 @@ Partial Public Class frmIndexes
         frm.ShowDialog()
         ' Re-sorting column 1 ascending puts a group added in the dialog into order.
         GridControlSG3s.Columns(1).SortDirection = Xceed.Grid.SortDirection.Ascending
+        frm.Dispose()
         frm = Nothing
     End Sub
 
@@ -545,10 +546,13 @@ Partial Public Class frmIndexes
                         ' The grid is writable only for this one assignment, and only a column
                         ' that is not read-only receives the combo text.
                         .ReadOnly = False
-                        If CType(.CurrentColumn, Xceed.Grid.GridElement).ReadOnly = False Then
-                            .CurrentCell.Value = ComboBoxEditCell1.Text
-                        End If
-                        .ReadOnly = True
+                        Try
+                            If CType(.CurrentColumn, Xceed.Grid.GridElement).ReadOnly = False Then
+                                .CurrentCell.Value = ComboBoxEditCell1.Text
+                            End If
+                        Finally
+                            .ReadOnly = True
+                        End Try
                     End With
 
                 Case Else
