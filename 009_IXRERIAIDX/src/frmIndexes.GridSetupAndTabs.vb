@@ -187,10 +187,10 @@ Partial Public Class frmIndexes
                         Col.VisibleIndex = 2
 
                 End Select
-                For Each rowCell As Cell In .DataRowTemplate.Cells
-                    AddHandler rowCell.ValueChanging, AddressOf cell_ValueChanging
+            Next
+            For Each rowCell As Cell In .DataRowTemplate.Cells
+                AddHandler rowCell.ValueChanging, AddressOf cell_ValueChanging
 
-                Next
             Next
 
             For Each col As Xceed.Grid.Column In .Columns
