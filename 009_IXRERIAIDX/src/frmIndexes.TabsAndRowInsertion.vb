@@ -483,6 +483,7 @@ Partial Public Class frmIndexes
         ' The account editor is modal, so this grid cannot be edited while the editor is open.
         Dim f As New frmAccountEdit
         f.ShowDialog()
+        f.Dispose()
         f = Nothing
     End Sub
 
