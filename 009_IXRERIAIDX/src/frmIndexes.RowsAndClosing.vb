@@ -79,11 +79,14 @@ Partial Public Class frmIndexes
                         NewRow("ActXName") = "New"
                         NewRow.EndEdit()
                     End With
+                    ' AddObs runs after the local ActX row exists but before the ObsNames and
+                    ' Obs rows, so a nonzero result adds neither of those locally.
+                    If Globals.dsIDXs.AddObs(MaxID, "New", "-1") <> 0 Then Exit Sub
                     With dvObsNames
                         NewRow = .AddNew
                         NewRow("ID_ActX") = MaxID
                         ' -1 is the placeholder observation name. It matches the "-1" passed to
-                        ' AddObs below.
+                        ' AddObs above.
                         NewRow("ObsName") = -1
                         NewRow.EndEdit()
                     End With
@@ -96,9 +99,6 @@ Partial Public Class frmIndexes
                         NewRow("CCname") = ""
                         NewRow("CCrank") = 0
                         NewRow.EndEdit()
-                        ' AddObs runs after the local ActX, ObsNames and Obs rows exist, so a
-                        ' nonzero result here leaves those local rows in place.
-                        If Globals.dsIDXs.AddObs(MaxID, "New", "-1") <> 0 Then Exit Sub
                         ComboBoxToolFilterState.SelectedItem = ComboBoxToolFilterState.Items(0)
                     End With
                 Case ActiveFrm.ObsNames
@@ -106,9 +106,14 @@ Partial Public Class frmIndexes
                     RowStateFilterChanged(DataViewRowState.CurrentRows)
                     ' The filter set here stays on dvObsNames after the add.
                     dvObsNames.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue
-                    ' The new ObsName is the count of names already in the group. For example,
-                    ' names 0, 1 and 2 give 3.
+                    ' The new ObsName is the count of names already in the group, raised above
+                    ' the highest numeric name so it stays unique. For example, names 0, 1 and 2
+                    ' give 3.
                     MaxID = dvObsNames.Count
+                    For k As Integer = 0 To dvObsNames.Count - 1
+                        Dim n As Integer
+                        If Integer.TryParse(dvObsNames(k)("ObsName").ToString, n) AndAlso n >= MaxID Then MaxID = n + 1
+                    Next
                     ' The database add runs before the local rows, so a nonzero result adds
                     ' nothing locally.
                     If Globals.dsIDXs.AddObs(ComboBoxActX.SelectedValue, ComboBoxActX.SelectedItem.row.itemarray(1), MaxID) <> 0 Then Exit Sub
@@ -199,36 +204,11 @@ Partial Public Class frmIndexes
                 str = "Be Carefull!!!  This wil Rows in Cascade Tables ?" & vbCrLf & CurrentGrid.SelectedRows.Count & " row(s)?"
 
             Case ActiveFrm.ActX
-                With CurrentGrid
-                    rowlist = .SelectedRows
-                    ' For ActX, ObsNames and AccX the database-side delete runs here, before the
-                    ' confirmation prompt, so pressing Cancel does not undo it. A nonzero result
-                    ' exits with no prompt and leaves the remaining selected rows untouched.
-                    For i = rowlist.Count - 1 To 0 Step -1
-                        rowi = rowlist(i)
-                        If Globals.dsIDXs.DeleteActObs(rowi.Cells("ID_ActX").Value, "") <> 0 Then Exit Sub
-                    Next
-                End With
                 str = "Be Carefull!!!  This wil Rows in Cascade Tables ?" & vbCrLf & CurrentGrid.SelectedRows.Count & " row(s)?"
             Case ActiveFrm.ObsNames
-                With CurrentGrid
-                    rowlist = .SelectedRows
-                    For i = rowlist.Count - 1 To 0 Step -1
-                        rowi = rowlist(i)
-                        If Globals.dsIDXs.DeleteActObs(rowi.Cells("ID_ActX").Value, rowi.Cells("ObsName").Value) <> 0 Then Exit Sub
-                    Next
-                End With
                 str = ModLang.TXT("Be Carefull!!! ", Nothing) & vbCrLf & "This wil Rows in Cascade Tables ?" & vbCrLf & vbCrLf & CurrentGrid.SelectedRows.Count & " " & ModLang.TXT("rows", Nothing) & "?"
 
             Case ActiveFrm.AccX
-                With CurrentGrid
-                    rowlist = .SelectedRows
-                    For i = rowlist.Count - 1 To 0 Step -1
-                        rowi = rowlist(i)
-                        If Globals.dsIDXs.DeleteAcc(rowi.Cells("ID_AccX").Value) <> 0 Then Exit Sub
-                    Next
-
-                End With
                 str = ModLang.TXT("Be Carefull!!! ", Nothing) & vbCrLf & "This wil Rows in Cascade Tables ?" & vbCrLf & vbCrLf & CurrentGrid.SelectedRows.Count & " " & ModLang.TXT("rows", Nothing) & "?"
 
             Case Else
@@ -272,6 +252,33 @@ Partial Public Class frmIndexes
                             .Table.Columns("Status").DefaultValue = 1
                             .EndInit()
                         End With
+                    Case ActiveFrm.ActX
+                        With CurrentGrid
+                            rowlist = .SelectedRows
+                            ' For ActX, ObsNames and AccX the database-side delete runs here,
+                            ' after the confirmation prompt. A nonzero result exits and leaves
+                            ' the remaining selected rows untouched.
+                            For i = rowlist.Count - 1 To 0 Step -1
+                                rowi = rowlist(i)
+                                If Globals.dsIDXs.DeleteActObs(rowi.Cells("ID_ActX").Value, "") <> 0 Then Exit Sub
+                            Next
+                        End With
+                    Case ActiveFrm.ObsNames
+                        With CurrentGrid
+                            rowlist = .SelectedRows
+                            For i = rowlist.Count - 1 To 0 Step -1
+                                rowi = rowlist(i)
+                                If Globals.dsIDXs.DeleteActObs(rowi.Cells("ID_ActX").Value, rowi.Cells("ObsName").Value) <> 0 Then Exit Sub
+                            Next
+                        End With
+                    Case ActiveFrm.AccX
+                        With CurrentGrid
+                            rowlist = .SelectedRows
+                            For i = rowlist.Count - 1 To 0 Step -1
+                                rowi = rowlist(i)
+                                If Globals.dsIDXs.DeleteAcc(rowi.Cells("ID_AccX").Value) <> 0 Then Exit Sub
+                            Next
+                        End With
                 End Select
 
                 Select Case FormActive
@@ -302,6 +309,7 @@ Partial Public Class frmIndexes
 
                                     Catch ex As Exception
                                         MsgLogBox.MsgBox(ex, False)
+                                        Continue For
                                     End Try
                                     ' The loop runs in reverse because a deleted row leaves the
                                     ' filtered view and shifts later indices down.
@@ -347,6 +355,8 @@ Partial Public Class frmIndexes
                             End With
                         Catch ex As Exception
                             MsgLogBox.MsgBox(ex, False)
+                            CurrentGrid.FixedHeaderRows(0).CanBeCurrent = False
+                            CurrentGrid.EndInit()
                         End Try
                     Case Else
 
