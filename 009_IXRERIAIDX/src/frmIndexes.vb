@@ -79,6 +79,6 @@ Partial Public Class frmIndexes
     ''' the whole section, and passing Nothing for sSetting removes the key. A sFileName without a
     ''' path is resolved against the Windows directory rather than the application folder.
     ''' </summary>
-    Public Declare Ansi Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal sSection As String, ByVal sKey As String, ByVal sSetting As String, ByVal sFileName As String) As Long
+    Public Declare Ansi Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal sSection As String, ByVal sKey As String, ByVal sSetting As String, ByVal sFileName As String) As Integer
 
 End Class
