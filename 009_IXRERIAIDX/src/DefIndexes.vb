@@ -283,13 +283,12 @@ Partial Public Class DefIndexes
                     Return 1
                 End If
             Else
-                ' Obs is placed inside quotes in the filter; a single quote in it makes the
-                ' expression invalid, and the Catch returns 2.
-                dvImport.RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Obs & "'"
-                dvCube.RowFilter = "Filter_Actx = " & ActX & " AND Filter_Obs ='" & Obs & "'"
+                ' Obs is placed inside quotes in the filter, its single quotes doubled.
+                dvImport.RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Replace(Obs, "'", "''") & "'"
+                dvCube.RowFilter = "Filter_Actx = " & ActX & " AND Filter_Obs ='" & Replace(Obs, "'", "''") & "'"
                 If dvImport.Count = 0 And dvCube.Count = 0 Then
                     With New DataView(DsIndexes1.tblDI_UIFields)
-                        .RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Obs & "'"
+                        .RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Replace(Obs, "'", "''") & "'"
                         .BeginInit()
                         For i = .Count - 1 To 0 Step -1
                             .Delete(i)
@@ -394,7 +393,7 @@ Partial Public Class DefIndexes
                 Dim j As Integer
                 For j = 0 To dvAccX.Count - 1
                     'Select account/Activity/Observation from UI_Fields
-                    .RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Obs & "' AND ID_AccX =" & dvAccX(j)("ID_AccX")
+                    .RowFilter = "ID_ActX = " & ActX & " AND ObsName ='" & Replace(Obs, "'", "''") & "' AND ID_AccX =" & dvAccX(j)("ID_AccX")
                     ' Duplicates are reported but still renamed.
                     If .Count > 1 Then
                         MsgBox(TXT("Duplicates Settings.") & vbCrLf & vbCrLf & TXT("Please check your UI_Fields Settings"))
@@ -509,7 +508,7 @@ Partial Public Class DefIndexes
                         End With
                     End If
                 End If
-                .RowFilter = "ID_ActX = " & Act & " AND ObsName ='" & OBS & "'"
+                .RowFilter = "ID_ActX = " & Act & " AND ObsName ='" & Replace(OBS, "'", "''") & "'"
                 ' If any row for this activity and observation exists, no rows are added, even for
                 ' accounts that lack one.
                 If .Count = 0 Then
@@ -617,7 +616,7 @@ Partial Public Class DefIndexes
                                 ' This filter names an observation, so only observation rows are
                                 ' rewritten here; the account's row with a NULL ObsName keeps its
                                 ' name.
-                                .RowFilter = "ID_ActX = " & dvActX(i)("ID_ActX") & " AND ObsName ='" & dvObsName(j)("ObsName") & "'" & " AND ID_AccX =" & AccX
+                                .RowFilter = "ID_ActX = " & dvActX(i)("ID_ActX") & " AND ObsName ='" & Replace(dvObsName(j)("ObsName") & "", "'", "''") & "'" & " AND ID_AccX =" & AccX
                                 Dim dr As DataRowView
                                 If .Count = 0 Then
                                     dr = .AddNew

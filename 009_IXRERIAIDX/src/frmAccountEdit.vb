@@ -104,11 +104,11 @@ Public Class frmAccountEdit
             ' the catch that only beeps and logs.
             Globals.dsIDXs.DsIndexes1.tblIDXAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.ID_AccXColumn.ColumnName & _
             " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.tblIDXAccounts.FirmaColumn.ColumnName & _
-            " = '" & ComboFirma.SelectedValue & "'"
+            " = '" & Replace(ComboFirma.SelectedValue & "", "'", "''") & "'"
 
             Globals.dsIDXs.DsIndexes1.DistinctAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.DistinctAccounts.ID_AccXColumn.ColumnName & _
             " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.DistinctAccounts.FirmaColumn.ColumnName & _
-            " = '" & ComboFirma.SelectedValue & "'"
+            " = '" & Replace(ComboFirma.SelectedValue & "", "'", "''") & "'"
 
         Catch ex As Exception
             Beep()
@@ -199,7 +199,7 @@ Public Class frmAccountEdit
 
                         Globals.dsIDXs.DsIndexes1.tblIDXObs.DefaultView.RowFilter = "ID_ActX =" & Globals.dsIDXs.DsIndexes1.tblIDXObsName.Item(i).Item("ID_ActX") & _
                         " AND " & "ObsName ='" & _
-                        Globals.dsIDXs.DsIndexes1.tblIDXObsName.Item(i).Item("ObsName") & "'"
+                        Replace(Globals.dsIDXs.DsIndexes1.tblIDXObsName.Item(i).Item("ObsName") & "", "'", "''") & "'"
 
                         ' The filter above must match at least one tblIDXObs row, since Item(0)
                         ' throws on an empty view. A null CCname is stored as an empty string.
@@ -276,8 +276,8 @@ Public Class frmAccountEdit
 
         Try
             If Not ComboAccX.SelectedValue Is Nothing AndAlso Not ComboFirma.SelectedValue Is Nothing Then
-                Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.ID_AccXColumn.ColumnName & " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.tblIDXAccounts.FirmaColumn.ColumnName & " = '" & ComboFirma.SelectedValue & "'"
-                Globals.dsIDXs.DsIndexes1.DistinctAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.DistinctAccounts.ID_AccXColumn.ColumnName & " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.DistinctAccounts.FirmaColumn.ColumnName & " = '" & ComboFirma.SelectedValue & "'"
+                Globals.dsIDXs.DsIndexes1.VwAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXAccounts.ID_AccXColumn.ColumnName & " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.tblIDXAccounts.FirmaColumn.ColumnName & " = '" & Replace(ComboFirma.SelectedValue & "", "'", "''") & "'"
+                Globals.dsIDXs.DsIndexes1.DistinctAccounts.DefaultView.RowFilter = Globals.dsIDXs.DsIndexes1.DistinctAccounts.ID_AccXColumn.ColumnName & " = " & ComboAccX.SelectedValue & " AND " & Globals.dsIDXs.DsIndexes1.DistinctAccounts.FirmaColumn.ColumnName & " = '" & Replace(ComboFirma.SelectedValue & "", "'", "''") & "'"
             End If
 
         Catch ex As Exception
@@ -299,7 +299,7 @@ Public Class frmAccountEdit
             Dim row As Xceed.Grid.CellRow = CType(GridControl1.CurrentRow, Xceed.Grid.CellRow)
             Globals.dsIDXs.DsIndexes1.tblIDXObs.DefaultView.RowFilter = "ID_ActX =" & row.Cells("ID_ActX").Value & _
                     " AND " & "ObsName ='" & _
-                    row.Cells("ObsName").Value & "'"
+                    Replace(row.Cells("ObsName").Value & "", "'", "''") & "'"
         Catch ex As Exception
 
         End Try

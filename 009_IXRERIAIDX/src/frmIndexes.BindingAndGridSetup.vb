@@ -295,7 +295,7 @@ Partial Public Class frmIndexes
                 ' selObs sits inside single quotes, so it must not contain a quote itself.
                 ' With selActX "7" and selObs "A" the filter reads: <ActX column> = 7 AND
                 ' <ObsName column> = 'A'.
-                dvActivities.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXActivities.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & Globals.dsIDXs.DsIndexes1.tblIDXActivities.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                dvActivities.RowFilter = Globals.dsIDXs.DsIndexes1.tblIDXActivities.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & Globals.dsIDXs.DsIndexes1.tblIDXActivities.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try

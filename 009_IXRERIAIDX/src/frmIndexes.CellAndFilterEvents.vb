@@ -166,12 +166,12 @@ Partial Public Class frmIndexes
                     If selStatus <= 0 Then
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                              cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     Else
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                              cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     End If
@@ -181,14 +181,14 @@ Partial Public Class frmIndexes
                     ' tblIDXActivities. RowFilter resolves names only against the view's own
                     ' table, so dvActivities needs columns with these names.
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                                     cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     End If
@@ -198,15 +198,15 @@ Partial Public Class frmIndexes
                     ' observation grid gets its own filter.
                     dvObsNames.RowFilter = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     dvObs.RowFilter = cfObsName
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                                     cc & " LIKE '" & Replace(txtFilter.Text, "'", "''") & "*'"
                     End If
@@ -250,26 +250,26 @@ Partial Public Class frmIndexes
                     If selStatus <= 0 Then
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                              cc & " = '" & cv & "'"
                     Else
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                              cc & " = '" & cv & "'"
                     End If
                     dvAccounts.RowFilter = cf
                 Case ActiveFrm.Activities
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     cc & " = '" & cv & "'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                                     cc & " = '" & cv & "'"
                     End If
@@ -277,15 +277,15 @@ Partial Public Class frmIndexes
                 Case ActiveFrm.Obs
                     dvObsNames.RowFilter = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     dvObs.RowFilter = cfObsName
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     cc & " = '" & cv & "'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus & " AND " & _
                                     cc & " = '" & cv & "'"
                     End If
@@ -325,37 +325,37 @@ Partial Public Class frmIndexes
                     If selStatus <= 0 Then
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     Else
                         cf = dsIDXs.DsIndexes1.tblIDXAccX.ID_AccXColumn.ColumnName & " = " & selAccX & " AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                             dsIDXs.DsIndexes1.tblIDXAccounts.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                              dsIDXs.DsIndexes1.tblIDXAccounts.StatusColumn.ColumnName & " = " & selStatus
                     End If
                     dvAccounts.RowFilter = cf
                 Case ActiveFrm.Activities
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus
                     End If
                     dvActivities.RowFilter = cfObsName
                 Case ActiveFrm.Obs
                     dvObsNames.RowFilter = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX
                     Dim cfObsName As String = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                              dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     dvObs.RowFilter = cfObsName
                     If selStatus <= 0 Then
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "'"
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "'"
                     Else
                         cfObsName = dsIDXs.DsIndexes1.tblIDXObsName.ID_ActXColumn.ColumnName & " = " & selActX & " AND " & _
-                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs & "' AND " & _
+                                    dsIDXs.DsIndexes1.tblIDXObsName.ObsNameColumn.ColumnName & " = '" & selObs.Replace("'", "''") & "' AND " & _
                                     dsIDXs.DsIndexes1.tblIDXActivities.StatusColumn.ColumnName & " = " & selStatus
                     End If
                     dvObs.RowFilter = cfObsName

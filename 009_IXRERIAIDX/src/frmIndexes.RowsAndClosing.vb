@@ -136,7 +136,7 @@ Partial Public Class frmIndexes
                 Case ActiveFrm.Obs
                     ComboBoxShowAll.DoClick()
                     RowStateFilterChanged(DataViewRowState.CurrentRows)
-                    dvObs.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & ComboBoxObs.SelectedValue.item(1) & "'"
+                    dvObs.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & Replace(ComboBoxObs.SelectedValue.item(1) & "", "'", "''") & "'"
                     dvObs.Sort = "Id_ActX,CCrank"
                     ' The next rank is the last rank plus one within the filtered observation. For
                     ' example, ranks 0, 1 and 2 give 3, and no rows give 0. CCname gets the same
@@ -155,7 +155,7 @@ Partial Public Class frmIndexes
                     ComboBoxShowAll.DoClick()
                     RowStateFilterChanged(DataViewRowState.CurrentRows)
                     ComboBoxEditCell1.SelectedIndex = 0
-                    dvActivities.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & ComboBoxObs.SelectedValue.item(1) & "'"
+                    dvActivities.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & Replace(ComboBoxObs.SelectedValue.item(1) & "", "'", "''") & "'"
                     ' ActCode and ActName both start as the count of activities already in this
                     ' group and observation.
                     MaxID = dvActivities.Count
@@ -382,7 +382,7 @@ Partial Public Class frmIndexes
                     Case ActiveFrm.Obs
                         ComboBoxShowAll.DoClick()
                         RowStateFilterChanged(DataViewRowState.CurrentRows)
-                        dvObs.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & ComboBoxObs.SelectedValue.item(1) & "'"
+                        dvObs.RowFilter = "ID_ActX =" & ComboBoxActX.SelectedValue & " AND ObsName ='" & Replace(ComboBoxObs.SelectedValue.item(1) & "", "'", "''") & "'"
                         ' CCrank is renumbered 0 to n-1 in the view's current sort order, closing
                         ' gaps left by the delete. For example, 0, 2, 3 becomes 0, 1, 2.
                         For i = 0 To dvObs.Count - 1
