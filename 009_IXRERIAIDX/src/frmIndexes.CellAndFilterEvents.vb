@@ -56,7 +56,7 @@ Partial Public Class frmIndexes
                     With CurrentGrid
                         For j = .SelectedRows.Count - 1 To 0 Step -1
                             R = .SelectedRows(j)
-                            If IsNumeric(R.Cells("AccXName").Value) Then
+                            If IsNumeric(e.NewValue) Then
                                 Msg.MsgBox("this field name Cann't be numeric")
                                 e.Cancel = True
                                 Exit Sub
