@@ -353,9 +353,10 @@ Partial Public Class frmIndexes
         RetVal = frm.ReturnMe
       Case Else
         ' Cancel or close leaves every row unchanged.
-        frm = Nothing : Exit Sub
+        frm.Dispose() : frm = Nothing : Exit Sub
     End Select
 
+    frm.Dispose()
     frm = Nothing
     'Update the  updatedRowrecord 
     Select Case UpdatedColName

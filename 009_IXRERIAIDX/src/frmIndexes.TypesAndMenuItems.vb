@@ -511,6 +511,7 @@ Partial Public Class frmIndexes
             ' The report uses whichever grid CurrentGrid refers to when Print is clicked.
             frm = New GenerateReportForm(CurrentGrid)
             frm.ShowDialog()
+            frm.Dispose()
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         End Try
@@ -575,5 +576,6 @@ Partial Public Class frmIndexes
     Private Sub MenuItemIni_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles MenuItemIni.Click
         Dim frm As New IXRERIA.xlTIKaddin12.frmOptions
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
