@@ -201,4 +201,17 @@ Public Class IndexesTests
             Assert.False(ds.HasChanges)
         End Using
     End Sub
+
+    ''' <summary>A new code under a stored level-2 group whose level-1 group is missing keeps the level-2 group's name.</summary>
+    <Fact>
+    Public Sub AddSummaryGroupKeepsTheNameOfAStoredLevelTwoGroupWhoseLevelOneGroupIsMissing()
+        Using f As New frmIndexes
+            Dim ds As dsIndexes = Seed()
+            ds.tblIDXSumGroup2.AddtblIDXSumGroup2Row(0, "20", "Costs", Nothing)
+            ds.AcceptChanges()
+            AddSummaryGroup(f, "201")
+            Assert.Equal("Costs", ds.tblIDXSumGroup2.FindByID_AccXSumCode2(0, "20").SumName2)
+            Assert.Equal("20", ds.tblIDXSumGroup3.FindByID_AccXSumCode3(0, "201").SumCode2)
+        End Using
+    End Sub
 End Class
