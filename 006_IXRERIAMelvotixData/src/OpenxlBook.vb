@@ -258,11 +258,9 @@ Module OpenxlBook
                         ' Process names are compared in lower case, e.g. "EXCEL" becomes "excel"
                         ' and matches EndsWith.
                         Dim proc As Object = System.Diagnostics.Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower().EndsWith("excel")).ToList()
-                        Dim username As Object = New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity.Name
                         For i As UInteger = 0 To proc.Count - 1
                             Try
-                                Dim PrUserName As Object = proc(i).StartInfo.EnvironmentVariables("USERNAME")
-                                If username.EndsWith(PrUserName) OrElse PrUserName.EndsWith(username) Then
+                                If proc(i).SessionId = System.Diagnostics.Process.GetCurrentProcess().SessionId Then
 
 
                                     ' /f forces termination; Shell waits for taskkill so the
