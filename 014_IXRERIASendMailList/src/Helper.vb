@@ -45,13 +45,10 @@ Public Module Helper
         Try
             Dim listProc = Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower().EndsWith("excel")).ToList()
 
-            Dim user As String = New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity.Name
-
             For i As Integer = 0 To listProc.Count - 1
                 Try
 
-                    Dim userProc As String = listProc(i).StartInfo.EnvironmentVariables.Item("USERNAME")
-                    If user.EndsWith(userProc) OrElse userProc.EndsWith(user) Then
+                    If listProc(i).SessionId = Process.GetCurrentProcess().SessionId Then
                         ' Passing True makes Shell wait for taskkill to finish before the next
                         ' process is handled.
                         Shell("taskkill /f /pid " & listProc(i).Id, AppWinStyle.Hide, True)
