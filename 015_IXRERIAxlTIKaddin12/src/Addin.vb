@@ -285,11 +285,9 @@ Public Class Addin
             Try
                 ' Names are lower-cased first, so the match ignores case.
                 Dim xprocess = Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower.EndsWith("excel")).ToList
-                Dim Usr = New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity.Name
                 For i As UInteger = 0 To xprocess.Count - 1
                     Try
-                        Dim USRProc = xprocess(i).StartInfo.EnvironmentVariables("USERNAME")
-                        If Usr.EndsWith(USRProc) OrElse USRProc.EndsWith(Usr) Then
+                        If xprocess(i).SessionId = Process.GetCurrentProcess().SessionId Then
                             ' The kill is forced and hidden, and Shell waits for taskkill to
                             ' finish. A failure on one process is written to debug output and the
                             ' loop goes on.

@@ -154,14 +154,11 @@ Public Class ClRunTik
             Dim AllProcessesExcell As Object = (From p As Process In Process.GetProcesses
                                      Where (p.ProcessName.ToLower.StartsWith("microsoft excel")) OrElse (p.ProcessName.ToLower.EndsWith("excel"))).ToList
 
-            Dim appCurrentUser As Object = New Security.Principal.WindowsPrincipal(Security.Principal.WindowsIdentity.GetCurrent).Identity.Name
-
             ' With no matching processes, Count - 1 is -1, which cannot convert to UInteger. The
             ' outer Catch absorbs this, and nothing is killed.
             For i As UInteger = 0 To AllProcessesExcell.Count - 1
                 Try
-                    Dim ProcessUser As Object = AllProcessesExcell(i).StartInfo.EnvironmentVariables("USERNAME")
-                    If appCurrentUser.EndsWith(ProcessUser) OrElse ProcessUser.EndsWith(appCurrentUser) Then
+                    If AllProcessesExcell(i).SessionId = Process.GetCurrentProcess().SessionId Then
 
                         Shell("taskkill /f /pid " & AllProcessesExcell(i).Id, vbHide, True)
                     End If

@@ -1567,13 +1567,11 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                     ' This matches names that begin with "microsoft excel" or end in "excel",
                     ' ignoring case, so the host Excel's own process is among them.
                     Dim xlProcesses As Object = Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower().EndsWith("excel")).ToList()
-                    Dim userName As Object = New WindowsPrincipal(WindowsIdentity.GetCurrent()).Identity.Name
                     ' With no match, Count - 1 is -1 and CUInt raises, and the outer Catch
                     ' ends the method.
                     For idx As UInteger = 0 To CUInt(xlProcesses.Count - 1)
                         Try
-                            Dim procUser As Object = xlProcesses(idx).StartInfo.EnvironmentVariables("USERNAME")
-                            If userName.EndsWith(procUser) OrElse procUser.EndsWith(userName) Then
+                            If xlProcesses(idx).SessionId = Process.GetCurrentProcess().SessionId Then
                                 ' Wait is True, so each taskkill finishes before the next
                                 ' process is tried.
                                 Shell("taskkill /f /pid " & xlProcesses(idx).Id, AppWinStyle.Hide, True)
