@@ -463,14 +463,11 @@ Public Class FormPatchXls2Xlsx
                                                                        OrElse
                                                                        p.ProcessName.ToLower().EndsWith("excel")
                                                                    ).ToList()
-            Dim currentUser As String = New System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity.Name
-
             ' With no matching processes, Count - 1 is -1. That value cannot convert to UInteger,
             ' so the loop never runs and the exception goes to the outer Catch.
             For i As UInteger = 0 To excelProcesses.Count - 1
                 Try
-                    Dim UserName As String = excelProcesses(i).StartInfo.EnvironmentVariables("USERNAME")
-                    If currentUser.EndsWith(UserName) OrElse UserName.EndsWith(currentUser) Then
+                    If excelProcesses(i).SessionId = Process.GetCurrentProcess().SessionId Then
                         ' taskkill /f ends the process without letting Excel save. Wait = True
                         ' blocks until taskkill finishes.
                         Shell("taskkill /f /pid " & excelProcesses(i).Id, AppWinStyle.Hide, True)
