@@ -176,23 +176,18 @@ namespace IXRERIA.ExcelManager
 
         private void KillExcel()
         {
-            string myusername;
             var msgboxResult = Interaction.MsgBox("Force Abort\\Terminate all Excel processes?" + "\r\n\r\n" + "Forced Abort\\Terminate all Excel processes can cause serious errors caused by unaccomplished and terminated processes" + "\r\n\r\n" + "It is recommended to have a current backup of all open Excel files before forcing their closure", MsgBoxStyle.OkCancel | MsgBoxStyle.Critical | MsgBoxStyle.Question | MsgBoxStyle.DefaultButton2);
             if (msgboxResult == MsgBoxResult.Ok)
             {
                 try
                 {
                     var myprocesslist = Process.GetProcesses().Where(p => p.ProcessName.ToLower().StartsWith("microsoft excel") || p.ProcessName.ToLower().EndsWith("excel")).ToList();
-                    var myusein = new System.Security.Principal.WindowsPrincipal(System.Security.Principal.WindowsIdentity.GetCurrent()).Identity;
-
-                    myusername = myusein.Name;
                     var loopTo = checked((uint)(myprocesslist.Count - 1));
                     for (uint i = 0U; i <= loopTo; i++)
                     {
                         try
                         {
-                            var procuser = myprocesslist[Convert.ToInt32(i)].StartInfo.EnvironmentVariables["USERNAME"];
-                            if (myusername.EndsWith(procuser) || procuser.EndsWith(myusername))
+                            if (myprocesslist[Convert.ToInt32(i)].SessionId == Process.GetCurrentProcess().SessionId)
                                 Interaction.Shell("taskkill /f /pid " + myprocesslist[Convert.ToInt32(i)].Id, AppWinStyle.Hide, true, -1);
                         }
                         catch (Exception ex)
