@@ -737,7 +737,6 @@ Public Class OpenExcel
                 myExcel.Quit()
                 If Not IsNothing(mySheet) Then
                     Try
-                        mySheet = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(mySheet)
                         mySheet = Nothing
                     Catch ex As Exception
@@ -746,7 +745,6 @@ Public Class OpenExcel
 
                 If Not IsNothing(myWorkBook) Then
                     Try
-                        myWorkBook = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(myWorkBook)
                         myWorkBook = Nothing
                     Catch ex As Exception
@@ -755,7 +753,6 @@ Public Class OpenExcel
 
                 If Not IsNothing(myExcel) Then
                     Try
-                        myExcel = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(myExcel)
                         myExcel = Nothing
                     Catch ex As Exception
@@ -816,7 +813,6 @@ Public Class OpenExcel
                 myExcel.Quit()
                 If Not IsNothing(mySheet) Then
                     Try
-                        mySheet = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(mySheet)
                         mySheet = Nothing
                     Catch ex As Exception
@@ -825,7 +821,6 @@ Public Class OpenExcel
 
                 If Not IsNothing(myWorkBook) Then
                     Try
-                        myWorkBook = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(myWorkBook)
                         myWorkBook = Nothing
                     Catch ex As Exception
@@ -834,7 +829,6 @@ Public Class OpenExcel
 
                 If Not IsNothing(myExcel) Then
                     Try
-                        myExcel = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(myExcel)
                         myExcel = Nothing
                     Catch ex As Exception
@@ -904,7 +898,6 @@ Public Class OpenExcel
                 Next
                 Try
                     If Not modelSheet Is Nothing Then
-                        modelSheet = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(modelSheet)
                     End If
                 Catch ex As Exception
@@ -913,7 +906,6 @@ Public Class OpenExcel
                 modelSheet = Nothing
                 Try
                     If Not MainSheet Is Nothing Then
-                        MainSheet = Nothing
                         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(MainSheet)
                     End If
                 Catch ex As Exception
