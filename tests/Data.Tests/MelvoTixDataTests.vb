@@ -19,7 +19,8 @@ Public Class MelvoTixDataTests
 
     ''' <summary>
     ''' The "Show Tables" editor's write-back: the table chosen from the list and shown, a row changed, one deleted and
-    ''' one added in the grid, then Update: the command builder's UPDATE, DELETE and INSERT change the table.
+    ''' one added in the grid, then Update: the command builder's UPDATE, DELETE and INSERT change the table. The table is
+    ''' viewed twice and shows each row once.
     ''' </summary>
     <Fact>
     Public Sub GridSavesTheChangedDeletedAndAddedRowsOfTheShownTable()
@@ -29,7 +30,9 @@ Public Class MelvoTixDataTests
             Dim tables = Find(Of ComboBox)(f, "cmbDatabases")
             tables.SelectedIndex = tables.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r("name")) = "tblIDXActX")
             Click(f, "ViewDb_Click")
+            Click(f, "ViewDb_Click")
             Dim grid = Find(Of Xceed.Grid.GridControl)(f, "GridControl1")
+            Assert.Equal(2, grid.DataRows.Count)
             grid.DataRows(0).Cells("ActXName").Value = "Retail"
             grid.DataRows(1).Delete()
             Dim added = grid.DataRows.AddNew()
@@ -39,19 +42,6 @@ Public Class MelvoTixDataTests
             Click(f, "cmdUpdate_Click")
         End Using
         Assert.Equal({"1 Retail", "3 Services"}, Rows("SELECT ID_ActX, ActXName FROM tblIDXActX ORDER BY ID_ActX").Select(Function(r) r(0).ToString & " " & CStr(r(1))))
-    End Sub
-
-    <Fact>
-    Public Sub GridShowsATableViewedTwiceWithEachRowOnce()
-        Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Sales"}, {2, "Admin"})
-        Using f As New frmGrid
-            f.Show()
-            Dim tables = Find(Of ComboBox)(f, "cmbDatabases")
-            tables.SelectedIndex = tables.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r("name")) = "tblIDXActX")
-            Click(f, "ViewDb_Click")
-            Click(f, "ViewDb_Click")
-            Assert.Equal(2, Find(Of Xceed.Grid.GridControl)(f, "GridControl1").DataRows.Count)
-        End Using
     End Sub
 
     ''' <summary>003's Entities menu: frmSettings on a lookup table, a new row, Save, "Commit Changes?" answered.</summary>
