@@ -443,7 +443,7 @@ Namespace Xceed.SmartUI.Controls.ToolBar
         End Sub
 
         Friend Function CreateStripItem() As ToolStripItem
-            m_combo = New ToolStripComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = Width, .Tag = Me}
+            m_combo = New StripComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = Width, .Tag = Me}
             FillCombo()
             AddHandler m_combo.SelectedIndexChanged, Sub()
                                                          Dim i As Integer = m_combo.SelectedIndex
@@ -467,6 +467,15 @@ Namespace Xceed.SmartUI.Controls.ToolBar
                                            End Sub
             Return m_combo
         End Function
+
+        ''' <summary>Mono's ToolStripControlHost disposes its combo box from the finalizer too, laying out a form whose
+        ''' display may be gone (at the end of a test run); as on .NET, only Dispose disposes it.</summary>
+        Private Class StripComboBox
+            Inherits ToolStripComboBox
+            Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+                If disposing Then MyBase.Dispose(disposing)
+            End Sub
+        End Class
     End Class
 
     ''' <summary>A toolbar, shown as a ToolStrip.</summary>
