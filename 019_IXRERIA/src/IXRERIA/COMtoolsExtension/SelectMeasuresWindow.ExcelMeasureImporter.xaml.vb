@@ -21,6 +21,7 @@ Partial Public Class SelectMeasuresWindow
                 newMeasure.Table = CStr(SourceObject.AssociatedTable.Name)
                 Context.MeasureItems.Add(newMeasure)
             Catch ex As Exception
+                MsgLogBox.LogWrite(ex)
             End Try
         End Sub
     End Class
