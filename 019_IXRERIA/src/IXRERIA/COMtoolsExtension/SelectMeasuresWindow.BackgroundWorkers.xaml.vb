@@ -154,14 +154,15 @@ Partial Public Class SelectMeasuresWindow
     End Sub
 
     ''' <summary>
-    ''' Exceptions are logged here and not rethrown. RunWorkerCompleted then sees neither an error
-    ''' nor a cancellation, so the completion message still appears.
+    ''' Exceptions are logged here and not rethrown. The run is then marked as cancelled, so
+    ''' RunWorkerCompleted shows no completion message.
     ''' </summary>
     Private Sub TargetBackgroundWorker_DoWork(sender As Object, e As ComponentModel.DoWorkEventArgs) Handles TargetBackgroundWorker.DoWork
         Try
             LoadTargetData(e.Argument.ToString)
         Catch ex As Exception
             Msg.MsgLogBox.LogWrite(ex)
+            e.Cancel = True
         Finally
             Dispatcher.Invoke(Sub() Activate())
         End Try
@@ -264,7 +265,7 @@ Partial Public Class SelectMeasuresWindow
                 GC.Collect()
             Catch
             End Try
-            Activate()
+            Dispatcher.Invoke(Sub() Activate())
         End Try
     End Sub
 #End Region
@@ -365,7 +366,7 @@ Partial Public Class SelectMeasuresWindow
                 FillTables(XLx, TargetTables, TargetMeasures)
             End If
         Catch ex As Exception
-            Msg.MsgLogBox.LogWrite(ex)
+            Throw
         Finally
             Try
                 If Not IsNothing(XLx) Then
