@@ -217,8 +217,8 @@ Partial Public Class SelectMeasuresWindow
                         ' If any step here fails, the sheet and measure lists stay empty.
                         myForm.SelectedSheet = newWs.Name
 
-                    Catch
-
+                    Catch ex As Exception
+                        LogWrite(ex)
                     End Try
 
                 Else
@@ -302,7 +302,7 @@ Partial Public Class SelectMeasuresWindow
 
             If Not isSheetOk Then
 
-                sourceWS.Range("A:I").Cells.Clear()
+                sourceWS.Range("A1:I1").Cells.Clear()
                 sourceWS.Range("A:I").Cells.VerticalAlignment = Microsoft.Office.Interop.Excel.XlVAlign.xlVAlignTop
 
                 sourceWS.Range(wbSource.Worksheets(SelectedSheet).Cells(1, 1), wbSource.Worksheets(SelectedSheet).Cells(1, New String() {"Name", "Description", "Formula", "Format Name", "Format Decimal Places", "Format Thousand Separator", "Format Symbol", "Format String", "Sort Index"}.Count)).Value2 = New String() {"Name", "Description", "Formula", "Format Name", "Format Decimal Places", "Format Thousand Separator", "Format Symbol", "Format String", "Sort Index"}
