@@ -47,10 +47,10 @@ Partial Public Class SelectMeasuresWindow
 
                     ' A selected measure never swaps with another selected one, so a block already
                     ' at the edge stays in place rather than reshuffling.
-                    If tin >= 0 AndAlso Not lst(tin).IsChoosen Then
+                    If tin >= 0 AndAlso tin < lst.Count AndAlso Not lst(tin).IsChoosen Then
                         ' Before the move, tin still holds the neighbour and ind the selected
                         ' measure.
-                        If lst(tin).Status = MeasureActions.Unchanged Then lst(ind).Status = MeasureActions.Moved
+                        If lst(tin).Status = MeasureActions.Unchanged Then lst(tin).Status = MeasureActions.Moved
                         lst.Move(ind, tin)
                         ' After Move, index tin holds the selected measure; an Added status is
                         ' kept so new measures are not reported as moved.
@@ -394,6 +394,10 @@ Partial Public Class SelectMeasuresWindow
     Private Sub DeleteSheet()
         Dim DisplayAlerts As Boolean = False, Visible As Boolean = True
         Try
+            If Not IsNothing(XLApp) Then
+                DisplayAlerts = XLApp.DisplayAlerts
+                Visible = XLApp.Visible
+            End If
             If MessageBox.Show(LANG.Language.ModLang.TXT("Are you sure delete the sheet") & " - " & SelectedSheet, LANG.Language.ModLang.TXT("Please confirm"), MessageBoxButton.YesNo, MessageBoxImage.Warning, MessageBoxResult.No, options:=MsgOptions) = MessageBoxResult.Yes Then
                 Dim wb = GetSourceExcel(False)
                 DisplayAlerts = XLApp.DisplayAlerts
@@ -426,7 +430,7 @@ Partial Public Class SelectMeasuresWindow
         Finally
             If Not IsNothing(XLApp) Then
                 XLApp.DisplayAlerts = DisplayAlerts
-                ' Visible is never read from Excel here, so Excel always ends up visible.
+                ' Visible is read from Excel before the prompt, so Excel is left as it was.
                 XLApp.Visible = Visible
             End If
         End Try
