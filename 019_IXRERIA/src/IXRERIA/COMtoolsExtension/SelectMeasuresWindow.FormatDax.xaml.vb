@@ -203,7 +203,7 @@ Partial Public Class SelectMeasuresWindow
                                             run_color = ColorTranslator.FromHtml(styleColor)
                                         End If
 
-                                        cell(iii, l).Font.Color = ColorTranslator.ToOle(run_color)
+                                        cell.Characters(iii, l).Font.Color = ColorTranslator.ToOle(run_color)
                                         iii = iii + l
                                     Catch
                                     End Try
@@ -367,7 +367,7 @@ Partial Public Class SelectMeasuresWindow
                     isVisible = wbSource.Windows(1).Visible
                 End If
                 Try
-                    If Not isReadOnly AndAlso CBool(opBook.ReadOnly) Then
+                    If Not isReadOnly AndAlso CBool(wbSource.ReadOnly) Then
                         wbSource.ChangeFileAccess(XlFileAccess.xlReadWrite)
                     End If
                     wbSource.Windows(1).Visible = isVisible
