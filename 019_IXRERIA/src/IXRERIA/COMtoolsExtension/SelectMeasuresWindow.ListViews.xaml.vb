@@ -71,7 +71,7 @@ Partial Public Class SelectMeasuresWindow
       End If
       ' When the file does not exist or could not be opened, targetWb is Nothing. This line then
       ' throws, the error is logged, and the caller receives Nothing.
-      targetWb.Windows(1).WindowState = CType(1, XlWindowState)
+      targetWb.Windows(1).WindowState = XlWindowState.xlNormal
     Catch ex As Exception
       MsgLogBox.LogWrite(ex)
     Finally
@@ -285,6 +285,7 @@ Partial Public Class SelectMeasuresWindow
   End Sub
 
   Private Sub LstSource_Drop(sender As Object, ByVal e As System.Windows.DragEventArgs) Handles lstSource.Drop
+    If e.Data.GetData("MeasuresData") Is SourceMeasures Then Return
     DoCopy2List()
   End Sub
 
@@ -299,7 +300,7 @@ Partial Public Class SelectMeasuresWindow
 
     ' A click on an already selected item is marked handled so the selection is not reset before a
     ' drag starts.
-    If VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement)).GetType = GetType(ListBoxItem) Then
+    If TypeOf VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement)) Is ListBoxItem Then
       Dim comboBoxItem As ListBoxItem = VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement))
       If comboBoxItem.IsSelected Then
         e.Handled = True
@@ -340,7 +341,7 @@ Partial Public Class SelectMeasuresWindow
   Private Sub LstTarget_PreviewMouseLeftButtonDown(sender As Object, e As MouseButtonEventArgs)
     startPoint = e.GetPosition(Nothing)
 
-    If VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement)).GetType = GetType(ListBoxItem) Then
+    If TypeOf VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement)) Is ListBoxItem Then
       Dim comboBoxItem As ListBoxItem = VisualTreeHelper.GetParent(CType(e.OriginalSource, UIElement))
       If comboBoxItem.IsSelected Then
         e.Handled = True
