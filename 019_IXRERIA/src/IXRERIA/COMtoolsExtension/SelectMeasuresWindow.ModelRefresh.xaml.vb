@@ -19,10 +19,11 @@ Partial Public Class SelectMeasuresWindow
         Dim _Visible As Boolean
         Dim addedWb As Boolean
         Dim status As Boolean?
+        Dim _Captured As Boolean
+        ' Re-entrancy guard: a call made while another is running returns at once. The flag is
+        ' cleared in Finally, so an exception cannot leave it set.
+        If IsChangingRefreshBehavior Then Exit Sub
         Try
-            ' Re-entrancy guard: a call made while another is running returns at once. The flag is
-            ' cleared in Finally, so an exception cannot leave it set.
-            If IsChangingRefreshBehavior Then Exit Sub
             IsChangingRefreshBehavior = True
             ' With no explicit status, the stored RefreshStatus is applied. If it has no value,
             ' .Value throws, and the error is only logged.
@@ -53,6 +54,7 @@ Partial Public Class SelectMeasuresWindow
                 ' changed, so Finally can restore them.
                 _DisplayAlerts = XLApp.DisplayAlerts
                 _Visible = XLApp.Visible
+                _Captured = True
                 XLApp.DisplayAlerts = False
                 XLApp.Visible = False
                 wbTarget.Save()
@@ -65,8 +67,10 @@ Partial Public Class SelectMeasuresWindow
                 IsChangingRefreshBehavior = False
                 If Not IsNothing(wbTarget) AndAlso addedWb Then
                     wbTarget.Windows.Item(1).WindowState = Excel.XlWindowState.xlMinimized
-                    XLApp.DisplayAlerts = _DisplayAlerts
-                    XLApp.Visible = _Visible
+                    If _Captured Then
+                        XLApp.DisplayAlerts = _DisplayAlerts
+                        XLApp.Visible = _Visible
+                    End If
                     ' Forces collection and finalization so the COM wrappers created while walking
                     ' the caches are released.
                     GC.Collect()
@@ -112,17 +116,20 @@ normexit:
         Dim arr As List(Of Integer) = New List(Of Integer)
         Dim _Enable As Boolean
         Dim addedWb As Boolean = False
+        Dim _Captured As Boolean
         Try
             If IsNothing(wbTarget) Then
                 wbTarget = GetTargetExcel(False, "")
                 addedWb = True
             End If
             For Each element As Excel.PivotCache In wbTarget.PivotCaches()
+                Dim _Touched As Boolean = False
                 Try
                     If Not (element.WorkbookConnection Is Nothing) And (element.WorkbookConnection.Type = Excel.XlConnectionType.xlConnectionTypeMODEL) Then
                         ' The cache's own EnableRefresh is saved and forced to True so Refresh
                         ' runs. Finally puts it back even when the refresh fails.
                         _Enable = element.EnableRefresh
+                        _Touched = True
                         element.EnableRefresh = True
                         Debug.Print("Enable refresh " & element.EnableRefresh)
                         MsgLogBox.LogWrite("Enable refresh " & element.EnableRefresh)
@@ -131,7 +138,7 @@ normexit:
                 Catch ex As Exception
                     MsgLogBox.LogWrite(ex)
                 Finally
-                    element.EnableRefresh = _Enable
+                    If _Touched Then element.EnableRefresh = _Enable
                 End Try
             Next
             ' As in ChangeModelRefreshBehavior, only a workbook fetched here is saved and
@@ -140,6 +147,7 @@ normexit:
                 wbTarget.Windows.Item(1).Visible = True
                 _DisplayAlerts = XLApp.DisplayAlerts
                 _Visible = XLApp.Visible
+                _Captured = True
                 XLApp.DisplayAlerts = False
                 XLApp.Visible = False
                 wbTarget.Save()
@@ -148,8 +156,10 @@ normexit:
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
         Finally
-            XLApp.DisplayAlerts = _DisplayAlerts
-            XLApp.Visible = _Visible
+            If _Captured Then
+                XLApp.DisplayAlerts = _DisplayAlerts
+                XLApp.Visible = _Visible
+            End If
         End Try
     End Sub
 
@@ -167,6 +177,7 @@ normexit:
             If IsNothing(wbTarget) Then wbTarget = GetTargetExcel(False, "")
             wbTarget.Model.Refresh()
         Catch ex As Exception
+            MsgLogBox.LogWrite(ex)
         End Try
     End Sub
 #End Region
