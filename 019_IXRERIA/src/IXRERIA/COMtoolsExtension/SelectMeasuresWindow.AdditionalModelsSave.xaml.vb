@@ -45,7 +45,7 @@ Partial Public Class SelectMeasuresWindow
                 For Each tm In DeletedMeasures
 
                     If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.IsBusy Then
-                        If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.CancellationPending Then Exit Sub
+                        If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.CancellationPending AndAlso (MovedMeasures Is Nothing OrElse MovedMeasures.Count = 0) Then Exit Sub
                     End If
 
                     DoEvents()
@@ -70,12 +70,12 @@ Partial Public Class SelectMeasuresWindow
                     AddedAndMovedTMeasures = AddedAndMovedMeasures.Where(Function(m) m.Status <> MeasureActions.Deleted).ToList
                 End If
 
-                ' Cancelling between the delete loop and this loop leaves the deleted measures
-                ' without their replacements.
+                ' When measures were moved, this loop and the delete loop ignore cancellation so the
+                ' deleted measures always get their replacements.
                 For Each tm In AddedAndMovedTMeasures
 
                     If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.IsBusy Then
-                        If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.CancellationPending Then Exit Sub
+                        If Context.Session.Window.AdditionalModelsSaveBackgroundWorker.CancellationPending AndAlso (MovedMeasures Is Nothing OrElse MovedMeasures.Count = 0) Then Exit Sub
                     End If
 
                     DoEvents()
@@ -150,9 +150,9 @@ Partial Public Class SelectMeasuresWindow
                             Context.Session.Workbook.Model.ModelMeasures.Add(tm.Name, Context.Session.Workbook.Model.ModelTables(modelId), tm.Formula, Context.Session.Workbook.Model.ModelFormatGeneral)
                         End Try
 
-                        ' The format reference is released after each measure so none are held
-                        ' across the loop.
-                        ReleaseComObject(formatObj)
+                        ' A format reference fetched here is released after each measure so none
+                        ' are held across the loop.
+                        If formatObj IsNot Nothing AndAlso IsNothing(tm.Format) Then ReleaseComObject(formatObj)
                         formatObj = Nothing
                         DoEvents()
                     Catch ex As Exception
