@@ -177,7 +177,7 @@ Partial Public Class SelectMeasuresWindow
             End If
 
             ' An existing source file is backed up before it is changed. If the file is missing,
-            ' or opening it fails, a new workbook is created further down.
+            ' a new workbook is created further down.
             If File.Exists(SourceFileName) Then
 
                 BackupFile(SourceFileName,
@@ -206,6 +206,7 @@ Partial Public Class SelectMeasuresWindow
                         SeAppWorksheet.Name = SelectedSheet
                     End If
                 Catch
+                    Throw
                 End Try
             End If
 
@@ -334,7 +335,11 @@ Partial Public Class SelectMeasuresWindow
             cutFormulae = XLApp.Visible
 
             XLApp.DisplayAlerts = False
-            SeAppWorkbook.Save()
+            If String.IsNullOrEmpty(SeAppWorkbook.Path) AndAlso Not String.IsNullOrWhiteSpace(SourceFileName) Then
+                SeAppWorkbook.SaveAs(SourceFileName)
+            Else
+                SeAppWorkbook.Save()
+            End If
 
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
@@ -418,7 +423,7 @@ Partial Public Class SelectMeasuresWindow
             files = Directory.GetFiles(backupDir, Path.GetFileNameWithoutExtension(fileName) & "*.xlsx")
 
             Dim filesList As List(Of String)
-            filesList = files.OrderByDescending(Function(f) f).ToList
+            filesList = files.OrderBy(Function(f) BackupVersion(f, Path.GetFileNameWithoutExtension(fileName))).ToList
 
             ' Deletion runs only when more than 4 matching backups exist, before the new copy is
             ' added.
@@ -459,6 +464,12 @@ Partial Public Class SelectMeasuresWindow
         Catch
         End Try
     End Sub
+
+    Private Shared Function BackupVersion(filePath As String, baseName As String) As Integer
+        Dim ver As Integer = 0
+        Integer.TryParse(Path.GetFileNameWithoutExtension(filePath).Substring(baseName.Length), ver)
+        Return ver
+    End Function
 
     Public Property Client As HttpClient
         Get
