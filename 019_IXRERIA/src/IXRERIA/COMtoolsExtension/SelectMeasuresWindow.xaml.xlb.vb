@@ -33,7 +33,7 @@ Partial Public Class SelectMeasuresWindow
                 Owner.XLApp.EnableEvents = False
 
                 Try
-                    CObj(Owner.XLApp).DefaultPivotTableLayoutOptions.xlMissingItemsNone = 0
+                    CObj(Owner.XLApp).DefaultPivotTableLayoutOptions.MissingItemsLimit = XlPivotTableMissingItems.xlMissingItemsNone
                 Catch
                 End Try
 
