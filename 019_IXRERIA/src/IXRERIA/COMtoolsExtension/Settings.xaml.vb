@@ -30,9 +30,11 @@ Partial Public Class Settings
         Try
             Dim aSettingsWindowInstance As Settings = CType(d, Settings)
 
-            ' The folder is probed on every change, including the extension rewrite below, and is
-            ' created if it does not exist.
-            If aSettingsWindowInstance.PathHasWriteRights(System.IO.Path.GetDirectoryName(aSettingsWindowInstance.LibraryPath)) Then
+            ' When the path names a folder, the folder is probed on every change, including the
+            ' extension rewrite below, and is created if it does not exist.
+            If Not String.IsNullOrEmpty(aSettingsWindowInstance.LibraryPath) AndAlso
+               Not String.IsNullOrEmpty(System.IO.Path.GetDirectoryName(aSettingsWindowInstance.LibraryPath)) AndAlso
+               aSettingsWindowInstance.PathHasWriteRights(System.IO.Path.GetDirectoryName(aSettingsWindowInstance.LibraryPath)) Then
                 aSettingsWindowInstance.CanWriteFolder = True
             Else
                 aSettingsWindowInstance.CanWriteFolder = False
