@@ -15,11 +15,11 @@ Module Utilities
         If Environment.OSVersion.Platform >= PlatformID.Win32NT Then
             ' The log and its source share the name IXRERIAMeasure. The source is registered only
             ' when that log is missing.
-            If EventLog.Exists("IXRERIAMeasure") Then
-            Else
-                EventLog.CreateEventSource("IXRERIAMeasure", "IXRERIAMeasure")
-            End If
             Try
+                If EventLog.Exists("IXRERIAMeasure") Then
+                Else
+                    EventLog.CreateEventSource("IXRERIAMeasure", "IXRERIAMeasure")
+                End If
                 EventLog.WriteEntry("IXRERIAMeasure", Str, EventLogEntryType.Error)
             Catch ex As Exception
             End Try
@@ -39,6 +39,6 @@ Module Utilities
         strLog = IXRERIA.Melvotix.Registration.LogPath & "\XPivot.log"
         ' If LogPath already ends in a backslash, the join doubles it. For example, "D:\Logs\"
         ' gives "D:\Logs\\XPivot.log", which is reduced to "D:\Logs\XPivot.log".
-        strLog = strLog.Replace("\\", "\")
+        strLog = strLog.Replace("\\XPivot.log", "\XPivot.log")
     End Sub
 End Module
