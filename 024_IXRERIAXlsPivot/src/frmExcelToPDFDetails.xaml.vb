@@ -92,7 +92,7 @@ Partial Public Class frmExcelToPDFDetails
                 pdfDC.tblConvertToPDFDetails.InsertOnSubmit(deatail)
                 pdfDC.SubmitChanges()
                 loadDAta()
-                CmbGroupPDF.SelectedItem = GroupName
+                CmbGroupPDF.SelectedValue = GroupName
 
             End If
         Catch ex As Exception
@@ -143,6 +143,7 @@ Partial Public Class frmExcelToPDFDetails
             ' these tracked entities until Save writes them.
             Dim mytblMailList = (From m In pdfDC.tblConvertToPDFDetails Where m.SetName = CmbGroupPDF.SelectedValue.ToString() Select m).ToList
             If mytblMailList.Count > 0 Then
+                DataGridMailList.BeginInit()
                 DataGridMailList.ItemsSource = mytblMailList
                 DataGridMailList.EndInit()
                 DataGridMailList.IsEnabled = True
@@ -209,7 +210,11 @@ Partial Public Class frmExcelToPDFDetails
             pdfDC.SubmitChanges()
             updatelist()
         Catch ex As Exception
-            MsgLogBox.MsgBox("Please select a group")
+            If CmbGroupPDF.SelectedValue Is Nothing Then
+                MsgLogBox.MsgBox("Please select a group")
+            Else
+                MsgLogBox.MsgBox(ex, False)
+            End If
         End Try
     End Sub
 
@@ -242,8 +247,10 @@ Partial Public Class frmExcelToPDFDetails
                 End If
 
             End If
-            pdfDC.tblConvertToPDFHeaders.InsertOnSubmit(hdr)
-            pdfDC.SubmitChanges()
+            If Not (From p In pdfDC.tblConvertToPDFHeaders Where p.SetName = mastergroup).Any() Then
+                pdfDC.tblConvertToPDFHeaders.InsertOnSubmit(hdr)
+                pdfDC.SubmitChanges()
+            End If
             ' The source is whatever the grid shows, which is the currently selected set,
             ' including edits not yet saved.
             For Each i As tblConvertToPDFDetail In DataGridMailList.Items
@@ -264,7 +271,7 @@ Partial Public Class frmExcelToPDFDetails
                 pdfDC.SubmitChanges()
             Next
             loadDAta()
-            CmbGroupPDF.SelectedItem = mastergroup
+            CmbGroupPDF.SelectedValue = mastergroup
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         End Try
@@ -303,6 +310,7 @@ Partial Public Class frmExcelToPDFDetails
 
         If d Is Nothing Then
             MessageBox.Show("Select please a row for copy")
+            Exit Sub
         End If
         Dim h As New IXRERIA.XlsPivot.tblConvertToPDFDetail
         Try
@@ -316,6 +324,7 @@ Partial Public Class frmExcelToPDFDetails
                 .PublishWhat = d.PublishWhat
                 .DocumentProperties = d.DocumentProperties
             End With
+            pdfDC.tblConvertToPDFDetails.InsertOnSubmit(h)
             pdfDC.SubmitChanges()
             updatelist()
         Catch ex As Exception
@@ -402,7 +411,8 @@ Partial Public Class frmExcelToPDFDetails
                     ' empty string.
                     mydata.FileName = selectFile()
                 Case 2
-                    If DataGridMailList.CurrentCell.Item = True Then
+                    Dim cellBox = TryCast(DataGridMailList.CurrentCell.Column.GetCellContent(DataGridMailList.CurrentCell.Item), CheckBox)
+                    If cellBox IsNot Nothing AndAlso cellBox.IsChecked = True Then
                         mydata.DocumentProperties = True
 
                     Else
