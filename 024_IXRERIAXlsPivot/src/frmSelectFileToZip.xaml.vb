@@ -63,11 +63,11 @@ Class frmSelectFileToZip
             If insertName.Length = 0 Then
                 Return
             End If
-            Dim selingroupe As ComboBoxItem = CmbGroup.FindName("strGroup")
+            Dim selingroupe As tblZipXlsHeader = (From p In ms.tblZipXlsHeaders Where p.SetName = insertName Select p).FirstOrDefault
             If Not IsNothing(selingroupe) Then
                 Dim dialogrsl = System.Windows.MessageBox.Show("Name exist. Overwrite?", "Existing name", MessageBoxButton.YesNo)
                 If dialogrsl = MessageBoxResult.Yes Then
-                    For Each d In (From p In ms.tblZipXlsHeaders Where p.SetName = CmbGroup.SelectedValue.ToString).Select(Function(p) p)
+                    For Each d In (From p In ms.tblZipXlsHeaders Where p.SetName = insertName).Select(Function(p) p)
                         ms.tblZipXlsHeaders.DeleteOnSubmit(d)
                     Next
                     ms.SubmitChanges()
@@ -101,7 +101,7 @@ Class frmSelectFileToZip
                 ms.tblZipXlsDetails.InsertOnSubmit(it)
                 ms.SubmitChanges()
                 loadDAta()
-                CmbGroup.SelectedItem = insertName
+                CmbGroup.SelectedValue = insertName
             End If
 
         Catch ex As Exception
@@ -207,8 +207,12 @@ MsgLogBox.MsgBox(ex, False)
             ms.SubmitChanges()
             updatelist()
         Catch ex As Exception
-            ' Any failure in this handler shows the same message, whatever its cause.
-            MsgLogBox.MsgBox("Please select a group")
+            ' With no set selected the missing group is reported; any other failure is shown as it is.
+            If CmbGroup.SelectedValue Is Nothing Then
+                MsgLogBox.MsgBox("Please select a group")
+            Else
+                MsgLogBox.MsgBox(ex, False)
+            End If
         End Try
     End Sub
 
@@ -237,8 +241,10 @@ MsgLogBox.MsgBox(ex, False)
                     Exit Sub
                 End If
             End If
-            ms.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
-            ms.SubmitChanges()
+            If Not (From h In ms.tblZipXlsHeaders Where h.SetName = insertName).Any() Then
+                ms.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
+                ms.SubmitChanges()
+            End If
             ' The grid rows are entities tracked by the same context, so the copies take checkbox
             ' changes made in the grid, and any SubmitChanges also writes those changes back to
             ' the source rows.
@@ -256,7 +262,7 @@ MsgLogBox.MsgBox(ex, False)
                 ms.SubmitChanges()
             Next
             loadDAta()
-            CmbGroup.SelectedItem = insertName
+            CmbGroup.SelectedValue = insertName
         Catch ex As Exception
         MsgLogBox.MsgBox(ex, False)
         End Try
