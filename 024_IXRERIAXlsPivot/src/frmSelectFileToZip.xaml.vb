@@ -145,6 +145,7 @@ Class frmSelectFileToZip
                 Dim setGroup = (From m In ms.tblZipXlsDetails Where m.SetName = CmbGroup.SelectedValue.ToString Select m).ToList
                 If setGroup.Count > 0 Then
 
+                    DataGridMailList.BeginInit()
                     DataGridMailList.ItemsSource = setGroup
                     DataGridMailList.EndInit()
                     DataGridMailList.IsEnabled = True
