@@ -290,6 +290,7 @@ Partial Public Class SelectMeasuresWindow
   End Sub
 
   Private Sub LstTarget_Drop(sender As Object, ByVal e As System.Windows.DragEventArgs) Handles lstTarget.Drop
+    If e.Data.GetData("MeasuresData") Is TargetMeasures Then Return
     DoCopy2Model()
   End Sub
 
