@@ -230,9 +230,9 @@ Partial Public Class SelectMeasuresWindow
                             CObj(State.TargetWorkbook.Model).ModelMeasures.Add(newMeasure.Name, State.TargetWorkbook.Model.ModelTables(filter.TableName), newMeasure.Formula, CObj(State.TargetWorkbook.Model).ModelFormatGeneral)
                         End Try
 
-                        ' The format's COM wrapper is released after each add rather than left for
-                        ' the garbage collector.
-                        Marshal.ReleaseComObject(measureFormat)
+                        ' A format's COM wrapper fetched here is released after each add rather
+                        ' than left for the garbage collector.
+                        If measureFormat IsNot Nothing AndAlso IsNothing(newMeasure.Format) Then Marshal.ReleaseComObject(measureFormat)
                         measureFormat = Nothing
                         CB_Module.DoEvents()
                     Catch ex As Exception
