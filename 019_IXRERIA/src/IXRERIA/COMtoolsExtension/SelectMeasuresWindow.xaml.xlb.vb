@@ -147,8 +147,9 @@ Partial Public Class SelectMeasuresWindow
 
                 For Each oldMeasure As Measure In toDelete
                     ' Cancellation returns between measures, leaving earlier deletions in place
-                    ' and skipping the save below.
-                    If State.Owner.ModelSaveBackgroundWorker.IsBusy AndAlso State.Owner.ModelSaveBackgroundWorker.CancellationPending Then Return
+                    ' and skipping the save below; when measures were moved, this loop and the
+                    ' add loop ignore it, so the deleted measures always get their replacements.
+                    If State.Owner.ModelSaveBackgroundWorker.IsBusy AndAlso State.Owner.ModelSaveBackgroundWorker.CancellationPending AndAlso movedMeasures.Count = 0 Then Return
                     CB_Module.DoEvents()
                     Try
                         Dim measureName As String = oldMeasure.Name
@@ -167,7 +168,7 @@ Partial Public Class SelectMeasuresWindow
                 End If
 
                 For Each newMeasure As Measure In toAdd
-                    If State.Owner.ModelSaveBackgroundWorker.IsBusy AndAlso State.Owner.ModelSaveBackgroundWorker.CancellationPending Then Return
+                    If State.Owner.ModelSaveBackgroundWorker.IsBusy AndAlso State.Owner.ModelSaveBackgroundWorker.CancellationPending AndAlso movedMeasures.Count = 0 Then Return
                     CB_Module.DoEvents()
                     Try
                         Dim measureName As String = newMeasure.Name
