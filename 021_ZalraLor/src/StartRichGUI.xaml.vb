@@ -77,7 +77,7 @@ Partial Public Class StartRichGUI
             If IsNothing(System.Windows.PresentationSource.FromVisual(Me)) OrElse Me.Visibility <> Visibility.Visible Then Return
 
             xVm = CType(Me.DataContext, ViewModel)
-            If Not IsNothing(xVm) Then xVm.Dispose()
+            If Not IsNothing(xVm) AndAlso Not xVm.IsRunning Then xVm.Dispose()
             ' A new model is built only when none exists or the current one is not running.
             If IsNothing(xVm) OrElse Not xVm.IsRunning Then
                 Me.DataContext = Nothing
