@@ -542,10 +542,10 @@ Partial Public Class ViewModel
             ' A collect, wait, collect sequence is run twice so COM wrappers around Excel objects
             ' are finalized and released. Objects freed by the first round of finalizers need the
             ' second collection.
-            GC.WaitForPendingFinalizers()
             GC.Collect()
             GC.WaitForPendingFinalizers()
             GC.Collect()
+            GC.WaitForPendingFinalizers()
         End Try
     End Sub
 
@@ -860,6 +860,8 @@ Partial Public Class ViewModel
             If IsNothing(Owner) = False Then Owner.WindowState = WindowState.Minimized
             If IsNothing(OperationsOwner) = False Then OperationsOwner.Visibility = Visibility.Hidden
             Dim reply = fm.ShowDialog(ow)
+            ow.ReleaseHandle()
+            fm.Dispose()
             If IsNothing(OperationsOwner) = False Then OperationsOwner.Visibility = Visibility.Visible
             If IsNothing(Owner) = False Then Owner.Visibility = Visibility.Visible
 
