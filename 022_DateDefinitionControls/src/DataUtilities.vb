@@ -62,7 +62,7 @@ Public Class DataUtilities
 
                 ' OBJECT_ID returns NULL, which arrives as DBNull, when the table is missing, so
                 ' the drop runs only for an existing table.
-                If Not IsNothing(objValueE) AndAlso Not IsDBNull(objValueE) AndAlso objValueE > 0 Then
+                If Not IsNothing(objValueE) AndAlso Not IsDBNull(objValueE) AndAlso objValueE > 0 AndAlso ds.Tables.Count > 0 Then
                     sqlcmd.CommandText = sqlStrD
                     sqlcmd.ExecuteNonQuery()
                 End If
@@ -289,7 +289,7 @@ from @tExpn de inner Join dbo.tblCrCDateType dt
                     Dim firstDate = If(Not IsNothing(a.Value.Date1) AndAlso a.Value.Date1.Year <> 1899, a.Value.Date1.ToString("dd/MM/yyyy"), "          ")
                     Dim secDate = If(Not IsNothing(a.Value.Date2) AndAlso a.Value.Date2.Year <> 1899, a.Value.Date2.ToString("dd/MM/yyyy"), "          ")
                     csvValue = a.Value.Firma & vbTab & a.Value.Group & vbTab & firstDate & vbTab
-                    If lstDatesNames.Count >= 6 Then csvValue &= secDate & vbTab
+                    If lstDatesNames.Count >= 7 Then csvValue &= secDate & vbTab
                     csvValue &= a.Value.AccCode & vbTab & a.Value.AccName & vbTab & a.Value.SourceName
 
                     sbCSV.AppendLine(csvValue)
