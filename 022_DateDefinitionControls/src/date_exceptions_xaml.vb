@@ -5,8 +5,10 @@ Partial Public Class Date_Exceptions
     ''' Show runs through the application dispatcher, so callers on other threads can use it.
     ''' </summary>
     Public Sub ShowReport()
-        Me.Topmost = True
-        Application.Current.Dispatcher.Invoke(Sub() Me.Show())
+        Application.Current.Dispatcher.Invoke(Sub()
+                                                  Me.Topmost = True
+                                                  Me.Show()
+                                              End Sub)
     End Sub
 
 End Class
