@@ -13,9 +13,14 @@ Public Class TestAPI
     JViewer.currentDispatcher = Me.Dispatcher
   End Sub
   ''' <summary>
-  ''' args.Result throws if the download failed or was cancelled.
+  ''' A failed or cancelled download shows "Loading failed" and loads nothing.
   ''' </summary>
   Public Sub BindData(sender As Object, args As DownloadStringCompletedEventArgs)
+    If args.Cancelled OrElse args.Error IsNot Nothing Then
+      If args.Error IsNot Nothing Then Debug.Print(args.Error.Message)
+      TextBlock.Text = "Loading failed"
+      Return
+    End If
     BindData(args.Result)
   End Sub
 
