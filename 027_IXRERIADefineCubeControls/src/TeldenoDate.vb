@@ -20,6 +20,8 @@ Partial Public Class TeldenoDate
 
     Private Const TopDAte As Integer = 1
 
+    Private mCheckingDates As Boolean = False
+
 
 #End Region
 
@@ -82,6 +84,9 @@ Partial Public Class TeldenoDate
             ' Failures are only printed to debug output; the control still loads.
             Debug.Print(ex.Message)
         Finally
+            If Not IsNothing(cmd) Then
+                cmd.Dispose()
+            End If
             ' cn stays Nothing if the connection could not be created.
             If Not IsNothing(cn) Then
                 If cn.State = ConnectionState.Open Then
@@ -100,14 +105,23 @@ Partial Public Class TeldenoDate
     Public Function ChecError() As Long
         Dim i As Integer
         Dim iSelected As Integer = 0
-        For i = 0 To Me.GridDate.DataRows.Count - 1
-            ' Moving the current cell raises CurrentCellChanged, so evChangeDateFilter can fire
-            ' once per row during this check.
-            Me.GridDate.CurrentCell = CType(Me.GridDate.DataRows.Item(i), Xceed.Grid.CellRow).Cells.Item("Include")
-            If CType(Me.GridDate.DataRows.Item(i), Xceed.Grid.CellRow).Cells.Item("Include").Value = True Then
-                iSelected = iSelected + 1
+        Dim oldCell As Xceed.Grid.Cell = Me.GridDate.CurrentCell
+        mCheckingDates = True
+        Try
+            For i = 0 To Me.GridDate.DataRows.Count - 1
+                ' Moving the current cell raises CurrentCellChanged; evChangeDateFilter is held back
+                ' during this check and the original current cell is restored afterwards.
+                Me.GridDate.CurrentCell = CType(Me.GridDate.DataRows.Item(i), Xceed.Grid.CellRow).Cells.Item("Include")
+                If CType(Me.GridDate.DataRows.Item(i), Xceed.Grid.CellRow).Cells.Item("Include").Value = True Then
+                    iSelected = iSelected + 1
+                End If
+            Next
+        Finally
+            If Not IsNothing(oldCell) Then
+                Me.GridDate.CurrentCell = oldCell
             End If
-        Next
+            mCheckingDates = False
+        End Try
         If iSelected = 0 Then
             MsgBox("Select one label at least")
             Return 1
@@ -117,6 +131,7 @@ Partial Public Class TeldenoDate
 
 
     Private Sub GridDate_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridDate.CurrentCellChanged
+        If mCheckingDates Then Return
         RaiseEvent evChangeDateFilter()
     End Sub
 
