@@ -27,14 +27,15 @@ Partial Public Class teldenoAccounts
     ''' </summary>
     Public Function ChecError() As Long
         Dim i As Integer
+        Dim n As Integer = 0
         With GridControl1
             For i = 0 To .DataRows.Count - 1
                 ' Moving the current cell raises CurrentCellChanged, so evChangeFormatFilter fires
                 ' once per row visited.
                 .CurrentCell = .DataRows(i).Cells("Include")
-                If .DataRows(i).Cells("Include").Value = True Then i += 1
+                If .DataRows(i).Cells("Include").Value = True Then n += 1
             Next
-            If i = 0 Then
+            If n = 0 Then
                 MsgBox("Select one label at least") : Return 1
             End If
 

@@ -20,4 +20,19 @@ Public Class WizardPageTests
         Assert.Equal("", page.ErrorProvider1.GetError(page.TxtCubeFile))
         Assert.Equal(1, shown)
     End Sub
+
+    <Fact>
+    Public Sub Accounts_ChecErrorRefusesRowsWithNoneIncluded()
+        Dim page As New teldenoAccounts()
+        Dim fields As New DataTable()
+        fields.Columns.Add("Level_Name", GetType(String))
+        fields.Columns.Add("Include", GetType(Boolean))
+        fields.Rows.Add("AccCode", False)
+        fields.Rows.Add("SumCode1", False)
+        page.GridControl1.DataSource = fields
+        Dim result As Long
+        Dim shown As Integer = AnswerDialogs(Sub() result = page.ChecError())
+        Assert.Equal(1L, result)
+        Assert.Equal(1, shown)
+    End Sub
 End Class
