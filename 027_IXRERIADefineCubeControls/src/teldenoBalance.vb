@@ -32,18 +32,19 @@ Public Class teldenoBalance
     End Sub
     Function ChecError() As Long
         Dim i As Integer
+        Dim n As Integer
         GridControl1.BeginInit()
         If GridControl1.DataRows.Count = 1 Then
-
+            If GridControl1.DataRows.Item(0).Cells("Include").Value = True Then n = 1
         Else
             For i = 0 To GridControl1.DataRows.Count - 1
                 GridControl1.CurrentCell = GridControl1.DataRows.Item(i).Cells("Include")
                 If GridControl1.DataRows.Item(i).Cells("Include").Value = True Then
-                    i = i + 1
+                    n = n + 1
                 End If
             Next
         End If
-        If i = 0 Then ChecError = 1 Else ChecError = 0
+        If n = 0 Then ChecError = 1 Else ChecError = 0
         GridControl1.EndInit()
     End Function
 
