@@ -92,7 +92,7 @@ Partial Public Class teldenoDestination : Inherits UI.UserControls.UserControlGr
 
             .CheckFileExists = False
             .Title = "Select File"
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             TxtCubeFile.Text = .FileName
 
             ErrorProvider1.SetError(TxtCubeFile, "")
