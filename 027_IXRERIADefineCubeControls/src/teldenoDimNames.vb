@@ -20,9 +20,6 @@ Public Class teldenoDimNames
             ' Each CurrentCell change raises evChangeFormatFilter, and a change of row also raises
             ' evApplyFilter for that row.
             Me.GridControl1.CurrentCell = DirectCast(Me.GridControl1.DataRows(i), Xceed.Grid.CellRow).Cells("Include")
-            If DirectCast(Me.GridControl1.DataRows(i), Xceed.Grid.CellRow).Cells("Include").Value = True Then
-                i = i + 1
-            End If
         Next
         If Me.GridFilter.DataRows.Count > 0 Then
             Me.GridFilter.BeginInit()
@@ -50,9 +47,11 @@ Public Class teldenoDimNames
     End Sub
 
     Private Sub btnFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFilter.Click
-        ' The value in column 1 of the current row is sent as strDim, so a current cell must
-        ' exist.
-        RaiseEvent evShowFilter(CStr(Me.GridControl1.CurrentCell.ParentRow.Cells(1).Value))
+        ' The value in column 1 of the current row is sent as strDim; nothing is raised when
+        ' there is no current cell.
+        If Me.GridControl1.CurrentCell IsNot Nothing Then
+            RaiseEvent evShowFilter(CStr(Me.GridControl1.CurrentCell.ParentRow.Cells(1).Value))
+        End If
     End Sub
 
     Private Sub dataRowTemplate1_IsCurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dataRowTemplate1.IsCurrentChanged
