@@ -72,7 +72,7 @@ Public Class teldenoMeasures
             If Me.CmbRates.SelectedItem Is Nothing Then Exit Sub
             ' This copies the rate row's fourth column into the value box. Any failure leaves the
             ' box unchanged.
-            Me.TxtValue.Text = Me.CmbRates.SelectedItem.ROW.ITEMARRAY(3)
+            Me.TxtValue.Text = If(IsDBNull(Me.CmbRates.SelectedItem.ROW.ITEMARRAY(3)), "", Me.CmbRates.SelectedItem.ROW.ITEMARRAY(3))
         Catch ex As Exception
         End Try
     End Sub
