@@ -42,7 +42,8 @@ Public Class frmReportTik
             Next
             updatelist()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            updatelist()
         End Try
 
     End Sub
@@ -53,6 +54,7 @@ Public Class frmReportTik
             ' Unlike updatelist, this orders the rows by ID.
             Dim s1 = From m In ms.tbltikReports Order By m.ID Select m
             If s1.Count > 0 Then
+                DataGrid1.BeginInit()
                 DataGrid1.ItemsSource = s1.ToList
                 DataGrid1.EndInit()
                 ' The grid starts disabled in XAML and is enabled only once it has rows.
@@ -116,6 +118,7 @@ Public Class frmReportTik
             Dim s1 As List(Of tbltikReport) = ms.tbltikReports.Select(Function(m) m).ToList
 
             If s1.Count > 0 Then
+                DataGrid1.BeginInit()
                 DataGrid1.ItemsSource = s1
                 DataGrid1.EndInit()
                 DataGrid1.IsEnabled = True
