@@ -97,8 +97,13 @@ Partial Public Class TreeMeasures
     Public Sub SetTemplateMeasures(ByVal XmlFilePath As String, ByVal NodePosition As Integer)
         Dim tmpNode As New TreeNode
         Dim xmlNode As XmlNode
-        ' Doubled backslashes are collapsed, e.g. "C:\\T\\a.xml" becomes "C:\T\a.xml".
-        XmlFilePath = XmlFilePath.Replace("\\", "\")
+        ' Doubled backslashes are collapsed, e.g. "C:\\T\\a.xml" becomes "C:\T\a.xml", except a
+        ' leading "\\" of a network path, which is kept.
+        If XmlFilePath.StartsWith("\\") Then
+            XmlFilePath = "\\" & XmlFilePath.Substring(2).Replace("\\", "\")
+        Else
+            XmlFilePath = XmlFilePath.Replace("\\", "\")
+        End If
         Dim xmlDoc As New XmlDocument
 
         Try
@@ -205,11 +210,12 @@ Partial Public Class TreeMeasures
     End Sub
     Public Sub SaveXml(ByVal pathName As String)
         ' An empty Customized Measures list returns before the file is opened, so an existing file
-        ' keeps its old entries, including after the last one is deleted.
+        ' keeps its old entries; DeleteXml removes the file after the last one is deleted.
         If TreeMeas.Nodes(2).GetNodeCount(False) < 1 Then Exit Sub
-        ' The writer is created outside the Try, so a bad path or a locked file raises to the
-        ' caller, not to the message boxes below.
-        Dim XmlWrite As New XmlTextWriter(pathName, System.Text.Encoding.UTF8)
+        ' The document is built in memory and the file is written after both Try blocks, so a bad
+        ' path or a locked file raises to the caller, not to the message boxes below.
+        Dim buffer As New MemoryStream
+        Dim XmlWrite As New XmlTextWriter(buffer, System.Text.Encoding.UTF8)
         Dim node, chkNode As TreeNode
         node = TreeMeas.Nodes(2)
         Dim strArray() As String
@@ -231,8 +237,8 @@ Partial Public Class TreeMeasures
                         If UBound(strArray) > 1 Then .WriteAttributeString("Format", strArray(2).ToString)
                         ' The query is stored as an XML comment, which AddNode reads back as the
                         ' element's first child. XmlTextWriter rejects comment text containing
-                        ' "--" or ending in "-", and the handlers then close a partly written
-                        ' file.
+                        ' "--" or ending in "-", and the handlers then leave the file on disk
+                        ' untouched.
                         .WriteComment(strArray(1))
                     Else
                         .WriteComment(chkNode.Tag)
@@ -268,6 +274,7 @@ Partial Public Class TreeMeasures
             If Not XmlWrite Is Nothing Then XmlWrite.Close()
             XmlWrite = Nothing
         End Try
+        File.WriteAllBytes(pathName, buffer.ToArray)
     End Sub
 
     Private Sub TreeMeasures_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -285,8 +292,10 @@ Partial Public Class TreeMeasures
             Select Case MessageBox.Show("Are you sure you want to delete", Me.Name, MessageBoxButtons.OKCancel)
                 Case DialogResult.OK
                     TreeMeas.SelectedNode.Remove()
-                    ' The file is rewritten at the path from SetXmlName.
+                    ' The file is rewritten at the path from SetXmlName, or removed when no
+                    ' measures remain.
                     SaveXml(XmlTemplate)
+                    If TreeMeas.Nodes(2).GetNodeCount(False) < 1 AndAlso File.Exists(XmlTemplate) Then File.Delete(XmlTemplate)
                 Case Else
                     Exit Sub
             End Select

@@ -32,14 +32,44 @@ Public Class TreeMeasuresTests
 
     <Fact> Public Sub MdxHoldingDoubleDashIsNotSaved()
         ' The MDX goes into an XML comment, which can't hold "--": the writer's error is shown and
-        ' the file keeps no such measure.
+        ' no file is written.
         Dim file As String = IO.Path.Combine(TempDir(), "Sales.xml")
         Using tree As New TreeMeasures
             tree.SaveMeasures("Minus", "[Measures].[A]--[Measures].[B]", "d", "")
             Dim shown = WhileModal(Sub() tree.SaveXml(file), Sub(f) Click(f, DialogResult.OK))
             Assert.Single(shown)
         End Using
-        Assert.DoesNotContain("[Measures].[A]--", IO.File.ReadAllText(file))
+        Assert.False(IO.File.Exists(file))
+    End Sub
+
+    <Fact> Public Sub FailedSaveKeepsTheMeasuresSavedBefore()
+        Dim file As String = IO.Path.Combine(TempDir(), "Sales.xml")
+        Using tree As New TreeMeasures
+            tree.SaveMeasures("Margin", "[Measures].[Profit]/[Measures].[Sales]", "Profit share", "")
+            tree.SaveXml(file)
+            tree.SaveMeasures("Minus", "[Measures].[A]--[Measures].[B]", "d", "")
+            WhileModal(Sub() tree.SaveXml(file), Sub(f) Click(f, DialogResult.OK))
+        End Using
+        Using tree As New TreeMeasures
+            Dim shown = WhileModal(Sub() tree.SetTemplateMeasures(file, 2), Sub(f) Click(f, DialogResult.OK))
+            Assert.Empty(shown)
+            Assert.Equal({"Margin"}, Custom(tree).Cast(Of TreeNode).Select(Function(n) n.Text))
+        End Using
+    End Sub
+
+    <Fact> Public Sub DeletingTheLastMeasureLeavesNoneOnDisk()
+        Dim file As String = IO.Path.Combine(TempDir(), "Sales.xml")
+        Using tree As New TreeMeasures
+            tree.SetXmlName = file
+            tree.SaveMeasures("Margin", "[Measures].[Profit]/[Measures].[Sales]", "Profit share", "")
+            tree.SaveXml(file)
+            tree.TreeMeas.SelectedNode = Custom(tree)(0)
+            WhileModal(Sub() tree.DeleteXml(), Sub(f) Click(f, DialogResult.OK))
+        End Using
+        Using tree As New TreeMeasures
+            If IO.File.Exists(file) Then tree.SetTemplateMeasures(file, 2)
+            Assert.Equal(0, Custom(tree).Count)
+        End Using
     End Sub
 
     <Fact> Public Sub MissingTemplateFileIsReportedAndLeavesTheTree()
