@@ -10,6 +10,7 @@ Partial Public Class teldenoAccounts
     Public Event evShowIndex()
     Public Event evShowAccount()
     Public Event evChangeFormatFilter()
+    Private mChecking As Boolean = False
     Public Sub New()
         MyBase.New()
         ' The licence key is set before InitializeComponent, which creates the Xceed grid.
@@ -29,12 +30,19 @@ Partial Public Class teldenoAccounts
         Dim i As Integer
         Dim n As Integer = 0
         With GridControl1
-            For i = 0 To .DataRows.Count - 1
-                ' Moving the current cell raises CurrentCellChanged, so evChangeFormatFilter fires
-                ' once per row visited.
-                .CurrentCell = .DataRows(i).Cells("Include")
-                If .DataRows(i).Cells("Include").Value = True Then n += 1
-            Next
+            Dim oldCell As Cell = .CurrentCell
+            mChecking = True
+            Try
+                For i = 0 To .DataRows.Count - 1
+                    ' Moving the current cell raises CurrentCellChanged; evChangeFormatFilter is held
+                    ' back during this check and the original current cell is restored afterwards.
+                    .CurrentCell = .DataRows(i).Cells("Include")
+                    If .DataRows(i).Cells("Include").Value = True Then n += 1
+                Next
+            Finally
+                If Not IsNothing(oldCell) Then .CurrentCell = oldCell
+                mChecking = False
+            End Try
             If n = 0 Then
                 MsgBox("Select one label at least") : Return 1
             End If
@@ -53,6 +61,7 @@ Partial Public Class teldenoAccounts
     End Sub
 
     Private Sub GridControl1_CurrentCellChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridControl1.CurrentCellChanged
+        If mChecking Then Return
         RaiseEvent evChangeFormatFilter()
     End Sub
     Public Sub addEvent()
