@@ -16,6 +16,7 @@ Partial Public Class TeldenoActivities
     Private pShowActBy As Integer
 
     Public Event evChangeFormatFilter()
+    Private mChecking As Boolean = False
 
     Public Property ShowActBy() As Integer
         Get
@@ -70,15 +71,22 @@ Partial Public Class TeldenoActivities
     Public Function ChecError() As Long
         Dim i As Integer
         Dim nSelected As Integer = 0
+        Dim oldCell As Xceed.Grid.Cell = Me.GridControl1.CurrentCell
 
-        For i = 0 To Me.GridControl1.DataRows.Count - 1 Step 1
-            ' Moving CurrentCell through every row raises CurrentCellChanged, so
-            ' evChangeFormatFilter fires once per row during this check.
-            Me.GridControl1.CurrentCell = Me.GridControl1.DataRows(i).Cells("Include")
-            If Me.GridControl1.DataRows(i).Cells("Include").Value = True Then
-                nSelected += 1
-            End If
-        Next i
+        mChecking = True
+        Try
+            For i = 0 To Me.GridControl1.DataRows.Count - 1 Step 1
+                ' Moving CurrentCell raises CurrentCellChanged; evChangeFormatFilter is held back
+                ' during this check and the original current cell is restored afterwards.
+                Me.GridControl1.CurrentCell = Me.GridControl1.DataRows(i).Cells("Include")
+                If Me.GridControl1.DataRows(i).Cells("Include").Value = True Then
+                    nSelected += 1
+                End If
+            Next i
+        Finally
+            If Not IsNothing(oldCell) Then Me.GridControl1.CurrentCell = oldCell
+            mChecking = False
+        End Try
         If nSelected = 0 Then
             MsgBox("Select one label at least")
             Return 1
@@ -109,6 +117,7 @@ Partial Public Class TeldenoActivities
     End Sub
 
     Private Sub GridControl1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridControl1.CurrentCellChanged
+        If mChecking Then Return
         RaiseEvent evChangeFormatFilter()
     End Sub
     Sub addEvent()
