@@ -384,11 +384,11 @@ Module FixNames
                                                     Do While .ActiveCell.Formula = ""
                                                         .ActiveCell.Offset(1, 0).Select()
                                                         If i24 > 200 Then
-                                                            ' The clear runs to the last row of the format:
-                                                            ' 65536 unless the file format is xlOpenXMLWorkbook,
-                                                            ' which has 1048576 rows.
+                                                            ' The clear runs to the last row of the sheet:
+                                                            ' 1048576 for xlOpenXMLWorkbook, otherwise the
+                                                            ' sheet's own row count.
                                                             If xlHost.ActiveWorkbook.FileFormat <> Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook Then
-                                                                xlSheet.Rows(i23 & ":65536").Clear()
+                                                                xlSheet.Rows(i23 & ":" & xlSheet.Rows.Count).Clear()
                                                             Else
                                                                 xlSheet.Rows(i23 & ":1048576").Clear()
                                                             End If
@@ -441,7 +441,7 @@ Module FixNames
                 Try
                     ' The message names the current book and sheet. If building it or logging it
                     ' fails, the original exception is rethrown wrapped with that message.
-                    msg = "Error Fixing Name in '" & xlBook.Name & "' '" & xlSheet.Name & "'"
+                    msg = "Error Fixing Name in '" & xlBook.Name & "' '" & If(xlSheet Is Nothing, "", xlSheet.Name) & "'"
                     ErrMsg(msg, "FixNames", "FixNames", 0, 0)
                 Catch exc As Exception
                     Throw New Exception(msg, ex)
