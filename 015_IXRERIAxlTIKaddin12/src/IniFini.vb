@@ -37,7 +37,7 @@ Module IniFini
           If wb.Saved Then
             wb.Close()
             Try
-              If IsNothing(xlHostApp.ActiveWorkbook.FullName) Or
+              If IsNothing(xlHostApp.ActiveWorkbook) OrElse
                 String.Compare(My.Settings.LastOpenWorkbookFullPath,
                                xlHostApp.ActiveWorkbook.FullName,
                                True) <> 0 Then
@@ -91,7 +91,7 @@ Module IniFini
       CallLevel = 1
     End If
     If CallLevel = 1 Then
-      xlHostApp.StatusBar = False
+      xlHostApp.StatusBar = If(IsNothing(OrginalStatusBarText), False, OrginalStatusBarText)
       Try
         xlHostApp.Calculation = Excel.XlCalculation.xlCalculationSemiautomatic
       Catch ex As Exception
