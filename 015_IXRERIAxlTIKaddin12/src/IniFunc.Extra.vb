@@ -83,9 +83,11 @@ Public Module IniFunc
 
   Public Function GetTikQueryVersion() As String
     Try
-      ' A missing key gives an empty string, not TQueryVersion. The default is returned only if
-      ' the read throws.
-      Return CType(IniTikRead(IniSec.TiK, IniKey.TiK.TikQueryVersion), String)
+      ' A missing key gives an empty string, so the default TQueryVersion is returned then, as it
+      ' is when the read throws.
+      Dim v = CType(IniTikRead(IniSec.TiK, IniKey.TiK.TikQueryVersion), String)
+      If v = "" Then Return TQueryVersion
+      Return v
     Catch ex As Exception
       MsgLogBox.LogWrite(ex)
       Return TQueryVersion
