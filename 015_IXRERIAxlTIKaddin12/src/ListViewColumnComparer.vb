@@ -44,8 +44,8 @@ Public Class ListViewColumnComparer
     ' Compare them.
     If Me.m_SortOrder = SortOrder.Ascending Then
       If IsNumeric(string_x) And IsNumeric(string_y) Then
-        ' Val reads the leading number using "." as the decimal point.
-        Return Val(string_x).CompareTo(Val(string_y))
+        ' CDbl reads the whole number with the current culture, the same one IsNumeric checks against.
+        Return CDbl(string_x).CompareTo(CDbl(string_y))
       ElseIf IsDate(string_x) And IsDate(string_y) Then
         ' Parsed with the current culture, the same one IsDate checks against.
         Return DateTime.Parse(string_x).
@@ -56,7 +56,7 @@ Public Class ListViewColumnComparer
     Else
       If IsNumeric(string_x) And IsNumeric(string_y) Then
         ' Descending order swaps the operands rather than negating the result.
-        Return Val(string_y).CompareTo(Val(string_x))
+        Return CDbl(string_y).CompareTo(CDbl(string_x))
       ElseIf IsDate(string_x) And IsDate(string_y) Then
         Return DateTime.Parse(string_y).
       CompareTo(DateTime.Parse(string_x))

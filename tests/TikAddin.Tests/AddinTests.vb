@@ -55,6 +55,13 @@ Public Class LibraryTests
         End Using
         Assert.True(IO.File.GetLastWriteTime(xlam) > New Date(2020, 1, 1))
     End Sub
+
+    <Fact>
+    Public Sub ListViewColumnComparerSortsNumbersWithThousandsSeparatorsByValue()
+        Dim big As New ListViewItem({"a", "1" & Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator & "200"})
+        Dim small As New ListViewItem({"b", "300"})
+        Assert.True(New IXRERIA.xlTIKaddin12.ListViewColumnComparer(1, SortOrder.Ascending).Compare(big, small) > 0)
+    End Sub
 End Class
 
 Public Class ErrorPathTests
