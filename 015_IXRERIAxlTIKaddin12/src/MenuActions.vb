@@ -35,7 +35,7 @@ Module MenuActions
         Dim myRet, myFoundCallBack, lParam As Integer
 
         Dim MelvotixNetinstallPath As String = ""
-        FindWindowLike.FoundMelvotix = False
+        FindWindowLike.FoundTik = False
         myRet = FindWindowLike.EnumWindows(AddressOf FindWindowLike.ShowTIKIfOpen, lParam)
         If FindWindowLike.FoundTik = False Then
             Dim retval As Integer
