@@ -25,6 +25,7 @@ Module Mionim
         Dim Nm As Excel.Name
         Dim DestFileName As String
         Dim vSum As Object
+        Dim bAfter As Boolean = False
 
         IniFini.Ini()
 
@@ -49,8 +50,12 @@ Module Mionim
                 xlHost.DisplayAlerts = False
                 xlHost.ActiveWorkbook.Sheets(SheetName).Delete()
                 ' If the deleted sheet was last, iSh points one past the end. Clamping keeps
-                ' Before valid, so with 5 sheets and sheet 5 deleted, iSh becomes 4.
-                If iSh > xlHost.ActiveWorkbook.Sheets.Count Then iSh = xlHost.ActiveWorkbook.Sheets.Count
+                ' the index valid and the copy then goes after it, so with 5 sheets and sheet 5
+                ' deleted, iSh becomes 4.
+                If iSh > xlHost.ActiveWorkbook.Sheets.Count Then
+                    iSh = xlHost.ActiveWorkbook.Sheets.Count
+                    bAfter = True
+                End If
             Else
                 ' This appends a 14-character suffix. Excel limits sheet names to 31 characters,
                 ' so SheetName must be 17 or fewer here.
@@ -59,7 +64,11 @@ Module Mionim
 
             Call OpenxlBook.OpenBook(FromBook)
             xlBk = xlHost.ActiveWorkbook
-            CType(xlBk.Sheets(SheetName), Excel.Worksheet).Copy(Before:=DestBook.Sheets(iSh))
+            If bAfter Then
+                CType(xlBk.Sheets(SheetName), Excel.Worksheet).Copy(After:=DestBook.Sheets(iSh))
+            Else
+                CType(xlBk.Sheets(SheetName), Excel.Worksheet).Copy(Before:=DestBook.Sheets(iSh))
+            End If
         Else
             Call OpenxlBook.OpenBook(FromBook)
             xlBk = xlHost.ActiveWorkbook
