@@ -115,7 +115,7 @@ Public Class MivibexIndexes
 L0:
         With xlHost
             .UserControl = True
-            .DisplayAlerts = False
+            .DisplayAlerts = True
         End With
         Fini(Nothing, False)
     End Sub
