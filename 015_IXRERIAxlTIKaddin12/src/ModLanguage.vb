@@ -18,8 +18,9 @@ Module ModLanguage
         Dim DBStr As String
 
         Dim cn As Connection = New ConnectionClass
+        Dim conMDB As String = Win32ApiRegistration.RegStr("MDBPath")
 
-        If Not FileFuncs.FileExists("MDBPath" & "\" & sDbName) Then
+        If Not FileFuncs.FileExists(conMDB & "\" & sDbName) Then
             ' Without the settings database, language code 2 is used and nothing is written.
             GlobLang = 2
             Exit Sub
@@ -28,7 +29,7 @@ Module ModLanguage
         Dim rsLang As Recordset
         Dim DataSourceStr As String
 
-        DataSourceStr = "MDBPath" & "\" & sDbName
+        DataSourceStr = conMDB & "\" & sDbName
         DBStr = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
         ";Data Source=" & DataSourceStr
         cn.Open(DBStr)
@@ -53,6 +54,7 @@ Module ModLanguage
         End With
         rsLang.Close()
         rsLang = Nothing
+        cn.Close()
         cn = Nothing
         ' GlobLang becomes the LanCode of the row whose Default field is 1.
         GlobLang = ModSearchRec.getFieldValue(sDbName, "Default", "tblLanguage", "LanCode", 1)
@@ -96,6 +98,7 @@ Module ModLanguage
         End With
         rsLang.Close()
         rsLang = Nothing
+        cn.Close()
         cn = Nothing
     End Sub
     Function LoadStrRec() As Object
@@ -114,7 +117,7 @@ Module ModLanguage
         ' Next keeps a missing resource from raising an error.
         If NotFindLang Or (recLang Is Nothing) Then
             On Error Resume Next
-            LoadString = My.Resources.ResourceManager.GetString("str" + Ind)
+            LoadString = My.Resources.ResourceManager.GetString("str" & Ind)
             On Error GoTo 0
             If LoadString = "" Then LoadString = Ind
         Else
@@ -126,7 +129,7 @@ Module ModLanguage
                     LoadString = .Fields.Item(2).Value
                 Else
                     On Error Resume Next
-                    LoadString = My.Resources.ResourceManager.GetString("str" + Ind)
+                    LoadString = My.Resources.ResourceManager.GetString("str" & Ind)
                     On Error GoTo 0
                     If LoadString = "" Then LoadString = Ind
                 End If
