@@ -61,6 +61,7 @@ Module ModSearchRec
                 If IsNothing(seachFor) Then
                     getFieldValue = False
                     .Close()
+                    conMDB.Close()
                     conMDB = Nothing
                     Exit Function
                 End If
@@ -68,7 +69,7 @@ Module ModSearchRec
                 If IsNumeric(seachFor) Then
                     .Find(fieldSearch & " = " & seachFor, 0, 1)
                 Else
-                    .Find(fieldSearch & " = '" & seachFor & "'")
+                    .Find(fieldSearch & " = '" & SqlText(seachFor) & "'")
                 End If
 
                 If Not .EOF Then
@@ -79,6 +80,7 @@ Module ModSearchRec
             End With
         End If
         rsrd.Close()
+        conMDB.Close()
 
         conMDB = Nothing
 
@@ -195,6 +197,7 @@ Module ModSearchRec
         cmd.CommandText = "UPDATE " & tbl & " SET " & fieldUpd & "='" & SqlText(valueUpd) & "' WHERE " & _
                 fieldSearch & " = " & valueSearch & ";"
         cmd.Execute()
+        objConnection.Close()
 
         objConnection = Nothing
 
@@ -219,6 +222,7 @@ Module ModSearchRec
         cmd.let_ActiveConnection(objConnection)
         cmd.CommandText = "DELETE * FROM " & tbl & " WHERE " & fieldSearch & " LIKE '" & SqlText(valueSearch) & "' ;"
         cmd.Execute()
+        objConnection.Close()
 
         objConnection = Nothing
 
@@ -287,6 +291,7 @@ Module ModSearchRec
         ' 'abc'.
         cmd.CommandText = "UPDATE " & tbl & " SET " & fieldUpd & "=" & valueUpd & " WHERE " & fieldSearch & " = " & "'" & SqlText(valueSearch) & "'" & ";"
         cmd.Execute()
+        objConnection.Close()
 
         objConnection = Nothing
 
@@ -363,12 +368,14 @@ Module ModSearchRec
         If Not rsrd.AbsolutePosition = -1 Then
             With rsrd
                 If Not .EOF Then
-3:                  .Filter = fieldName & " = '" & fieldSearch & "'"
+3:                  .Filter = fieldName & " = '" & SqlText(fieldSearch) & "'"
                     getValueRow = .Fields.Item(0).Value
                 Else
                     getValueRow = 1
                 End If
             End With
+        Else
+            getValueRow = 1
         End If
 
         rsrd.Close()
@@ -378,6 +385,8 @@ Module ModSearchRec
         Exit Function
 ErrHndl:
         ErrMsg("", "getValueRow", "ModSearchRec", 0, 0)
+        If Not rsrd Is Nothing AndAlso rsrd.State <> 0 Then rsrd.Close()
+        If Not conMDB Is Nothing AndAlso conMDB.State <> 0 Then conMDB.Close()
         getValueRow = -1
 
     End Function
