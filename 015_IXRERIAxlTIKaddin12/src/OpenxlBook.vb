@@ -74,6 +74,7 @@ Module OpenxlBook
                                 If String.Compare(xlFound.FullName, FullName, True) = 0 OrElse
                                         StrComp(xlFound.Name, FullName, vbTextCompare) = 0 Then
                                     bFound = True
+                                    xlBook = xlFound
                                     ' From here xlHost points at the instance that holds the found
                                     ' book, so the add-in reload and the Finally block act on that
                                     ' instance.
@@ -188,8 +189,10 @@ Module OpenxlBook
             Return xlBook
         Finally
             ' Runs on every exit, including the early Return from the search loop.
-            xlHost.ScreenUpdating = True
-            Fini(False, True)
+            If xlHost IsNot Nothing Then
+                xlHost.ScreenUpdating = True
+                Fini(False, True)
+            End If
         End Try
 
         Return xlBook
