@@ -12,9 +12,9 @@ Module ShowDimensionIndexes
 
         'Показываем списки значений по наименованиям
 
-        Try
+        Dim frmChoose As FrmChooseXls = Nothing
 
-            Dim frmChoose As FrmChooseXls
+        Try
 
             frmChoose = New FrmChooseXls
             xlHost.ScreenUpdating = True
@@ -42,6 +42,8 @@ Module ShowDimensionIndexes
             ' Runs on every exit path; any error here is swallowed so the 0 or 1 already chosen is
             ' returned.
             Try
+                If frmChoose IsNot Nothing Then frmChoose.Dispose()
+
                 If Not IsNothing(wbIndexes) Then
                     For Each xlWin As Excel.Window In xlHost.Windows
                         xlWin.WindowState = Excel.XlWindowState.xlNormal
