@@ -9,14 +9,14 @@ Module StringTableHebrew
     ''' Writes each Hebrew text to a fixed index. Texts are addressed by number, so an index must
     ''' keep its meaning; moving a text to another index changes what every reader of the old index
     ''' shows. Indexes skipped in this method are never written by it and keep their earlier
-    ''' content. Every line assigns a literal or a join of literals and Tx(1), so running the method
-    ''' twice gives the same result.
+    ''' content. Every line assigns a literal, Tik.ini's Hebrew currency sign or a join of these and
+    ''' Tx(1), so running the method twice gives the same result.
     ''' </summary>
     Public Sub LanHeb()
         ' Indexes 0, 24 and 362 hold the same Hebrew word, and 26 holds a Latin spelling. Each is
         ' its own literal, so all of them must be edited together to stay alike.
         Tx(0) = "תיק"
-        Tx(1) = " 'GetDefCurSign"
+        Tx(1) = " " & IniTikRead(IniSec.Currency, IniKey.Currency.defHECurSign)
         Tx(2) = "Patching "
 
         Tx(3) = "Patch 7 - Added UserName"
@@ -217,7 +217,7 @@ Module StringTableHebrew
         Tx(209) = "WARNING, found unrecognised Cost Center : "
 
         ' Both pieces carry a space at the join, so the result has two spaces before the
-        ' apostrophe: "הדפסה ב- " & " 'GetDefCurSign".
+        ' currency sign.
         Tx(214) = "הדפסה ב- " & Tx(1)
         Tx(217) = "הדפסה ב- %"
         Tx(219) = "ריכוז של סעיפים..."
@@ -636,8 +636,8 @@ Module StringTableHebrew
         Tx(601) = "רמה 5 מהיר"
         Tx(602) = "רו''ה/תזרים"
         Tx(603) = "רווח והפסד"
-        ' Worked example: Tx(1) & " 1/1" is " 'GetDefCurSign" & " 1/1", which gives "
-        ' 'GetDefCurSign 1/1". The result starts with the leading space of Tx(1).
+        ' Worked example: Tx(1) & " 1/1" is a space, the currency sign and " 1/1". The result
+        ' starts with the leading space of Tx(1).
         Tx(604) = Tx(1) & " 1/1"
         Tx(605) = Tx(1) & " 1/1000"
         Tx(606) = "מפתח"
