@@ -140,6 +140,7 @@ Public Class TiKEvents
         Globals_Renamed.TikMenu.SetCellButVisible(xlTikMenu.CellComBarButs.Pal, False)
         Globals_Renamed.TikMenu.SetCellButVisible(xlTikMenu.CellComBarButs.Saifim, False)
         Globals_Renamed.TikMenu.SetCellButVisible(xlTikMenu.CellComBarButs.SaifimAl, False)
+        Globals_Renamed.TikMenu.SetCellButVisible(xlTikMenu.CellComBarButs.PivotOlap, False)
         Globals_Renamed.xlHost.CommandBars.CommitRenderingTransaction(Globals_Renamed.xlHost.Hwnd)
     End Sub
 
