@@ -258,6 +258,7 @@ Public Class Addin
             ' The choice is read whichever way the dialog was closed.
             enablePPR = fPP.RadioButtonEnablePPR.Checked
             fPP.Close()
+            fPP.Dispose()
 
             ' The property is written only when the value changes.
             If xlHost.ActiveCell.PivotTable.PivotCache().EnableRefresh <> enablePPR Then xlHost.ActiveCell.PivotTable.PivotCache().EnableRefresh = enablePPR
@@ -334,6 +335,7 @@ Public Class Addin
         Try
             Dim Frms As New frmOptions
             Frms.ShowDialog()
+            Frms.Dispose()
             Frms = Nothing
         Catch ex As Exception
             MsgBox(ex)
