@@ -68,11 +68,12 @@ Public Class ClRunTik
                     ' only argument.
                     xlHost.Run("Print_auto_dochot_Melvotix", Choveret)
                 Else
-
+                    MsgLogBox.MsgBox("Tik17.xlam add-in was not found in the Melvotix17 client tools folder")
                 End If
 
             End If
 
+            If IsNothing(xlHost) Then Exit Function
 
             Threading.Thread.Sleep(3000)
             xlHost.Visible = True
