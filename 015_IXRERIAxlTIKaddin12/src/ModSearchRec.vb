@@ -131,6 +131,7 @@ Module ModSearchRec
         End If
 
         rsrd.Close()
+        conMDB.Close()
 
         conMDB = Nothing
 
@@ -172,6 +173,7 @@ Module ModSearchRec
             End With
         End If
         rsrd.Close()
+        conMDB.Close()
 
         conMDB = Nothing
 
@@ -268,6 +270,7 @@ Module ModSearchRec
             End With
         End If
         rsrd.Close()
+        conMDB.Close()
 
         conMDB = Nothing
 
@@ -335,6 +338,7 @@ Module ModSearchRec
             End With
         End If
         rsrd.Close()
+        conMDB.Close()
 
         conMDB = Nothing
 
@@ -379,6 +383,7 @@ Module ModSearchRec
         End If
 
         rsrd.Close()
+        conMDB.Close()
         conMDB = Nothing
         rsrd = Nothing
 
