@@ -117,8 +117,8 @@ Imports IXRERIA.Logs.Msg
         End Set
     End Property
     ''' <summary>
-    ''' Returns False instead of throwing when the open fails. Any connection that is already open
-    ''' is closed first.
+    ''' Returns False instead of throwing when the open fails, keeping the error in OpenError. Any
+    ''' connection that is already open is closed first.
     ''' </summary>
     Public Function OpenConnection() As Boolean
 
@@ -136,18 +136,20 @@ Imports IXRERIA.Logs.Msg
             adoCn.Open("Data Source=" & ConnectionSource & ";" _
                         & ConnectionProvider & ";Initial Catalog=" & ConnectionCatalog _
                         & ";" & ";Client Cache Size=25;Auto Synch Period=10000")
-        Catch
+        Catch ex As Exception
+            OpenError = ex
             OpenConnection = False
         End Try
 
     End Function
+    Dim OpenError As Exception
     ''' <summary>
     ''' Column name in the catalogs schema rowset.
     ''' </summary>
     Const m_sFieldCatalogName As String = "CATALOG_NAME"
     ''' <summary>
-    ''' Returns a String array of catalog names. Returns Nothing after showing a message on a COM or
-    ''' file-not-found error.
+    ''' Returns a String array of catalog names. Returns Nothing after showing a message when the
+    ''' connection fails to open or on a COM or file-not-found error.
     ''' </summary>
     Public Function GetCubes()
         GetCubes = Nothing
@@ -159,6 +161,8 @@ Imports IXRERIA.Logs.Msg
 
             If OpenConnection() = False Then
                 GetCubes = Nothing
+                MsgLogBox.MsgBox(OpenError.ToString)
+                Exit Function
             End If
             rsCube = adoCn.OpenSchema(SchemaEnum.adSchemaCatalogs)
         Catch ex As System.Runtime.InteropServices.COMException
@@ -173,7 +177,7 @@ Imports IXRERIA.Logs.Msg
         liFields = rsCube.RecordCount
         ' VB array bounds give the upper index, so 3 catalogs give slots 0 to 2.
         Dim tsCubeNames(rsCube.RecordCount - 1) As String
-        rsCube.MoveFirst()
+        If Not rsCube.EOF Then rsCube.MoveFirst()
         Do While Not rsCube.EOF
             ' AbsolutePosition is 1-based, hence the minus 1.
             tsCubeNames(rsCube.AbsolutePosition - 1) = rsCube.Fields(m_sFieldCatalogName).Value
