@@ -149,7 +149,10 @@ Public Class ClMain
             Catch
 
             Finally
+                If Not fstart Is Nothing Then fstart.Dispose()
                 fstart = Nothing
+                Dim dConData As System.IDisposable = TryCast(ConData, System.IDisposable)
+                If Not dConData Is Nothing Then dConData.Dispose()
                 ConData = Nothing
             End Try
         Catch
