@@ -153,13 +153,12 @@ Public Class ClRefresh
         End Try
     End Sub
     Function ReturnMeasInCube() As Boolean
-        clSet.OpenConnection()
-        rsMeas = clSet.adoCn.OpenSchema(ADODB.SchemaEnum.adSchemaMeasures)
-        ' Keeps only the schema rows whose CUBE_NAME matches the cube in the settings. rsMeas
-        ' stays open for the caller and is closed in Dispose.
-        rsMeas.Filter = "CUBE_NAME LIKE '" & clSet.ConnectionCube & "'"
         Try
-
+            clSet.OpenConnection()
+            rsMeas = clSet.adoCn.OpenSchema(ADODB.SchemaEnum.adSchemaMeasures)
+            ' Keeps only the schema rows whose CUBE_NAME matches the cube in the settings. rsMeas
+            ' stays open for the caller and is closed in Dispose.
+            rsMeas.Filter = "CUBE_NAME LIKE '" & clSet.ConnectionCube & "'"
         Catch exc As COMException
             Msg.MsgLogBox.MsgBox(exc, False)
             Return False
@@ -171,11 +170,10 @@ Public Class ClRefresh
         Return True
     End Function
     Function ReturnDimInCube() As Boolean
-        clSet.OpenConnection()
-        rsMeas = clSet.adoCn.OpenSchema(ADODB.SchemaEnum.adSchemaDimensions)
-        rsMeas.Filter = "CUBE_NAME LIKE '" & clSet.ConnectionCube & "'"
         Try
-
+            clSet.OpenConnection()
+            rsMeas = clSet.adoCn.OpenSchema(ADODB.SchemaEnum.adSchemaDimensions)
+            rsMeas.Filter = "CUBE_NAME LIKE '" & clSet.ConnectionCube & "'"
         Catch exc As COMException
             Msg.MsgLogBox.MsgBox(exc, False)
             Return False
@@ -209,7 +207,7 @@ Public Class ClRefresh
                 Try
                     PivT = XLA.ActiveChart.PivotLayout.PivotTable
                 Catch ex2 As Exception
-                    If clSet IsNot Nothing Then
+                    If clSet IsNot Nothing AndAlso Marshal.IsComObject(clSet) Then
                         Marshal.FinalReleaseComObject(clSet)
                         clSet = Nothing
                     End If
