@@ -162,6 +162,7 @@ Public Class EditPivot
                     MsgLogBox.MsgBox(ex1, False)
                     ' This is the only non-zero result, and BtnNewMeasure stops on it. The other
                     ' early exits return 0.
+                    Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture(CurLocale)
                     Return 1
                 End Try
             End Try
@@ -194,6 +195,7 @@ Public Class EditPivot
             Next
         Catch ex As COMException
             MsgLogBox.MsgBox(ex, False)
+            Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture(CurLocale)
             Exit Function
         End Try
 
@@ -206,7 +208,7 @@ Public Class EditPivot
         Dim fileInfo As New System.IO.FileInfo(Source)
         Del = ReturnMeasInCube()
         If Del = False Then
-
+            Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture(CurLocale)
             Exit Function
         End If
 
@@ -342,6 +344,8 @@ Public Class EditPivot
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
             Return False
+        Finally
+            adoRs.Close()
         End Try
 
         lvt = Nothing
@@ -429,6 +433,7 @@ Public Class EditPivot
     End Sub
     Private Sub ListMeasure_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListMeasure.DragDrop
         Dim listViewInfo As String = e.Data.GetData(DataFormats.Text)
+        If listViewInfo Is Nothing OrElse listViewInfo.IndexOf("|"c) < 0 Then Exit Sub
         Dim arrSplit() As String = listViewInfo.Split(New Char() {"|"c})
         Dim lvi As New ListViewItem
         lvi.SubItems.Add(arrSplit(0).ToString)
@@ -512,8 +517,9 @@ Public Class EditPivot
         If ListMeasure.SelectedItems.Count > 0 Then
             ' DoDragDrop blocks until the drag ends, so any drop onto this list has already added
             ' its copy by the time the dragged item is removed.
-            ListMeasure.DoDragDrop(ListMeasure.SelectedItems(0).Text & "|" & ListMeasure.SelectedItems(0).Tag, DragDropEffects.Move)
-            ListMeasure.SelectedItems(0).Remove()
+            If ListMeasure.DoDragDrop(ListMeasure.SelectedItems(0).Text & "|" & ListMeasure.SelectedItems(0).Tag, DragDropEffects.Move) = DragDropEffects.Move Then
+                ListMeasure.SelectedItems(0).Remove()
+            End If
         End If
     End Sub
 
@@ -936,7 +942,11 @@ Public Class EditPivot
             Dim strDestinyFileName As String = Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData).ToString & "\" & "IXRERIA\Melvotix17\" & "CubeTemplate.xml"
             ' Joining parts that already end in a backslash doubles the separator. For example,
             ' "C:\T\" & "\" & "en" gives "C:\T\\en", which is reduced here to "C:\T\en".
-            strSourceFileName = Replace(strSourceFileName, "\\", "\")
+            If strSourceFileName.StartsWith("\\") Then
+                strSourceFileName = "\" & Replace(strSourceFileName, "\\", "\")
+            Else
+                strSourceFileName = Replace(strSourceFileName, "\\", "\")
+            End If
             strDestinyFileName = Replace(strDestinyFileName, "\\", "\")
             File.Copy(strSourceFileName, strDestinyFileName, True)
         Catch ex As Exception
