@@ -38,7 +38,7 @@ Public Class frmSelectMeasToPivot
     End Sub
     Public Sub SelectCube()
         Me.ListMeasure.Clear()
-        Dim Cat As ADODB.Recordset
+        Dim Cat As ADODB.Recordset = Nothing
         Dim Itm As ListViewItem
         Try
             ' The default database must be set before OpenSchema, so the schema rows come from the
@@ -83,6 +83,8 @@ Public Class frmSelectMeasToPivot
 
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
+        Finally
+            If Cat IsNot Nothing AndAlso Cat.State = ADODB.ObjectStateEnum.adStateOpen Then Cat.Close()
         End Try
         Itm = Nothing
     End Sub
@@ -208,7 +210,9 @@ Public Class frmSelectMeasToPivot
     Private Sub ListMeasure_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListMeasure.DragDrop
         ' Every dropped item gets image index 1, whichever list it came from.
         Dim myString As String = e.Data.GetData(DataFormats.Text)
+        If myString Is Nothing Then Exit Sub
         Dim sa As String() = myString.Split("|")
+        If sa.Length < 2 Then Exit Sub
         Dim itm As New ListViewItem
         itm.SubItems.Add(sa(0).ToString)
         itm.Text = sa(0).ToString
@@ -290,9 +294,10 @@ Public Class frmSelectMeasToPivot
 
         ' The payload is the item text and tag joined by "|". The drop handlers split on it and
         ' read parts 0 and 1. DoDragDrop blocks until the drag ends, so the source item is removed
-        ' only after that.
-        Me.ListMeasure.DoDragDrop(Me.ListMeasure.SelectedItems.Item(0).Text + "|" & Me.ListMeasure.SelectedItems.Item(0).Tag, DragDropEffects.Move)
-        Me.ListMeasure.SelectedItems.Item(0).Remove()
+        ' only after a completed move.
+        If Me.ListMeasure.DoDragDrop(Me.ListMeasure.SelectedItems.Item(0).Text + "|" & Me.ListMeasure.SelectedItems.Item(0).Tag, DragDropEffects.Move) = DragDropEffects.Move Then
+            Me.ListMeasure.SelectedItems.Item(0).Remove()
+        End If
 
     End Sub
 
@@ -321,7 +326,9 @@ Public Class frmSelectMeasToPivot
 
     Private Sub ListView1_DragDrop1(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragDrop
         Dim myString As String = e.Data.GetData(DataFormats.Text)
+        If myString Is Nothing Then Exit Sub
         Dim sa As String() = myString.Split("|")
+        If sa.Length < 2 Then Exit Sub
         Dim itm As New ListViewItem
         itm.SubItems.Add(sa(0).ToString)
         itm.Text = sa(0).ToString
@@ -333,8 +340,9 @@ Public Class frmSelectMeasToPivot
     Private Sub ListView1_ItemDrag1(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles ListView1.ItemDrag
         If Me.ListView1.SelectedItems.Count <= 0 Then Exit Sub
 
-        Me.ListView1.DoDragDrop(Me.ListView1.SelectedItems.Item(0).Text + "|" & Me.ListView1.SelectedItems.Item(0).Tag, DragDropEffects.Move)
-        Me.ListView1.SelectedItems.Item(0).Remove()
+        If Me.ListView1.DoDragDrop(Me.ListView1.SelectedItems.Item(0).Text + "|" & Me.ListView1.SelectedItems.Item(0).Tag, DragDropEffects.Move) = DragDropEffects.Move Then
+            Me.ListView1.SelectedItems.Item(0).Remove()
+        End If
 
     End Sub
 
@@ -350,8 +358,9 @@ Public Class frmSelectMeasToPivot
             ' CheckFileExists is off, so the name of a workbook that does not exist yet can be
             ' entered.
             .CheckFileExists = False
-            .ShowDialog()
-            Me.TxtFile.Text = .FileName
+            If .ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Me.TxtFile.Text = .FileName
+            End If
         End With
     End Sub
 
@@ -382,7 +391,7 @@ Public Class frmSelectMeasToPivot
     End Sub
     Private Sub TxtPage_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TxtPage.LostFocus
         If Me.TxtPage.Text.Length > 1 Then
-            ErrorProvider1.SetError(Me.TxtFile, "")
+            ErrorProvider1.SetError(Me.TxtPage, "")
         End If
     End Sub
 
@@ -423,6 +432,7 @@ Public Class frmSelectMeasToPivot
             Msg.MsgLogBox.MsgBox(ex, False)
             Exit Sub
         Finally
+            If frmOlapConnect IsNot Nothing Then frmOlapConnect.Dispose()
             frmOlapConnect = Nothing
         End Try
     End Sub
@@ -447,7 +457,7 @@ Public Class frmSelectMeasToPivot
             End If
 
             If Me.TxtPage.Text.Length < 1 Then
-                ErrorProvider1.SetError(Me.TxtFile, "Select Page")
+                ErrorProvider1.SetError(Me.TxtPage, "Select Page")
                 result = Windows.Forms.DialogResult.None
             End If
             If result = Windows.Forms.DialogResult.None Then Exit Sub
@@ -517,6 +527,8 @@ Public Class frmSelectMeasToPivot
 
             End Try
         Catch ex As System.Exception
+            Msg.MsgLogBox.MsgBox(ex, False)
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
 
     End Sub
