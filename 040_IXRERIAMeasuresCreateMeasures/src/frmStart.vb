@@ -206,7 +206,7 @@ Public Class frmStart
                             ' Only the first row with the same name is considered. Yes deletes it
                             ' and the new row takes its place, and No leaves the method with
                             ' nothing added or saved.
-                            If CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
+                            If CubeList1.Tables(0).Rows(cnt1).RowState <> DataRowState.Deleted AndAlso CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
                                 If MessageBox.Show("Name Exist" + vbCrLf + "Overwrite?", "Select Cube", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                     CubeList1.Tables(0).Rows(cnt1).Delete()
                                     Exit For
@@ -285,6 +285,7 @@ Public Class frmStart
         objNewConnect = New ch_frmConnection(clCubeSet)
         With objNewConnect
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Dim editRow As DataRow = CubeList1.Tables(0).Rows(curRow)
                 clCubeSet = .clCube
                 Dim cnt1 As Integer
                 Dim drNewRow As DataRow
@@ -295,7 +296,7 @@ Public Class frmStart
                         ' The row being edited still holds its old name, so keeping the name
                         ' matches that row. Yes deletes it before the edited copy is added, and No
                         ' leaves the method with nothing changed or saved.
-                        If CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
+                        If CubeList1.Tables(0).Rows(cnt1).RowState <> DataRowState.Deleted AndAlso CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
                             If MessageBox.Show("Name Exist" + vbCrLf + "Overwrite?", "Select Cube", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                 CubeList1.Tables(0).Rows(cnt1).Delete()
                                 Exit For
@@ -305,6 +306,7 @@ Public Class frmStart
                         End If
                     Next
                 End If
+                If editRow.RowState <> DataRowState.Deleted AndAlso editRow.RowState <> DataRowState.Detached Then editRow.Delete()
                 'add item to list 
                 drNewRow = CubeList1.Tables(0).NewRow()
                 drNewRow("NameList") = clCubeSet.NameSet
@@ -346,6 +348,7 @@ Public Class frmStart
         Dim curRow As Integer = DataGrid1.CurrentRowIndex
         If curRow < 0 Then
             DataGrid1.CurrentRowIndex = 0
+            curRow = 0
         End If
         With clCubeSet
             .NameSet = CubeList1.Tables(0).Rows(curRow)(0)
@@ -446,6 +449,7 @@ Public Class frmStart
 
         If curRow < 0 Then
             DataGrid1.CurrentRowIndex = 0
+            curRow = 0
         End If
 
         Dim objNewConnect As ch_frmConnection
@@ -464,7 +468,7 @@ Public Class frmStart
         objNewConnect = New ch_frmConnection(clCubeSet)
         With objNewConnect
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                CubeList1.Tables(0).Rows(curRow).Delete()
+                Dim editRow As DataRow = CubeList1.Tables(0).Rows(curRow)
                 clCubeSet = .clCube
                 Dim cnt1 As Integer
                 Dim drNewRow As DataRow
@@ -472,7 +476,7 @@ Public Class frmStart
 
                 If CubeList1.Tables(0).Rows.Count > 0 Then
                     For cnt1 = 0 To CubeList1.Tables(0).Rows.Count - 1
-                        If CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
+                        If CubeList1.Tables(0).Rows(cnt1).RowState <> DataRowState.Deleted AndAlso CubeList1.Tables(0).Rows(cnt1) IsNot editRow AndAlso CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
                             If MessageBox.Show(clCubeSet.NameSet & " " + ModLang.TXT("This name exists. Please Try again", Nothing) + vbCrLf + ModLang.TXT("Overwrite?", Nothing), ModLang.TXT("Cube", Nothing), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                 CubeList1.Tables(0).Rows(cnt1).Delete()
                                 Exit For
@@ -482,6 +486,7 @@ Public Class frmStart
                         End If
                     Next
                 End If
+                editRow.Delete()
                 'add item to list 
                 drNewRow = CubeList1.Tables(0).NewRow()
                 drNewRow("NameList") = clCubeSet.NameSet
@@ -625,7 +630,7 @@ Public Class frmStart
             If MessageBox.Show(ModLang.TXT("Are you sure?", Nothing), _
             "Delete Row", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = _
             Windows.Forms.DialogResult.Yes Then
-                CubeList1.Tables(0).Rows(curRow).Delete()
+                CType(CType(Me.BindingContext(DataGrid1.DataSource, DataGrid1.DataMember), CurrencyManager).List(curRow), DataRowView).Delete()
 
                 'store info to xml file 
                 Dim strmr As New StreamWriter(xmlFilePath)
