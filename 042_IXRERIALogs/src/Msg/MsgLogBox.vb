@@ -149,7 +149,7 @@ Namespace Msg
             Try
                 ' Fallback order is the LogPath registry value, then the ApplicationData folder,
                 ' then a fixed drive path.
-                Dim oKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sBaseKey)
+                Using oKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sBaseKey)
 
                 If oKey IsNot Nothing Then
                     sPath = CStr(oKey.GetValue("LogPath"))
@@ -159,6 +159,7 @@ Namespace Msg
                 Else
                     sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
                 End If
+                End Using
             Catch eError As Exception
                 Try
                     sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
