@@ -396,10 +396,11 @@ Friend Class frmMsgBox
         Try
             ' The transfer window is shown modally over this box with its zip and send buttons
             ' hidden.
-            Dim f As New frmFileTransferor
-            f.ButtonZipFiles.Visible = False
-            f.btnSend.Visible = False
-            f.ShowDialog(Me)
+            Using f As New frmFileTransferor
+                f.ButtonZipFiles.Visible = False
+                f.btnSend.Visible = False
+                f.ShowDialog(Me)
+            End Using
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
         End Try
