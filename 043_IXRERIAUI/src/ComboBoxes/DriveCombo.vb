@@ -17,7 +17,7 @@ Public Class DriveCombo
     Private m_Flat As Boolean = False
     Private BorderColor As Color = SystemColors.Window
     Private BoxColor As Color = SystemColors.Control
-    Private m_ShowDrives As Boolean = False
+    Private m_ShowDrives As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -62,7 +62,7 @@ Public Class DriveCombo
         If driveName.ToLower = "a:\" Then Return 0
         ' WMI device IDs carry no trailing backslash, so "C:\" becomes "C:".
         If Strings.Right(driveName, 1) = "\" Then driveName = Strings.Left(driveName, Len(driveName) - 1)
-        Dim disk As New ManagementObject("win32_logicaldisk.deviceid=""" & driveName & """")
+        Using disk As New ManagementObject("win32_logicaldisk.deviceid=""" & driveName & """")
         disk.Get()
 
         ' Win32_LogicalDisk DriveType values are mapped to ImageList1 indexes. Any other type uses
@@ -79,6 +79,7 @@ Public Class DriveCombo
             Case Else
                 Return 4
         End Select
+        End Using
     End Function
 
     ''' <summary>
@@ -139,10 +140,18 @@ Public Class DriveCombo
                 '//Region of the dropdown button
                 Dim buttonRegion As New Rectangle((Width - 20), 0, 19, (Height - 1))
                 '//Client edge of the control
-                g.DrawRectangle(New Pen(SystemColors.Window, 4), ClientRectangle)
-                g.DrawRectangle(New Pen(BorderColor, 2), ClientRectangle)
-                g.FillRectangle(New SolidBrush(BoxColor), buttonRegion)
-                g.DrawRectangle(New Pen(BorderColor, 1), buttonRegion)
+                Using p As New Pen(SystemColors.Window, 4)
+                    g.DrawRectangle(p, ClientRectangle)
+                End Using
+                Using p As New Pen(BorderColor, 2)
+                    g.DrawRectangle(p, ClientRectangle)
+                End Using
+                Using b As New SolidBrush(BoxColor)
+                    g.FillRectangle(b, buttonRegion)
+                End Using
+                Using p As New Pen(BorderColor, 1)
+                    g.DrawRectangle(p, buttonRegion)
+                End Using
                 '//Region of arrow
                 Dim arrow As New GraphicsPath()
                 Dim P1 As PointF = New PointF(Width - 13, (Height - 5) / 2)
@@ -154,10 +163,16 @@ Public Class DriveCombo
                 arrow.AddLine(P2, P3)
                 g.SmoothingMode = SmoothingMode.HighQuality
                 If MyBase.DroppedDown Then
-                    g.FillPath(New SolidBrush(SystemColors.HighlightText), arrow)
+                    Using b As New SolidBrush(SystemColors.HighlightText)
+                        g.FillPath(b, arrow)
+                    End Using
                 Else
-                    g.FillPath(New SolidBrush(SystemColors.ControlText), arrow)
+                    Using b As New SolidBrush(SystemColors.ControlText)
+                        g.FillPath(b, arrow)
+                    End Using
                 End If
+                arrow.Dispose()
+                g.Dispose()
         End Select
 
     End Sub
