@@ -159,7 +159,7 @@ Friend Class ch_frmConnection
             CmbCatalog.Items.Add(sCatalogs(i))
 
         Next i
-        CmbCatalog.SelectedIndex = 0
+        If CmbCatalog.Items.Count > 0 Then CmbCatalog.SelectedIndex = 0
     End Sub
 
     Public Overrides Sub On_BtnAdvanced()
