@@ -66,9 +66,9 @@ Friend Class ch_frmConnection
             .RestoreDirectory = False
             .InitialDirectory = sMdbPath
             .Filter = "Cube Files|*.cub"
-            ' The dialog result is not checked; TxtMode2 always takes the dialog's FileName.
-            .ShowDialog()
-            TxtMode2.Text = .FileName
+            If .ShowDialog() = DialogResult.OK Then
+                TxtMode2.Text = .FileName
+            End If
         End With
     End Sub
 
