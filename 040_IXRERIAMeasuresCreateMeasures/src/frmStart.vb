@@ -534,7 +534,7 @@ Public Class frmStart
 
                     If CubeList1.Tables(0).Rows.Count > 0 Then
                         For cnt1 = 0 To CubeList1.Tables(0).Rows.Count - 1
-                            If CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
+                            If CubeList1.Tables(0).Rows(cnt1).RowState <> DataRowState.Deleted AndAlso CubeList1.Tables(0).Rows(cnt1).Item(0) = clCubeSet.NameSet Then
 
                                 If MessageBox.Show(ModLang.TXT("Name Exist", Nothing) + vbCrLf + ModLang.TXT("Overwrite?", Nothing), "Select Cube", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                     CubeList1.Tables(0).Rows(cnt1).Delete()
