@@ -350,6 +350,8 @@ Public Class frmStart
             DataGrid1.CurrentRowIndex = 0
             curRow = 0
         End If
+        ' The grid's row number counts the rows it shows, in its order; the table's also counts deleted rows.
+        curRow = CubeList1.Tables(0).Rows.IndexOf(CubeList1.NameList.DefaultView(curRow).Row)
         With clCubeSet
             .NameSet = CubeList1.Tables(0).Rows(curRow)(0)
             .ConnectionSource = CubeList1.Tables(0).Rows(curRow)(1)
@@ -451,6 +453,7 @@ Public Class frmStart
             DataGrid1.CurrentRowIndex = 0
             curRow = 0
         End If
+        curRow = CubeList1.Tables(0).Rows.IndexOf(CubeList1.NameList.DefaultView(curRow).Row) ' as in SetPosition
 
         Dim objNewConnect As ch_frmConnection
 
