@@ -84,4 +84,45 @@ Public Class StandAloneTests
                 Assert.Contains("Kept", IO.File.ReadAllText(file))
             End Sub)
     End Sub
+
+    Private Shared Sub ListConnections(ByVal file As String, ByVal ParamArray names() As String)
+        IO.File.WriteAllText(file, "<CubeList>" & String.Concat(names.Select(Function(n) "<NameList><NameList>" & n & "</NameList><Fname>/data/" & n & ".cub</Fname><CatalogName>C</CatalogName><cubename>C</cubename><ConnectionType>2</ConnectionType></NameList>")) & "</CubeList>")
+    End Sub
+
+    <Fact> Public Sub F12OnASortedGridRemovesTheRowThatIsShownAsCurrent()
+        WithWorkPath(
+            Sub(dir)
+                Dim file As String = IO.Path.Combine(dir, "CubeList.xml")
+                ListConnections(file, "Sales", "Budget")
+                Using f As New frmStart
+                    f.Show()
+                    Rows(f).DefaultView.Sort = "NameList" ' as a click on the column's header
+                    CType(Member(f, "DataGrid1"), DataGrid).CurrentRowIndex = 0
+                    WhileModal(Sub() Raise(f, "DataGrid1_KeyDown1", New KeyEventArgs(Keys.F12)), Sub(m) Click(m, DialogResult.Yes))
+                End Using
+                Assert.DoesNotContain("Budget", IO.File.ReadAllText(file))
+                Assert.Contains("Sales", IO.File.ReadAllText(file))
+            End Sub)
+    End Sub
+
+    <Fact> Public Sub RenamingAConnectionToATakenNameAndAnsweringNoKeepsIt()
+        WithWorkPath(
+            Sub(dir)
+                Dim file As String = IO.Path.Combine(dir, "CubeList.xml")
+                ListConnections(file, "First", "Second")
+                Using f As New frmStart
+                    f.Show()
+                    CType(Member(f, "DataGrid1"), DataGrid).CurrentRowIndex = 0
+                    WhileModal(Sub() Raise(f, "CmdTskEdit_Click", EventArgs.Empty),
+                               Sub(d)
+                                   If Member(d, "TxtName") Is Nothing Then Click(d, DialogResult.No) : Return ' Overwrite? No
+                                   CType(Member(d, "TxtName"), TextBox).Text = "Second"
+                                   CType(Member(d, "BtnSave"), Button).PerformClick()
+                               End Sub)
+                    Raise(f, "CmdTskClose_Click", EventArgs.Empty)
+                End Using
+                Assert.Contains("<NameList>First</NameList>", IO.File.ReadAllText(file))
+                Assert.Contains("<NameList>Second</NameList>", IO.File.ReadAllText(file))
+            End Sub)
+    End Sub
 End Class
