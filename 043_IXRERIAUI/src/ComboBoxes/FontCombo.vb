@@ -127,16 +127,19 @@ Public Class FontCombo
 
             ' &HF is WM_PAINT.
             Case &HF
-                Dim g As Graphics = CreateGraphics()
+                Using g As Graphics = CreateGraphics()
                 '//Region of the dropdown button
                 Dim buttonRegion As New Rectangle((Width - 20), 0, 19, (Height - 1))
                 '//Client edge of the control
-                g.DrawRectangle(New Pen(SystemColors.Window, 4), ClientRectangle)
-                g.DrawRectangle(New Pen(BorderColor, 2), ClientRectangle)
-                g.FillRectangle(New SolidBrush(BoxColor), buttonRegion)
-                g.DrawRectangle(New Pen(BorderColor, 1), buttonRegion)
+                Using windowPen As New Pen(SystemColors.Window, 4), borderPen As New Pen(BorderColor, 2), _
+                        thinPen As New Pen(BorderColor, 1), boxBrush As New SolidBrush(BoxColor)
+                    g.DrawRectangle(windowPen, ClientRectangle)
+                    g.DrawRectangle(borderPen, ClientRectangle)
+                    g.FillRectangle(boxBrush, buttonRegion)
+                    g.DrawRectangle(thinPen, buttonRegion)
+                End Using
                 '//Region of arrow
-                Dim arrow As New GraphicsPath()
+                Using arrow As New GraphicsPath()
                 Dim P1 As PointF = New PointF(Width - 13, (Height - 5) / 2)
                 Dim P2 As PointF = New PointF(Width - 6, (Height - 5) / 2)
                 ' With Width 121 and Height 21 the arrow is (108, 8), (115, 8), (112, 11.5).
@@ -145,10 +148,12 @@ Public Class FontCombo
                 arrow.AddLine(P2, P3)
                 g.SmoothingMode = SmoothingMode.HighQuality
                 If MyBase.DroppedDown Then
-                    g.FillPath(New SolidBrush(SystemColors.HighlightText), arrow)
+                    g.FillPath(SystemBrushes.HighlightText, arrow)
                 Else
-                    g.FillPath(New SolidBrush(SystemColors.ControlText), arrow)
+                    g.FillPath(SystemBrushes.ControlText, arrow)
                 End If
+                End Using
+                End Using
         End Select
 
     End Sub
