@@ -189,21 +189,24 @@ Public Class ThumbnailCombo
             ' &HF is WM_PAINT. This runs after the base paint so the flat border and arrow are
             ' drawn over the native look.
             Case &HF
-                Dim g As Graphics = Me.CreateGraphics()
+                Using g As Graphics = Me.CreateGraphics()
 
                 Dim rec As System.Drawing.Rectangle = _
                   New Rectangle(Me.Width - 20, 0, 19, Me.Height - 1)
 
-                g.DrawRectangle(New Pen(SystemColors.Window, 4), _
+                Using windowPen As New Pen(SystemColors.Window, 4), borderPen As New Pen(BorderColor, 2), _
+                        thinPen As New Pen(BorderColor, 1), boxBrush As New SolidBrush(BoxColor)
+                g.DrawRectangle(windowPen, _
                   Me.ClientRectangle)
-                g.DrawRectangle(New Pen(BorderColor, 2), _
+                g.DrawRectangle(borderPen, _
                   Me.ClientRectangle)
 
-                g.FillRectangle(New SolidBrush(BoxColor), rec)
-                g.DrawRectangle(New Pen(BorderColor, 1), rec)
+                g.FillRectangle(boxBrush, rec)
+                g.DrawRectangle(thinPen, rec)
+                End Using
 
                 'paint the arrow with a path fill 
-                Dim GraphPath As New Drawing2D.GraphicsPath
+                Using GraphPath As New Drawing2D.GraphicsPath
                 Dim pointF1, pointF2, pointF3 As PointF
 
                 ' The two lines form a small downward triangle, and FillPath closes it. For
@@ -216,10 +219,12 @@ Public Class ThumbnailCombo
 
                 g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                 If Me.DroppedDown Then
-                    g.FillPath(New SolidBrush(SystemColors.HighlightText), GraphPath)
+                    g.FillPath(SystemBrushes.HighlightText, GraphPath)
                 Else
-                    g.FillPath(New SolidBrush(SystemColors.ControlText), GraphPath)
+                    g.FillPath(SystemBrushes.ControlText, GraphPath)
                 End If
+                End Using
+                End Using
             Case Else
 
         End Select
