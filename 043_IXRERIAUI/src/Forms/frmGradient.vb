@@ -133,7 +133,9 @@ Namespace Forms
             Try
                 If WindowState = FormWindowState.Minimized Then
                 Else
-                    FormBitmap = New Bitmap(Width, Height)
+                    Dim newBitmap As New Bitmap(Width, Height)
+                    If FormBitmap IsNot Nothing Then FormBitmap.Dispose()
+                    FormBitmap = newBitmap
                 End If
             Catch
 
@@ -141,7 +143,7 @@ Namespace Forms
 
             Dim g As Graphics = Graphics.FromImage(FormBitmap)
             If GradientForm Then
-                Dim lgb As New LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
+                Using lgb As New LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
                 ' A depth of 0 keeps the plain linear blend. Otherwise colour 2 peaks at the
                 ' location fraction: with 0.5 and 1, colour 1 sits at both edges and colour 2 is
                 ' at full strength in the middle.
@@ -149,8 +151,11 @@ Namespace Forms
                     lgb.SetBlendTriangularShape(CSng(_gradientLocation), CSng(_gradientDept))
                 End If
                 g.FillRectangle(lgb, New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
+                End Using
             Else
-                g.FillRectangle(New SolidBrush(BackColor), New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
+                Using b As New SolidBrush(BackColor)
+                    g.FillRectangle(b, New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
+                End Using
             End If
             g.Dispose()
         End Sub
