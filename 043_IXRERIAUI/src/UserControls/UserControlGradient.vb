@@ -117,13 +117,15 @@ Public Class UserControlGradient
         Try
             ' New Bitmap throws when Width or Height is 0, such as a collapsed control. The error
             ' is ignored and any earlier bitmap is kept.
-            FormBitmap = New Bitmap(Width, Height)
+            Dim newBitmap As New Bitmap(Width, Height)
+            If FormBitmap IsNot Nothing Then FormBitmap.Dispose()
+            FormBitmap = newBitmap
         Catch
         End Try
         Try
             Dim MemoryBMP As Graphics = Graphics.FromImage(FormBitmap)
             If GradientForm Then
-                Dim Brush As New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
+                Using Brush As New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
                 ' With a depth of 0, the brush keeps its plain blend from Color1 to Color2.
                 If GradientDebt > 0 Then
                     ' Both Decimal values are converted to Single here. With location 0.5 and
@@ -131,9 +133,11 @@ Public Class UserControlGradient
                     Brush.SetBlendTriangularShape(_gradientLocation, _gradientDept)
                 End If
                 MemoryBMP.FillRectangle(Brush, New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
+                End Using
             Else
-                Dim Brush As New SolidBrush(BackColor)
+                Using Brush As New SolidBrush(BackColor)
                 MemoryBMP.FillRectangle(Brush, New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
+                End Using
             End If
             MemoryBMP.Dispose()
         Catch ex As Exception
