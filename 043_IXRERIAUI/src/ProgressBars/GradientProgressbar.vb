@@ -394,7 +394,9 @@ Public Class GradientProgressbar
         If Showborder Then
             ' The rectangle is one pixel smaller than the control because DrawRectangle covers its
             ' width plus one pixel, which keeps the right and bottom edges visible.
-            e.DrawRectangle(New Pen(Me.m_border, m_borderwidth), Me.ComputeTotalArea(1))
+            Using borderPen As New Pen(Me.m_border, m_borderwidth)
+                e.DrawRectangle(borderPen, Me.ComputeTotalArea(1))
+            End Using
         End If
 
         BackFillBrush1.Dispose()
@@ -459,13 +461,15 @@ Public Class GradientProgressbar
         End Select
 
         'shadow
-        e.DrawString(strPercent, Me.Font, New SolidBrush(ShadowColor), _
+        Using shadowBrush As New SolidBrush(ShadowColor), textBrush As New SolidBrush(TextColor)
+        e.DrawString(strPercent, Me.Font, shadowBrush, _
          (Me.Width - drawFont.Width) / 2, _
          (Me.Height - drawFont.Height) / 2 - intBorder)
         'actual text
-        e.DrawString(strPercent, Me.Font, New SolidBrush(TextColor), _
+        e.DrawString(strPercent, Me.Font, textBrush, _
          (Me.Width - drawFont.Width) / 2 - 1, _
          (Me.Height - drawFont.Height) / 2 - intBorder - 1)
+        End Using
     End Sub
 #End Region
 
