@@ -17,9 +17,10 @@ Public Class SendMail
 
     Function sendmail(ByVal MySubject As String, ByVal MyMessageBody As String, ByVal RecipientEmail As String, ByVal SenderEmail As String, ByVal SenderDisplayName As String, SenderEmailPassword As String, ByVal Host As String, Port As String, Optional ByVal AttachmentFile As String = "", Optional ByVal CC As String = "", Optional ByVal BCC As String = "") As String
         Dim ret As String = "OK"
+        'define a new object of type MailMessage class
+        Dim Mail As New System.Net.Mail.MailMessage()
+        Dim SmtpMail As System.Net.Mail.SmtpClient = Nothing
         Try
-            'define a new object of type MailMessage class
-            Dim Mail As New System.Net.Mail.MailMessage()
 
 
             With Mail
@@ -41,6 +42,7 @@ Public Class SendMail
                 If File.Exists(AttachmentFile) Then
                     Attach = New System.Net.Mail.Attachment(AttachmentFile)
                     .Attachments.Add(Attach)
+                End If
                     If CC <> "" Then
                         Dim ss As String() = CC.Split(";")
                         For Each mystr As String In ss
@@ -56,12 +58,10 @@ Public Class SendMail
                         Next
                     End If
 
-                End If
-
             End With
 
 
-            Dim SmtpMail As System.Net.Mail.SmtpClient = New System.Net.Mail.SmtpClient(Host) 'Specify the mail server address
+            SmtpMail = New System.Net.Mail.SmtpClient(Host) 'Specify the mail server address
 
             With SmtpMail
                 ' SSL is always on in this method; ISSSL is not consulted.
@@ -78,6 +78,9 @@ Public Class SendMail
 
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+        Finally
+            Mail.Dispose()
+            If SmtpMail IsNot Nothing Then SmtpMail.Dispose()
         End Try
         ' The result is "OK" even when sending failed; errors are only shown by MsgLogBox.
         Return ret
@@ -89,9 +92,14 @@ Public Class SendMail
         Dim param As tblMailDefinition
         Dim i As Int16 = 0
         Dim db As New MailSettingsDataContext(Registration.ConnectionString)
-        ' This lookup is outside the Try, so an unknown SetName raises to the caller instead of
+        ' This lookup is outside the main Try, so an unknown SetName raises to the caller instead of
         ' being shown by MsgLogBox.
-        param = (From p In db.tblMailDefinitions Where p.SetName = SetName Select p).ToList()(0)
+        Try
+            param = (From p In db.tblMailDefinitions Where p.SetName = SetName Select p).ToList()(0)
+        Catch
+            db.Dispose()
+            Throw
+        End Try
         Try
             Dim Mail As New System.Net.Mail.MailMessage()
             With Mail
@@ -109,7 +117,7 @@ Public Class SendMail
 
             With SmtpMail
                 .EnableSsl = True
-                .Credentials = New System.Net.NetworkCredential(param.SenderEmail.Trim, param.SenderEmailPassword.Trim)
+                .Credentials = New System.Net.NetworkCredential(param.SenderEmail.Trim, Decrypt(param.SenderEmailPassword).Trim)
                 .DeliveryMethod = System.Net.Mail.SmtpDeliveryMethod.Network
                 .Port = param.PORT
 
@@ -308,7 +316,7 @@ Public Class SendMail
                         mymessage.Send()
                     Catch ex As Exception
                         MsgLogBox.LogWrite(ex)
-                        MsgLogBox.MsgBox("Mail to " + p.RecipientEmail.ToString() + " failed ")
+                        MsgLogBox.MsgBox("Mail to " + p.RecipientEmail + " failed ")
                         msgError = True
                     End Try
                 End If
@@ -326,6 +334,7 @@ Public Class SendMail
             CDOMsgConfig = Nothing
             CDOMsgFields = Nothing
             msg = Nothing
+            db.Dispose()
         End Try
         ' The result is always "OK"; failures surface only through MsgLogBox.
         Return ret
@@ -366,6 +375,7 @@ Public Class SendMail
             MsgLogBox.MsgBox(ex, False)
         Finally
             If dta IsNot Nothing Then dta.Close()
+            cn.Dispose()
         End Try
     End Sub
 
@@ -495,7 +505,7 @@ Public Class SendMail
                 messageBody += s(0)
             End If
 
-            Regex.Replace(messageBody, "\t\n\r", "")
+            messageBody = Regex.Replace(messageBody, "[\t\n\r]", "")
 
             CDOMessage = New CDO.Message
             Dim mymessage As CDO.Message = CDOMessage
@@ -539,6 +549,7 @@ Public Class SendMail
             CDOMessage = Nothing
             CDOMsgConfig = Nothing
             CDOMsgFields = Nothing
+            db.Dispose()
 
         End Try
         Return ret

@@ -82,6 +82,15 @@ Public Class SendMailTests
     End Sub
 
     <Fact>
+    Public Sub GoesOnPastARowWithoutRecipient()
+        SendSales(10, {Nothing, Attachment("anna.txt")}, {"ben@example.test", Attachment("ben.txt")})
+
+        Dim mails As String() = Received()
+        Assert.Single(mails)
+        Assert.Contains("X-Envelope-To: ben@example.test" & vbCrLf, mails(0))
+    End Sub
+
+    <Fact>
     Public Sub HoldsBackAnAttachmentOverMaxLenghtMegabytes()
         SendSales(0, {"anna@example.test", Attachment("anna.txt")})
 
