@@ -119,7 +119,7 @@ Partial Public Class frmMailSettings
                     .PORT = My.Settings.PORT
                     .SenderDisplayName = My.Settings.SenderDisplayName
                     .SenderEmail = My.Settings.SenderEmail
-                    .SenderEmailPassword = My.Settings.SenderEmailPassword
+                    .SenderEmailPassword = EncryptedDefaultPassword()
                     .SetName = My.Settings.SetName
                     .SMTPSERVER = My.Settings.SMTPSERVER
                     .Subject = My.Settings.Subject
@@ -156,13 +156,26 @@ Partial Public Class frmMailSettings
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Returns the default password as it is stored: unchanged when Decrypt can read it, otherwise encrypted.
+    ''' </summary>
+    Private Function EncryptedDefaultPassword() As String
+        Dim clss As New SendMail
+        Try
+            clss.Decrypt(My.Settings.SenderEmailPassword)
+            Return My.Settings.SenderEmailPassword
+        Catch ex As Exception
+            Return clss.Encrypt(My.Settings.SenderEmailPassword)
+        End Try
+    End Function
+
     Private Sub BtnShow_Click(sender As Object, e As RoutedEventArgs) Handles BtnShow.Click
         Dim clss As New SendMail
         Try
 
             ' The decrypted values are compared, so the default password is refused even if its
             ' encrypted form differs.
-            If clss.Decrypt(My.Settings.SenderEmailPassword) = clss.Decrypt(TxtSenderEmailPassword.Password.ToString) Then
+            If clss.Decrypt(EncryptedDefaultPassword()) = clss.Decrypt(TxtSenderEmailPassword.Password.ToString) Then
                 MessageBox.Show(ModLang.TXT("Default password cann't be displayed"))
             Else
                 MessageBox.Show(clss.Decrypt(TxtSenderEmailPassword.Password.ToString))
@@ -178,7 +191,7 @@ Partial Public Class frmMailSettings
     Private Sub BtnRestore_Click(sender As Object, e As RoutedEventArgs) Handles BtnRestore.Click
         Dim clss As New SendMail
         Try
-            If SendMail.txtemailid_Validating(TxtSenderMail.Text.Trim, False) = False Then Exit Sub
+            If SendMail.txtemailid_Validating(My.Settings.SenderEmail.Trim, False) = False Then Exit Sub
             Dim a As tblMailDefinition = (From p In ms.tblMailDefinitions Select p).First
 
             a.SenderEmail = My.Settings.SenderEmail
