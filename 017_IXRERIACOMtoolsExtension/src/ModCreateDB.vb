@@ -25,7 +25,14 @@ Public Module ModCreateDB
                 Dim cn As New ADODB.Connection
                 cn.Open("Provider=Microsoft.ACE.OLEDB.12.0;;Data Source=" & gDbPath, "", "", ADODB.ConnectOptionEnum.adConnectUnspecified)
                 c.ActiveConnection = cn
-                tbl = c.Tables("MoneySetsMeasures")
+                Try
+                    tbl = c.Tables("MoneySetsMeasures")
+                Catch ex As Runtime.InteropServices.COMException
+                    tbl = Nothing
+                Catch
+                    cn.Close()
+                    Throw
+                End Try
                 ' The table built below has 54 columns: SetName, CountMoney, and 13 each of
                 ' MoneySets, Measure, IsCalculated and Qty. Any existing table with 43 or more
                 ' columns is kept unchanged, so raising the column count here does not by itself
@@ -51,6 +58,7 @@ Public Module ModCreateDB
             CreateProcedures(c)
             CreateIndexes(c)
             CreateKeys()
+            CType(c.ActiveConnection, ADODB.Connection).Close()
             c = Nothing
         Catch ex As Exception
             Logs.Msg.MsgLogBox.LogWrite(ex)
@@ -312,9 +320,9 @@ Public Module ModCreateDB
             ' The text driver looks for Schema.ini in the folder of the data file, and the section
             ' name must be the data file's name.
             p = Path.GetDirectoryName(strFileName) & "\Schema.ini"
-            ' The ini itself is written as UTF-16. CharacterSet 65001 tells the driver that the
-            ' data file is UTF-8.
-            outStream = My.Computer.FileSystem.OpenTextFileWriter(p, False, ENCun)
+            ' The ini itself is written in the system's ANSI code page. CharacterSet 65001 tells
+            ' the driver that the data file is UTF-8.
+            outStream = My.Computer.FileSystem.OpenTextFileWriter(p, False, System.Text.Encoding.Default)
             Dim s = Path.GetFileName(strFileName)
             outStream.WriteLine("[" & Path.GetFileName(strFileName) & "]")
             outStream.WriteLine("ColNameHeader=True")
@@ -331,25 +339,26 @@ Public Module ModCreateDB
             ' Set to Nothing after closing, so Finally closes it only when the read failed.
             infile = Nothing
             If Not IsNothing(lstHeaders) Then
+                Dim cnt = 0
                 For Each itm In lstHeaders
-                    ' IndexOf returns the first match. With headers A, B, A, both A columns are
-                    ' written as Col1, and no Col3 entry is produced.
-                    Dim cnt = lstHeaders.IndexOf(itm) + 1
+                    ' The column number follows the header position, so repeated names still
+                    ' get their own Col entry.
+                    cnt += 1
                     ' The tests run in this order and ignore case, so "date" wins over the others.
                     ' For example, "NameDate" becomes DateTime. Any header matching none of the
                     ' tests becomes Double.
                     If itm.ToLower.Contains("date") Then
-                        outStream.WriteLine("Col" & cnt & " = " & itm & " DateTime  ")
+                        outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " DateTime  ")
                     ElseIf itm.ToLower.Contains("openbalan") Then
-                        outStream.WriteLine("Col" & cnt & " = " & itm & " Text  ")
+                        outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " Text  ")
                     ElseIf itm.ToLower.Contains("tik") Then
-                        outStream.WriteLine("Col" & cnt & " = " & itm & " Text  ")
+                        outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " Text  ")
                     ElseIf itm.ToLower.Contains("name") Then
-                        outStream.WriteLine("Col" & cnt & " = " & itm & " Text  ")
+                        outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " Text  ")
                     ElseIf itm.ToLower.Contains("obs") Then
-                        outStream.WriteLine("Col" & cnt & " = " & itm & " Text  ")
+                        outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " Text  ")
                     Else
-                        ' Only Double entries put the column name in double quotes.
+                        ' Every entry puts the column name in double quotes.
                         outStream.WriteLine("Col" & cnt & " = " & """" & itm & """" & " Double  ")
                     End If
                 Next
