@@ -15,7 +15,7 @@ Public Class PeriodDefenition
         Try
             ' During a batch update every check passes, so half-set values show no errors.
             If IsUpdating Then Return True
-            If (String.IsNullOrEmpty(Me.Text)) AndAlso (Me.Until = Nothing) AndAlso (Me.From = Nothing) Then Return True
+            If (String.IsNullOrEmpty(Me.Text)) AndAlso (Me.Until Is Nothing) AndAlso (Me.From Is Nothing) Then Return True
             ' Equal From and Until count as a valid one-day period.
             If (IsDate(Me.Until)) AndAlso (IsDate(Me.From)) AndAlso (Me.Until >= Me.From) Then Return True
         Catch ex As Exception
