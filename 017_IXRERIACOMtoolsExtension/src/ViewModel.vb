@@ -122,9 +122,7 @@ Public Class ViewModel
     End Property
 
     Public Sub ClearBindings()
-        For Each c As CommandBinding In Bindings
-            c = Nothing
-        Next
+        Bindings.Clear()
     End Sub
 
 #End Region
@@ -722,7 +720,7 @@ Public Class ViewModel
         End Try
     End Sub
     ''' <summary>
-    ''' All twelve From and Until values are copied back whatever the dialog returns, so f.Periods
+    ''' When the dialog is accepted, all twelve From and Until values are copied back, so f.Periods
     ''' must hold at least twelve entries.
     ''' </summary>
     Public Shared Sub AutoFillDatesExecuted(ByVal sender As Object, ByVal e As ExecutedRoutedEventArgs)
@@ -734,10 +732,13 @@ Public Class ViewModel
             f.FlowDirection = owner.FlowDirection
 
             f.ShowDialog()
-            For i As Integer = 0 To 11
-                vm.Periods(i).From = f.Periods(i).From
-                vm.Periods(i).Until = f.Periods(i).Until
-            Next
+            ' OK sets Tag to 1; Cancel, like activating the window, sets it to 0.
+            If f.Tag = 1 Then
+                For i As Integer = 0 To 11
+                    vm.Periods(i).From = f.Periods(i).From
+                    vm.Periods(i).Until = f.Periods(i).Until
+                Next
+            End If
             f.Close()
             f = Nothing
         Catch ex As Exception
@@ -1322,9 +1323,9 @@ Public Class ViewModel
                     If String.IsNullOrEmpty(_vm.SelectedQtyMeasure) Then
                         Dim Dvalue As String = Nothing
                         ' The default quantity is the first measure name matching the Like pattern
-                        ' 'q%t%y%', for example "Qty" or "Quantity". Otherwise the last measure
+                        ' "q*t*y*" (case-insensitive), for example "Qty" or "Quantity". Otherwise the last measure
                         ' column in the file is used.
-                        Dim Qrow = _vm.cubeDataSet.Tables("MES").Select("Measure Like 'q%t%y%'").FirstOrDefault
+                        Dim Qrow = _vm.cubeDataSet.Tables("MES").Select().FirstOrDefault(Function(r) r(0).ToString().ToLower() Like "q*t*y*")
                         If IsNothing(Qrow) Then
                             Qrow = _vm.cubeDataSet.Tables("MES").Rows(_vm.cubeDataSet.Tables("MES").Rows.Count - 1)
                         End If
@@ -1465,8 +1466,8 @@ Public Class ViewModel
                 _vm.SelectedMeasure = IIf(IsNothing(_vm.cubeDataSet) OrElse IsNothing(_vm.cubeDataSet.Tables("MES")), "", (_vm.cubeDataSet.Tables("MES").Rows(0).Item(0)))
                 _vm.SelectedQtyMeasure = IIf(IsNothing(_vm.cubeDataSet) OrElse IsNothing(_vm.cubeDataSet.Tables("MES")), "", _vm.cubeDataSet.Tables("MES").Rows(_vm.cubeDataSet.Tables("MES").Rows.Count - 1).Item(0))
             Catch exx As Exception
-                Debug.Print(ex.Message)
-                MsgLogBox.LogWrite(ex)
+                Debug.Print(exx.Message)
+                MsgLogBox.LogWrite(exx)
             End Try
         End Try
 
@@ -1719,11 +1720,11 @@ Public Class ViewModel
 
             Dim pRem As New List(Of Integer)
             For i As Integer = 1 To 12
-                ' A period counts as defined only when its name, with ChrW(&H200F) removed and
-                ' trimmed, is not empty. SaveSettingsExecuted stores that character for periods
-                ' with no name.
+                ' A period counts as defined only when it has a from date and its name, with
+                ' ChrW(&H200F) removed and trimmed, is not empty. SaveSettingsExecuted stores that
+                ' character for periods with no name.
                 Dim pName As String = p.Field(Of String)("PeriodName" & i).Replace(ChrW(&H200F), "").Trim
-                If Not String.IsNullOrEmpty(pName) Then
+                If Not String.IsNullOrEmpty(pName) AndAlso p.Field(Of Date?)("FromDate" & i).HasValue Then
                     where1 &= " (Dates BETWEEN @f" & i & " AND @u" & i & " ) OR"
                     pRem.Add(i)
                 End If
@@ -1748,8 +1749,8 @@ Public Class ViewModel
             For Each f As Integer In pRem
                 Dim fd As Date? = p.Field(Of Date?)("FromDate" & f)
                 Dim ud As Date? = p.Field(Of Date?)("UntillDate" & f)
-                ' A period with no from date gets no parameters at all. Its marker pair is still
-                ' in the SQL text, and the period is skipped again in the per-period loop.
+                ' A period with no from date was left out of pRem and of the SQL text above, so
+                ' it never reaches this point.
                 If Not fd.HasValue Then
                     Continue For
                 End If
@@ -1760,12 +1761,14 @@ Public Class ViewModel
             Next
 
             ada.SelectCommand.Connection.Open()
-
-            If IsNothing(cubeDataSet) Then
-                cubeDataSet = New CubToTikDataSet
-            End If
-            ada.Fill(cubeDataSet, "CSV")
-            ada.SelectCommand.Connection.Close()
+            Try
+                If IsNothing(cubeDataSet) Then
+                    cubeDataSet = New CubToTikDataSet
+                End If
+                ada.Fill(cubeDataSet, "CSV")
+            Finally
+                ada.SelectCommand.Connection.Close()
+            End Try
             ' The output table is dropped and rebuilt on every run, so it only ever holds the
             ' current query's result.
             If cubeDataSet.Tables.Contains(tableName) Then cubeDataSet.Tables.Remove(tableName)
@@ -2008,11 +2011,12 @@ Public Class ViewModel
     ''' arrays, blanks the key headers and hides zeros.
     ''' </summary>
     Public Sub ExportToExcelSoon(ByVal dtTemp As DataTable, ByVal filepath As String)
+        Dim appExcel As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             Dim colNum As Integer = dtTemp.Columns.Count
 
             'Start a new workbook in Excel.
-            Dim appExcel As New Microsoft.Office.Interop.Excel.Application
+            appExcel = New Microsoft.Office.Interop.Excel.Application
             Dim workBook As Microsoft.Office.Interop.Excel.Workbook = appExcel.Workbooks.Add()
             Dim workSheet As Microsoft.Office.Interop.Excel.Worksheet = CType(workBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             workSheet.Name = "Data"
@@ -2094,13 +2098,16 @@ Public Class ViewModel
 
             ReleaseObject(workSheet)
             appExcel.DisplayAlerts = DisplayAlerts
-            appExcel.Quit()
-            ReleaseObject(appExcel)
-            ' Collecting after ReleaseObject lets the remaining COM wrappers go, so the Excel
-            ' process can end after Quit.
-            GC.Collect()
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
+        Finally
+            If appExcel IsNot Nothing Then
+                appExcel.Quit()
+                ReleaseObject(appExcel)
+                ' Collecting after ReleaseObject lets the remaining COM wrappers go, so the Excel
+                ' process can end after Quit.
+                GC.Collect()
+            End If
         End Try
     End Sub
 
@@ -2240,14 +2247,16 @@ Public Class ViewModel
     Private Sub UpdateOBS()
         Try
             Dim sql As String = ""
+            Dim csvPath As String = DPath
             If Not String.IsNullOrEmpty(DPath) Then
                 sql = "Select distinct ObsNum1, TikXlFileName from [" & IO.Path.GetFileName(DPath) & "]"
             Else
                 Dim mainRow = (From r In mdbDataSet.DataSourceInfo Where Path.GetExtension(r.CubeFile).ToLower().Contains("csv")).FirstOrDefault
                 sql = "select distinct ObsNum1, TikXlFileName from [" & IO.Path.GetFileName(mainRow.CubeFile) & "]"
+                csvPath = mainRow.CubeFile
             End If
             Dim acscon = String.Format("Provider=Microsoft.ACE.OLEDB.12.0; Data Source={0};Extended Properties=""text;FMT=Delimited;HDR=Yes"";",
-                 Path.GetDirectoryName(DPath))
+                 Path.GetDirectoryName(csvPath))
             If IsNothing(cubeDataSet) Then
                 cubeDataSet = New DataSet
             End If
@@ -2261,8 +2270,11 @@ Public Class ViewModel
             End If
             Dim ada As New OleDbDataAdapter(sql, acscon)
             ada.SelectCommand.Connection.Open()
-            ada.Fill(cubeDataSet, "OBS")
-            ada.SelectCommand.Connection.Close()
+            Try
+                ada.Fill(cubeDataSet, "OBS")
+            Finally
+                ada.SelectCommand.Connection.Close()
+            End Try
             OBSList.Clear()
             For Each row In cubeDataSet.Tables("OBS").Rows
                 OBSList.Add(row(0))

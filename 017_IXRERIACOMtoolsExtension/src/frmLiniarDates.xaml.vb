@@ -119,6 +119,7 @@ Public Class frmLiniarDates
         ' and periods typed last reach the properties before CalcDates reads them.
         cmdOk.Focus()
         CalcDates()
+        Tag = 1
         ' Hiding keeps the window, so Periods can still be read.
         Hide()
     End Sub
