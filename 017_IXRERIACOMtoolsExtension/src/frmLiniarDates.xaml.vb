@@ -138,11 +138,11 @@ Public Class frmLiniarDates
                 Case 1
                     vMonths = 3
                     ' DateSerial with day 0 gives the last day of the month before. For example,
-                    ' in May Int(5/3)*3+1 = 4, so DateTo is 31 March.
-                    If vDefault Then DateTo = DateSerial(Year(Date.Now), Int(Month(Date.Now) / vMonths) * vMonths + 1, 0)
+                    ' in May Int((5-1)/3)*3+1 = 4, so DateTo is 31 March.
+                    If vDefault Then DateTo = DateSerial(Year(Date.Now), Int((Month(Date.Now) - 1) / vMonths) * vMonths + 1, 0)
                 Case 2
                     vMonths = 6
-                    If vDefault Then DateTo = DateSerial(Year(Date.Now), Int(Month(Date.Now) / vMonths) * vMonths + 1, 0)
+                    If vDefault Then DateTo = DateSerial(Year(Date.Now), Int((Month(Date.Now) - 1) / vMonths) * vMonths + 1, 0)
                 Case 3
                     vYears = 1
                     ' Day 0 of January is 31 December of the previous year.
