@@ -132,7 +132,7 @@ Partial Public Module ModMakeDB
                 CType(xlApp.ActiveWorkbook, Excel._Workbook).
                     SaveCopyAs(LogPath & "\" & "TMKMove.AfterClearFormat." & DateTime.Now.Hour & "." & DateTime.Now.Minute & "." & DateTime.Now.Second & ".xlsx")
             End If
-            xlApp.Range(ModPublics.ReturnPosition(vm.TargetMarginFields.Count + 1) & "1:as1").Offset(1, 0).Select()
+            xlApp.Range(ModPublics.ReturnPosition(vm.TargetMarginFields.Count + 1) & "1:as1").Offset(1, 0).Resize(Math.Max(1, xlApp.Range("A1").CurrentRegion.Rows.Count - 1)).Select()
             ' Positives show two decimals, negatives show red in parentheses, and zero shows
             ' blank. For example, -1234.5 displays as (1,234.50).
             xlApp.Selection.NumberFormat = "#,##0.00_);[Red](#,##0.00);;"
