@@ -168,9 +168,10 @@ Partial Public Module ModMakeDB
 
             highestNumberColumn = Nothing
             highestLetterColumn = Nothing
-            ' Sheet bounds depend on the file format. Only xlOpenXMLWorkbook gets 1048576 rows
-            ' and column XFD; every other format uses 65536 and IV.
-            If sourceWorkbook.FileFormat = XlFileFormat.xlOpenXMLWorkbook Then
+            ' Sheet bounds depend on the file format. xlOpenXMLWorkbook and its macro-enabled
+            ' and binary variants get 1048576 rows and column XFD; every other format uses
+            ' 65536 and IV.
+            If sourceWorkbook.FileFormat = XlFileFormat.xlOpenXMLWorkbook OrElse sourceWorkbook.FileFormat = XlFileFormat.xlOpenXMLWorkbookMacroEnabled OrElse sourceWorkbook.FileFormat = XlFileFormat.xlExcel12 Then
                 highestNumberColumn = "1048576"
                 highestLetterColumn = "XFD"
             Else
@@ -263,7 +264,7 @@ Partial Public Module ModMakeDB
                 Try
                     If formuls Is Nothing OrElse formuls.Cells.Count = 1 AndAlso String.IsNullOrEmpty(formuls.Cells(1, 1).Value) Then
                         consts_copied_successfully = True
-                        columnsRange = formuls
+                        columnsRange = consts
                     End If
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite(ex)
@@ -372,7 +373,7 @@ Partial Public Module ModMakeDB
                     ElseIf consts.Cells.Count = 1 AndAlso String.IsNullOrEmpty(consts.Cells(1, 1).Value) Then
                         rowsRange = consts
                     ElseIf formuls.Cells.Count = 1 AndAlso String.IsNullOrEmpty(formuls.Cells(1, 1).Value) Then
-                        rowsRange = formuls
+                        rowsRange = consts
                     Else
                         consts_copied_successfully = False
                     End If
@@ -422,6 +423,7 @@ Partial Public Module ModMakeDB
                 rangeIntersection = XLApp.Intersect(columnsRange, rowsRange)
 7002:
 7003:
+                If Not rangeIntersection Is Nothing Then
                 For Each Marker In rangeIntersection
 7004:
                     Try
@@ -435,6 +437,7 @@ Partial Public Module ModMakeDB
                         Debug.Print(ex.Message)
                     End Try
                 Next
+                End If
 7007:
 701:
                 Msg.MsgLogBox.LogWrite("701: ActiveWorkbook [" & .ActiveWorkbook.FullName & "] sheet:[" & .ActiveWorkbook.ActiveSheet.Name & "]" & vbCrLf &
@@ -1707,6 +1710,7 @@ Partial Public Module ModMakeDB
                         ModRanges.Select_range_rows(vm)
 
                         Try
+                            selectionRange = Nothing
                             selectionRange = .Selection.SpecialCells(XlCellType.xlCellTypeVisible)
                             selectionRange.Select()
                             ModRanges.CopyRangesNotContinuesly(selectionRange, selectionRange.Offset(0, PeriodIndex * 2 + 4))
@@ -1721,7 +1725,7 @@ Partial Public Module ModMakeDB
                             targetExcelWorksheet.Range("a2").Copy()
                             ' Th rows go to the money column and are multiplied by A2, as Yth
                             ' rows are. So 0.75 becomes 750.
-                            selectionRange.Offset(0, PeriodIndex * 2 + 4).PasteSpecial(XlPasteType.xlPasteValues, XlPasteSpecialOperation.xlPasteSpecialOperationMultiply, True, False)
+                            If Not IsNothing(selectionRange) Then selectionRange.Offset(0, PeriodIndex * 2 + 4).PasteSpecial(XlPasteType.xlPasteValues, XlPasteSpecialOperation.xlPasteSpecialOperationMultiply, True, False)
 83:
                             If targetExcelWorksheet.FilterMode Then targetExcelWorksheet.ShowAllData()
                         Catch ex As Exception

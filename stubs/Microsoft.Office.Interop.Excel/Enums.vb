@@ -106,6 +106,7 @@ Namespace Microsoft.Office.Interop.Excel
     End Enum
     Public Enum XlFileFormat
         xlCSV = 6
+        xlExcel12 = 50
         xlOpenXMLWorkbook = 51
         xlOpenXMLWorkbookMacroEnabled = 52
         xlExcel8 = 56
