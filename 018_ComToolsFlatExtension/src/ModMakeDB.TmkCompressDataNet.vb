@@ -65,9 +65,9 @@ Partial Public Module ModMakeDB
                     marginLabels.Add(upArArr(iRow, jCol))
                     dLabel &= upArArr(iRow, jCol) & cSeparator
                 Next
-                ' Trim strips the separator from both ends, so empty labels at the start or end of
-                ' a row leave no trace in the key.
-                dLabel = dLabel.Trim(cSeparator)
+                ' TrimEnd strips the separator from the end only, so empty labels at the start of
+                ' a row still keep their place in the key.
+                dLabel = dLabel.TrimEnd(cSeparator)
 
                 Dim itemExists As Boolean = pv.TryGetValue(dLabel, dCaption)
                 If IsNothing(dCaption) Then dCaption = New PeriodValues
