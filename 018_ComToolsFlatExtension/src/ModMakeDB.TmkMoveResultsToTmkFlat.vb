@@ -176,9 +176,9 @@ Partial Public Module ModMakeDB
                     reccd += 1
                 Loop While reccd <= 12
 
-                ' Selection is still the source region selected above, so this sums source rows
-                ' and produced rows against the 65,000 limit.
-                If .Selection.Rows.Count + cline > 65000 Then
+                ' This sums the rows already on the destination sheet and the produced rows
+                ' against the 65,000 limit.
+                If destSheet.Range("A1").CurrentRegion.Rows.Count + cline > 65000 Then
                     If vm.SILENTMODE Then
                         vm.SILENTERR = IXRERIA.LANG.Language.ModLang.TXT("Unable to save Excel file.", Nothing) & vbCrLf
                         Err.Clear()
@@ -244,10 +244,11 @@ Partial Public Module ModMakeDB
                 If DBG3 Then xl2.ActiveWorkbook.SaveCopyAs(logDir & "\TMKMoveFlat.BeforTmpSheetDelete84." & Date.Now.Hour & "." & Date.Now.Minute & "." & Date.Now.Second & ".xlsx")
 9:              actSht.Delete()
 100:            Try
-                    ' A failed save is logged only, and the function still returns 0.
+                    ' A failed save is logged and passed on to the outer handler.
                     xlWb.Save()
                 Catch ex As Exception
                     msglogbox.LogWrite("100:" & ex.Message)
+                    Throw
                 End Try
 
                 If DBG3 Then xl2.ActiveWorkbook.SaveCopyAs(logDir & "\TMKMoveFlat.AfterSave100." & Date.Now.Hour & "." & Date.Now.Minute & "." & Date.Now.Second & ".xlsx")
@@ -275,7 +276,7 @@ Partial Public Module ModMakeDB
             Arr2 = Nothing
             monetaryValues2 = Nothing
             If vm.SILENTMODE Then
-                Arr = ex.Message
+                vm.SILENTERR = sMsg
             Else
                 ErrMsg("", "Tmkmoveresults to tmkFlat", "ModMake db")
             End If
