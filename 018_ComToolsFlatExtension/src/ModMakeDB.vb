@@ -56,7 +56,7 @@ Partial Public Module ModMakeDB
             RowCount = App.Range("A1").CurrentRegion.Rows.Count
             ColCount = vm.TargetMarginFields.Count
             ColNumber = ModPublics.ReturnPosition(ColCount + 1)      'first col number
-            XLsheet.Range(ColNumber & "1").Offset(1, 37 + ColCount).Select()
+            XLsheet.Range(ColNumber & "1").Offset(1, 36).Select()
             For i2 As Integer = 0 To 5
                 ' Runs six times, matching the six count formulas written to columns ColCount+37
                 ' through ColCount+42.
@@ -178,6 +178,14 @@ Partial Public Module ModMakeDB
             For iii = 1 To 24
                 XLbook.Activate()
                 XLsheet.Activate()
+                If Not IsNothing(xlCell2) Then Marshal.ReleaseComObject(xlCell2)
+                xlCell2 = Nothing
+                If Not IsNothing(xlCell) Then Marshal.ReleaseComObject(xlCell)
+                xlCell = Nothing
+                If Not IsNothing(rngDestination) Then Marshal.ReleaseComObject(rngDestination)
+                rngDestination = Nothing
+                If Not IsNothing(rngOrigin) Then Marshal.ReleaseComObject(rngOrigin)
+                rngOrigin = Nothing
 8:              rngOrigin = XLsheet.Range(ColNumber & "2").Offset(1, iii)
                 ' The sort range is shifted two rows down so the header and the template row stay
                 ' out of it. A descending sort leaves blank cells at the bottom.
