@@ -93,10 +93,22 @@ Public Module ModPublics
     End Function
 
     <DllImport("user32.dll", EntryPoint:="SendMessage")>
+    Private Function SendMessageNative(ByVal hWnd As IntPtr,
+             ByVal wMsg As UInteger,
+             ByVal wParam As IntPtr,
+             ByVal lParam As IntPtr) As IntPtr
+    End Function
+
     Public Function SendMessage(ByVal hWnd As Long,
              ByVal wMsg As Long,
              ByVal wParam As Long,
              ByVal lParam As Long) As Long
+        Return SendMessageNative(ToNativeInt(hWnd), CUInt(wMsg And &HFFFFFFFFL), ToNativeInt(wParam), ToNativeInt(lParam)).ToInt64()
+    End Function
+
+    Private Function ToNativeInt(ByVal value As Long) As IntPtr
+        If IntPtr.Size = 4 Then Return New IntPtr(BitConverter.ToInt32(BitConverter.GetBytes(value), 0))
+        Return New IntPtr(value)
     End Function
 
     ''' <summary>
