@@ -105,7 +105,7 @@ Public Module ModRanges
 		Dim Found As Object
 		Try
 			With ViewModel.XLApp
-				If IsNothing(Partly) Then
+				If Partly <> XlLookAt.xlPart Then
 					Partly = XlLookAt.xlWhole
 				Else
 					Partly = XlLookAt.xlPart
@@ -119,7 +119,7 @@ Public Module ModRanges
 				Found = False
 				' Address carries no sheet name, so the search runs at that address on the active
 				' sheet. MatchCase is off.
-				HCells = .Range(Look_in.Address).Find(Lookfor, , InFormulas, Partly,
+				HCells = .Range(Look_in.Address).Find(Lookfor, , If(InFormulas, XlFindLookIn.xlFormulas, XlFindLookIn.xlValues), Partly,
 				 XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False)
 
 				If HCells Is Nothing Then
@@ -204,7 +204,7 @@ Public Module ModRanges
 				Try
 					.ActiveSheet.Calculate()
 				Catch exx As Exception
-					Debug.Print(ex.Message)
+					Debug.Print(exx.Message)
 				End Try
 			End Try
 		End With

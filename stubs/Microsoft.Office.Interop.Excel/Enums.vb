@@ -117,6 +117,11 @@ Namespace Microsoft.Office.Interop.Excel
         xlFilterInPlace = 1
         xlFilterCopy = 2
     End Enum
+    Public Enum XlFindLookIn
+        xlFormulas = -4123
+        xlComments = -4144
+        xlValues = -4163
+    End Enum
     Public Enum XlHAlign
         xlHAlignGeneral = 1
         xlHAlignCenter = -4108
