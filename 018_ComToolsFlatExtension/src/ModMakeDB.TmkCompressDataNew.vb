@@ -229,7 +229,7 @@ Partial Public Module ModMakeDB
             'ordino x gli ID delle colonne target legenda
             If qty_Activity > 0 Then
                 For i = 0 To qty_Activity - 1
-                    Dim itemPosition As Integer = vm.TargetMarginFields.IndexOf(list_ds_Activity.Item(i))
+                    Dim itemPosition As Integer = vm.TargetMarginFields.IndexOf(list_ds_Activity.Item(i)) + 1
                     Dim curT = ReturnPosition(itemPosition)
                     alP.Add(curT)
                     If Len(sSort) > 3 Then sSort &= " , "
@@ -247,7 +247,7 @@ Partial Public Module ModMakeDB
                 Next
                 If qty_Activity_Name > 0 Then
                     For i = 0 To qty_Activity_Name - 1
-                        Dim itemPosition As Integer = vm.TargetMarginFields.IndexOf(list_ds_Activity_Name.Item(i))
+                        Dim itemPosition As Integer = vm.TargetMarginFields.IndexOf(list_ds_Activity_Name.Item(i)) + 1
                         Dim curT = ReturnPosition(itemPosition)
                         alC.Add(curT)
                         If Len(sSort) > 3 Then sSort &= " , "
@@ -395,8 +395,7 @@ Partial Public Module ModMakeDB
                         ' The third section of the format is empty, so zero values show as blank
                         ' cells.
                         rdx.NumberFormat = "#,##0.00_);[Red](#,##0.00);;"
-                        rdx.Formula = "=Sum(" & rStart.Address(False, False, XlReferenceStyle.xlA1) & ":" & ra.Address(False, False, XlReferenceStyle.xlA1) & ")" &
-                                     "=Sum(" & rStart.Address(False, False, XlReferenceStyle.xlA1) & ":" & ra.Address(False, False, XlReferenceStyle.xlA1) & ")"
+                        rdx.Formula = "=Sum(" & rStart.Address(False, False, XlReferenceStyle.xlA1) & ":" & ra.Address(False, False, XlReferenceStyle.xlA1) & ")"
                     Catch ex As Exception
                         MsgLogBox.LogWrite(ex)
                         Debug.Print(ex.Message)
