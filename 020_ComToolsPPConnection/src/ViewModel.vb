@@ -237,14 +237,17 @@ Public Class ViewModel
             conAC = New SqlConnection()
             conAC.ConnectionString = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.longTimeout)
             conAC.Open()
-            Dim cmd As New SqlCommand(strSQL, conAC)
-            Dim res As Object = cmd.ExecuteScalar()
-            If Not IsNothing(res) AndAlso Not IsDBNull(res) Then
-                DatePath = res
-            End If
+            Using cmd As New SqlCommand(strSQL, conAC)
+                Dim res As Object = cmd.ExecuteScalar()
+                If Not IsNothing(res) AndAlso Not IsDBNull(res) Then
+                    DatePath = res
+                End If
+            End Using
         Catch ex As Exception
             ' Failures go only to the debug output, and DatePath stays unchanged.
             Debug.Print(ex.Message)
+        Finally
+            If Not IsNothing(conAC) Then conAC.Dispose()
         End Try
     End Sub
 
@@ -452,6 +455,14 @@ Public Class ViewModel
                     ' Errors per workbook are only logged, so one bad file does not stop the
                     ' batch. xlRow still advances below.
                     IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+                    If Not IsNothing(xlSrc) Then
+                        Try
+                            xlSrc.Close(False)
+                        Catch
+                        End Try
+                        FinalReleaseComObject(xlSrc)
+                        xlSrc = Nothing
+                    End If
                 End Try
                 xlRow += 1
             Next
@@ -577,8 +588,25 @@ Public Class ViewModel
                             ' paths. AddSourceFile keeps that by checking Contains.
                             xlWs.Range("A" & CStr(Sources.IndexOf(xlSrcStr) + 2)).Formula = xlSrcStr
                             XLApp.DisplayAlerts = False
-                            xlSrc = Helper.GetExcelWorkbook(xlSrcStr, XLApp, False)
-                            cnt = ValidatePPConnection2SQL(xlSrc, Server, DB)
+                            xlSrc = Nothing
+                            Try
+                                xlSrc = Helper.GetExcelWorkbook(xlSrcStr, XLApp, False)
+                                cnt = ValidatePPConnection2SQL(xlSrc, Server, DB)
+                            Catch ex As Exception
+                                IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+                                xlWs.Range("B" & CStr(xlRow)).Formula = "Validation Failed " & Date.Now.ToString
+                                xlWs.Range("B" & CStr(xlRow)).Interior.ColorIndex = 46
+                                If Not IsNothing(xlSrc) Then
+                                    Try
+                                        xlSrc.Close(False)
+                                    Catch
+                                    End Try
+                                    FinalReleaseComObject(xlSrc)
+                                    xlSrc = Nothing
+                                End If
+                                xlRow += 1
+                                Continue For
+                            End Try
                             If cnt <> 0 Then
                                 ' resCnt counts validation failures, not repair failures. A
                                 ' workbook that validates only after repair still forces one more
@@ -739,6 +767,14 @@ Public Class ViewModel
                     GC.WaitForPendingFinalizers()
                 Catch ex As Exception
                     IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+                    If Not IsNothing(xlSrc) Then
+                        Try
+                            xlSrc.Close(False)
+                        Catch
+                        End Try
+                        FinalReleaseComObject(xlSrc)
+                        xlSrc = Nothing
+                    End If
                 End Try
                 xlRow += 1
             Next
@@ -863,10 +899,10 @@ Public Class ViewModel
                             Helper.KillExcelExceptProcess(Process.GetCurrentProcess())
                             ' ENSURE ALL OTHER EXCEL EXCEPT HOST IS CLOSED TO AVOID REMAINING PROCESSES
                             Try
-                                ' Every other workbook in the host is closed without saving, so
-                                ' only the tracking workbook stays open there.
+                                ' Every other workbook in the host without unsaved changes is
+                                ' closed, so only the tracking workbook and unsaved work stay open there.
                                 For Each k As Microsoft.Office.Interop.Excel.Workbook In xlWB.Application.Workbooks
-                                    If k.Name <> xlWB.Name Then k.Close(False)
+                                    If k.Name <> xlWB.Name AndAlso k.Saved Then k.Close(False)
                                 Next
                             Catch ex As Exception
                                 Debug.Print(ex.Message)
