@@ -927,8 +927,24 @@ Public Class ViewModel
                             ' Finally below.
                             xlSrcApp = Activator.CreateInstance(GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046")))
                             xlSrcApp.DisplayAlerts = False
-                            xlSrc = Helper.GetExcelWorkbook(xlSrcStr, xlSrcApp, False)
-                            cnt = ValidatePPDateConnection(xlSrc, DatePath)
+                            xlSrc = Nothing
+                            Try
+                                xlSrc = Helper.GetExcelWorkbook(xlSrcStr, xlSrcApp, False)
+                                cnt = ValidatePPDateConnection(xlSrc, DatePath)
+                            Catch ex As Exception
+                                IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+                                xlWs.Range("B" & CStr(xlRow)).Formula = "Validation Failed " & Date.Now.ToString
+                                xlWs.Range("B" & CStr(xlRow)).Interior.ColorIndex = 46
+                                If Not IsNothing(xlSrc) Then
+                                    Try
+                                        xlSrc.Close(False)
+                                    Catch
+                                    End Try
+                                    FinalReleaseComObject(xlSrc)
+                                End If
+                                FinalReleaseComObject(xlSrcApp)
+                                GoTo dbcont
+                            End Try
                             Helper.DoEvents()
                             ' isSustained picks the long waits (15 s, 7 s, 10 s, 15 s) for a
                             ' repaired workbook. A workbook that only validated waits 3 s, 1 s, 1
