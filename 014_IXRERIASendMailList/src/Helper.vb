@@ -16,7 +16,7 @@ Public Module Helper
     End Function
 
     <DllImport("user32.dll", EntryPoint:="SendMessage")>
-    Public Function SendMessage(ByVal hWnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+    Public Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function
 
     <DllImport("user32.dll")>
