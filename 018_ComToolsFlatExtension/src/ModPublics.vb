@@ -89,7 +89,7 @@ Public Module ModPublics
 
     <DllImport("user32.dll", EntryPoint:="FindWindowA")>
     Public Function FindWindowA(ByVal lpClassName As String,
-             ByVal lpWindowName As Long) As Long
+             ByVal lpWindowName As IntPtr) As IntPtr
     End Function
 
     <DllImport("user32.dll", EntryPoint:="SendMessage")>
