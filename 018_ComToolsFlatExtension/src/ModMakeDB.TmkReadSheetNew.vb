@@ -254,7 +254,7 @@ Partial Public Module ModMakeDB
                     ' found" or "a single empty cell".
                     If consts Is Nothing OrElse consts.Cells.Count = 1 AndAlso String.IsNullOrEmpty(consts.Cells(1, 1).Value) Then
                         consts_copied_successfully = True
-                        columnsRange = consts
+                        columnsRange = formuls
                     End If
                 Catch ex As Exception
                     Msg.MsgLogBox.LogWrite(ex)
@@ -371,7 +371,7 @@ Partial Public Module ModMakeDB
                     ElseIf formuls Is Nothing Then
                         rowsRange = consts
                     ElseIf consts.Cells.Count = 1 AndAlso String.IsNullOrEmpty(consts.Cells(1, 1).Value) Then
-                        rowsRange = consts
+                        rowsRange = formuls
                     ElseIf formuls.Cells.Count = 1 AndAlso String.IsNullOrEmpty(formuls.Cells(1, 1).Value) Then
                         rowsRange = consts
                     Else
