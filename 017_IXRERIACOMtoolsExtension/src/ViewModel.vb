@@ -570,8 +570,11 @@ Public Class ViewModel
             ada.SelectCommand.Connection.Open()
             ' Replacing cubeDataSet drops any MES or output tables that were built before.
             cubeDataSet = New CubToTikDataSet
-            ada.Fill(cubeDataSet, "OBS")
-            ada.SelectCommand.Connection.Close()
+            Try
+                ada.Fill(cubeDataSet, "OBS")
+            Finally
+                ada.SelectCommand.Connection.Close()
+            End Try
             OBSList.Clear()
             For Each row In cubeDataSet.Tables("OBS").Rows
                 OBSList.Add(row.Item(0).ToString)
@@ -1664,8 +1667,11 @@ Public Class ViewModel
                 cubeDataSet = New CubToTikDataSet
             End If
 
-            ada.Fill(cubeDataSet, tableName)
-            ada.SelectCommand.Connection.Close()
+            Try
+                ada.Fill(cubeDataSet, tableName)
+            Finally
+                ada.SelectCommand.Connection.Close()
+            End Try
 
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
