@@ -2122,6 +2122,7 @@ Public Class ViewModel
     ''' formatting. The existing file is deleted before Excel starts.
     ''' </summary>
     Public Sub ExportToExcel(ByVal dtTemp As DataTable, ByVal filepath As String)
+        Dim appExcel As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             Dim strFileName As String = filepath
 
@@ -2130,7 +2131,7 @@ Public Class ViewModel
             End If
 
             'Start a new workbook in Excel.
-            Dim appExcel As New Microsoft.Office.Interop.Excel.Application
+            appExcel = New Microsoft.Office.Interop.Excel.Application
             Dim workBook As Microsoft.Office.Interop.Excel.Workbook = appExcel.Workbooks.Add()
             Dim workSheet As Microsoft.Office.Interop.Excel.Worksheet = CType(workBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             workSheet.Name = "Data"
@@ -2163,10 +2164,13 @@ Public Class ViewModel
             ReleaseObject(workSheet)
             workBook.Close(False)
             ReleaseObject(workBook)
-            appExcel.Quit()
-            ReleaseObject(appExcel)
-            GC.Collect()
         Catch
+        Finally
+            If appExcel IsNot Nothing Then
+                appExcel.Quit()
+                ReleaseObject(appExcel)
+                GC.Collect()
+            End If
         End Try
     End Sub
 
