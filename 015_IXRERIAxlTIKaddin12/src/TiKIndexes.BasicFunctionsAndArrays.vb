@@ -11,8 +11,8 @@ Partial Module TiKIndexes
 
     Private Function SearchMatchinXlRangeArray(ByVal Arr As Array, ByVal SearchValue As String, ByVal SearchColumn As Integer) As Integer
         Try
-            Dim LowB As Integer = Arr.GetLowerBound(SearchColumn)
-            Dim UppB As Integer = Arr.GetUpperBound(SearchColumn)
+            Dim LowB As Integer = Arr.GetLowerBound(0)
+            Dim UppB As Integer = Arr.GetUpperBound(0)
             Dim Cnt As Integer
             Dim bo As Boolean
 
@@ -36,7 +36,7 @@ Partial Module TiKIndexes
                 Next
             Else
                 For Cnt = LowB To UppB
-                    If Arr(Cnt).Equals(SearchValue) Then Return Cnt
+                    If Arr(Cnt) IsNot Nothing AndAlso Arr(Cnt).Equals(SearchValue) Then Return Cnt
                 Next
             End If
 
@@ -45,7 +45,7 @@ Partial Module TiKIndexes
             ' numeric cell never matches its text.
             Return (-1)
 
-        Catch ex As Exception : MsgLogBox.MsgBox(ex, False)
+        Catch ex As Exception : MsgLogBox.MsgBox(ex, False) : Return (-1)
         End Try
 
     End Function 'SearchMatchinXlRangeArray
