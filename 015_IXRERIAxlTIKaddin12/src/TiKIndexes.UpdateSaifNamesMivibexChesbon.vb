@@ -106,7 +106,7 @@ Partial Module TiKIndexes
                 ' Both rows of a matching pair are marked. Each extra repeat adds one, so three
                 ' equal rows count as 2.
                 If SelectedArr(Cnt, 1) = SelectedArr(Cnt - 1, 1) Then
-                    SelectedArr(Cnt - 1, 11) = "-Double-"
+                    SelectedArr(Cnt - 1, 11) = If(InStr(SelectedArr(Cnt - 1, 11) & "", "-Unknown-") > 0, "-Double--Unknown-", "-Double-")
                     SelectedArr(Cnt, 11) = "-Double-"
                     CountDouble += 1
                 Else
