@@ -66,7 +66,7 @@ Partial Module TiKIndexes
         BackUpFullBookName = TAsk & "\RecentBackup" & NewestBackup & " " & FileName
 
         On Error Resume Next
-        xlHost.Workbooks.Item(BackUpFullBookName).Close(SaveChanges:=False)
+        xlHost.Workbooks.Item("RecentBackup" & NewestBackup & " " & FileName).Close(SaveChanges:=False)
         Kill(BackUpFullBookName)
         On Error GoTo ErrorHandler
 
@@ -77,6 +77,7 @@ Partial Module TiKIndexes
 
         Exit Function
 ErrorHandler:
+        xlHost.DisplayAlerts = True
         ErrMsg("Error Creating Backup", "BackUpActiveBook", "TiKIndexes", 0, 0)
     End Function
 
