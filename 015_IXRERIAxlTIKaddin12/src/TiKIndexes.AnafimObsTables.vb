@@ -129,7 +129,7 @@ there:
         Select_Range_Rows()
         Column_formating()
         Out_line_only()
-        If xlHost.ActiveWorkbook.FileFormat <> xl.XlFileFormat.xlOpenXMLWorkbook Then
+        If xlHost.ActiveSheet.Rows.Count <= 65536 Then
             xlHost.Columns("m:IV").Hidden = True
         Else
             xlHost.Columns("m:XFD").Hidden = True
@@ -138,7 +138,7 @@ there:
         ' If the region starts at row 5, hiding begins four rows below the last table row.
         ' Example: header plus 10 rows gives 11, so rows from 19 on are hidden.
         Cnt = xlHost.Range("C5").CurrentRegion.Rows.Count + 8
-        If xlHost.ActiveWorkbook.FileFormat <> xl.XlFileFormat.xlOpenXMLWorkbook Then
+        If xlHost.ActiveSheet.Rows.Count <= 65536 Then
             xlHost.Rows(CStr(Cnt) & ":65536").Hidden = True
         Else
             xlHost.Rows(CStr(Cnt) & ":1048576").Hidden = True
