@@ -394,8 +394,8 @@ NextI:
 
             End If
 
-            ' Only .xlsx uses the XFD/1048576 grid. Other formats take the IV/65536 limits.
-            If Not (xlHost.ActiveWorkbook.FileFormat = XlFileFormat.xlOpenXMLWorkbook) Then
+            ' Sheets of the IV/65536 grid take those limits; .xlsx, .xlsm and .xlsb sheets the XFD/1048576 ones.
+            If xlHost.ActiveSheet.Rows.Count <= 65536 Then
 
                 xlHost.Columns("W:IV").Clear() 'Clear Calculations Range 
                 xlHost.Columns("U:IV").Hidden = True 'Hide the columns of the _Substring Range
@@ -422,7 +422,7 @@ NextI:
 
 
 
-            If Not (xlHost.ActiveWorkbook.FileFormat = XlFileFormat.xlOpenXMLWorkbook) Then
+            If xlHost.ActiveSheet.Rows.Count <= 65536 Then
 
                 xlHost.Rows("1:65536").Hidden = False 'Calculations Rows
                 xlHost.Rows(Cnt2 & ":65536").Clear() 'Clear free Rows for summary
