@@ -43,7 +43,7 @@ YYY:
 
         For Tik9Globals.Cnt = 1 To 120
             rr = rr.Offset(1, 0)
-            If rr.Value = "" Then
+            If CStr(rr.Value) = "" Then
                 rr.NumberFormat = "@"
                 rr.Value = s999ZZZ
                 rr.Offset(0, 1).Value = StringTablesTiK.Tx(75) & " " & s999ZZZ
@@ -72,7 +72,7 @@ YYY:
 
         For Tik9Globals.Cnt = 1 To 120
             rr = rr.Offset(1, 0)
-            If rr.Value = "" Then
+            If CStr(rr.Value) = "" Then
                 ' Text format keeps "000" from becoming 0.
                 rr.NumberFormat = "@"
                 rr.Value = "000"
