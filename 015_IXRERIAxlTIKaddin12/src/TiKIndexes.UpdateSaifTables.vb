@@ -371,9 +371,9 @@ Partial Module TiKIndexes
                 .Locked = False
                 .FormulaHidden = False
             End With
-            ' Only the .xlsx format takes the larger grid limits (XFD, 1048576). Every other
-            ' format uses IV and 65536.
-            If xlHost.ActiveWorkbook.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
+            ' Sheets with the larger grid limits (XFD, 1048576) are cleared to those limits.
+            ' Sheets with the older grid use IV and 65536.
+            If xlHost.ActiveSheet.Rows.Count = 65536 Then
                 xlHost.Columns("aO:IV").Clear
                 xlHost.Columns("aM:IV").Hidden = True
             Else
@@ -389,7 +389,7 @@ Partial Module TiKIndexes
                 Cnt2 = Cnt2 + 8
             End If
 
-            If xlHost.ActiveWorkbook.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
+            If xlHost.ActiveSheet.Rows.Count = 65536 Then
                 xlHost.Rows("1:65536").Hidden = False
                 xlHost.Rows(Cnt2 & ":65536").Clear
             Else
@@ -408,7 +408,7 @@ Partial Module TiKIndexes
                     ' grid.
                     If Saifim_nUm_array(Cnt) = Saifim_nUm_array(Cnt2) Then
                         Msg = Format000(Saifim_nUm_array(Cnt), "000") & " " & Saifim_nAm_array(Cnt) & " found more then once !!"
-                        xlHost.Range("H6:AA125").Select
+                        xlHost.Range("H6:AK125").Select
                         Find_value(Saifim_nUm_array(Cnt), xlHost.Selection, Nothing, Nothing)
                         Fini(False, True)
                         Foundcell.Select : Foundcell.Show
