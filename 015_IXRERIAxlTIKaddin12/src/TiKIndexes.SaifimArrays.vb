@@ -92,9 +92,9 @@ Partial Module TiKIndexes
             xlHost.ActiveCell.Offset(1, 0).Select()
             If Cnt1 > 200 Then
                 ' Only the .xlsx format gets the 1048576-row range. Every other format is cleared
-                ' to row 65536.
+                ' to the sheet's last row.
                 If wo.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
-                    s1.Rows(Cnt & ":65536").Clear()
+                    s1.Rows(Cnt & ":" & s1.Rows.Count).Clear()
                 Else
                     s1.Rows(Cnt & ":1048576").Clear()
                 End If
@@ -118,7 +118,7 @@ Partial Module TiKIndexes
         xlHost.Range(Txt(2)).Select()
         xlHost.ActiveCell.Offset(xlHost.Selection.Rows.Count, 0).Select()
         If xlHost.ActiveWorkbook.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
-            xlHost.Rows(xlHost.ActiveCell.Row & ":65536").Clear()
+            xlHost.Rows(xlHost.ActiveCell.Row & ":" & xlHost.Rows.Count).Clear()
         Else
             xlHost.Rows(xlHost.ActiveCell.Row & ":1048576").Clear()
         End If
