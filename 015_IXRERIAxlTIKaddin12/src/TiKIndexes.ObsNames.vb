@@ -34,7 +34,7 @@ Partial Module TiKIndexes
         Tbl.Select()
         xlHost.ActiveCell.Select() ' чтобы перестало ругаться при следующей селекции в другом диапазоне 14.02.06
         For Each Cel In Tbl
-            If IsNothing(xlHost.ActiveCell) Then
+            If IsNothing(xlHost.ActiveCell.Value) Then
                 If Tbl.Count = 1 Then
                     xlHost.ActiveCell.Offset(1, 0).Select()
                     Exit For
@@ -110,13 +110,14 @@ Partial Module TiKIndexes
         Tbl.Select()
         xlHost.ActiveCell.Select() ' чтобы перестало ругаться при следующей селекции в другом диапазоне 14.02.06
         For Each Cel In Tbl
-            If IsNothing(xlHost.ActiveCell.Offset(0, 1)) Then ' упарно подписываем
+            If IsNothing(xlHost.ActiveCell.Offset(0, 1).Value) Then ' упарно подписываем
                 Do While xlHost.ActiveCell.Offset(0, 1).Value = ""
                     xlHost.ActiveCell.Offset(0, 1).Value = xlHost.ActiveCell.Text
                     If xlHost.ActiveCell.Offset(0, 1).Value = "" Then
-                        'циклим до ESC-а и стоп
+                        ' A code with no text leaves its label empty: the message shows once and the next row follows.
                         Fini(False, True)
                         MsgLogBox.MsgBox(String.Concat(Tx(138), vbCr, Tx(139)), MsgBoxStyle.Exclamation, Tx(0))
+                        Exit Do
                     End If
                 Loop
             End If
