@@ -283,6 +283,8 @@ Partial Module TiKIndexes
 
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            Call Fini(False, True)
+            Return False
         End Try
 
         ' The early exit above returns before reaching this call.
