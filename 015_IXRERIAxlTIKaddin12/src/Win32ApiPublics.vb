@@ -18,10 +18,10 @@ Module Win32ApiPublics
     Public Const KEY_CREATE_LINK As Integer = 32
     Public Const READ_CONTROL As Integer = 131072
 
-    Public Const KEY_READ As Boolean = True
-    Public Const KEY_WRITE As Boolean = True
-    Public Const KEY_EXECUTE As Boolean = True
-    Public Const KEY_ALL_ACCESS As Boolean = False
+    Public Const KEY_READ As Integer = READ_CONTROL Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY
+    Public Const KEY_WRITE As Integer = READ_CONTROL Or KEY_SET_VALUE Or KEY_CREATE_SUB_KEY
+    Public Const KEY_EXECUTE As Integer = KEY_READ
+    Public Const KEY_ALL_ACCESS As Integer = &HF003F
     ' Predefined Keys.
     Public Const HKEY_CLASSES_ROOT As Integer = &H80000000
     ''' <summary>
