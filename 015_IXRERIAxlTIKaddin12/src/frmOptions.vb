@@ -79,6 +79,7 @@ Partial Public Class frmOptions
             End If
         Catch ex As Exception
             Debug.Print(ex.Message)
+            MsgLogBox.MsgBox(ex, False)
         End Try
 
     End Sub
@@ -260,7 +261,7 @@ Partial Public Class frmOptions
                 objCmd.ExecuteNonQuery()
 
             Catch ex As Exception
-                Dim oError As Object = New Exception("Problem to adopt settings for .NET, possible reason may be you need to check source settings mdb is present and correct or install ACE.OLEDB.12 driver.", ex.InnerException)
+                Dim oError As Object = New Exception("Problem to adopt settings for .NET, possible reason may be you need to check source settings mdb is present and correct or install ACE.OLEDB.12 driver.", ex)
                 MsgLogBox.LogWrite(oError)
                 MsgLogBox.MsgBox(oError, MsgBoxStyle.Critical)
             Finally
@@ -297,7 +298,7 @@ Partial Public Class frmOptions
                 objCmd.CommandText = "UPDATE Periods SET Periods.FromDate1 = IIf(IsNull([FromDate1]),0,[FromDate1]), Periods.FromDate2 = IIf(IsNull([FromDate2]),0,[FromDate2]), Periods.FromDate3 = IIf(IsNull([FromDate3]),0,[FromDate3]), Periods.FromDate4 = IIf(IsNull([FromDate4]),0,[FromDate4]), Periods.FromDate5 = IIf(IsNull([FromDate5]),0,[FromDate5]), Periods.FromDate6 = IIf(IsNull([FromDate6]),0,[FromDate6]), Periods.FromDate7 = IIf(IsNull([FromDate7]),0,[FromDate7]), Periods.FromDate8 = IIf(IsNull([FromDate8]),0,[FromDate8]), Periods.FromDate9 = IIf(IsNull([FromDate9]),0,[FromDate9]), Periods.FromDate10 = IIf(IsNull([FromDate10]),0,[FromDate10]), Periods.FromDate11 = IIf(IsNull([FromDate11]),0,[FromDate11]), Periods.FromDate12 = IIf(IsNull([FromDate12]),0,[FromDate12]), Periods.UntillDate1 = IIf(IsNull([UntillDate1]),0,[UntillDate1]), Periods.UntillDate2 = IIf(IsNull([UntillDate2]),0,[UntillDate2]), Periods.UntillDate3 = IIf(IsNull([UntillDate3]),0,[UntillDate3]), Periods.UntillDate4 = IIf(IsNull([UntillDate4]),0,[UntillDate4]), Periods.UntillDate5 = IIf(IsNull([UntillDate5]),0,[UntillDate5]), Periods.UntillDate6 = IIf(IsNull([UntillDate6]),0,[UntillDate6]), Periods.UntillDate7 = IIf(IsNull([UntillDate7]),0,[UntillDate7]), Periods.UntillDate8 = IIf(IsNull([UntillDate8]),0,[UntillDate8]), Periods.UntillDate9 = IIf(IsNull([UntillDate9]),0,[UntillDate9]), Periods.UntillDate10 = IIf(IsNull([UntillDate10]),0,[UntillDate10]), Periods.UntillDate11 = IIf(IsNull([UntillDate11]),0,[UntillDate11]), Periods.UntillDate12 = IIf(IsNull([UntillDate12]),0,[UntillDate12])"
                 objCmd.ExecuteNonQuery()
             Catch ex As Exception
-                Dim oError As Object = New Exception("Problem to adopt settings for VB6, possible reason may be you need to check source settings mdb is present and correct or install ACE.OLEDB.12 driver.", ex.InnerException)
+                Dim oError As Object = New Exception("Problem to adopt settings for VB6, possible reason may be you need to check source settings mdb is present and correct or install ACE.OLEDB.12 driver.", ex)
                 MsgLogBox.LogWrite(oError)
                 MsgLogBox.MsgBox(oError, MsgBoxStyle.Critical)
             Finally
