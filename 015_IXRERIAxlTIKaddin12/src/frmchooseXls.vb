@@ -198,7 +198,7 @@ Friend Class FrmChooseXls
             ' Doubling single quotes keeps the name intact inside the ADO filter literal.
             RsMany.Filter = "Save_Name like '" & Replace(strName, "'", "''") & "'"
 2:
-            RsMany.MoveFirst()
+            If RsMany.RecordCount > 0 Then RsMany.MoveFirst()
 3:
             If RsMany.RecordCount > 0 Then
                 Do While Not RsMany.EOF
@@ -221,13 +221,13 @@ Friend Class FrmChooseXls
                 ' case-insensitively.
                 RsMany.MoveFirst()
                 Do While Not RsMany.EOF
-                    If StrComp(RsMany.Fields(2).Value, strset, CompareMethod.Text) = 0 Then
+                    If Not IsDBNull(RsMany.Fields(2).Value) AndAlso StrComp(RsMany.Fields(2).Value, strset, CompareMethod.Text) = 0 Then
                         bStr = True
                         Exit Do
                     End If
                     RsMany.MoveNext()
                 Loop
-                If bStr = False Then
+                If bStr = False AndAlso Len(strset) > 0 Then
                     .Items.Add(strset)
                     .Refresh()
                 End If
