@@ -13,7 +13,7 @@ Module modFuncTik
         Dim x As Excel.AddIn
 
         Err.Clear()
-        ' Any failure, including a missing COM class, jumps to L0 and is silently dropped.
+        ' Any failure, including a missing COM class, jumps to L0 and is reported to the user.
         On Error GoTo L0
 
         For Each x In xlHost.AddIns
@@ -30,8 +30,8 @@ Module modFuncTik
         x = Nothing
 L0:
         FnClass = Nothing
-        If Err.Number > 0 Then
-
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         End If
         x = Nothing
 
