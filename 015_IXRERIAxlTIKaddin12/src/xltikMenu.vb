@@ -176,8 +176,10 @@ ERR_:       ErrMsg(, " btnChangeSourcePivotOlap_Click", "xltikMenu")
         ' Show is modeless; clearing N only drops this reference, and the form stays open.
         N.Show()
         N = Nothing
-' This is also the end of the normal path. Any error after On Error leaves here without a message.
-ERR_:       Exit Sub
+        Exit Sub
+
+' The Exit Sub above keeps the normal path out of this handler.
+ERR_:       ErrMsg(, "btnPasteAnafim_Click", "xltikMenu")
     End Sub
 
 
@@ -813,8 +815,8 @@ L0:         PrintToLog("addpivot cell menu")
         Try
             OffComBar = xlHost.CommandBars(TIKOLAPMENUNAME)
             If OffComBar IsNot Nothing Then
-                OffComBar.Delete()
                 OffComBar.Visible = False
+                OffComBar.Delete()
             End If
             Marshal.ReleaseComObject(OffComBar)
             OffComBar = Nothing
@@ -1567,11 +1569,15 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                     ' This matches names that begin with "microsoft excel" or end in "excel",
                     ' ignoring case, so the host Excel's own process is among them.
                     Dim xlProcesses As Object = Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower().EndsWith("excel")).ToList()
+                    ' The host runs this loop, so its own process is ended last, after the others.
+                    Dim hostId As Integer = Process.GetCurrentProcess().Id, hostFound As Boolean = False
                     ' With no match, Count - 1 is -1 and CUInt raises, and the outer Catch
                     ' ends the method.
                     For idx As UInteger = 0 To CUInt(xlProcesses.Count - 1)
                         Try
-                            If xlProcesses(idx).SessionId = Process.GetCurrentProcess().SessionId Then
+                            If xlProcesses(idx).Id = hostId Then
+                                hostFound = True
+                            ElseIf xlProcesses(idx).SessionId = Process.GetCurrentProcess().SessionId Then
                                 ' Wait is True, so each taskkill finishes before the next
                                 ' process is tried.
                                 Shell("taskkill /f /pid " & xlProcesses(idx).Id, AppWinStyle.Hide, True)
@@ -1580,6 +1586,7 @@ L1:         PrintToLog("Error adding Adding control with Tag: " & Tag, "xlTIKadd
                             Debug.Write(ex.Message)
                         End Try
                     Next
+                    If hostFound Then Shell("taskkill /f /pid " & hostId, AppWinStyle.Hide, True)
                 Catch ex As Exception
                     Debug.Print(ex.Message)
                 End Try
