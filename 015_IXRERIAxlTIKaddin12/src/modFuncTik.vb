@@ -60,8 +60,8 @@ L0:
 L0:
         ' Always returns Nothing, whatever the picker returned.
         FuncTikName = Nothing
-        If Err.Number > 0 Then
-
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         End If
         x = Nothing
 
