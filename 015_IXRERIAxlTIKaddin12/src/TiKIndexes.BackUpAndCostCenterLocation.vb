@@ -41,7 +41,7 @@ Partial Module TiKIndexes
             Else '0 based the extra is because VBA is 1 based SO THE WHOLE ARRAY HAVE TO BE +1
                 ' Errors are ignored here because the backup is usually neither open nor on disk.
                 On Error Resume Next ' In Case it's already opened
-                xlHost.Workbooks.Item(BackUpFullBookName).Close(SaveChanges:=False)
+                xlHost.Workbooks.Item("RecentBackup" & RecentBackup & " " & FileName).Close(SaveChanges:=False)
                 Kill(BackUpFullBookName)
                 On Error GoTo ErrorHandler
                 xlHost.DisplayAlerts = False
@@ -134,7 +134,7 @@ ErrorHandler:
         BackUpFullBookName = TAsk & "\DailyBackup" & NewestBackup & " " & FileName
 
         On Error Resume Next
-        xlHost.Workbooks.Item(BackUpFullBookName).Close(SaveChanges:=False)
+        xlHost.Workbooks.Item("DailyBackup" & NewestBackup & " " & FileName).Close(SaveChanges:=False)
         Kill(BackUpFullBookName)
         On Error GoTo ErrorHandler
 
