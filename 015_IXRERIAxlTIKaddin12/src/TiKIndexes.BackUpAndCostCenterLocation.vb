@@ -145,6 +145,7 @@ ErrorHandler:
         Exit Function
 
 ErrorHandler:
+        xlHost.DisplayAlerts = True
         ErrMsg("Error Creating Backup", "BackUpActiveBookOnceAday", "TiKIndexes", 0, 0)
     End Function
 
