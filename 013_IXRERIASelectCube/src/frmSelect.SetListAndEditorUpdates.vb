@@ -141,9 +141,11 @@ Partial Public Class frmSelect
         If Logs.Msg.MsgLogBox.MsgBox(TXT("Are you Sure?", Nothing), vbYesNo) = DialogResult.Yes Then
             Try
                 ' DeleteViews opens its connection outside any Try, so a failed Open surfaces
-                ' here; this empty Catch swallows it so DeleteSet still runs.
+                ' here; this Catch logs it and tells the user, and DeleteSet still runs.
                 DeleteViews()
-            Catch
+            Catch ex As Exception
+                Logs.Msg.MsgLogBox.LogWrite(ex)
+                Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
             End Try
             If DeleteSet() = 0 Then
             Else
@@ -598,9 +600,14 @@ Partial Public Class frmSelect
         Else
             Select Case e.KeyCode
                 Case Keys.F12, Keys.Delete
-                    ' This path calls DeleteSet only. The set's views are dropped only by the task
-                    ' pane remove.
+                    ' Like the task pane remove, this path drops the set's views before DeleteSet.
                     If Logs.Msg.MsgLogBox.MsgBox(TXT("Are you Sure?", Nothing), vbYesNo) = DialogResult.Yes Then
+                        Try
+                            DeleteViews()
+                        Catch ex As Exception
+                            Logs.Msg.MsgLogBox.LogWrite(ex)
+                            Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
+                        End Try
                         If DeleteSet() = 0 Then
 
                         Else

@@ -121,4 +121,20 @@ Public Class SelectCubeTests
             Assert.NotEqual(DialogResult.OK, f.DialogResult)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeleteKeyOnTheSetList_DropsTheSetsViews()
+        Dim f As frmSelect = BuilderWithSales()
+        Rows("CREATE VIEW [_v_Sales] AS SELECT SetName FROM tblCrCCreateCube")
+        ' The key asks through 042's message box: shown and answered Yes.
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+        Try
+            AnswerDialogs(Sub() GetType(frmSelect).GetMethod("CmbListCubeSetings_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Delete)}),
+                          True, Sub(d) d.DialogResult = DialogResult.Yes)
+        Finally
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        End Try
+        Assert.Empty(Values("SELECT SetName FROM tblCrCCreateCube"))
+        Assert.DoesNotContain("_v_Sales", Values("SELECT name FROM sys.views"))
+    End Sub
 End Class
