@@ -256,9 +256,9 @@ Partial Public Class frmSelect
         End With
         Me.TeldenoAccounts1.ApplySheet()
         Me.TeldenoAccounts1.GridControl1.EndInit()
-        ' The binding manager is taken from the same DsDefineCube1 and table name the bindings
+        ' The binding manager is taken from the same dvAccounts source the bindings
         ' use, so its position follows the bound rows.
-        bmbACC = Me.TeldenoAccounts1.BindingContext.Item(DsDefineCube1, dvAccounts.Table.TableName)
+        bmbACC = Me.TeldenoAccounts1.BindingContext.Item(dvAccounts)
     End Sub
 
     Public Sub UpdateTeldenoBalance()
@@ -462,7 +462,7 @@ Partial Public Class frmSelect
 
         End With
         ' Kept so other code can move through or read the current measure row.
-        bmbMeasure = Me.TeldenoMeasures1.BindingContext.Item(DsDefineCube1, dvMeasures.Table.TableName)
+        bmbMeasure = Me.TeldenoMeasures1.BindingContext.Item(dvMeasures)
     End Sub
 
 
