@@ -18,7 +18,7 @@ Partial Public Class frmSelect
 
     ''' <summary>
     ''' Copies the current set (SetName) with its dimensions, balances, general dimensions, filters
-    ''' and measures under strNew, then saves. Returns 1 only on an exception.
+    ''' and measures under strNew, then saves. Returns 1 on an exception or a failed save.
     ''' </summary>
     Public Function InsertNewSet(ByVal arrDate() As String, ByVal arrAct() As String, ByVal ArrAcc() As String, ByVal ArrMeas() As String, ByVal ArrCalcMeas() As String, ByVal strNew As String) As Long
         Dim x As Integer
@@ -134,9 +134,10 @@ Partial Public Class frmSelect
             ' SetName must keep the old name until every copy above is done, because each source
             ' filter in InsertRowinTable and CopyRows uses SetName. Moving this line earlier would
             ' filter on strNew, which has no rows yet, so nothing would be copied.
+            Dim strOldSet As String = SetName
             SetName = strNew
-            ' A nonzero SaveSettings result removes the cube row just made for strNew, and the
-            ' method still returns 0. Only an exception returns 1.
+            ' A nonzero SaveSettings result removes the cube row just made for strNew, restores
+            ' SetName to the old set and returns 1.
             If SaveSettings() <> 0 Then
                 Try
                     Dim dvRowview As DataRowView
@@ -151,6 +152,8 @@ Partial Public Class frmSelect
                     dvCube = Nothing
                 Catch ex As Exception
                 End Try
+                SetName = strOldSet
+                Return 1
             Else
                 ' Clicking the added item makes the new set the selected one before the tree is
                 ' enabled and its first node opened.
@@ -283,6 +286,11 @@ Partial Public Class frmSelect
         End If
         ' An empty or blank name cancels the copy.
         If Len(Trim(StrDim)) = 0 Then Exit Sub
+        Dim StrValidator As String = Trim(FindInvalidChars(StrDim))
+        If Len(StrValidator) > 0 Then
+            MsgLogBox.MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & StrValidator, MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Try
 
 
