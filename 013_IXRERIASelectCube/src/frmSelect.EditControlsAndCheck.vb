@@ -171,7 +171,7 @@ Partial Public Class frmSelect
   End Sub
 
   ''' <summary>
-  ''' Returns 1 when a measure name clashes with a dimension, the set name is empty, or SaveSettings
+  ''' Returns 1 on a destination error, when a measure name clashes with a dimension, the set name is empty, or SaveSettings
   ''' returns True. Returns 0 after a save.
   ''' </summary>
   Public Function ChekErrAndSave() As Long
@@ -179,7 +179,7 @@ Partial Public Class frmSelect
     If Me.TeldenoDestination1.ChekError Then
       DimensionType = dDestination
       Me.TeldenoDestination1.BringToFront()
-      Exit Function
+      Return 1
     End If
 
     ' Single quotes are doubled so a set name such as Q1's becomes 'Q1''s' and stays one literal
