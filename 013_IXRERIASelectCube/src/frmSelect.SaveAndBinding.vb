@@ -211,6 +211,9 @@ Partial Public Class frmSelect
             End If
             ds = Nothing
         Catch ex As System.Exception
+            Msg.MsgLogBox.MsgBox(ex, False)
+            If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
+            SaveSettings = 1
         End Try
     End Function
 #End Region
