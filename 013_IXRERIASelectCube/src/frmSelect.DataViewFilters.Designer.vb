@@ -144,9 +144,9 @@ Partial Public Class frmSelect
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
-                builder.Dispose()
+                If builder IsNot Nothing Then builder.Dispose()
                 command.Dispose()
-                adapter.Dispose()
+                If adapter IsNot Nothing Then adapter.Dispose()
                 connection.Close()
                 connection.Dispose()
 
@@ -347,6 +347,7 @@ Partial Public Class frmSelect
                     row.EndEdit()
                 End If
 
+                dvDate.RowFilter = ""
                 If dvDate.Count > 0 Then
 
                     dvDate.RowFilter = strFilter
