@@ -521,20 +521,23 @@ Partial Public Class frmSelect
     Sub SetItemInTreeView(ByVal strDim As String, ByVal ind As Integer)
         Dim nodLoop As Xceed.SmartUI.SmartItem
         Dim BolAdd As Boolean
+        Dim nodFound As Xceed.SmartUI.SmartItem = Nothing
 
         With Me.SmTrViewCube.Items(ind)
             ' A name already in the list is not added a second time.
             For Each nodLoop In .Items
                 If nodLoop.Text = strDim Then
                     BolAdd = True
+                    nodFound = nodLoop
                 End If
             Next
             If BolAdd = False Then
                 .Items.Add(strDim)
+                nodFound = .Items(.Items.Count - 1)
             End If
-            ' After an append, the last child is the new name, and it is selected and clicked.
-            .Items(.Items.Count - 1).Selected = True
-            .Items(.Items.Count - 1).DoClick()
+            ' After an append, the last child is the new name; otherwise the matching item is used. It is selected and clicked.
+            nodFound.Selected = True
+            nodFound.DoClick()
         End With
     End Sub
 End Class
