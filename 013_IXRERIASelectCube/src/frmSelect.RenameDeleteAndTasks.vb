@@ -27,13 +27,20 @@ Partial Public Class frmSelect
             dvMeasures.RowFilter = strfilter
             dvDimensions.RowFilter = strfilter
             ' The second filter replaces the first, so a measure name is checked against the
-            ' dimension names of the current set only.
-            dvDimensions.RowFilter = strfilter & " AND Dim_Name = '" & strNodeText & "'"
+            ' dimension names of the current set, and then against its measure names.
+            dvDimensions.RowFilter = strfilter & " AND Dim_Name = '" & Replace(strNodeText, "'", "''") & "'"
             If dvDimensions.Count > 0 Then
                 MsgBox(TXT(" MEASURE : ") & strNodeText & vbCrLf & vbCrLf & TXT("Dimension name already exists. Please Rename it"),
                         MsgBoxStyle.Critical, "Save Settings")
                 Exit Sub
             End If
+            dvMeasures.RowFilter = strfilter & " AND Name = '" & Replace(strNodeText, "'", "''") & "'"
+            If dvMeasures.Count > 0 AndAlso StrComp(strNodeText, strDim, vbTextCompare) <> 0 Then
+                MsgBox(TXT(" MEASURE : ") & strNodeText & vbCrLf & vbCrLf & TXT("Measure name already exists. Please Rename it"),
+                        MsgBoxStyle.Critical, "Save Settings")
+                Exit Sub
+            End If
+            dvMeasures.RowFilter = strfilter
         Else
             strNodeText = getInputBox(2)
         End If
@@ -219,12 +226,19 @@ Partial Public Class frmSelect
                 Case Windows.Forms.DialogResult.OK
                     strNodeText = Trim(formmodal.TXTName.Text)
                 Case Else
-                    RenameSetInDset = 1 : Exit Function
+                    RenameSetInDset = 1 : .Dispose() : Exit Function
             End Select
         End With
+        formmodal.Dispose()
         formmodal = Nothing
 
         If Len(Trim(strNodeText)) = 0 Then Exit Function
+        Dim ErrCarac As String = Trim(FindInvalidChars(strNodeText))
+        If Len(ErrCarac) > 0 Then
+            MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & ErrCarac, MsgBoxStyle.Critical)
+            RenameSetInDset = 1
+            Exit Function
+        End If
 
         With dvCreatecube
             'Check if Exist
@@ -340,8 +354,8 @@ Partial Public Class frmSelect
                 Case Windows.Forms.DialogResult.No
                     DsDefineCube1.RejectChanges()
                 Case Windows.Forms.DialogResult.Cancel
-                    ' Cancel discards the pending edits but keeps the form open.
-                    DsDefineCube1.RejectChanges() : Exit Sub
+                    ' Cancel keeps the pending edits and the form open.
+                    Exit Sub
             End Select
         Else
         End If
@@ -471,9 +485,10 @@ Partial Public Class frmSelect
                     Case Windows.Forms.DialogResult.OK
                         strNodeText = formmodal.TXTName.Text
                     Case Else
-                        Exit Sub
+                        .Dispose() : Exit Sub
                 End Select
             End With
+            formmodal.Dispose()
             formmodal = Nothing
             strNodeText = Trim(strNodeText)
             Dim ErrCarac As String = Trim(FindInvalidChars(strNodeText))

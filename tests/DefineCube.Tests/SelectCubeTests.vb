@@ -137,4 +137,20 @@ Public Class SelectCubeTests
         Assert.Empty(Values("SELECT SetName FROM tblCrCCreateCube"))
         Assert.DoesNotContain("_v_Sales", Values("SELECT name FROM sys.views"))
     End Sub
+
+    <Fact>
+    Public Sub Close_CancelAtTheSavePrompt_KeepsTheEdits()
+        Dim f As frmSelect = BuilderWithSales()
+        f.FilterAct("Sales", "Store")
+        ' The save prompt is 042's message box: shown and answered Cancel.
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+        Try
+            AnswerDialogs(Sub() GetType(frmSelect).GetMethod("TskClose_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing}),
+                          fill:=Sub(d) d.DialogResult = DialogResult.Cancel)
+        Finally
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        End Try
+        Assert.True(Settings(f).HasChanges)
+        Assert.Single(Settings(f).tblCrCActivities.Select("SetName = 'Sales' AND Dim_Name = 'Store'"))
+    End Sub
 End Class
