@@ -69,7 +69,9 @@ Public Class frmShowFilter
         Dim arrData() As String
         Dim item As New System.Windows.Forms.ListViewItem
         sData = e.Data.GetData(DataFormats.Text)
+        If sData Is Nothing Then Exit Sub
         arrData = sData.Split("|")
+        If arrData.Length < 2 Then Exit Sub
 
         item.SubItems.Add(arrData(0).ToString)
         item.Text = arrData(0).ToString
@@ -124,10 +126,11 @@ Public Class frmShowFilter
         If ListMeasure.SelectedItems.Count > 0 Then
             ' The payload is "Text|Tag", the format ListMeasure_DragDrop splits back apart. A "|"
             ' inside the text would shift the split.
-            ListMeasure.DoDragDrop(ListMeasure.SelectedItems(0).Text & "|" & ListMeasure.SelectedItems(0).Tag, DragDropEffects.Move)
-            ' DoDragDrop returns only after the drop ends, so a copy dropped back into this list
-            ' is added before the original is removed.
-            ListMeasure.SelectedItems(0).Remove()
+            If ListMeasure.DoDragDrop(ListMeasure.SelectedItems(0).Text & "|" & ListMeasure.SelectedItems(0).Tag, DragDropEffects.Move) = DragDropEffects.Move Then
+                ' DoDragDrop returns only after the drop ends, so a copy dropped back into this list
+                ' is added before the original is removed.
+                ListMeasure.SelectedItems(0).Remove()
+            End If
         End If
     End Sub
 
