@@ -272,7 +272,7 @@ Partial Public Class frmSelect
                 .DisplayMember = "AccXName"
                 .ValueMember = "ID_AccX"
             End With
-            bmbACCX = .BindingContext.Item(DsDefineCube1, dvACCX.Table.TableName)
+            bmbACCX = .BindingContext.Item(dvACCX)
             .GridControl1.BeginInit()
             ' Assigning the data source in its own init block creates the columns that are
             ' then referenced by name.
