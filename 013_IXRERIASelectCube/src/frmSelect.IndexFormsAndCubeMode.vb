@@ -239,10 +239,12 @@ Partial Public Class frmSelect
 
 
     Private Sub TskRenameSet_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TskRenameSet.Click
-        ' Errors from DeleteViews are ignored so the rename still runs.
+        ' Errors from DeleteViews are logged and shown, and the rename still runs.
         Try
             DeleteViews()
-        Catch
+        Catch ex As Exception
+            Logs.Msg.MsgLogBox.LogWrite(ex)
+            Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
         End Try
         RenameSetInDset()
 
