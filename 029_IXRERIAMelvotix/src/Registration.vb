@@ -150,7 +150,7 @@ Public Class Registration
                 Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSqlServer, True)
                 If aKey Is Nothing Then
                     Dim newKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSqlServer)
-                    aKey.SetValue("DefaultServer", "")
+                    newKey.SetValue("DefaultServer", "")
                     newKey.Close()
                 Else
                     aKey.Close()
@@ -163,7 +163,7 @@ Public Class Registration
                 Try
                     If aKey Is Nothing Then
                         Dim newKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSqlServer)
-                        aKey.SetValue("DefaultServer", "")
+                        newKey.SetValue("DefaultServer", "")
                         newKey.Close()
                     Else
                         aKey.Close()
@@ -182,9 +182,8 @@ Public Class Registration
                 Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSqlServer, True)
                 If aKey Is Nothing Then
                     Dim newKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSqlServer)
-                    aKey.SetValue("DefaultServer", Value)
+                    newKey.SetValue("DefaultServer", Value)
                     newKey.Close()
-                    aKey.Close()
                 Else
                     aKey.Close()
                 End If
@@ -517,10 +516,10 @@ Public Class Registration
                 Try
                     If aKey Is Nothing Then
                         Dim newKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSqlServer)
-                        aKey.SetValue("DefaultDB", Value)
+                        newKey.SetValue("DefaultDB", Value)
                         newKey.Close()
-                        aKey.Close()
                     Else
+                        aKey.SetValue("DefaultDB", Value)
                         aKey.Close()
                     End If
 
@@ -666,7 +665,7 @@ Public Class Registration
                 conStringDB = ""
                 MsgBox(ex, False)
                 conStringDB = ConStringBase()
-                Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString") = conStringDB
+                WriteSqlConnection()
             End Try
         End Get
 
@@ -753,15 +752,15 @@ Public Class Registration
             Catch ex As Exception
                 Dim subk As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey & "\CodeLanguage")
                 Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "CodeLanguage") = "en"
-                subk.Close()
+                If Not IsNothing(subk) Then subk.Close()
                 Return Nothing
             End Try
         End Get
         Set(ByVal Value As String)
-            ' The event is raised before the new value is written, so handlers that read
-            ' LangSettings still see the previous language.
-            RaiseEvent LanguageChanged()
+            ' The event is raised after the new value is written, so handlers that read
+            ' LangSettings see the new language.
             Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "CodeLanguage") = Value.ToString
+            RaiseEvent LanguageChanged()
         End Set
     End Property
     ''' <summary>
@@ -867,7 +866,7 @@ Public Class Registration
         End Get
         Set(ByVal Value As String)
             Try
-                If Value.IndexOf(";App=") > 0 Then
+                If Value.IndexOf(";App=") < 0 Then
                     Value &= ";App=" & Application.ProductName
                 End If
                 Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionStringSettings") = Value
@@ -938,9 +937,10 @@ Public Class Registration
                 key2005.Close()
             Catch ex As Exception
                 Try
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sMelvoTixNetPathKey)
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sMelvoTixKey).Close()
                     Dim keyNet2005 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey, True)
                     keyNet2005.SetValue(sINSTALL, System.AppDomain.CurrentDomain.BaseDirectory)
+                    keyNet2005.Close()
                 Catch ex2 As Exception
                     Try
                         MsgBox(ex2, False)
