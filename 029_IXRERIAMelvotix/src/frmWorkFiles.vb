@@ -94,8 +94,8 @@ Public Class frmWorkFiles
                 .ShowNewFolderButton = True
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     TextBoxTempServer.Text = .SelectedPath
-                    ' This comparison is case-sensitive, unlike the one in IniForm.
-                    If String.Compare(TextBoxTemps.Text, TextBoxTempServer.Text) <> 0 Then
+                    ' This comparison ignores case, like the one in IniForm.
+                    If String.Compare(TextBoxTemps.Text, TextBoxTempServer.Text, True) <> 0 Then
                         Dim UNC1 As New UNC
                         Dim sUniversalName As String = ""
                         Dim sUser As String = ""
@@ -198,7 +198,7 @@ Public Class frmWorkFiles
         Catch ex As Exception
             MsgLogBox.MsgBox(ex)
             MsgLogBox.MsgBox(Language.ModLang.TXT("Unsufficient user right found"), MsgBoxStyle.Exclamation)
-            MsgLogBox.MsgBox(Language.ModLang.TXT("Apply read\write permissions for " & Path), MsgBoxStyle.Exclamation)
+            MsgLogBox.MsgBox(Language.ModLang.TXT("Apply read\write permissions for ") & Path, MsgBoxStyle.Exclamation)
             Return False
         Finally
             Try
@@ -250,7 +250,7 @@ Public Class frmWorkFiles
                         IO.File.Delete(TextBoxTemps.Text & "\" & "delmecf.txt")
 
 
-                    Else
+                    ElseIf Not String.IsNullOrEmpty(TextBoxTempServer.Text) Then
                         ' The paths differ, so the marker is removed from the server path only.
                         IO.File.Delete(TextBoxTempServer.Text & "\" & "delmecf.txt")
                     End If
