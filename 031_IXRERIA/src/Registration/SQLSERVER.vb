@@ -349,11 +349,17 @@ Public Class SQLSERVER
             If SSPIMode Then
                 ' The stored SSPI fragment, for example "Integrated Security=SSPI;", is placed in
                 ' front of the rest of the string.
-                Return SQLSSPI & "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & SQLUser & ";Password=" & SQLPwd & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
+                Return SQLSSPI & "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & ConStrValue(SQLUser) & ";Password=" & ConStrValue(SQLPwd) & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
             Else
-                Return "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & SQLUser & ";Password=" & SQLPwd & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
+                Return "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & ConStrValue(SQLUser) & ";Password=" & ConStrValue(SQLPwd) & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
             End If
         End If
+    End Function
+    ' Encloses a value in single quotes, doubling any single quote inside, so that
+    ' semicolons and equals signs stay part of the value.
+    Private Shared Function ConStrValue(value As String) As String
+        If String.IsNullOrEmpty(value) Then Return ""
+        Return "'" & value.Replace("'", "''") & "'"
     End Function
     ''' <summary>
     ''' True whenever NTAuthentication is set or no value is stored. Read errors give False.
