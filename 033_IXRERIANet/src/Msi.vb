@@ -1,8 +1,8 @@
 Imports IXRERIA.Logs.Msg
 Module Msi
     ''' <summary>
-    ''' Starting the package path uses its file association; "/uninstall" is passed as that
-    ''' handler's argument.
+    ''' Starting the package path uses its file association; removal runs msiexec with "/x"
+    ''' and the package path.
     ''' </summary>
     Public Sub InstallMelvotixMSI(ByVal remove As Boolean, ByVal MSIFile As String)
 
@@ -11,7 +11,7 @@ Module Msi
                 Case False
                     Diagnostics.Process.Start(MSIFile)
                 Case True
-                    Diagnostics.Process.Start(MSIFile, "/uninstall")
+                    Diagnostics.Process.Start("msiexec.exe", "/x """ & MSIFile & """")
             End Select
         Catch ex As Exception
             ' A failure with the file present reports the exception; otherwise the missing path is
