@@ -254,10 +254,12 @@ Public Class Updates
 
     Private Function GetPCid() As String
         Try
-            Dim searchProcedure As New Management.ManagementObjectSearcher("select * from Win32_ComputerSystemProduct")
             Dim info As New Text.StringBuilder
+            Using searchProcedure As New Management.ManagementObjectSearcher("select * from Win32_ComputerSystemProduct")
+            Using results As Management.ManagementObjectCollection = searchProcedure.Get()
 
-            For Each item As Management.ManagementObject In searchProcedure.Get()
+            For Each item As Management.ManagementObject In results
+                Using item
 
                 If Not item.Properties.Count > 0 Then
                     IXRERIA.Logs.Msg.MsgLogBox.LogWrite(New Exception("No PcId Information Available"))
@@ -293,7 +295,10 @@ Public Class Updates
                     Catch ex As NullReferenceException
                     End Try
                 Next
+                End Using
             Next
+            End Using
+            End Using
 
             Try
                 IXRERIA.Melvotix.Registration.PcID = IXRERIA.SHA1Helper.SHA1Helper.HashString(info.ToString).Replace("#", "|").ToString
@@ -637,6 +642,8 @@ Public Class Updates
             AddHandler WebService.ReleaseVersionCompleted, AddressOf ReturnMelvotixReleaseVersionCompleted
             WebService.ReleaseVersionAsync(UserID, CompanyInfo, InstallVer, XlVer)
         Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+            RaiseEvent UpdateInfoEv("")
         End Try
     End Sub
     Public Sub CheckForBetaUpdate()
@@ -666,6 +673,8 @@ Public Class Updates
             AddHandler WebService.BetaVersionCompleted, AddressOf ReturnMelvotixBetaVersionCompleted
             WebService.BetaVersionAsync(UserID, CompanyInfo, InstallVer, XlVer)
         Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+            RaiseEvent UpdateInfoEv("")
         End Try
     End Sub
     Public Sub CheckForTestUpdate()
@@ -696,6 +705,8 @@ Public Class Updates
             AddHandler WebService.TestVersionCompleted, AddressOf ReturnMelvotixTestVersionCompleted
             WebService.TestVersionAsync(UserID, CompanyInfo, InstallVer, XlVer)
         Catch ex As Exception
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
+            RaiseEvent UpdateInfoEv("")
         End Try
     End Sub
 
@@ -716,8 +727,8 @@ Public Class Updates
                 End If
             End If
         Catch ex As Exception
-            RaiseEvent SendInfoEv(ex.InnerException.Message)
-            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex.InnerException)
+            RaiseEvent SendInfoEv(If(ex.InnerException, ex).Message)
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(If(ex.InnerException, ex))
             Beep()
             CheckAbort()
         End Try
@@ -740,8 +751,8 @@ Public Class Updates
                 End If
             End If
         Catch ex As Exception
-            RaiseEvent SendInfoEv(ex.InnerException.Message)
-            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex.InnerException)
+            RaiseEvent SendInfoEv(If(ex.InnerException, ex).Message)
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(If(ex.InnerException, ex))
             Beep()
             CheckAbort()
         End Try
@@ -764,8 +775,8 @@ Public Class Updates
                 End If
             End If
         Catch ex As Exception
-            RaiseEvent SendInfoEv(ex.InnerException.Message)
-            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex.InnerException)
+            RaiseEvent SendInfoEv(If(ex.InnerException, ex).Message)
+            IXRERIA.Logs.Msg.MsgLogBox.LogWrite(If(ex.InnerException, ex))
             Beep()
             CheckAbort()
         End Try
@@ -1171,7 +1182,7 @@ Public Class Updates
         Static cnt As Int16
         If e.Error IsNot Nothing Then
             cnt += 1
-            If cnt < 2 AndAlso e.Error.Message = "The remote server returned an error: (404) Not Found." Then
+            If cnt < 2 AndAlso TypeOf e.Error Is WebException AndAlso TypeOf CType(e.Error, WebException).Response Is HttpWebResponse AndAlso CType(CType(e.Error, WebException).Response, HttpWebResponse).StatusCode = HttpStatusCode.NotFound Then
                 ' retry once from the other server
                 Dim uriAddress As String
                 If Not String.IsNullOrEmpty(My.Settings.ServerBoca) Then
@@ -1188,7 +1199,7 @@ Public Class Updates
                 Else
                     uriAddress = My.Settings.ServerMirotix
                 End If
-                DownloadAsync(New Uri(uriAddress), My.Settings.UpdateFileName, My.Settings.UpdateFileName)
+                DownloadAsync(New Uri(uriAddress), IO.Path.Combine(IXRERIA.Melvotix.Registration.DownLoadPath, My.Settings.UpdateFileName), IO.Path.Combine(IXRERIA.Melvotix.Registration.DownLoadPath, My.Settings.UpdateFileName))
             Else
                 cnt = 0
                 RegisterAction("Download Unsuccesfull: " & e.Error.Message & " " & e.UserState)
