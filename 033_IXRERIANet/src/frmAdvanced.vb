@@ -94,7 +94,8 @@ Public Class frmAdvanced
             Dim tmpUri As New UriBuilder(My.MySettings.Default.LastURL)
             tmpUri.Host = TextBoxHostDSNIP.Text.Trim
 
-            If tmpUri.Uri.IsAbsoluteUri Then
+            Dim parsedUri As Uri = Nothing
+            If Uri.TryCreate(tmpUri.ToString, UriKind.Absolute, parsedUri) Then
                 My.MySettings.Default.CustomUriHost = TextBoxHostDSNIP.Text.Trim
                 My.MySettings.Default.LastURL = tmpUri.ToString
             Else
