@@ -81,7 +81,7 @@ Public Class frmAfterDownload
             _NewVer = NewVer
             _Path = InsPath
 
-            MsgLogBox.LogWrite(ModLang.TXT("Upgrade from version " & _OldVer & " to version " & _NewVer & " now?"))
+            MsgLogBox.LogWrite(ModLang.TXT("Upgrade from version ") & _OldVer & ModLang.TXT(" to version ") & _NewVer & ModLang.TXT(" now?"))
 
             RichTextBoxInfo.SuspendLayout()
 
