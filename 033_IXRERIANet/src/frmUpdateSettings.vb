@@ -24,6 +24,10 @@ Public Class frmUpdateSettings
                                        e As FormClosedEventArgs) Handles Me.FormClosed
         Timer1.Dispose()   'Stop the check for Internet Connection. Else the job continues in the background
         Timer2.Dispose()
+        Dim client As WebClient = myWebClient
+        myWebClient = Nothing   'Detach the event handlers before stopping the download
+        client.CancelAsync()
+        client.Dispose()
     End Sub
 
 
@@ -278,6 +282,7 @@ Public Class frmUpdateSettings
                     LabelAvVersionNumber.Text = "5." + MelvotixversionNumber
                     ButtonDownload.Visible = True
                 End If
+                PictureBoxConnection.Image = My.Resources.Ok128
                 If _Results.Length > 9 Then
                     LabelAdmin.Text = _Results(5) + "#" + _Results(9)
                 End If
@@ -298,7 +303,6 @@ Public Class frmUpdateSettings
                 End If
 
             End If
-            PictureBoxConnection.Image = My.Resources.Ok128
         Catch ex As Exception
             ButtonDownload.Visible = False
             LabelInfo.Text = LANG.Language.TXT("No information retrieved...")
@@ -441,7 +445,9 @@ Public Class frmUpdateSettings
 
         If Not (e.Error Is Nothing) Then
             tries += 1
-            If tries < 2 AndAlso e.Error.Message = "The remote server returned an error: (404) Not Found." Then
+            If tries < 2 AndAlso TypeOf e.Error Is WebException AndAlso
+               TypeOf DirectCast(e.Error, WebException).Response Is HttpWebResponse AndAlso
+               DirectCast(DirectCast(e.Error, WebException).Response, HttpWebResponse).StatusCode = HttpStatusCode.NotFound Then
 
                 Dim Server As String
                 If Not String.IsNullOrEmpty(My.Settings.ServerBoca) Then    'there is a backup server available.
@@ -459,7 +465,8 @@ Public Class frmUpdateSettings
                     Server = My.Settings.ServerMirotix
                 End If
 
-                DownloadAsync(New Uri(Server), My.Settings.UpdateFileName, My.Settings.UpdateFileName)
+                Dim RetryFileName As String = Path.Combine(IXRERIA.Melvotix.Registration.DownLoadPath, My.Settings.UpdateFileName)
+                DownloadAsync(New Uri(Server), RetryFileName, RetryFileName)
             Else
                 PictureBoxConnection.Image = My.Resources.earth_alert256
                 tries = 0
