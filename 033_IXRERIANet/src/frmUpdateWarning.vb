@@ -87,7 +87,8 @@ Public Class frmUpdateWarning
 
                     ' A failed request, including an HTTP error status thrown by GetResponse, ends
                     ' here. The Return skips the Beep, but the Finally block still logs.
-                    LabelWebserviceHttpRequest.Text = URIs.Host.ToString & " " & LANG.Language.ModLang.TXT("not found", Nothing)
+                    If TypeOf ex Is System.Net.WebException AndAlso DirectCast(ex, System.Net.WebException).Response IsNot Nothing Then DirectCast(ex, System.Net.WebException).Response.Close()
+                    LabelWebserviceHttpRequest.Text = If(URIs Is Nothing, My.Settings.LastURL, URIs.Host.ToString) & " " & LANG.Language.ModLang.TXT("not found", Nothing)
                     MsgLogBox.MsgBox(ex, False)
                     Return
                 Finally
