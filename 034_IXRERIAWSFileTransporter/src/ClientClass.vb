@@ -157,7 +157,7 @@ Public Class WSFileClient
             ' Moving from Paused to Uploading restarts the chain. Any other change only stores the
             ' value.
             If value = State.Uploading Then
-                If Me._state = WSFileTransporter.State.Paused Then
+                If Me._state = WSFileTransporter.State.Paused AndAlso LastResponse IsNot Nothing Then
                     Me._state = value
                     ResumeUpload()
                     Exit Property
@@ -187,6 +187,8 @@ Public Class WSFileClient
         ' Setting Dormant first means any completion left over from an earlier upload chain is
         ' discarded.
         State = State.Dormant
+        LastResponse = Nothing
+        LastChunk = Nothing
         Try
             FileUploader.Url = _uRL
             With istruct
@@ -231,11 +233,17 @@ Public Class WSFileClient
         Dim stateObj(0) As Object
         stateObj(0) = LastResponse
         Dim stateArgs As New UploadChunkCompletedEventArgs(stateObj, Nothing, False, LastChunk)
+        LastResponse = Nothing
+        LastChunk = Nothing
         FileUploader_UploadChunkCompleted(Me, stateArgs)
     End Sub
 
     Private Sub FileUploader_WSFileInitializeCompleted(sender As Object, e As WSFileInitializeCompletedEventArgs) Handles FileUploader.WSFileInitializeCompleted
         ' A server refusal is reported through the Exception event, and no chunk is sent.
+        If e.Error IsNot Nothing Then
+            RaiseEvent Exception(Me, New WSFileExceptionEventArgs(e.Error.Message, e.Error))
+            Exit Sub
+        End If
         If Not e.Result.OKToProceed Then
             Dim args As New WSFileExceptionEventArgs(e.Result.Message, New ApplicationException(e.Result.Message))
             RaiseEvent Exception(Me, args)
@@ -260,8 +268,6 @@ Public Class WSFileClient
                 .Seek(PosOnStream, IO.SeekOrigin.Begin)
                 .Read(NextChunk.ChunkData, 0, NextChunk.ChunkData.Length)
             End With
-            Dim args As New SendEventArgs(NextChunk.ThisChunkNumber, NextChunk.TotalChunks, NextChunk.ChunkData, NextChunk.FileName)
-            RaiseEvent Sending(Me, args)
             With NextChunk
                 .ChunkHashCode = SHA1Helper.SHA1Helper.HashBytes(NextChunk.ChunkData)
                 .ThisChunkNumber = .LastChunkSent + 1
@@ -270,6 +276,8 @@ Public Class WSFileClient
                 .TotalChunks = .FileSize \ .ChunkSize
                 If .FileSize Mod .ChunkSize > 0 Then .TotalChunks += 1
             End With
+            Dim args As New SendEventArgs(NextChunk.ThisChunkNumber, NextChunk.TotalChunks, NextChunk.ChunkData, NextChunk.FileName)
+            RaiseEvent Sending(Me, args)
             ' State must be Uploading before the send, or the completion handler would park or
             ' drop the result.
             State = State.Uploading
@@ -284,6 +292,10 @@ Public Class WSFileClient
     End Sub
 
     Private Sub FileUploader_UploadChunkCompleted(sender As Object, e As UploadChunkCompletedEventArgs) Handles FileUploader.UploadChunkCompleted
+        If e.Error IsNot Nothing Then
+            RaiseEvent Exception(Me, New WSFileExceptionEventArgs(e.Error.Message, e.Error))
+            Exit Sub
+        End If
         If Not e.Result.OKToProceed Then
             Dim args As New WSFileExceptionEventArgs(e.Result.Message, New ApplicationException(e.Result.Message))
             RaiseEvent Exception(Me, args)
