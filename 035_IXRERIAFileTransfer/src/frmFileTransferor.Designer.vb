@@ -62,6 +62,7 @@ Partial Class frmFileTransferor
         Me.txtURL.Name = "txtURL"
         Me.txtURL.Size = New System.Drawing.Size(433, 23)
         Me.txtURL.TabIndex = 1
+        Me.txtURL.Text = "https://service.example/webservices/filetransferer.asmx"
         '
         'txtFileName
         '
@@ -72,7 +73,6 @@ Partial Class frmFileTransferor
         Me.txtFileName.Name = "txtFileName"
         Me.txtFileName.Size = New System.Drawing.Size(433, 23)
         Me.txtFileName.TabIndex = 3
-        Me.txtFileName.Text = "https://service.example/webservices/filetransferer.asmx"
         Me.ToolTip1.SetToolTip(Me.txtFileName, "File to Send")
         '
         'ProgressBar1
