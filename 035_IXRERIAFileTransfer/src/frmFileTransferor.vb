@@ -11,6 +11,7 @@ Public Class frmFileTransferor
     ''' Stop handlers close it.
     ''' </summary>
     Dim FileStream As Stream
+    Dim FormLoaded As Boolean
     Private Sub btnSend_Click(sender As System.Object, e As System.EventArgs) Handles btnSend.Click
         If FileExistIni() = False Then
             MsgBox(" [" & txtFileName.Text & "] not found.", MsgBoxStyle.Exclamation)
@@ -38,6 +39,7 @@ Public Class frmFileTransferor
                 ' name the Sent handler last recorded, not the local path.
                 If .LastChunkID > 0 Then .DestinationFileName = LabelDestinationFileName.Text
             Catch ex As Exception
+                FileStream.Close()
                 MsgBox(ex)
                 Exit Sub
             End Try
@@ -52,6 +54,7 @@ Public Class frmFileTransferor
                 btnStop.Visible = True
                 btnSend.Visible = False
             Catch ex As Exception
+                FileStream.Close()
                 MsgBox(ex)
                 Exit Sub
             End Try
@@ -120,14 +123,14 @@ Public Class frmFileTransferor
                 ofd.FilterIndex = 2
             Case "*.txt", "*.prn"
                 ofd.FilterIndex = 3
-            Case "*.xlsx, *.xls", "*.xls?"
+            Case "*.xlsx", "*.xls", "*.xls?"
                 ofd.FilterIndex = 4
             Case "*.wmv"
                 ofd.FilterIndex = 5
             Case "*.avi"
-                ofd.FilterIndex = 6
+                ofd.FilterIndex = 5
             Case Else
-                ofd.FilterIndex = 7
+                ofd.FilterIndex = 5
         End Select
 
         Dim Directory As String = My.Settings.LastFileDirectory
@@ -136,11 +139,11 @@ Public Class frmFileTransferor
 
         If ofd.ShowDialog = DialogResult.OK Then
             txtFileName.Text = ofd.FileName
-        End If
 
-        My.Settings.LastFileDirectory = Path.GetDirectoryName(ofd.FileName)
-        My.Settings.LastFileTypeUploaded = Path.GetExtension(ofd.FileName)
-        My.Settings.Save()
+            My.Settings.LastFileDirectory = Path.GetDirectoryName(ofd.FileName)
+            My.Settings.LastFileTypeUploaded = Path.GetExtension(ofd.FileName)
+            My.Settings.Save()
+        End If
         ofd = Nothing
     End Sub
 
@@ -182,6 +185,7 @@ Public Class frmFileTransferor
             CheckBoxAdvView.Checked = My.Settings.FormView
         End If
         FileExistIni()
+        FormLoaded = True
     End Sub
 
     Private Sub btnPause_Click(sender As System.Object, e As System.EventArgs) Handles btnPause.Click
@@ -261,7 +265,9 @@ Public Class frmFileTransferor
             If IXRERIAKey IsNot Nothing Then
                 GetZipManagerRegistryKey = IXRERIAKey.OpenSubKey("ZipManager", True)
                 If GetZipManagerRegistryKey Is Nothing Then GetZipManagerRegistryKey = IXRERIAKey.CreateSubKey("ZipManager")
+                IXRERIAKey.Close()
             End If
+            ZipManagerSettingsKey.Close()
         End If
     End Function
 
@@ -288,6 +294,7 @@ Public Class frmFileTransferor
         Dim btnSendEnabled As Boolean = False
         Dim btnSendVisible As Boolean = False
         Dim UploadFileName As String = ""
+        Dim Zipmngr As IXRERIA.ZIP.ZipManager = Nothing
 
         Try
             'create zip file
@@ -296,7 +303,7 @@ Public Class frmFileTransferor
             UploadFileName = txtFileName.Text
 
 
-            Dim Zipmngr As New IXRERIA.ZIP.ZipManager()
+            Zipmngr = New IXRERIA.ZIP.ZipManager()
             Zipmngr.LoadFormCode()
 
             ZipFileName = Zipmngr.getTempFileName
@@ -317,6 +324,7 @@ Public Class frmFileTransferor
             Zipmngr.zipLogs(LogPath, "*.txt")
             txtFileName.Text = ZipFileName
             Zipmngr.Close()
+            Zipmngr = Nothing
             ' At the first assignment above, the zip did not exist yet, so FileExistIni hid Send.
             ' PerformClick raises Click only on an enabled, visible button. btnSend_Click checks
             ' the file again.
@@ -325,6 +333,7 @@ Public Class frmFileTransferor
             btnSend.PerformClick()
             Me.Enabled = True
         Catch ex As Exception
+            If Zipmngr IsNot Nothing Then Zipmngr.Close()
             MsgBox(ex)
         Finally
         End Try
@@ -335,6 +344,7 @@ Public Class frmFileTransferor
     End Sub
 
     Private Sub txtFileName_TextChanged(sender As Object, e As EventArgs) Handles txtFileName.TextChanged
+        If FormLoaded Then My.Settings.LastChunkID = 0
         FileExistIni()
     End Sub
     ''' <summary>
