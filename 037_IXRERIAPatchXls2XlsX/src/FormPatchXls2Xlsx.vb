@@ -198,6 +198,16 @@ Public Class FormPatchXls2Xlsx
 #End If
                 End If
             Catch ex As Exception
+                If Not IsNothing(excelAppxlsx) Then
+                    Try
+                        excelAppxlsx.Quit()
+                        Marshal.FinalReleaseComObject(excelAppxlsx)
+                    Catch
+                    End Try
+                    excelAppxlsx = Nothing
+                End If
+                ' Files converted before the error are already deleted, so their new paths are saved.
+                If Not IsNothing(rootNode) Then xmlDoc.Save(IXRERIA.Melvotix.Registration.WorkPath & "\" & xmlDataSetFile)
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
             Finally
                 rootNode = Nothing
@@ -314,8 +324,8 @@ Public Class FormPatchXls2Xlsx
                 End If
             Next
 
-            ' Rows are written back only here, after the loop. An exception earlier skips this
-            ' write, even for files already converted.
+            ' Rows are written back here, after the loop. If an exception stops the loop, the
+            ' Catch below writes back the rows changed so far.
             da.Update(dt)
             SqlDBConn.Close()
             dt.Dispose()
@@ -334,6 +344,19 @@ Public Class FormPatchXls2Xlsx
             End If
 
         Catch ex As Exception
+            Try
+                If Not IsNothing(dt) Then da.Update(dt)
+            Catch
+            End Try
+            If Not IsNothing(SqlDBConn) Then SqlDBConn.Dispose()
+            If Not IsNothing(excelAppxlsx) Then
+                Try
+                    excelAppxlsx.Quit()
+                    Marshal.FinalReleaseComObject(excelAppxlsx)
+                Catch
+                End Try
+                excelAppxlsx = Nothing
+            End If
             MsgBox(ex.ToString)
         Finally
 
@@ -443,6 +466,15 @@ Public Class FormPatchXls2Xlsx
 #End If
             End If
         Catch ex As Exception
+            If Not IsNothing(SqlDBConn) Then SqlDBConn.Dispose()
+            If Not IsNothing(excelAppxlsx) Then
+                Try
+                    excelAppxlsx.Quit()
+                    Marshal.FinalReleaseComObject(excelAppxlsx)
+                Catch
+                End Try
+                excelAppxlsx = Nothing
+            End If
             MsgBox(ex.ToString)
         Finally
             GC.Collect()
