@@ -466,6 +466,10 @@ Public Class FormPatchXls2Xlsx
 #End If
             End If
         Catch ex As Exception
+            Try
+                If Not IsNothing(dt) Then da.Update(dt)
+            Catch
+            End Try
             If Not IsNothing(SqlDBConn) Then SqlDBConn.Dispose()
             If Not IsNothing(excelAppxlsx) Then
                 Try
