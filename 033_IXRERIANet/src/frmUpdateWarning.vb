@@ -78,7 +78,7 @@ Public Class frmUpdateWarning
                     MyHttpWebResponse = DirectCast(MyHttpWebRequest.GetResponse, System.Net.HttpWebResponse)
                     GradientButtonHttpWebRequest.Image = My.Resources.Refresh
                     If Not IsNothing(MyHttpWebResponse) Then
-                        LabelWebserviceHttpRequest.Text = MyHttpWebResponse.ResponseUri.Host.ToString & " " & LANG.Language.ModLang.TXT("Status " & MyHttpWebResponse.StatusDescription, Nothing)
+                        LabelWebserviceHttpRequest.Text = MyHttpWebResponse.ResponseUri.Host.ToString & " " & LANG.Language.ModLang.TXT("Status ", Nothing) & MyHttpWebResponse.StatusDescription
                     End If
                     MyHttpWebResponse.Close()
                     MyHttpWebRequest = Nothing
