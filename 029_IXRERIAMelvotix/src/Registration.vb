@@ -734,13 +734,19 @@ Public Class Registration
             ' SQL login with the SSPI prefix from SQLSSPI placed in front. A missing SSPI
             ' value is Nothing and concatenates as "".
             If SSPIMode Then
-                ConStringBase = SQLSSPI & "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & SQLUser & ";Password=" & SQLPwd & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
+                ConStringBase = SQLSSPI & "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & ConStrValue(SQLUser) & ";Password=" & ConStrValue(SQLPwd) & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
             Else
-                ConStringBase = "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & SQLUser & ";Password=" & SQLPwd & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
+                ConStringBase = "Persist Security Info=" & SQLPersistSecurity & ";Initial Catalog=" & Database & ";User ID=" & ConStrValue(SQLUser) & ";Password=" & ConStrValue(SQLPwd) & ";Data Source=" & Server & ";App=" & Application.ProductName & ";Pooling='" & SQLPooling & "'"
             End If
         End If
 
 
+    End Function
+    ' A value holding a semicolon, an equals sign or a quote is enclosed in single quotes, any
+    ' single quote inside doubled, so that it stays one value of the connection string.
+    Private Shared Function ConStrValue(ByVal value As String) As String
+        If String.IsNullOrEmpty(value) OrElse value.IndexOfAny(";='""".ToCharArray) < 0 Then Return value
+        Return "'" & value.Replace("'", "''") & "'"
     End Function
     ''' <summary>
     ''' If the read throws, "en" is stored as the default before the subkey handle is closed.
