@@ -80,4 +80,41 @@ Public Class ReportAndTransferTests
         Assert.Equal(2500, arrived.Length)
         Assert.Equal(data.Skip(2000), arrived.Skip(2000))
     End Sub
+
+    ' 034: a transfer service that isn't there is reported through the Exception event.
+    <Fact>
+    Public Sub UploadToAServiceThatIsNotThereReportsTheError()
+        Dim done As New ManualResetEvent(False)
+        Dim failure As String = Nothing
+        Dim client As New IXRERIA.WSFileTransporter.WSFileClient()
+        AddHandler client.Exception, Sub(s, e)
+                                         failure = e.Message
+                                         done.Set()
+                                     End Sub
+        client.URL = "http://127.0.0.1:" & FreePort() & "/webservices/yahfiletransferer.asmx"
+        client.ChunkSize = 1000
+        client.SourceStream = New MemoryStream(New Byte(2499) {})
+        client.DestinationFileName = "C:\logs\upload.bin"
+        client.UserName = Environment.UserName
+        client.PassWord = "secret"
+        client.Upload()
+        Assert.True(done.WaitOne(30000), "no error was reported")
+        Assert.NotNull(failure)
+    End Sub
+
+    ' 035: after an upload stopped at chunk 2, choosing another file sends it from its first chunk.
+    <Fact>
+    Public Sub AnotherFileIsSentFromItsFirstChunk()
+        Dim settings = CType(GetType(IXRERIA.FileTransfer.frmFileTransferor).Assembly.GetType("IXRERIA.FileTransfer.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        settings("LastChunkID") = 2
+        Try
+            Using f As New IXRERIA.FileTransfer.frmFileTransferor
+                f.Show()
+                f.Controls.Find("txtFileName", True)(0).Text = Path.Combine(Folder.Dir, "other.zip")
+                Assert.Equal(0, CInt(settings("LastChunkID")))
+            End Using
+        Finally
+            settings("LastChunkID") = 0
+        End Try
+    End Sub
 End Class

@@ -124,4 +124,33 @@ Public Class RegistrationTests
         End Using
         Assert.Equal(before, Registration.WorkPath)
     End Sub
+
+    ' A handler of LanguageChanged reads the language just chosen.
+    <Fact>
+    Public Sub LanguageChangedHandlersSeeTheNewLanguage()
+        Registration.LangSettings = "en"
+        Dim seen As String = Nothing
+        Dim h As Registration.LanguageChangedEventHandler = Sub() seen = Registration.LangSettings
+        AddHandler Registration.LanguageChanged, h
+        Try
+            Registration.LangSettings = "he"
+        Finally
+            RemoveHandler Registration.LanguageChanged, h
+        End Try
+        Assert.Equal("he", seen)
+    End Sub
+
+    ' A SQL password holding a semicolon and an equals sign reaches SqlClient whole.
+    <Fact>
+    Public Sub APasswordWithASemicolonStaysOnePassword()
+        Registration.SQLServerName = "127.0.0.1"
+        Registration.SQLDBName = "MelvoTixTest"
+        Registration.NTAuthentication = False
+        Registration.SQLUser = "sa"
+        Registration.SQLPwd = "Se;cret=1"
+        Registration.WriteSqlConnection()
+        Dim b As New System.Data.SqlClient.SqlConnectionStringBuilder(Registration.SqlConstr(Registration.TimeOut.Normal))
+        Assert.Equal("Se;cret=1", b.Password)
+        Assert.Equal("127.0.0.1", b.DataSource)
+    End Sub
 End Class
