@@ -148,6 +148,27 @@ Public Class ExcelTests
         End Using
     End Sub
 
+    ' A later workbook that can't be opened leaves the settings naming the one already converted.
+    <Fact>
+    Public Sub PatchXls2XlsX_AFailingWorkbookKeepsTheNewNamesOfTheConverted()
+        Dim xlsx = Book("first.xlsX", "Sheet1")
+        Dim broken = Path.Combine(Dir, "broken.xlsX")
+        File.WriteAllText(broken, "not a workbook")
+        Dim workPath = Registration.WorkPath
+        Try
+            Registration.WorkPath = Dir
+            File.WriteAllText(Path.Combine(Dir, "IXRERIA.IDX.Sets.xml"), "<Sets><Set><Filepath>" & xlsx & "</Filepath></Set><Set><Filepath>" & broken & "</Filepath></Set></Sets>")
+            Using f As New IXRERIA.PatchXls2XlsX.FormPatchXls2Xlsx
+                CType(Member(f, "RadioButtonxls2xlsx"), RadioButton).Checked = False
+                AnswerDialogs(Sub() Invoke(f, "xmlxls2XlsX"))
+            End Using
+        Finally
+            If workPath IsNot Nothing Then Registration.WorkPath = workPath
+        End Try
+        Assert.False(File.Exists(xlsx))
+        Assert.Contains("<Filepath>" & xlsx.Substring(0, xlsx.Length - 1) & "</Filepath>", File.ReadAllText(Path.Combine(Dir, "IXRERIA.IDX.Sets.xml")))
+    End Sub
+
     <Fact>
     Public Sub RefreshSheets_AMissingWorkbookInASet_Fails()
         Dim missing = Path.Combine(Dir, "gone.xlsx")
