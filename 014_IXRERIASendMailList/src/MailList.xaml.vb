@@ -137,6 +137,7 @@ Public Class MailList
             Dim ac = (From m In ms.tblMailLists Where m.GroupName = CmbGroupMail.SelectedValue.ToString Order By m.ID Select m)
             ' Count runs one query and ToList runs the query again.
             If ac.Count > 0 Then
+                DataGridMailList.BeginInit()
                 DataGridMailList.ItemsSource = ac.ToList
                 DataGridMailList.EndInit()
                 DataGridMailList.IsEnabled = True
