@@ -322,7 +322,7 @@ ERR_:       ErrMsg(, "btnShowPivotOlap_Click", "xltikMenu")
         Dim frm As New frmOptions
         ' ShowDialog blocks until the options form closes.
         frm.ShowDialog()
-
+        frm.Dispose()
         frm = Nothing
 
     End Sub
