@@ -286,9 +286,13 @@ Public Class Addin
             Try
                 ' Names are lower-cased first, so the match ignores case.
                 Dim xprocess = Process.GetProcesses().Where(Function(p) p.ProcessName.ToLower().StartsWith("microsoft excel") OrElse p.ProcessName.ToLower.EndsWith("excel")).ToList
+                ' The host runs this loop, so its own process is ended last, after the others.
+                Dim hostId As Integer = Process.GetCurrentProcess().Id, hostFound As Boolean = False
                 For i As UInteger = 0 To xprocess.Count - 1
                     Try
-                        If xprocess(i).SessionId = Process.GetCurrentProcess().SessionId Then
+                        If xprocess(i).Id = hostId Then
+                            hostFound = True
+                        ElseIf xprocess(i).SessionId = Process.GetCurrentProcess().SessionId Then
                             ' The kill is forced and hidden, and Shell waits for taskkill to
                             ' finish. A failure on one process is written to debug output and the
                             ' loop goes on.
@@ -298,6 +302,7 @@ Public Class Addin
                         Debug.Write(ex.Message)
                     End Try
                 Next
+                If hostFound Then Shell("taskkill /f /pid " & hostId, AppWinStyle.Hide, True)
             Catch ex As Exception
                 Debug.Print(ex.Message)
             End Try
