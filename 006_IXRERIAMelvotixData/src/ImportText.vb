@@ -615,8 +615,8 @@ Public Class ImportText
                 TempPath &= "\"
             End If
             ' Doubled backslashes are collapsed after the trailing one is added, so
-            ' "D:\Work\\Tmp" becomes "D:\Work\Tmp\".
-            TempPath = TempPath.Replace("\\", "\")
+            ' "D:\Work\\Tmp" becomes "D:\Work\Tmp\"; the leading "\\" of a server share stays.
+            TempPath = Left(TempPath, 1) & TempPath.Substring(1).Replace("\\", "\")
             If System.IO.Directory.Exists(TempPath) = False Then
                 System.IO.Directory.CreateDirectory(TempPath)
             End If
@@ -2195,8 +2195,9 @@ ReadNextDone:
             If Right(TempPath, 1) <> "\" Then
                 TempPath &= "\"
             End If
-            ' Doubled backslashes are collapsed after the trailing one is added.
-            TempPath = TempPath.Replace("\\", "\")
+            ' Doubled backslashes are collapsed after the trailing one is added; the leading "\\" of a
+            ' server share stays.
+            TempPath = Left(TempPath, 1) & TempPath.Substring(1).Replace("\\", "\")
             If System.IO.Directory.Exists(TempPath) = False Then
                 System.IO.Directory.CreateDirectory(TempPath)
             End If
