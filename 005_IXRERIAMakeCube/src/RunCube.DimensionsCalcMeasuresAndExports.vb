@@ -507,8 +507,9 @@ Partial Public Class RunCube
 
                         ' The doubled separator is collapsed so a CubePath ending in a backslash
                         ' still gives one separator, e.g. "C:\Cubes\" and "Sales" give
-                        ' "C:\Cubes\Sales".
-                        Dim pathActX As String = (CubePath & "\" & cubeName).Replace("\\", "\")
+                        ' "C:\Cubes\Sales"; the leading "\\" of a cube path on a server share stays.
+                        Dim pathActX As String = CubePath & "\" & cubeName
+                        pathActX = Left(pathActX, 1) & pathActX.Substring(1).Replace("\\", "\")
 
                         If Not System.IO.Directory.Exists(pathActX) Then
                             System.IO.Directory.CreateDirectory(pathActX)
