@@ -267,8 +267,8 @@ Public Class AutoScript
 
             strScriptNamePath = Registration.GetInstallPath & "\Scripts\UpdateDB"
             ' Collapses the doubled backslash produced when the install path already ends with
-            ' one.
-            strScriptNamePath = strScriptNamePath.Replace("\\", "\")
+            ' one; the leading "\\" of an install path on a server share stays.
+            strScriptNamePath = Left(strScriptNamePath, 1) & strScriptNamePath.Substring(1).Replace("\\", "\")
             ' An empty folder gives UBound -1 and zero-length arrays, so nothing runs.
             fles = System.IO.Directory.GetFiles(strScriptNamePath, "*.sql")
 
@@ -408,7 +408,7 @@ Public Class AutoScript
                     tempstr = Registration.GetInstallPath & "\Scripts\UpdateDB\" & myReader("ScriptName")
 
 
-                    tempstr = tempstr.Replace("\\", "\")
+                    tempstr = Left(tempstr, 1) & tempstr.Substring(1).Replace("\\", "\")
                     tempstr = tempstr & ".sql"
                     tempstr = tempstr.Replace(".sql.sql", ".sql")
                     Dim F As New System.IO.FileInfo(tempstr)
