@@ -20,7 +20,7 @@ Module MenuActions
             Dim FullTikiPath As String
             FullTikiPath = MelvoTix4InstallPath & "\IXRERIA.MelvoTix.17.exe" 'ALWAYS 17
             'full tiki path no longer contains version
-            FullTikiPath = Replace(FullTikiPath, "\\", "\") 'this seems necessary!!
+            FullTikiPath = Left(FullTikiPath, 1) & Replace(FullTikiPath.Substring(1), "\\", "\") 'this seems necessary!!
             If FileFuncs.FileExists(FullTikiPath) Then
                 retval = Shell(FullTikiPath, vbNormalFocus) ' Run MelvoTix
             Else
