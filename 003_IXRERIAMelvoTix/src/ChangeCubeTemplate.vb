@@ -6,7 +6,8 @@
 Friend Module CubeTemplates
     Public Sub ChangeCubeTemplate()
         Try
-            Dim source As String = Replace(Registration.TemplatePath & "\" & Registration.LangSettings & "\CubeTemplate.xml", "\\", "\")
+            Dim source As String = Registration.TemplatePath & "\" & Registration.LangSettings & "\CubeTemplate.xml"
+            source = Left(source, 1) & Replace(source.Substring(1), "\\", "\")
             Dim target As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\IXRERIA\Melvotix17\CubeTemplate.xml"
             IO.File.Copy(source, target, True)
         Catch ex As Exception
