@@ -190,8 +190,8 @@ Partial Public Class CreateTikIdx
             If Obs.GetUpperBound(0) = -1 Then Exit Sub
             xlSh = xlWb.Worksheets(CCSheet)
             xlSh.Activate()
-            ' Rows 5 to 65536 of columns C:D are cleared before the grid is written.
-            xlSh.Range("C5:D65536").ClearContents()
+            ' Rows 5 to the sheet's last row of columns C:D are cleared before the grid is written.
+            xlSh.Range("C5:D" & xlSh.Rows.Count).ClearContents()
             xlAnafRng = xlSh.Range("_Anaf_Block")
 
             ' arrCC has CostCentersLimit rows and 12 columns, matching the divisor 12 below. It is
