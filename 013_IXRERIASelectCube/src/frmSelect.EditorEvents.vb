@@ -293,7 +293,7 @@ Partial Public Class frmSelect
     Private Sub TeldenoMeasures1_evRateList() Handles TeldenoMeasures1.evRateList
         Try
             ' The value box takes the fourth column of the selected rate row.
-            TeldenoMeasures1.TxtValue.Text = TeldenoMeasures1.CmbRates.SelectedItem.ROW.ITEMARRAY(3)
+            TeldenoMeasures1.TxtValue.Text = If(IsDBNull(TeldenoMeasures1.CmbRates.SelectedItem.ROW.ITEMARRAY(3)), "", TeldenoMeasures1.CmbRates.SelectedItem.ROW.ITEMARRAY(3))
         Catch ex As Exception
 
         End Try

@@ -471,7 +471,7 @@ Partial Public Class frmSelect
                     For i = 0 To TeldenoMeasures1.CmbRates.Items.Count - 1
                         If TeldenoMeasures1.CmbRates.Items(i).row.Itemarray(2) = dvMeasures(0)("DateRate") Then
                             TeldenoMeasures1.CmbRates.SelectedIndex = i
-                            TeldenoMeasures1.TxtValue.Text = TeldenoMeasures1.CmbRates.Items(i).row.Itemarray(3)
+                            TeldenoMeasures1.TxtValue.Text = If(IsDBNull(TeldenoMeasures1.CmbRates.Items(i).row.Itemarray(3)), "", TeldenoMeasures1.CmbRates.Items(i).row.Itemarray(3))
                             Exit For
                         End If
                     Next
