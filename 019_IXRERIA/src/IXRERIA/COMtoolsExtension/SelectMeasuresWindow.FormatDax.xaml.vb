@@ -95,7 +95,7 @@ Partial Public Class SelectMeasuresWindow
                         End If
                         DoEvents()
                     Catch ex As Exception
-                        If ex.InnerException.Message.ToLower.Contains("canceled") Then
+                        If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.ToLower.Contains("canceled") Then
                             MsgLogBox.LogWrite(ex.InnerException)
                             MsgLogBox.MsgBox(ex.InnerException, False)
                             Exit Sub
