@@ -159,7 +159,7 @@ Partial Public Class Settings
             ' returns False.
             MsgBox(ex.ToString())
             MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Unsufficient user right found", Nothing), MsgBoxStyle.Exclamation)
-            MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Apply read\write permissions for " & Path, Nothing), MsgBoxStyle.Exclamation)
+            MsgBox(IXRERIA.LANG.Language.ModLang.TXT("Apply read\write permissions for ", Nothing) & Path, MsgBoxStyle.Exclamation)
             Result = False
         Finally
             Try
