@@ -161,8 +161,8 @@ Public Class LogFile
                         MessageBox.Show(Language.ModLang.TXT("Log location changed to ", Nothing) & LogPath, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Catch ex2 As Exception
                         MessageBox.Show(Language.ModLang.TXT("Limited user right found", Nothing), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        MessageBox.Show(Language.ModLang.TXT("Apply read\write permissions for " & LogPath, Nothing), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        MessageBox.Show(Language.ModLang.TXT("Exit program" & LogPath, Nothing), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(Language.ModLang.TXT("Apply read\write permissions for ", Nothing) & LogPath, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(Language.ModLang.TXT("Exit program", Nothing) & LogPath, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                         ' Reached only when neither folder is writable. The current thread is
                         ' aborted instead of logging to a folder that cannot be written.
