@@ -672,7 +672,7 @@ Public Class ImportText
             Else
                 cClBuildImportDataTables = New clBuildImportDataTables()
                 RowCountInMoveDataSetToDBTable = Registration.MoveDataSetToDBRowCount
-                RaiseEvent ProgresInfo(IXRERIA.LANG.Language.ModLang.TXT("Using slow and simple data import without bulk insert (cache size = " & RowCountInMoveDataSetToDBTable & " rows)", Nothing))
+                RaiseEvent ProgresInfo(IXRERIA.LANG.Language.ModLang.TXT("Using slow and simple data import without bulk insert (cache size = ", Nothing) & RowCountInMoveDataSetToDBTable & IXRERIA.LANG.Language.ModLang.TXT(" rows)", Nothing))
             End If
             Try
                 IDImport = 0
