@@ -239,12 +239,10 @@ Partial Public Class frmSelect
 
 
     Private Sub TskRenameSet_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TskRenameSet.Click
-        ' Errors from DeleteViews are logged and shown, and the rename still runs.
+        ' DeleteViews logs and reports a connection it can't open itself, and the rename still runs.
         Try
             DeleteViews()
-        Catch ex As Exception
-            Logs.Msg.MsgLogBox.LogWrite(ex)
-            Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
+        Catch
         End Try
         RenameSetInDset()
 

@@ -140,12 +140,10 @@ Partial Public Class frmSelect
     Private Sub TskRemoveSet_Click(ByVal sender As System.Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TskRemoveSet.Click
         If Logs.Msg.MsgLogBox.MsgBox(TXT("Are you Sure?", Nothing), vbYesNo) = DialogResult.Yes Then
             Try
-                ' DeleteViews opens its connection outside any Try, so a failed Open surfaces
-                ' here; this Catch logs it and tells the user, and DeleteSet still runs.
+                ' DeleteViews logs and reports a connection it can't open itself, and DeleteSet
+                ' still runs.
                 DeleteViews()
-            Catch ex As Exception
-                Logs.Msg.MsgLogBox.LogWrite(ex)
-                Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
+            Catch
             End Try
             If DeleteSet() = 0 Then
             Else
@@ -178,9 +176,16 @@ Partial Public Class frmSelect
         sqlstrLkUnion = "DROP VIEW  [" + SetNameTableLk.Replace("]", "]]") + "_Union]"
 
         Dim sqlcmd As New SqlClient.SqlCommand
-        sqlcmd.Connection = New SqlClient.SqlConnection(Melvotix.Registration.SqlConstr(Melvotix.Registration.TimeOut.[Long]))
-        sqlcmd.CommandTimeout = CInt(Melvotix.Registration.TimeOutLong)
-        sqlcmd.Connection.Open()
+        ' A connection that can't be opened is logged and told to the user, and no view is dropped.
+        Try
+            sqlcmd.Connection = New SqlClient.SqlConnection(Melvotix.Registration.SqlConstr(Melvotix.Registration.TimeOut.[Long]))
+            sqlcmd.CommandTimeout = CInt(Melvotix.Registration.TimeOutLong)
+            sqlcmd.Connection.Open()
+        Catch ex As Exception
+            Logs.Msg.MsgLogBox.LogWrite(ex)
+            Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
+            Exit Sub
+        End Try
 
 
         ' Each DROP runs in its own Try, so a view that does not exist only logs an error and the
@@ -602,12 +607,7 @@ Partial Public Class frmSelect
                 Case Keys.F12, Keys.Delete
                     ' Like the task pane remove, this path drops the set's views before DeleteSet.
                     If Logs.Msg.MsgLogBox.MsgBox(TXT("Are you Sure?", Nothing), vbYesNo) = DialogResult.Yes Then
-                        Try
-                            DeleteViews()
-                        Catch ex As Exception
-                            Logs.Msg.MsgLogBox.LogWrite(ex)
-                            Logs.Msg.MsgLogBox.MsgBox(TXT("The database views of this set could not be removed.", Nothing), vbOKOnly)
-                        End Try
+                        DeleteViews()
                         If DeleteSet() = 0 Then
 
                         Else
