@@ -668,8 +668,8 @@ Public Class ViewModel
                     Context.XLApp.Selection.PrintObject = Context.PrintObject
                     ' Scale values are held as percentages and passed on as factors. For
                     ' example, 150 becomes 1.5 and the default 100 becomes 1.0.
-                    Context.XLApp.Selection.ShapeRange.ScaleHeight = Context.ScaleHeight / 100
-                    Context.XLApp.Selection.ShapeRange.ScaleWidth = Context.ScaleWidth / 100
+                    Context.XLApp.Selection.ShapeRange.ScaleHeight(CSng(Context.ScaleHeight / 100), If(Context.RelativeToOriginalSize, Mso.MsoTriState.msoTrue, Mso.MsoTriState.msoFalse))
+                    Context.XLApp.Selection.ShapeRange.ScaleWidth(CSng(Context.ScaleWidth / 100), If(Context.RelativeToOriginalSize, Mso.MsoTriState.msoTrue, Mso.MsoTriState.msoFalse))
                 End If
             End If
         Catch ex As Exception
@@ -696,8 +696,9 @@ Public Class ViewModel
     ''' Nothing is passed for e.
     ''' </summary>
     Public Shared Sub ApplyCurrentSheetExecuted(ByVal sender As Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
+        Dim Context As ViewModel = Nothing
         Try
-            Dim Context = CType(sender.DataContext, ViewModel)
+            Context = CType(sender.DataContext, ViewModel)
             If Not IsNothing(Context) AndAlso Not IsNothing(Context.XLApp) AndAlso Not IsNothing(Context.XLApp.ActiveSheet) Then
                 Context.XLApp.EnableEvents = False
                 Context.XLApp.ScreenUpdating = False
@@ -709,6 +710,13 @@ Public Class ViewModel
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
             Debug.Print(ex.Message)
+            If Not IsNothing(Context) AndAlso Not IsNothing(Context.XLApp) Then
+                Context.XLApp.ScreenUpdating = True
+                Context.XLApp.EnableEvents = True
+            End If
+            If Not IsNothing(Context) AndAlso Not IsNothing(Context.Owner) Then
+                Context.Owner.Close()
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -759,6 +767,9 @@ Public Class ViewModel
                                     s.NumberOfColumns = Context.Columns
                                     s.Shape.LockAspectRatio = If(Context.LockAspectRatio, -1, 0)
                                     s.Locked = Context.IsLocked
+                                    s.Shape.ScaleHeight(CSng(Context.ScaleHeight / 100), If(Context.RelativeToOriginalSize, Mso.MsoTriState.msoTrue, Mso.MsoTriState.msoFalse))
+                                    s.Shape.ScaleWidth(CSng(Context.ScaleWidth / 100), If(Context.RelativeToOriginalSize, Mso.MsoTriState.msoTrue, Mso.MsoTriState.msoFalse))
+                                    s.Shape.DrawingObject.PrintObject = Context.PrintObject
                                 End If
 
                             Catch ex As Exception
@@ -768,11 +779,6 @@ Public Class ViewModel
                         End If
                     Next
                 Next
-                If Not Context.ApplyBasicPropertiesOnly Then
-                    Context.XLApp.ActiveSheet.PrintObject = Context.PrintObject
-                    Context.XLApp.ActiveSheet.ShapeRange.ScaleHeight = Context.ScaleHeight / 100
-                    Context.XLApp.ActiveSheet.ShapeRange.ScaleWidth = Context.ScaleWidth / 100
-                End If
             End If
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
@@ -795,6 +801,8 @@ Public Class ViewModel
     ''' Shared and find their settings only through sender.DataContext.
     ''' </summary>
     Public Sub RegisterBindings()
+        If BindingsRegistered Then Return
+        BindingsRegistered = True
         Dim CB = New System.Windows.Input.CommandBinding(ApplyCurrentSlicerCommand, AddressOf ApplyCurrentSlicerExecuted)
         CommandManager.RegisterClassCommandBinding(GetType(Window), CB)
         CB = New System.Windows.Input.CommandBinding(ApplyCurrentSheetCommand, AddressOf ApplyCurrentSheetExecuted)
@@ -802,6 +810,7 @@ Public Class ViewModel
         CB = New System.Windows.Input.CommandBinding(ApplyCurrentWorkbookCommand, AddressOf ApplyCurrentWorkbookExecuted)
         CommandManager.RegisterClassCommandBinding(GetType(Window), CB)
     End Sub
+    Private Shared BindingsRegistered As Boolean = False
     ''' <summary>
     ''' Both constructors register the command bindings through this one.
     ''' </summary>

@@ -304,8 +304,20 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Width As Double
         Public Property Height As Double
         Public ReadOnly Property GroupItems As New Shapes
+        ''' <summary>The object behind the shape; here only whether it prints.</summary>
+        Public ReadOnly Property DrawingObject As Object = New ShapeDrawingObject
         Public Sub Delete()
         End Sub
+        Public Sub ScaleHeight(Factor As Single, RelativeToOriginalSize As MsoTriState)
+            Height *= Factor
+        End Sub
+        Public Sub ScaleWidth(Factor As Single, RelativeToOriginalSize As MsoTriState)
+            Width *= Factor
+        End Sub
+    End Class
+
+    Public Class ShapeDrawingObject
+        Public Property PrintObject As Boolean = True
     End Class
 
     Public Class TableStyle
