@@ -50,7 +50,7 @@ Public Class ViewModel
                         Sub()
                             Try
                                 Me.dsFreesing.tblFreezingList.Where(
-                                        Function(r) r.GroupName = Me.SelectedGroup AndAlso r.FilePath = bookPath).First().Delete()
+                                        Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = Me.SelectedGroup AndAlso r.FilePath = bookPath).First().Delete()
                             Catch
                             End Try
                         End Sub)
@@ -102,7 +102,7 @@ Public Class ViewModel
                 mdl.isDuringCopy = False
                 Return
             End If
-            Dim dataRows = mdl.dsFreesing.tblFreezingList.Where(Function(r) r.GroupName = mdl.SelectedGroup)
+            Dim dataRows = mdl.dsFreesing.tblFreezingList.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = mdl.SelectedGroup)
             mdl.BookSet.Clear()
             For Each dr In dataRows
                 Dim wbrc As New Workbook With {.vm = mdl, .BookPath = dr.FilePath}
@@ -176,6 +176,10 @@ Public Class ViewModel
             If String.IsNullOrEmpty(Me.SelectedGroup) AndAlso Not IsNothing(Me.BookSet) AndAlso Me.BookSet.Count > 0 Then
                 Me.isDuringCopy = True
                 AddGroupExecuted()
+                Me.isDuringCopy = False
+                For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = "")
+                    tRow.GroupName = Me.SelectedGroup
+                Next
             End If
             dbAdapter.tblFreezingListTableAdapter.Update(Me.dsFreesing.tblFreezingList)
         Catch ex As Exception
@@ -249,7 +253,7 @@ Public Class ViewModel
     Public Sub RemoveGroupExecuted()
         Try
             Dim RemovedGroupName = SelectedGroup
-            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.GroupName = RemovedGroupName)
+            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.GroupName = RemovedGroupName).ToList
                 tRow.Delete()
             Next
             SaveData()
