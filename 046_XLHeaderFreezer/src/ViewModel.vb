@@ -220,7 +220,7 @@ Public Class ViewModel
             Me.Groups.Add(newGroupName)
             ' ToList takes a snapshot first, because adding rows while the query runs would change
             ' the table it is reading.
-            For Each sel In Me.dsFreesing.tblFreezingList.Where(Function(i) i.GroupName = Me.SelectedGroup).ToList
+            For Each sel In Me.dsFreesing.tblFreezingList.Where(Function(i) i.RowState <> DataRowState.Deleted AndAlso i.GroupName = Me.SelectedGroup).ToList
                 dsFreesing.tblFreezingList.AddtblFreezingListRow(newGroupName, sel.FilePath)
             Next
             ' Saved before switching groups, so the new rows are stored before BookSet is
@@ -237,7 +237,7 @@ Public Class ViewModel
             Dim oldGroupName = SelectedGroup
             Dim newGroupName = InputBox("New Group Name", , SelectedGroup)
             If String.IsNullOrEmpty(newGroupName) Then Exit Sub
-            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.GroupName = oldGroupName)
+            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.RowState <> DataRowState.Deleted AndAlso i.GroupName = oldGroupName)
                 tRow.GroupName = newGroupName
             Next
             SaveData()
@@ -253,7 +253,7 @@ Public Class ViewModel
     Public Sub RemoveGroupExecuted()
         Try
             Dim RemovedGroupName = SelectedGroup
-            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.GroupName = RemovedGroupName).ToList
+            For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(i) i.RowState <> DataRowState.Deleted AndAlso i.GroupName = RemovedGroupName).ToList
                 tRow.Delete()
             Next
             SaveData()
@@ -302,7 +302,7 @@ Public Class ViewModel
             ' A file that fails to open or close sets the result to False, and the loop goes on to
             ' the next file. Errors inside FreezeAllHeaders are logged there and do not change the
             ' result.
-            For Each file In Me.dsFreesing.tblFreezingList.Where(Function(fi) fi.GroupName = grp)
+            For Each file In Me.dsFreesing.tblFreezingList.Where(Function(fi) fi.RowState <> DataRowState.Deleted AndAlso fi.GroupName = grp)
                 Try
                     wb = Helper.GetExcelWorkbook(file.FilePath, False)
                     FreezeAllHeaders(wb)
