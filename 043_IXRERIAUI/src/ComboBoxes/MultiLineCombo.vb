@@ -59,8 +59,8 @@ Public Class MultiLineCombo
 
     Protected Overrides Sub OnCreateControl()
         On Error Resume Next
-        ' Items added before the control is created are removed here.
-        Items.Clear()
+        ' Items added before the control is created are kept.
+        MyBase.OnCreateControl()
     End Sub
 
     ''' <summary>
