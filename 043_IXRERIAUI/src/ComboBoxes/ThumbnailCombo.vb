@@ -117,7 +117,16 @@ Public Class ThumbnailCombo
 
             ' The image is loaded from disk on every draw, and the file stays open until it is
             ' disposed below.
-            Dim FullImage As Image = Image.FromFile(Items(e.Index).ToString)
+            Dim FullImage As Image = Nothing
+            Try
+                FullImage = Image.FromFile(Items(e.Index).ToString)
+            Catch ex As Exception
+                ' A file that is not a valid image is drawn as an empty item.
+                e.Graphics.DrawImage(ItemImage, e.Bounds.Left, e.Bounds.Top)
+                g.Dispose()
+                ItemImage.Dispose()
+                Exit Sub
+            End Try
 
             Dim wid As Integer = FullImage.Width
             Dim hei As Integer = FullImage.Height
@@ -136,7 +145,7 @@ Public Class ThumbnailCombo
 
             Dim CallBack As Image.GetThumbnailImageAbort = _
                New Image.GetThumbnailImageAbort(AddressOf CallbackAbort)
-            FullImage.GetThumbnailImage(wid, hei, CallBack, IntPtr.Zero)
+            FullImage.GetThumbnailImage(wid, hei, CallBack, IntPtr.Zero).Dispose()
 
             g.DrawImage(FullImage, coffset, roffset - 0, wid, hei)
 
