@@ -40,9 +40,9 @@ Namespace Forms
 
 
             Set(ByVal value As Decimal)
-                ' A value above 1 is refused with a message and the previous value is kept; the
+                ' A value outside 0 to 1 is refused with a message and the previous value is kept; the
                 ' form is repainted either way.
-                If value > 1 Then
+                If value > 1 OrElse value < 0 Then
                     MessageBox.Show("Enter a value between 0 and 1")
                 Else
                     _gradientLocation = value
@@ -59,7 +59,7 @@ Namespace Forms
             End Get
 
             Set(ByVal value As Decimal)
-                If value > 1 Then
+                If value > 1 OrElse value < 0 Then
                     MessageBox.Show("Enter a value between 0 and 1")
                 Else
                     _gradientDept = value
@@ -129,7 +129,7 @@ Namespace Forms
         <System.Diagnostics.DebuggerStepThrough()>
         Private Sub DrawForm()
             ' While the form is minimised, or when creating the bitmap throws, the bitmap from the
-            ' previous draw is reused.
+            ' previous draw is reused; before any bitmap exists nothing is drawn.
             Try
                 If WindowState = FormWindowState.Minimized Then
                 Else
@@ -141,6 +141,7 @@ Namespace Forms
 
             End Try
 
+            If FormBitmap Is Nothing Then Exit Sub
             Dim g As Graphics = Graphics.FromImage(FormBitmap)
             If GradientForm Then
                 Using lgb As New LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
@@ -165,7 +166,7 @@ Namespace Forms
             ' Because the bitmap is rebuilt here on every paint, resizing only needs to
             ' invalidate.
             DrawForm()
-            e.Graphics.DrawImage(FormBitmap, New Point(0, 0))
+            If FormBitmap IsNot Nothing Then e.Graphics.DrawImage(FormBitmap, New Point(0, 0))
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
