@@ -33,9 +33,9 @@ Public Class UserControlGradient
             Return _gradientLocation
         End Get
         Set(ByVal value As Decimal)
-            ' Only values above 1 are refused. The message appears and the old value stays, but
+            ' Values outside 0 to 1 are refused. The message appears and the old value stays, but
             ' the control still repaints.
-            If value > 1 Then
+            If value < 0 OrElse value > 1 Then
                 MessageBox.Show("Enter a value between 0 and 1")
             Else
                 _gradientLocation = value
@@ -52,7 +52,7 @@ Public Class UserControlGradient
             Return _gradientDept
         End Get
         Set(ByVal value As Decimal)
-            If value > 1 Then
+            If value < 0 OrElse value > 1 Then
                 MessageBox.Show("Enter a value between 0 and 1")
             Else
                 _gradientDept = value
@@ -123,7 +123,7 @@ Public Class UserControlGradient
         Catch
         End Try
         Try
-            Dim MemoryBMP As Graphics = Graphics.FromImage(FormBitmap)
+            Using MemoryBMP As Graphics = Graphics.FromImage(FormBitmap)
             If GradientForm Then
                 Using Brush As New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Width, Height), FormGradientCol1, FormGradientCol2, FormGradient)
                 ' With a depth of 0, the brush keeps its plain blend from Color1 to Color2.
@@ -139,7 +139,7 @@ Public Class UserControlGradient
                 MemoryBMP.FillRectangle(Brush, New Rectangle(0, 0, FormBitmap.Width, FormBitmap.Height))
                 End Using
             End If
-            MemoryBMP.Dispose()
+            End Using
         Catch ex As Exception
         End Try
     End Sub
