@@ -377,9 +377,9 @@ Public Class GradientProgressbar
         Dim r As Rectangle = ComputeAreaFill()
         Dim BackFillBrush1 As New SolidBrush(Me.Gradient_Fill_1)
         Dim BackFillBrush2 As New LinearGradientBrush(r, Me.m_fill1, Me.m_fill2, Me.Fill)
-        ' Both gradient brushes are laid out over the fill rectangle, not the whole control, so
-        ' the background gradient spans only the filled width and repeats across the rest.
-        Dim BackFillBrush3 As New LinearGradientBrush(r, Me.m_backfill1, Me.m_backfill2, Me.BackFill)
+        ' The fill brush is laid out over the fill rectangle, and the background brush over the
+        ' whole control, so the background gradient spans the full width once.
+        Dim BackFillBrush3 As New LinearGradientBrush(New Rectangle(0, 0, Math.Max(1, Me.Width), Me.Height), Me.m_backfill1, Me.m_backfill2, Me.BackFill)
 
         ' The background covers the whole control first, and the fill and border are drawn over
         ' it.
