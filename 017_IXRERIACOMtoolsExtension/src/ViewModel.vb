@@ -370,10 +370,13 @@ Public Class ViewModel
     Public Shared RunQueryCommand As RoutedCommand = New RoutedCommand("RunQueryCommand", GetType(Window))
 
     ''' <summary>
-    ''' Class command bindings apply to every Window (or ComboBox) in the process, and each call
-    ''' adds another set of them. DeleteDBSet is bound on ComboBox, so its sender is the ComboBox.
+    ''' Class command bindings apply to every Window (or ComboBox) in the process, so they are
+    ''' registered once, by the first ViewModel. DeleteDBSet is bound on ComboBox, so its sender is
+    ''' the ComboBox.
     ''' </summary>
     Sub RegisterBindings()
+        If BindingsRegistered Then Return
+        BindingsRegistered = True
         Dim cb As New CommandBinding(CheckOBCommand, AddressOf CheckOBExecuted)
         CommandManager.RegisterClassCommandBinding(GetType(Window), cb)
         Bindings.Add(cb)
@@ -411,6 +414,7 @@ Public Class ViewModel
         CommandManager.RegisterClassCommandBinding(GetType(ComboBox), cb)
         Bindings.Add(cb)
     End Sub
+    Private Shared BindingsRegistered As Boolean = False
 
     Private Sub RegisterShortcuts()
 
