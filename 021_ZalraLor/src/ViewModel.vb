@@ -430,10 +430,12 @@ Partial Public Class ViewModel
     Private Const tempCombination = "RunNowFromNewGUI"
     ''' <summary>
     ''' Class command bindings apply to every Window or Page in the application, and CommandManager
-    ''' offers no way to remove them. Calling this again adds a second set of handlers. Handlers
+    ''' offers no way to remove them, so they are registered once, by the first ViewModel. Handlers
     ''' read sender.DataContext because sender is the element that handled the command.
     ''' </summary>
     Public Sub RegisterBindings()
+        If BindingsRegistered Then Return
+        BindingsRegistered = True
 
 
         Dim openOperationBinding As New CommandBinding(OpenOperationsCommand, AddressOf OpenOperationsExecuted)
@@ -512,6 +514,7 @@ Partial Public Class ViewModel
         Bindings.Add(showDefinitionBinding)
 
     End Sub
+    Private Shared BindingsRegistered As Boolean = False
     Private Sub ShowDefinitionCanExecute(sender As Object, e As CanExecuteRoutedEventArgs)
         Try
             Debug.Print(sender.ToString)
