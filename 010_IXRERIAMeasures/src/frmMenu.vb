@@ -1,6 +1,6 @@
-' Missing from the first commit: written from its use in Main (the program started without a
-' mode, or with 0). One button per mode that needs no further argument, each calling the same
-' ClMain entry as Main does for that number.
+' The menu that Main shows when the program is started without a mode, or with 0. One button per
+' mode that needs no further argument, each calling the same ClMain entry as Main does for that
+' number.
 Public Class frmMenu
     Inherits Form
 
