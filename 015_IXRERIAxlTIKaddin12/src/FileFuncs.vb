@@ -1,5 +1,5 @@
 ''' <summary>
-''' File and folder checks used across the add-in (written from its callers).
+''' File and folder checks used across the add-in.
 ''' </summary>
 Module FileFuncs
     Public Function FileExists(ByVal FullName As String) As Boolean

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Finds an open window of MelvoTix or of Tik by its title (written from its callers). EnumWindows
+''' Finds an open window of MelvoTix or of Tik by its title. EnumWindows
 ''' calls the callback for the main window of each running process until the callback returns False;
 ''' the Show*IfOpen callbacks set FoundMelvotix / FoundTik and bring the window to the front.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Range helpers of the index sheets (written from their callers; Select_Range_Rows, Find_value and
+''' Range helpers of the index sheets (Select_Range_Rows, Find_value and
 ''' Copy_formula_to_columns_replace_with_values follow 018's ModRanges, on the add-in's xlHost).
 ''' </summary>
 Module RangeMethods

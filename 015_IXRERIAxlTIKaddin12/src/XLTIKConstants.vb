@@ -1,5 +1,5 @@
 ''' <summary>
-''' Constants of the TIK add-in (written from their callers): the help file and the language names of
+''' Constants of the TIK add-in: the help file and the language names of
 ''' the options dialog.
 ''' </summary>
 Module XLTIKConstants
