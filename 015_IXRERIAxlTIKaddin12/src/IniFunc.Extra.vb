@@ -85,7 +85,7 @@ Public Module IniFunc
     Try
       ' A missing key gives an empty string, so the default TQueryVersion is returned then, as it
       ' is when the read throws.
-      Dim v = CType(IniTikRead(IniSec.TiK, IniKey.TiK.TikQueryVersion), String)
+      Dim v = IniTikRead(IniSec.TiK, IniKey.TiK.TikQueryVersion)
       If v = "" Then Return TQueryVersion
       Return v
     Catch ex As Exception

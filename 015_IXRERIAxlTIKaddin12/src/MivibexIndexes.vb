@@ -18,7 +18,7 @@ Public Class MivibexIndexes
                 xlHost = value
             Catch ex As Exception
                 Try
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(CType(xlHost, Object))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xlHost)
                     xlHost = Nothing
                     xlHost = value
                 Catch ex2 As Exception
@@ -177,7 +177,7 @@ L0:
                     If (xlHost IsNot Nothing) Then
                         ' The host reference is released last, after Class_Terminate_Renamed has
                         ' freed the other objects.
-                        Marshal.ReleaseComObject(CType(xlHost, Object))
+                        Marshal.ReleaseComObject(xlHost)
                         xlHost = Nothing
                     End If
                 Catch ex As Exception

@@ -65,7 +65,7 @@ Partial Module TiKIndexes
             End If
             SaveMe()
             ' wbIndexes is set only when every check and save succeeded; the handler clears it.
-            wbIndexes = CType(xlHost.ActiveWorkbook, Workbook)
+            wbIndexes = xlHost.ActiveWorkbook
 
         Catch ex As Exception
             wbIndexes = Nothing

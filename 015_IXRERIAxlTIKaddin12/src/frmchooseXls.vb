@@ -108,20 +108,20 @@ Friend Class FrmChooseXls
             Dim vlue As Object = ModSearchRec.getFieldValue("Melvotixset.mdb", "Default", "tblLanguage", "LanCode", 1)
             If vlue = 1 Then
                 Me.RightToLeft = System.Windows.Forms.RightToLeft.Yes
-                modFrms.LoadResStringsLang(CType(Me, System.Windows.Forms.Form))
+                modFrms.LoadResStringsLang(Me)
             End If
         Else
             MelvoTix4InstallPath = Win32ApiRegistration.InstallPathMelvotix4
             If FileFuncs.FileExists(MelvoTix4InstallPath & "Lang.rs") = True Then
-                modFrms.LoadResStringsLang(CType(Me, System.Windows.Forms.Form))
+                modFrms.LoadResStringsLang(Me)
             Else
                 Me.RightToLeft = System.Windows.Forms.RightToLeft.No
-                modFrms.LoadResStringsLang(CType(Me, System.Windows.Forms.Form))
+                modFrms.LoadResStringsLang(Me)
             End If
         End If
         SetData()
         ' Resource strings are applied again after the list is filled.
-        modFrms.LoadResStringsLang(CType(Me, System.Windows.Forms.Form))
+        modFrms.LoadResStringsLang(Me)
     End Sub
     Private Sub Form_Terminate_Renamed()
         clsdata = Nothing

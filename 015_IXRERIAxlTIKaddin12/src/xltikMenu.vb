@@ -437,7 +437,7 @@ ERR_:       ErrMsg(, "btnShowPivotOlap_Click", "xltikMenu")
 
                     If act_sheet_is_crey = True Then
                         xlBook.Worksheets(accSheet).Activate()
-                        xlBook.Worksheets(accSheet).Range(CStr(rangeAfterupdate)).Select()
+                        xlBook.Worksheets(accSheet).Range(rangeAfterupdate).Select()
                     End If
 
                 Catch ex As Exception
