@@ -137,8 +137,8 @@ Public Class ClRunTik
     ''' </summary>
     Private Shared Function IsWorkbookAlreadyOpen(app As Object, workbookName As String) As Boolean
         IsWorkbookAlreadyOpen = False
-        Dim laasto As Integer = app.Workbooks.Count
-        For i As Integer = laasto To 1 Step -1
+        Dim workbookCount As Integer = app.Workbooks.Count
+        For i As Integer = workbookCount To 1 Step -1
             If app.Workbooks(i).name = workbookName Then
                 IsWorkbookAlreadyOpen = True
                 Exit Function

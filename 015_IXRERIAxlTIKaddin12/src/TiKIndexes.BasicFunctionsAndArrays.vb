@@ -14,19 +14,19 @@ Partial Module TiKIndexes
             Dim LowB As Integer = Arr.GetLowerBound(0)
             Dim UppB As Integer = Arr.GetUpperBound(0)
             Dim Cnt As Integer
-            Dim bo As Boolean
+            Dim isTwoDimensional As Boolean
 
             Try
                 Arr.GetLowerBound(1)
-                bo = True
+                isTwoDimensional = True
                 ' A second dimension exists, so the column index is shifted by one to match the
                 ' 1-based columns of an Excel range array; 0 searches column 1.
                 SearchColumn += 1
             Catch ex As Exception
-                bo = False
+                isTwoDimensional = False
             End Try ' no 2dim array
 
-            If bo Then
+            If isTwoDimensional Then
                 For Cnt = LowB To UppB
                     If Arr(Cnt, SearchColumn) IsNot Nothing Then
                         If Arr(Cnt, SearchColumn).Equals(SearchValue) Then

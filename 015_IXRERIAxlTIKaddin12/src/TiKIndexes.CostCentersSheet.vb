@@ -21,7 +21,7 @@ Partial Module TiKIndexes
     Public Sub Put_agr_jdni()
         Dim iCnt, iIm As Integer
         Dim vObjArr() As Boolean
-        Dim hlep As Object
+        Dim matchPos As Object
 
         Dim ValMat As Object
 
@@ -304,10 +304,10 @@ Partial Module TiKIndexes
 
                         End If
 
-                        hlep = InStr(1, Str1, Str2, vbTextCompare)
+                        matchPos = InStr(1, Str1, Str2, vbTextCompare)
 
                         ' 0 means neither name contains the other, and nothing is recorded.
-                        Select Case hlep
+                        Select Case matchPos
 
                             Case 0
 

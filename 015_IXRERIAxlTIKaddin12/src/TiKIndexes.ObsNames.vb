@@ -18,7 +18,7 @@ Partial Module TiKIndexes
         Dim Savmas() As String = Nothing
         Dim End_row As Integer
         Dim Nm As Object
-        Dim One As Boolean
+        Dim isNewName As Boolean
 
         xlHost.Sheets("Super Summary Groupings").Select()
         xlHost.Range(Work_blok).Select()
@@ -58,28 +58,28 @@ Partial Module TiKIndexes
         End With
         Cnt = 0
         For Each Cel In xlHost.Sheets("Summary Groupings").Range("_Saifim")
-            One = True
+            isNewName = True
             ' Code is the first Nmr characters plus Lbl; "A12" with Nmr 2 and Lbl "x" gives "A1x".
             Nm = Left(Cel.Value, Nmr) & Lbl
             ' Only the last collected name is compared, so repeats in "_Saifim" are dropped only
             ' when they sit next to each other.
             If Cnt > 0 Then
                 If Nm = Savmas(Cnt) Then
-                    One = False
-                Else : One = True
+                    isNewName = False
+                Else : isNewName = True
                 End If
-            Else : One = True
+            Else : isNewName = True
             End If
-            If One = True Then ' есть новое имя
+            If isNewName = True Then ' есть новое имя
                 For Each cel2 In Tbl.Cells
                     If IsNothing(cel2) Then Exit For
                     If CStr(Nm) = CType(cel2, Excel.Range).Value Then
-                        One = False
+                        isNewName = False
                         Exit For
                     End If
                 Next
             End If
-            If One Then
+            If isNewName Then
                 Cnt += 1
                 ' Savmas is used from index 1; slot 0 stays empty.
                 ReDim Preserve Savmas(Cnt)

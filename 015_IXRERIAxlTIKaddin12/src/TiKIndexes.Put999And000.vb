@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop
 Partial Module TiKIndexes
 
     Public Sub Put_999()
-        Dim BbolHas123 As Boolean
+        Dim hasNonNumericCode As Boolean
 
         xlHost.ScreenUpdating = False
 
@@ -18,14 +18,14 @@ Partial Module TiKIndexes
                 ' Only columns 1, 4, ..., 28 (H, K, ..., AI) hold codes. Blanks are skipped, and
                 ' the first non-numeric start ends both loops.
                 If Not IsNumeric(UCase(Left(StbValues(Tik9Globals.Cnt, 1 + (Cnt2 - 1) * 3), 1))) And Len(UCase(Left(StbValues(Tik9Globals.Cnt, 1 + (Cnt2 - 1) * 3), 1))) > 0 Then
-                    BbolHas123 = True
+                    hasNonNumericCode = True
                     GoTo YYY
                 End If
             Next
         Next
 
 YYY:
-        If BbolHas123 Then s999ZZZ = "ZZZ" Else s999ZZZ = "999"
+        If hasNonNumericCode Then s999ZZZ = "ZZZ" Else s999ZZZ = "999"
 
         rr = xlHost.Sheets("Summary Groupings").Range("ai5")
 

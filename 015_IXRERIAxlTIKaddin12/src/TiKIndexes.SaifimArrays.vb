@@ -54,23 +54,23 @@ Partial Module TiKIndexes
         xlHost.Range("h6").Select()
     End Sub
     Public Sub Find_update_new_saifnumbers_obs()
-        Dim wo As Workbook, s1 As Worksheet, i As Boolean
+        Dim activeWb As Workbook, s1 As Worksheet, sheetMissing As Boolean
 
         Ini(Tx(128))
 
-        wo = xlHost.ActiveWorkbook
-        s1 = wo.ActiveSheet
+        activeWb = xlHost.ActiveWorkbook
+        s1 = activeWb.ActiveSheet
 
-        i = IfSheetExcists("Super Summary Groupings", wo) = 0
-        If i Then
+        sheetMissing = IfSheetExcists("Super Summary Groupings", activeWb) = 0
+        If sheetMissing Then
             ' Sheets.Add makes the new sheet active, so the gridline setting applies to it.
-            s1 = wo.Sheets.Add
+            s1 = activeWb.Sheets.Add
             s1.Name = "Super Summary Groupings"
 
             'Remove the gridlines:
             xlHost.ActiveWindow.DisplayGridlines = False
         Else
-            s1 = wo.Sheets("Super Summary Groupings")
+            s1 = activeWb.Sheets("Super Summary Groupings")
         End If
         s1.Activate()
         s1.Range("b4").CurrentRegion.Select()
@@ -93,7 +93,7 @@ Partial Module TiKIndexes
             If Cnt1 > 200 Then
                 ' Only the .xlsx format gets the 1048576-row range. Every other format is cleared
                 ' to the sheet's last row.
-                If wo.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
+                If activeWb.FileFormat <> XlFileFormat.xlOpenXMLWorkbook Then
                     s1.Rows(Cnt & ":" & s1.Rows.Count).Clear()
                 Else
                     s1.Rows(Cnt & ":1048576").Clear()

@@ -62,7 +62,7 @@ Partial Module TiKIndexes
             xlHost.ScreenUpdating = False
 
             Dim Cel As Excel.Range
-            Dim S0way As String
+            Dim cellCode As String
             With xlHost
                 Cel = .ActiveCell
 
@@ -80,13 +80,13 @@ Partial Module TiKIndexes
 
                 Do Until Cnt2 = 121
 
-                    S0way = Cel.Formula
+                    cellCode = Cel.Formula
 
-                    If S0way <> "" Then
+                    If cellCode <> "" Then
 
                         ' Any non-empty code that is not exactly three characters stops the whole
                         ' update. Leaving through GoTo still runs the Finally block.
-                        If Not Len(S0way) = 3 Then
+                        If Not Len(cellCode) = 3 Then
                             Fini(False, True)
                             Cel.Select() : Cel.Show()
                             MsgBox(Msg, Styl, Title)
@@ -99,19 +99,19 @@ Partial Module TiKIndexes
                             If Not Cel.NumberFormat = "@" Then
                                 Cel.NumberFormat = "@"
                             End If
-                            Cel.Formula = S0way.ToString
+                            Cel.Formula = cellCode.ToString
                         End If
 
                         ' Excel reads digit-E-digit text as scientific notation (for example "1E2"
                         ' becomes 100), so such codes are rejected and the message shows the
                         ' number Excel would read.
-                        If IsNumeric(Left(S0way, 1)) And StrComp(Mid(S0way, 2, 1), "E", vbTextCompare) = 0 And IsNumeric(Right(S0way, 1)) Then
+                        If IsNumeric(Left(cellCode, 1)) And StrComp(Mid(cellCode, 2, 1), "E", vbTextCompare) = 0 And IsNumeric(Right(cellCode, 1)) Then
                             Fini(False, True)
                             Cel.Select : Cel.Show
-                            MsgBox(StringTablesTiK.Tx(31) & S0way & " !!!" & vbNewLine & StringTablesTiK.Tx(32) & " and  '" & Cel.Formula & "' = " & Val(Cel.Value) & " )" & vbNewLine & StringTablesTiK.Tx(34) & vbNewLine, vbCritical, StringTablesTiK.Tx(0))
+                            MsgBox(StringTablesTiK.Tx(31) & cellCode & " !!!" & vbNewLine & StringTablesTiK.Tx(32) & " and  '" & Cel.Formula & "' = " & Val(Cel.Value) & " )" & vbNewLine & StringTablesTiK.Tx(34) & vbNewLine, vbCritical, StringTablesTiK.Tx(0))
                             GoTo en
                         End If
-                        If String.Compare(S0way, UCase(S0way)) <> 0 Then Cel.Formula = UCase(S0way)
+                        If String.Compare(cellCode, UCase(cellCode)) <> 0 Then Cel.Formula = UCase(cellCode)
                         ' A code with no name gets "(-)" so that no listed code shows a blank
                         ' name.
                         If IsNothing(Cel.Offset(0, 1).Value) Or Cel.Offset(0, 1).Value = "" Then Cel.Offset(0, 1).Formula = "(-)"
