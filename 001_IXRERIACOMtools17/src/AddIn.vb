@@ -268,7 +268,7 @@ Partial Public Class Addin
                             (
 	                        [ID] ASC
                             ))"
-        Dim strRes As Boolean = False
+        Dim tableExists As Boolean = False
         Try
             cnSql = New SqlConnection()
             cnSql.ConnectionString = Registration.SqlConstr(Registration.TimeOut.Normal)
@@ -281,7 +281,7 @@ Partial Public Class Addin
                 oSqlCommand.CommandText = strCreate
                 oSqlCommand.ExecuteNonQuery()
             Else
-                strRes = True
+                tableExists = True
             End If
         Catch ex As Exception
             Debug.Print(ex.Message)
@@ -291,14 +291,14 @@ Partial Public Class Addin
                 cnSql.Close()
             End If
         End Try
-        Return strRes
+        Return tableExists
     End Function
     Public Sub DateBounds(control As Office.Core.IRibbonControl)
         Dim data(,) As Object = Nothing
         Dim daxTab As Worksheet = Nothing
         Dim tableName = "Data"
-        Dim asmcN = "EVALUATE LASTDATE('נתונים'[אסמכתא תאריך])"
-        Dim asmcF = "EVALUATE FIRSTDATE('נתונים'[אסמכתא תאריך])"
+        Dim lastDateDax = "EVALUATE LASTDATE('נתונים'[אסמכתא תאריך])"
+        Dim firstDateDax = "EVALUATE FIRSTDATE('נתונים'[אסמכתא תאריך])"
         Dim dtFirst As DateTime = New DateTime
         Dim dtLast As DateTime = New DateTime
         Dim srvCon As Object = Nothing
@@ -327,12 +327,12 @@ Partial Public Class Addin
             ' FirstOrDefault gives Nothing when the assembly is not loaded. The following
             ' GetType call then throws into the outer Catch.
             Dim assAmo = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.Amo"))
-            Dim asqAdomC = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.AdomdClient"))
+            Dim assAdomd = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.AdomdClient"))
 
-            Dim adnConType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdConnection")
+            Dim adnConType = assAdomd.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdConnection")
             srvCon = Activator.CreateInstance(adnConType, New Object() {srvConString})
 
-            Dim adnCmdType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
+            Dim adnCmdType = assAdomd.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
 
             Dim srvType = assAmo.GetType("Microsoft.AnalysisServices.Server")
             srv = Activator.CreateInstance(srvType)
@@ -380,7 +380,7 @@ Partial Public Class Addin
             Next
             srvCon.Open()
             Using cmd = Activator.CreateInstance(adnCmdType)
-                cmd.commandText = asmcN
+                cmd.commandText = lastDateDax
                 cmd.Connection = srvCon
                 Dim rd = cmd.ExecuteReader()
                 If rd.FieldCount > 0 Then
@@ -395,7 +395,7 @@ Partial Public Class Addin
 
             srvCon.Open()
             Using cmd = Activator.CreateInstance(adnCmdType)
-                cmd.commandText = asmcF
+                cmd.commandText = firstDateDax
                 cmd.Connection = srvCon
 
                 Dim rd = cmd.ExecuteReader()
@@ -506,12 +506,12 @@ SUMMARIZECOLUMNS (
                 "Roles='Administrator';Location=" & wb.FullName
 
             Dim assAmo = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.Amo"))
-            Dim asqAdomC = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.AdomdClient"))
+            Dim assAdomd = AppDomain.CurrentDomain.GetAssemblies.FirstOrDefault(Function(a) a.FullName.Contains("Microsoft.Excel.AdomdClient"))
 
-            Dim adnConType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdConnection")
+            Dim adnConType = assAdomd.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdConnection")
             Dim srvCon = Activator.CreateInstance(adnConType, New Object() {srvConString})
 
-            Dim adnCmdType = asqAdomC.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
+            Dim adnCmdType = assAdomd.GetType("Microsoft.AnalysisServices.AdomdClient.AdomdCommand")
 
             Dim srvType = assAmo.GetType("Microsoft.AnalysisServices.Server")
             srv = Activator.CreateInstance(srvType)

@@ -307,15 +307,15 @@ Public Module Helper
                                 End If
 
                                 General.SetForegroundWindow(sortDialog)
-                                Dim block As System.Windows.Automation.AutomationElement
+                                Dim focusedControl As System.Windows.Automation.AutomationElement
 
                                 ' Both branches type Key, Value, Key, but with Tab and
                                 ' Shift+Tab swapped. Which field each value lands in depends
                                 ' on whether focus started on an Edit control.
                                 SendKeys.SendWait("+{TAB}")
                                 'The trick is that NP puts False key first LP has True as first
-                                block = AutomationElement.FocusedElement
-                                If block.Current.ClassName = "Edit" Then
+                                focusedControl = AutomationElement.FocusedElement
+                                If focusedControl.Current.ClassName = "Edit" Then
                                     Thread.Sleep(1000)
                                     SendKeys.SendWait("{TAB}")
                                     Thread.Sleep(1000)
@@ -352,8 +352,8 @@ Public Module Helper
                                 Thread.Sleep(3000)
 
                                 sortDialog = General.FindWindow(Nothing, PP_TXT(xlWb.Application, "Sort by Column"))
-                                Dim iii As Integer = 0
-                                For iii = 1 To 10
+                                Dim retry As Integer = 0
+                                For retry = 1 To 10
                                     If IsNothing(sortDialog) OrElse sortDialog.Equals(IntPtr.Zero) Then
                                         Exit For
                                     End If
@@ -366,8 +366,8 @@ Public Module Helper
                                 If Not (IsNothing(sortDialog) OrElse sortDialog.Equals(IntPtr.Zero)) Then
                                     Try
                                         Dim PPhhwnd2 As IntPtr
-                                        Dim hPP As AutomationElement
-                                        Dim eFPP As WindowPattern
+                                        Dim powerPivotElement As AutomationElement
+                                        Dim powerPivotPattern As WindowPattern
 
                                         'closing window Power Pivot
                                         PPhhwnd2 = General.FindWindow(Nothing, PP_TXT(xlWb.Application, "Power Pivot for Excel") + " - " + IO.Path.GetFileName(strWkbName))
@@ -381,15 +381,15 @@ Public Module Helper
                                                 lstSkip = New Dictionary(Of String, String)
                                             End If
                                             lstSkip.Add(col.Key, col.Value)
-                                            hPP = AutomationElement.FromHandle(PPhhwnd2)
-                                            eFPP = hPP.GetCurrentPattern(WindowPattern.Pattern)
-                                            eFPP.Close()
+                                            powerPivotElement = AutomationElement.FromHandle(PPhhwnd2)
+                                            powerPivotPattern = powerPivotElement.GetCurrentPattern(WindowPattern.Pattern)
+                                            powerPivotPattern.Close()
                                         End If
 
                                         'closing window Sort By column
-                                        Dim hFormSB As AutomationElement = AutomationElement.FromHandle(sortDialog)
-                                        Dim eFormSF As WindowPattern = hFormSB.GetCurrentPattern(WindowPattern.Pattern)
-                                        eFormSF.Close()
+                                        Dim sortDialogElement As AutomationElement = AutomationElement.FromHandle(sortDialog)
+                                        Dim sortDialogPattern As WindowPattern = sortDialogElement.GetCurrentPattern(WindowPattern.Pattern)
+                                        sortDialogPattern.Close()
                                     Catch ex As Exception
                                         ' Errors here are only logged so the remaining columns
                                         ' still get processed.
