@@ -189,7 +189,7 @@ Partial Public Class Addin
                 ' last title row, whose absolute row number is 4. Row 5 is selected, so panes
                 ' freeze below row 4. A sheet with an empty PrintTitleRows keeps its panes as
                 ' they are.
-                If String.IsNullOrEmpty(CStr(.PageSetup.PrintTitleRows)) Then Exit Sub
+                If String.IsNullOrEmpty(.PageSetup.PrintTitleRows) Then Exit Sub
                 Dim lastRowTitle As Integer = .Range(.PageSetup.PrintTitleRows).Rows.Count
                 lastRowTitle = .Range(.PageSetup.PrintTitleRows).Rows(lastRowTitle).Row
                 .Application.ActiveWindow.FreezePanes = False
