@@ -419,7 +419,7 @@ Partial Public Class Addin
             Debug.Print(ex.Message)
         Finally
             Try
-                If Not IsNothing(srvCon) AndAlso srvCon.State = 1 Then srvCon.Close()
+                If Not IsNothing(srvCon) AndAlso srvCon.State = ConnectionState.Open Then srvCon.Close()
                 If Not IsNothing(srv) AndAlso srv.Connected Then srv.Disconnect()
             Catch ex As Exception
                 Debug.Print(ex.Message)
@@ -573,9 +573,8 @@ SUMMARIZECOLUMNS (
                                 Catch ex As Exception
                                     Debug.Print(ex.Message)
                                 Finally
-                                    ' State 1 is the Open value; the connection is opened and
-                                    ' closed around every query.
-                                    If srvCon.State = 1 Then
+                                    ' The connection is opened and closed around every query.
+                                    If srvCon.State = ConnectionState.Open Then
                                         srvCon.close()
                                     End If
 
