@@ -114,32 +114,32 @@ Public Class RegAddin
 
 
 #Region "Register AddIn"
-    Public Sub Clean_C3(ByRef oAddins As Object)
+    Public Sub Clean_C3(ByRef xlApp As Object)
         'Unregister first
-        UnRegAddIn(PROGIDPLAN, combarPlan3, oAddins)
+        UnRegAddIn(PROGIDPLAN, combarPlan3, xlApp)
 
         'C3
-        UnRegAddIn(PROGID, combarTikOlap3, oAddins)
+        UnRegAddIn(PROGID, combarTikOlap3, xlApp)
 
-        UnRegisterFuncTikAddin(MelvoTixFunc3Title, oAddins)
+        UnRegisterFuncTikAddin(MelvoTixFunc3Title, xlApp)
     End Sub
     ''' <summary>
     ''' Returns the path of the add-in titled MelvoTixFunc4Title as found by UnRegisterFuncTikAddin.
     ''' </summary>
-    Public Function Clean_C4and5(ByRef oAddins As Object) As String
+    Public Function Clean_C4and5(ByRef xlApp As Object) As String
         'Unregister first
-        UnRegAddIn(PROGIDPLAN_C4, combarPlan4, oAddins)
+        UnRegAddIn(PROGIDPLAN_C4, combarPlan4, xlApp)
 
         'C4
-        UnRegAddIn(PROGID_C4, combarPlan4, oAddins)
+        UnRegAddIn(PROGID_C4, combarPlan4, xlApp)
 
-        UnRegAddIn(PROGIDPLAN_C5, combarTikOlap5, oAddins)
+        UnRegAddIn(PROGIDPLAN_C5, combarTikOlap5, xlApp)
 
         'C5
-        UnRegAddIn(PROGID_C5, combarTikOlap5, oAddins)
+        UnRegAddIn(PROGID_C5, combarTikOlap5, xlApp)
 
-        UnRegisterFuncTikAddin(MelvoTixFunc4Dll, oAddins)
-        Return UnRegisterFuncTikAddin(MelvoTixFunc4Title, oAddins)
+        UnRegisterFuncTikAddin(MelvoTixFunc4Dll, xlApp)
+        Return UnRegisterFuncTikAddin(MelvoTixFunc4Title, xlApp)
     End Function
 
     Public Sub RegAddIn(ByVal sTargetApp As String, _
@@ -212,10 +212,10 @@ Public Class RegAddin
         Try
             ' comaddins throws when Excel doesn't list AddinName. The outer Catch swallows it, so
             ' the registry key and command bar are then left untouched.
-            Dim MyAddins As Object = xl.comaddins(AddinName)
+            Dim comAddin As Object = xl.comaddins(AddinName)
 
             'Disable Add-in
-            MyAddins.connect = False
+            comAddin.connect = False
 
             Try
                 ' This always deletes from the current user's Excel Addins key held in the field
@@ -254,7 +254,7 @@ Public Class RegAddin
 
     Public Sub RegisterFuncTikAddin(ByVal strPath As String, _
                                     ByVal FuncName As String, _
-                                    ByVal oAddins As Object)
+                                    ByVal xlApp As Object)
 
         Try
 
@@ -262,8 +262,8 @@ Public Class RegAddin
 
             Try
 
-                If oAddins.Workbooks.count = 0 Then
-                    oAddins.Workbooks.Add(1)
+                If xlApp.Workbooks.count = 0 Then
+                    xlApp.Workbooks.Add(1)
                 End If
 
                 If FuncName = MelvoTixFunc4Dll Then
@@ -271,14 +271,14 @@ Public Class RegAddin
                     ' This name is passed to AddIns.Add as is, without strPath. Every other name
                     ' must exist as a file in strPath, otherwise only a message is shown and
                     ' nothing is installed.
-                    oAddins.AddIns.Add(FuncName)
-                    oAddins.AddIns(FuncName).Installed = True
+                    xlApp.AddIns.Add(FuncName)
+                    xlApp.AddIns(FuncName).Installed = True
 
                 Else
 
                     If File.Exists(strPath & "\" & FuncName) Then
 
-                        oAddinFunc = oAddins.AddIns.Add(strPath & "\" & FuncName)
+                        oAddinFunc = xlApp.AddIns.Add(strPath & "\" & FuncName)
                         oAddinFunc.Installed = True
 
                     Else
@@ -301,7 +301,7 @@ Public Class RegAddin
             MsgLogBox.LogWrite(ex)
         End Try
     End Sub
-    Public Function UnRegisterFuncTikAddin(ByVal FuncName As String, ByRef oAddins As Object) As String
+    Public Function UnRegisterFuncTikAddin(ByVal FuncName As String, ByRef xlApp As Object) As String
 
         'DELETE TikAddin Function
         Dim OriginalPath As String = ""
@@ -310,14 +310,14 @@ Public Class RegAddin
 
             ' Excel's AddIns collection can't be used while no workbook is open, so a new workbook
             ' is added first.
-            If oAddins.Workbooks.count = 0 Then
-                Dim newWb As Object = oAddins.Workbooks.Add(1)
+            If xlApp.Workbooks.count = 0 Then
+                Dim newWb As Object = xlApp.Workbooks.Add(1)
             End If
 
             Dim addin As Object = Nothing
 
             Try
-                For Each addin In oAddins.AddIns
+                For Each addin In xlApp.AddIns
 
                     ' Titles are compared case-insensitively. OriginalPath is overwritten on every
                     ' title match, but the loop exits only at an installed one. The result is the
