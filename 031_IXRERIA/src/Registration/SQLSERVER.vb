@@ -45,8 +45,7 @@ Public Class SQLSERVER
                         ' An empty decryption result means the stored text is plain. It is
                         ' encrypted and written back, and the plain text is returned this time.
                         If code.Length = 0 Then
-                            Dim code2 As String = oCry.EncryptData(storedValue.ToString)
-                            WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = code2
+                            WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = oCry.EncryptData(storedValue.ToString)
                         Else
                             storedValue = code
                         End If
@@ -90,8 +89,7 @@ Public Class SQLSERVER
                         Dim oCry As New Simple3Des
                         Dim code As String = oCry.DecryptData(storedValue)
                         If code.Length = 0 Then
-                            Dim code2 As String = oCry.EncryptData(storedValue.ToString)
-                            WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = code2
+                            WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = oCry.EncryptData(storedValue.ToString)
                         Else
                             storedValue = code
                         End If
