@@ -104,7 +104,7 @@ Public Class SQLSERVER
         End Get
         Set(ByVal value As String)
             Try
-                If value.ToString.Length > 0 Then
+                If value.Length > 0 Then
                     Dim oCry As New Simple3Des
                     value = oCry.EncryptData(value)
                     oCry = Nothing
