@@ -105,12 +105,12 @@ Module Mionim
     ''' Accounts sheet.
     ''' </summary>
     Private Function ReplaceDefCostCenter(ByRef DestFile As String, ByRef SourceFile As String)
+        Dim sAccountNameSource As Object
+        Dim sAccountNumberSource As Object
+        Dim sCostCenterDefSource As Object
         Dim sAccountNameDest As Object
         Dim sAccountNumberDest As Object
         Dim sCostCenterDefDest As Object
-        Dim sAccountNameSource As Object
-        Dim sAccountNumberSource As Object
-        Dim sCostCenterDefSorce As Object
         Dim Ri1 As Integer
         Dim i1 As Integer
         Dim iRiSource As Integer
@@ -144,15 +144,13 @@ Module Mionim
             , OrderCustom:=1, MatchCase:=False, Orientation:=Excel.Constants.xlBoth)
         xlHost.Range("B1").Select()
         Call Select_Range_Rows()
-        ' Despite the Dest suffix, these arrays hold SourceFile's columns B, D and J. The
-        ' Source-suffixed ones below hold DestFile's.
-        sAccountNumberDest = xlHost.Selection.Formula
+        sAccountNumberSource = xlHost.Selection.Formula
         xlHost.Range("D1").Select()
         Call Select_Range_Rows()
-        sAccountNameDest = xlHost.Selection.Formula
+        sAccountNameSource = xlHost.Selection.Formula
         xlHost.Range("J1").Select()
         Call Select_Range_Rows()
-        sCostCenterDefDest = xlHost.Selection.Formula
+        sCostCenterDefSource = xlHost.Selection.Formula
 
         Call OpenxlBook.OpenBook(DestFile)
         xlHost.Sheets("Accounts").Select()
@@ -163,28 +161,28 @@ Module Mionim
             , OrderCustom:=1, MatchCase:=False, Orientation:=Excel.Constants.xlBoth)
         xlHost.Range("B1").Select()
         Call Select_Range_Rows()
-        sAccountNumberSource = xlHost.Selection.Formula
+        sAccountNumberDest = xlHost.Selection.Formula
         xlHost.Range("D1").Select()
         Call Select_Range_Rows()
-        sAccountNameSource = xlHost.Selection.Formula
+        sAccountNameDest = xlHost.Selection.Formula
         xlHost.Range("J1").Select()
         Call Select_Range_Rows()
-        sCostCenterDefSorce = xlHost.Selection.Formula
+        sCostCenterDefDest = xlHost.Selection.Formula
 
         ' Range.Formula returns 1-based two-dimensional arrays. Columns B, D and J must span the
         ' same rows in each book.
-        iRiSource = UBound(sAccountNumberDest, 1)
-        iRiDEst = UBound(sAccountNumberSource, 1)
+        iRiSource = UBound(sAccountNumberSource, 1)
+        iRiDEst = UBound(sAccountNumberDest, 1)
         For Ri1 = 1 To iRiSource
-            If sCostCenterDefDest(Ri1, 1) <> "" Then
+            If sCostCenterDefSource(Ri1, 1) <> "" Then
                 For i1 = 1 To iRiDEst
                     ' Only empty target cells are filled, and Exit For stops at the first match.
                     ' Each source row fills one row, so duplicate keys pair off in order.
-                    If sCostCenterDefSorce(i1, 1) = "" Then
+                    If sCostCenterDefDest(i1, 1) = "" Then
                         ' The key joins number and name with a hyphen, ignoring case: 4000 and
                         ' Rent give "4000-Rent".
-                        If StrComp(sAccountNumberDest(Ri1, 1) & "-" & sAccountNameDest(Ri1, 1), sAccountNumberSource(i1, 1) & "-" & sAccountNameSource(i1, 1), CompareMethod.Text) = 0 Then
-                            sCostCenterDefSorce(i1, 1) = sCostCenterDefDest(Ri1, 1)
+                        If StrComp(sAccountNumberSource(Ri1, 1) & "-" & sAccountNameSource(Ri1, 1), sAccountNumberDest(i1, 1) & "-" & sAccountNameDest(i1, 1), CompareMethod.Text) = 0 Then
+                            sCostCenterDefDest(i1, 1) = sCostCenterDefSource(Ri1, 1)
                             Exit For
                         End If
                     End If
@@ -193,7 +191,7 @@ Module Mionim
         Next
         ' Selection is still DestFile's column J from the last select, so the merged array goes
         ' back there.
-        xlHost.Selection.Formula = sCostCenterDefSorce
+        xlHost.Selection.Formula = sCostCenterDefDest
 
         Call IniFini.Fini()
 
