@@ -963,7 +963,7 @@ Public Class RegAddin
         ' RetVal is still IntPtr.Zero here, so the window title is passed as null. Any top-level
         ' window of class XLMAIN then makes this return True.
         RetVal = FindWindow("XLMAIN", RetVal)
-        If RetVal = 0 Then
+        If RetVal = IntPtr.Zero Then
             Return False
         Else
             Return True
