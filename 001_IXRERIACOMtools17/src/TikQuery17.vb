@@ -19,8 +19,8 @@ Public Class TikQuery17
         Dim myWinManager As ViewModel = Nothing
         Try
             LogWrite("ShowQCform")
-            Dim myObj(4) As Object
-            Dim Bonds As Array = Array.CreateInstance(GetType(Integer), New Integer() {12}, New Integer() {1})
+            Dim result(4) As Object
+            Dim PeriodNumbers As Array = Array.CreateInstance(GetType(Integer), New Integer() {12}, New Integer() {1})
             Dim Dates As Array = Array.CreateInstance(GetType(String), New Integer() {12}, New Integer() {1})
             Dim OBSvalue(1) As String
             If IsNothing(PeriodsForm) Then PeriodsForm = New frmPeriods
@@ -37,7 +37,7 @@ Public Class TikQuery17
                     Else
                         Dates(I) = myWinManager.Periods(I - 1).Text
                     End If
-                    Bonds(I) = I
+                    PeriodNumbers(I) = I
                 Next
 
                 ' Takes the first OBS row whose column 0 equals the selected OBS. With no match,
@@ -52,12 +52,12 @@ Public Class TikQuery17
                 OBSvalue(1) = OBSvalue(0)
                 ' Result layout: 0 is the OBS pair, 1 is the period numbers, 2 is the period
                 ' texts, 3 is the data source, 4 is the period set.
-                myObj(0) = OBSvalue
-                myObj(1) = Bonds
-                myObj(2) = Dates
-                myObj(3) = myWinManager.DataSource
-                myObj(4) = myWinManager.SelectedPeriodSet
-                Return myObj
+                result(0) = OBSvalue
+                result(1) = PeriodNumbers
+                result(2) = Dates
+                result(3) = myWinManager.DataSource
+                result(4) = myWinManager.SelectedPeriodSet
+                Return result
             End If
         Catch ex As Exception
             LogWrite(ex)
@@ -158,7 +158,7 @@ Public Class TikQuery17
 
     Public Function RunQuery(CubeSetName As String, PeriodsName As String, OutputPath As String) As Object
         Dim res As Object
-        Dim Bonds As Array = Array.CreateInstance(GetType(Integer), New Integer() {12}, New Integer() {1})
+        Dim PeriodNumbers As Array = Array.CreateInstance(GetType(Integer), New Integer() {12}, New Integer() {1})
         Dim Dates As Array = Array.CreateInstance(GetType(String), New Integer() {12}, New Integer() {1})
         Dim OBSvalue(1) As String
         Dim myWinManager As ViewModel = Nothing
@@ -189,7 +189,7 @@ Public Class TikQuery17
                 Else
                     Dates(I) = myWinManager.Periods(I - 1).Text
                 End If
-                Bonds(I) = I
+                PeriodNumbers(I) = I
             Next
 
             Dim ResRow As DataRow = (From listOfOBS As DataRow In myWinManager.cubeDataSet.Tables("OBS").Select() Where listOfOBS(0) = myWinManager.OBS).FirstOrDefault
@@ -201,7 +201,7 @@ Public Class TikQuery17
             End If
             OBSvalue(1) = OBSvalue(0)
             res(0) = OBSvalue
-            res(1) = Bonds
+            res(1) = PeriodNumbers
             res(2) = Dates
             res(3) = CubeSetName
             res(4) = PeriodsName
