@@ -16,7 +16,7 @@ namespace IXRERIA.Utilities
                 log.FileDateName = false;
                 log.LogFileName = "CheckFunctions.txt";
                 log.Append = true;
-                string Str = "";
+                string report = "";
                 try
                 {
                     cnn = new SqlConnection(Melvotix.Registration.SqlConstr(Melvotix.Registration.TimeOut.None));
@@ -39,12 +39,12 @@ namespace IXRERIA.Utilities
                     // Each row starts with a right-to-left mark and uses tabs between label and
                     // value.
                     while (DR.Read())
-                        Str = Str + "\u200FDataFieldName:\t" + DR["DataFieldName"] + '\t' + "FunctionUserName:" + '\t' + DR["FunctionUserName"] + "\r\n";
+                        report = report + "\u200FDataFieldName:\t" + DR["DataFieldName"] + '\t' + "FunctionUserName:" + '\t' + DR["FunctionUserName"] + "\r\n";
                     DR.Close();
                     // An empty result from the first query means no header, so the second
                     // section's header is then the first text in the report.
-                    if (Str.Length > 0)
-                        Str = " Invalid Global Functions in the following rows \r\n" + Str;
+                    if (report.Length > 0)
+                        report = " Invalid Global Functions in the following rows \r\n" + report;
 
                     sqlstr = " SELECT  FunctionUserName,GlobalName,SourceName,DataLinkName,ID_UI_Fields ";
                     sqlstr = sqlstr + " FROM dbo.tblDI_DataFields ";
@@ -57,17 +57,17 @@ namespace IXRERIA.Utilities
                     // HasRows is checked before reading so the header appears only when this query
                     // returns rows.
                     if (DR.HasRows)
-                        Str = Str + "\r\n Invalid Data Functions in the following rows \r\n";
+                        report = report + "\r\n Invalid Data Functions in the following rows \r\n";
                     while (DR.Read())
 
-                        Str = Str + "\u200FGlobalName:\t" + DR["GlobalName"] + '\t' + "SourceName:" + '\t' + DR["SourceName"] + '\t' + "DataLinkName:" + '\t' + DR["DataLinkName"] + '\t' + "ID_UI_Fields:" + '\t' + DR["ID_UI_Fields"] + '\t' + "FunctionUserName:" + '\t' + DR["FunctionUserName"] + "\r\n";
+                        report = report + "\u200FGlobalName:\t" + DR["GlobalName"] + '\t' + "SourceName:" + '\t' + DR["SourceName"] + '\t' + "DataLinkName:" + '\t' + DR["DataLinkName"] + '\t' + "ID_UI_Fields:" + '\t' + DR["ID_UI_Fields"] + '\t' + "FunctionUserName:" + '\t' + DR["FunctionUserName"] + "\r\n";
                     DR.Close();
                     // The log file is written only when something was found; nothing is logged
                     // when all functions resolve.
-                    if (Str.Length > 0)
+                    if (report.Length > 0)
                     {
                         log.TimeStamp = true;
-                        log.WriteLine(Str);
+                        log.WriteLine(report);
                     }
                 }
                 catch (Exception ex)
@@ -75,14 +75,14 @@ namespace IXRERIA.Utilities
                     // On a database error the caller gets the exception text instead of a report,
                     // after it has been shown.
                     Interaction.MsgBox(ex);
-                    Str = ex.ToString();
+                    report = ex.ToString();
                 }
                 finally
                 {
                     // Closes the connection on every path, including when opening it failed.
                     if (cnn != null && (cnn.State != System.Data.ConnectionState.Closed)) cnn.Close();
                 }
-                return Str;
+                return report;
             }
             catch (Exception ex)
             {
