@@ -66,9 +66,8 @@ namespace IXRERIA.ExcelManager
         /// </summary>
         public static bool OpenExcel()
         {
-            // IdObj holds the IDispatch interface id and is passed by reference as the requested
-            // interface id.
-            Guid IdObj = new Guid("00020400-0000-0000-C000-000000000046");
+            // The IDispatch interface id, passed by reference as the requested interface id.
+            Guid iidIDispatch = new Guid("00020400-0000-0000-C000-000000000046");
             try
             {
                 Application excelApp = null;
@@ -85,7 +84,7 @@ namespace IXRERIA.ExcelManager
                     {
                         // pIDispatch is not reset inside the loop. After a failed lookup it can
                         // still hold the object from an earlier iteration.
-                        AccessibleObjectFromWindow((int)_hWndList[i], OBJID_NATIVEOM, ref IdObj, ref pIDispatch);
+                        AccessibleObjectFromWindow((int)_hWndList[i], OBJID_NATIVEOM, ref iidIDispatch, ref pIDispatch);
                         if (pIDispatch is object)
                         {
                             try
