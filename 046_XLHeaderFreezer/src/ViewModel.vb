@@ -149,18 +149,18 @@ Public Class ViewModel
                                      ' Builds bracket-quoted DELETE and INSERT statements from the
                                      ' adapter's select, so Update can store row deletions and
                                      ' additions.
-                                     Dim tmpAdapter As New SqlClient.SqlCommandBuilder(dbAdapter.tblFreezingListTableAdapter.Adapter)
-                                     tmpAdapter.QuotePrefix = "["
-                                     tmpAdapter.QuoteSuffix = "]"
-                                     dbAdapter.tblFreezingListTableAdapter.Adapter.DeleteCommand = tmpAdapter.GetDeleteCommand
-                                     dbAdapter.tblFreezingListTableAdapter.Adapter.InsertCommand = tmpAdapter.GetInsertCommand
+                                     Dim cmdBuilder As New SqlClient.SqlCommandBuilder(dbAdapter.tblFreezingListTableAdapter.Adapter)
+                                     cmdBuilder.QuotePrefix = "["
+                                     cmdBuilder.QuoteSuffix = "]"
+                                     dbAdapter.tblFreezingListTableAdapter.Adapter.DeleteCommand = cmdBuilder.GetDeleteCommand
+                                     dbAdapter.tblFreezingListTableAdapter.Adapter.InsertCommand = cmdBuilder.GetInsertCommand
 
                                      ' Groups exist only as distinct GroupName values. A group
                                      ' with no rows is not stored, so it is gone on the next load.
-                                     Dim grs = dsFreesing.tblFreezingList.Select(Function(b) b.GroupName).Distinct
+                                     Dim groupNames = dsFreesing.tblFreezingList.Select(Function(b) b.GroupName).Distinct
                                      Me.Groups.Clear()
-                                     For Each grs_ In grs
-                                         Me.Groups.Add(grs_)
+                                     For Each groupName In groupNames
+                                         Me.Groups.Add(groupName)
                                      Next
                                      ' Setting SelectedGroup calls OnSelectedGroupChanged, which
                                      ' fills BookSet.
