@@ -98,8 +98,8 @@ Public Class ViewModel
             mdl = d
             ' Skipped once after SaveData has named a new group for books not yet stored, so those
             ' unsaved entries stay in BookSet.
-            If mdl.isDuringCopy Then
-                mdl.isDuringCopy = False
+            If mdl.isNamingGroupOnSave Then
+                mdl.isNamingGroupOnSave = False
                 Return
             End If
             Dim dataRows = mdl.dsFreesing.tblFreezingList.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = mdl.SelectedGroup)
@@ -174,9 +174,9 @@ Public Class ViewModel
         Try
             ' If books were added while no group was selected, a group name is asked for first.
             If String.IsNullOrEmpty(Me.SelectedGroup) AndAlso Not IsNothing(Me.BookSet) AndAlso Me.BookSet.Count > 0 Then
-                Me.isDuringCopy = True
+                Me.isNamingGroupOnSave = True
                 AddGroupExecuted()
-                Me.isDuringCopy = False
+                Me.isNamingGroupOnSave = False
                 For Each tRow In Me.dsFreesing.tblFreezingList.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = "")
                     tRow.GroupName = Me.SelectedGroup
                 Next
@@ -194,7 +194,7 @@ Public Class ViewModel
 #Region "Operations wih Groups in db"
 
     Public Property AddGroupCommand As RelayCommand = New RelayCommand(AddressOf AddGroupExecuted)
-    Private isDuringCopy = False
+    Private isNamingGroupOnSave = False
     Public Sub AddGroupExecuted()
         Try
             ' Random.Next(10, 99) gives 10 to 98, as in "New Group 57". An empty reply means the
