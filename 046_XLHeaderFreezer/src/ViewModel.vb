@@ -105,8 +105,7 @@ Public Class ViewModel
             Dim dataRows = mdl.dsFreesing.tblFreezingList.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.GroupName = mdl.SelectedGroup)
             mdl.BookSet.Clear()
             For Each dr In dataRows
-                Dim wbrc As New Workbook With {.vm = mdl, .BookPath = dr.FilePath}
-                mdl.BookSet.Add(wbrc)
+                mdl.BookSet.Add(New Workbook With {.vm = mdl, .BookPath = dr.FilePath})
             Next
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
@@ -278,9 +277,8 @@ Public Class ViewModel
 
             Dim res = XLfd.ShowDialog
             If res = Forms.DialogResult.OK Then
-                Dim wrkbook As New Workbook With {.vm = Me,
-                                                            .BookPath = XLfd.FileName}
-                BookSet.Add(wrkbook)
+                BookSet.Add(New Workbook With {.vm = Me,
+                                               .BookPath = XLfd.FileName})
                 ' This row is stored only when SaveData runs.
                 Me.dsFreesing.tblFreezingList.AddtblFreezingListRow(Me.SelectedGroup, XLfd.FileName)
             End If
