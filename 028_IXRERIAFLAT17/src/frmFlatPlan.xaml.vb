@@ -102,11 +102,11 @@ Public Class frmFlatPlan
     End Function
 
     Private Sub Button2_Click(sender As Object, e As RoutedEventArgs) Handles Button2.Click
-        Dim stringWorksheet As String
+        Dim workbookPath As String
         Dim sheetNames As Array
 
-        stringWorksheet = Registration.WorkPath & "\" & "ExcelConsolodate.xlsX"
-        GetListSheets(stringWorksheet, sheetNames)
+        workbookPath = Registration.WorkPath & "\" & "ExcelConsolodate.xlsX"
+        GetListSheets(workbookPath, sheetNames)
         ' sheetNames stays Nothing when the workbook cannot be read, and the current list is then left
         ' as it was.
         If Not sheetNames Is Nothing Then

@@ -15,15 +15,15 @@ Public Class frmReportTik
     End Sub
 
     Private Sub BtnRefresh_Click(sender As Object, e As RoutedEventArgs) Handles BtnRefresh.Click
-        Dim stringWorksheet As String
+        Dim workbookPath As String
         Dim reportNames As Array
         Dim sheet As String = ""
         Try
             'refresh table tillstr
             ms.tbltikReports.DeleteAllOnSubmit(ms.tbltikReports)
             ms.SubmitChanges()
-            stringWorksheet = Registration.WorkPath & "\" & "Indexes.xlsX"
-            reportNames = GetListSheets(stringWorksheet)
+            workbookPath = Registration.WorkPath & "\" & "Indexes.xlsX"
+            reportNames = GetListSheets(workbookPath)
             Dim newRow As tbltikReport
             Dim rowCount As Integer = reportNames.GetLength(0)
 
