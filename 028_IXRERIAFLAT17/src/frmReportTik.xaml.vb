@@ -9,7 +9,7 @@ Imports IXRERIA.Melvotix
 ''' chosen row.
 ''' </summary>
 Public Class frmReportTik
-    Dim ms As DcTikReportsDataContext
+    Dim reportsContext As DcTikReportsDataContext
     Private Sub Button3_Click(sender As Object, e As RoutedEventArgs) Handles Button3.Click
         Me.Close()
     End Sub
@@ -20,8 +20,8 @@ Public Class frmReportTik
         Dim sheet As String = ""
         Try
             'refresh table tillstr
-            ms.tbltikReports.DeleteAllOnSubmit(ms.tbltikReports)
-            ms.SubmitChanges()
+            reportsContext.tbltikReports.DeleteAllOnSubmit(reportsContext.tbltikReports)
+            reportsContext.SubmitChanges()
             workbookPath = Registration.WorkPath & "\" & "Indexes.xlsX"
             reportNames = GetListSheets(workbookPath)
             Dim newRow As tbltikReport
@@ -36,8 +36,8 @@ Public Class frmReportTik
                 If Not sheet.Equals(reportNames(I, 1).ToString) Then
                     sheet = reportNames(I, 1).ToString
                     newRow.WorkSheet = sheet
-                    ms.tbltikReports.InsertOnSubmit(newRow)
-                    ms.SubmitChanges()
+                    reportsContext.tbltikReports.InsertOnSubmit(newRow)
+                    reportsContext.SubmitChanges()
                 End If
             Next
             updatelist()
@@ -52,10 +52,10 @@ Public Class frmReportTik
         Try
 
             ' Unlike updatelist, this orders the rows by ID.
-            Dim s1 = From m In ms.tbltikReports Order By m.ID Select m
-            If s1.Count > 0 Then
+            Dim reports = From m In reportsContext.tbltikReports Order By m.ID Select m
+            If reports.Count > 0 Then
                 DataGrid1.BeginInit()
-                DataGrid1.ItemsSource = s1.ToList
+                DataGrid1.ItemsSource = reports.ToList
                 DataGrid1.EndInit()
                 ' The grid starts disabled in XAML and is enabled only once it has rows.
                 DataGrid1.IsEnabled = True
@@ -75,8 +75,8 @@ Public Class frmReportTik
         Title = IXRERIA.LANG.Language.ModLang.TXT(Title, Nothing)
         ' Voeg initialisatie toe na de InitializeComponent()-aanroep.
         BtnRefresh.Content = IXRERIA.LANG.Language.ModLang.TXT(BtnRefresh.Tag, Nothing)
-        ' The data context must exist before loadlist and the button handlers use ms.
-        ms = New DcTikReportsDataContext(Registration.ConnectionString(Registration.TimeOut.Normal))
+        ' The data context must exist before loadlist and the button handlers use reportsContext.
+        reportsContext = New DcTikReportsDataContext(Registration.ConnectionString(Registration.TimeOut.Normal))
         Button3.Content = IXRERIA.LANG.Language.ModLang.TXT(Button3.Tag, Nothing)
         DataGrid1.Columns(0).Header = IXRERIA.LANG.Language.ModLang.TXT(DataGrid1.Columns(0).Header, Nothing)
         loadlist()
@@ -108,18 +108,18 @@ Public Class frmReportTik
             MessageBox.Show("Select please a row")
             Exit Sub
         End If
-        Dim clC As New IXRERIA.xlTIKaddin12.ClRunTik()
-        clC.runTikAsMacro(tkr.WorkSheet)
+        Dim tikRunner As New IXRERIA.xlTIKaddin12.ClRunTik()
+        tikRunner.runTikAsMacro(tkr.WorkSheet)
 
     End Sub
 
     Sub updatelist()
         Try
-            Dim s1 As List(Of tbltikReport) = ms.tbltikReports.Select(Function(m) m).ToList
+            Dim reports As List(Of tbltikReport) = reportsContext.tbltikReports.Select(Function(m) m).ToList
 
-            If s1.Count > 0 Then
+            If reports.Count > 0 Then
                 DataGrid1.BeginInit()
-                DataGrid1.ItemsSource = s1
+                DataGrid1.ItemsSource = reports
                 DataGrid1.EndInit()
                 DataGrid1.IsEnabled = True
             Else
