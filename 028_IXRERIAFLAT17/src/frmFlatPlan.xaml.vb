@@ -72,7 +72,7 @@ Public Class frmFlatPlan
             End With
             reader.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         Finally
             cmd.Dispose()
             If conn.State <> ConnectionState.Closed Then conn.Close()
@@ -85,8 +85,7 @@ Public Class frmFlatPlan
     ''' every load. PageName is the primary key, so page names are unique.
     ''' </summary>
     Private Function getScript() As String
-        Dim SCRIPT As String
-        SCRIPT = " SET ANSI_NULLS ON SET QUOTED_IDENTIFIER ON " &
+        Return " SET ANSI_NULLS ON SET QUOTED_IDENTIFIER ON " &
          " IF not EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.TABLES  WHERE TABLE_TYPE='BASE TABLE'  AND TABLE_NAME='tblRefreshPlan')   begin  CREATE TABLE [dbo].[tblRefreshPlan]( 	[PageName] [nvarchar](50) NOT NULL, " &
          " 	[FolderDestination] [nvarchar](250) NULL, " &
          " 	[PageNameDestination] [nvarchar](50) NULL, " &
@@ -98,7 +97,6 @@ Public Class frmFlatPlan
          " )WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, IGNORE_DUP_KEY = OFF, ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON) ON [PRIMARY]  " &
          " ) ON [PRIMARY]  " &
          "End ;"
-        Return SCRIPT
     End Function
 
     Private Sub Button2_Click(sender As Object, e As RoutedEventArgs) Handles Button2.Click
@@ -112,7 +110,7 @@ Public Class frmFlatPlan
         If Not sheetNames Is Nothing Then
             ListBoxFlatPlan.Items.Clear()
             For Each s As String In sheetNames
-                ListBoxFlatPlan.Items.Add(s.ToString)
+                ListBoxFlatPlan.Items.Add(s)
             Next
             If ListBoxFlatPlan.Items.Count > 0 Then
                 ' The last sheet is preselected.
