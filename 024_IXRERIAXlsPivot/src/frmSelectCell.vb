@@ -1,6 +1,6 @@
 Public Class frmSelectCell
 
-    Private WithEvents xlCell As Microsoft.Office.Interop.Excel.Application
+    Private WithEvents xlApp As Microsoft.Office.Interop.Excel.Application
 
     Public Sub New()
         MyBase.New()
@@ -13,22 +13,22 @@ Public Class frmSelectCell
     End Sub
 
     Public Sub New(ByRef XlHost As Object)
-        xlCell = DirectCast(XlHost, Microsoft.Office.Interop.Excel.Application)
+        xlApp = DirectCast(XlHost, Microsoft.Office.Interop.Excel.Application)
         InitializeComponent()
     End Sub
 
     Private Sub frmSelectCell_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Read before the row check, so the box keeps the original address even when the selection
         ' moves to A3.
-        TxtCell.Text = xlCell.ActiveCell.Address(Type.Missing, Type.Missing, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1, Type.Missing, Type.Missing)
-        If xlCell.ActiveCell.Row < 3 Then
-            xlCell.Range("a3", Type.Missing).Select()
+        TxtCell.Text = xlApp.ActiveCell.Address(Type.Missing, Type.Missing, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1, Type.Missing, Type.Missing)
+        If xlApp.ActiveCell.Row < 3 Then
+            xlApp.Range("a3", Type.Missing).Select()
         End If
     End Sub
 
     Private Sub BtnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnOk.Click
         On Error GoTo L0
-        xlCell.Range(TxtCell.Text, Type.Missing).Select()
+        xlApp.Range(TxtCell.Text, Type.Missing).Select()
         Me.DialogResult = DialogResult.OK
         Exit Sub
 L0:
