@@ -62,7 +62,7 @@ Public Class XlsToPivot
                     Try
                     Catch ex As Exception
                         .Workbooks.Open(xlFileName)
-                        If Val(CStr(.Version)) > 14 Then
+                        If Val(.Version) > 14 Then
                             .ActiveWindow.Activate()
                             .ActiveCell.Show()
                         End If
@@ -100,7 +100,7 @@ Public Class XlsToPivot
             Else
                 If bDoesFileExist Then
                     .Workbooks.Open(xlFileName)
-                    If Val(CStr(.Version)) > 14 Then
+                    If Val(.Version) > 14 Then
                         .ActiveWindow.Activate()
                         .ActiveCell.Show()
                     End If
@@ -172,7 +172,7 @@ Public Class XlsToPivot
                 Dim frmChoice As New frmSelectCell(CObj(xlApp))
                 Try
                     frmChoice.ShowDialog()
-                    CellName = frmChoice.TxtCell.Text.ToString()
+                    CellName = frmChoice.TxtCell.Text
                 Catch ex As Exception
                 End Try
                 frmChoice = Nothing

@@ -32,7 +32,7 @@ Public Class frmSelectCell
         Me.DialogResult = DialogResult.OK
         Exit Sub
 L0:
-        Logs.Msg.MsgLogBox.MsgBox(Err.Description.ToString)
+        Logs.Msg.MsgLogBox.MsgBox(Err.Description)
         Logs.Msg.MsgLogBox.MsgBox(Err.GetException.ToString)
         ' BtnOk's DialogResult is OK in the designer, so resetting it to None keeps the dialog
         ' open after a failed selection.
