@@ -6,7 +6,7 @@ Imports IXRERIA.LANG.Language
 Imports IXRERIA.Melvotix
 Imports IXRERIA.Logs.Msg
 Class frmSelectFileToZip
-    Dim ms As DcZipXls
+    Dim zipContext As DcZipXls
     Public Sub New()
         InitializeComponent()
         ' Each Tag holds the text key passed to TXT, and the result replaces the XAML caption.
@@ -27,7 +27,7 @@ Class frmSelectFileToZip
         DataGridMailList.Columns(2).Header = TXT(DataGridMailList.Columns(2).Header)
         Button2.Content = TXT(Button2.Tag)
         ' One context serves every query and save in this window until a set is removed.
-        ms = New DcZipXls(Registration.ConnectionString(Registration.TimeOut.Normal))
+        zipContext = New DcZipXls(Registration.ConnectionString(Registration.TimeOut.Normal))
         loadDAta()
     End Sub
     Private Property updateRecord
@@ -35,7 +35,7 @@ Class frmSelectFileToZip
     Sub loadDAta()
         Try
             DataGridMailList.ItemsSource = ""
-            Dim setGroup = (From p In ms.tblZipXlsHeaders Order By p.SetName Select p).ToList
+            Dim setGroup = (From p In zipContext.tblZipXlsHeaders Order By p.SetName Select p).ToList
             Try
             CmbGroup.ItemsSource = ""
             CmbGroup.ItemsSource = setGroup
@@ -63,14 +63,14 @@ Class frmSelectFileToZip
             If insertName.Length = 0 Then
                 Return
             End If
-            Dim selingroupe As tblZipXlsHeader = (From p In ms.tblZipXlsHeaders Where p.SetName = insertName Select p).FirstOrDefault
-            If Not IsNothing(selingroupe) Then
+            Dim existingGroup As tblZipXlsHeader = (From p In zipContext.tblZipXlsHeaders Where p.SetName = insertName Select p).FirstOrDefault
+            If Not IsNothing(existingGroup) Then
                 Dim dialogrsl = System.Windows.MessageBox.Show("Name exist. Overwrite?", "Existing name", MessageBoxButton.YesNo)
                 If dialogrsl = MessageBoxResult.Yes Then
-                    For Each d In (From p In ms.tblZipXlsHeaders Where p.SetName = insertName).Select(Function(p) p)
-                        ms.tblZipXlsHeaders.DeleteOnSubmit(d)
+                    For Each d In (From p In zipContext.tblZipXlsHeaders Where p.SetName = insertName).Select(Function(p) p)
+                        zipContext.tblZipXlsHeaders.DeleteOnSubmit(d)
                     Next
-                    ms.SubmitChanges()
+                    zipContext.SubmitChanges()
                     loadDAta()
                 Else
                     Return
@@ -82,8 +82,8 @@ Class frmSelectFileToZip
                 With insertGroup
                     .SetName = insertName
                 End With
-                ms.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
-                ms.SubmitChanges()
+                zipContext.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
+                zipContext.SubmitChanges()
                 ' Cancelling the dialog still inserts a detail row, using whatever selectFile
                 ' returns.
                 Dim fileName As String = selectFile()
@@ -98,8 +98,8 @@ Class frmSelectFileToZip
                     .SlicersCash = True
                     .Model = True
                 End With
-                ms.tblZipXlsDetails.InsertOnSubmit(it)
-                ms.SubmitChanges()
+                zipContext.tblZipXlsDetails.InsertOnSubmit(it)
+                zipContext.SubmitChanges()
                 loadDAta()
                 CmbGroup.SelectedValue = insertName
             End If
@@ -114,20 +114,20 @@ Class frmSelectFileToZip
             If CmbGroup.Items.Count = 0 Then
                 Exit Sub
             End If
-            Dim ris = MsgLogBox.MsgBox("Are you sure?", vbOKCancel)
-            If ris = System.Windows.Forms.DialogResult.OK Then
+            Dim answer = MsgLogBox.MsgBox("Are you sure?", vbOKCancel)
+            If answer = System.Windows.Forms.DialogResult.OK Then
                 ' Detail deletions are queued before the header deletion. The single SubmitChanges
                 ' below sends both in one transaction, so a failure leaves the set in place.
-                For Each d In (From p In ms.tblZipXlsDetails Where p.SetName = CmbGroup.SelectedValue.ToString).Select(Function(p) p)
-                    ms.tblZipXlsDetails.DeleteOnSubmit(d)
+                For Each d In (From p In zipContext.tblZipXlsDetails Where p.SetName = CmbGroup.SelectedValue.ToString).Select(Function(p) p)
+                    zipContext.tblZipXlsDetails.DeleteOnSubmit(d)
                 Next
-                For Each d In (From p In ms.tblZipXlsHeaders Where p.SetName = CmbGroup.SelectedValue.ToString).Select(Function(p) p)
-                    ms.tblZipXlsHeaders.DeleteOnSubmit(d)
+                For Each d In (From p In zipContext.tblZipXlsHeaders Where p.SetName = CmbGroup.SelectedValue.ToString).Select(Function(p) p)
+                    zipContext.tblZipXlsHeaders.DeleteOnSubmit(d)
                 Next
-                ms.SubmitChanges()
+                zipContext.SubmitChanges()
                 ' After the deletes, a new context is used, so the reload below does not read
                 ' entities cached by the previous one.
-                ms = New DcZipXls(Registration.ConnectionString(Registration.TimeOut.Normal))
+                zipContext = New DcZipXls(Registration.ConnectionString(Registration.TimeOut.Normal))
                 loadDAta()
             End If
         Catch ex As Exception
@@ -142,7 +142,7 @@ Class frmSelectFileToZip
         Try
             If CmbGroup.Items.Count > 0 Then
                 ' SelectedValue is the SetName because of SelectedValuePath.
-                Dim setGroup = (From m In ms.tblZipXlsDetails Where m.SetName = CmbGroup.SelectedValue.ToString Select m).ToList
+                Dim setGroup = (From m In zipContext.tblZipXlsDetails Where m.SetName = CmbGroup.SelectedValue.ToString Select m).ToList
                 If setGroup.Count > 0 Then
 
                     DataGridMailList.BeginInit()
@@ -166,11 +166,11 @@ Class frmSelectFileToZip
     End Sub
     Private Sub BtnSave_Click(sender As Object, e As RoutedEventArgs) Handles BtnSave.Click
         Try
-            Dim up As tblZipXlsDetail = (From p In ms.tblZipXlsDetails Select p).First
+            Dim up As tblZipXlsDetail = (From p In zipContext.tblZipXlsDetails Select p).First
             For Each it As tblZipXlsDetail In DataGridMailList.Items
                 ' Rows are matched on file name plus set name. Every row with that pair gets the
                 ' values of this grid item.
-                Dim p = (From m In ms.tblZipXlsDetails Where m.FileName = it.FileName AndAlso m.SetName = it.SetName Select m)
+                Dim p = (From m In zipContext.tblZipXlsDetails Where m.FileName = it.FileName AndAlso m.SetName = it.SetName Select m)
                 For Each u In p
                     With u
                         .SetName = it.SetName
@@ -180,7 +180,7 @@ Class frmSelectFileToZip
                         .Model = it.Model
                     End With
                     Try
-                        ms.SubmitChanges()
+                        zipContext.SubmitChanges()
                     Catch ex As Exception
                     MsgLogBox.MsgBox(ex, False)
                     End Try
@@ -204,8 +204,8 @@ MsgLogBox.MsgBox(ex, False)
                 .SlicersCash = True
                 .Model = True
             End With
-            ms.tblZipXlsDetails.InsertOnSubmit(it)
-            ms.SubmitChanges()
+            zipContext.tblZipXlsDetails.InsertOnSubmit(it)
+            zipContext.SubmitChanges()
             updatelist()
         Catch ex As Exception
             ' With no set selected the missing group is reported; any other failure is shown as it is.
@@ -227,24 +227,24 @@ MsgLogBox.MsgBox(ex, False)
             With insertGroup
                 .SetName = insertName
             End With
-            Dim setGroup = (From p In ms.tblZipXlsHeaders Select p)
-            Dim setGroupDetail = (From p In ms.tblZipXlsDetails Where p.SetName = insertName Select p).ToList
+            Dim setGroup = (From p In zipContext.tblZipXlsHeaders Select p)
+            Dim setGroupDetail = (From p In zipContext.tblZipXlsDetails Where p.SetName = insertName Select p).ToList
             If setGroupDetail.Count > 0 Then
                 ' Existing files under the entered name are deleted only after Yes. Choosing No
                 ' returns before anything is written.
                 Dim dialogrsl = System.Windows.MessageBox.Show("Group " & insertName & " Exists. Overwrite?", "Esisting group ", MessageBoxButton.YesNo)
                 If dialogrsl = MessageBoxResult.Yes Then
                     For Each d In setGroupDetail
-                        ms.tblZipXlsDetails.DeleteOnSubmit(d)
+                        zipContext.tblZipXlsDetails.DeleteOnSubmit(d)
                     Next
-                    ms.SubmitChanges()
+                    zipContext.SubmitChanges()
                 Else
                     Exit Sub
                 End If
             End If
-            If Not (From h In ms.tblZipXlsHeaders Where h.SetName = insertName).Any() Then
-                ms.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
-                ms.SubmitChanges()
+            If Not (From h In zipContext.tblZipXlsHeaders Where h.SetName = insertName).Any() Then
+                zipContext.tblZipXlsHeaders.InsertOnSubmit(insertGroup)
+                zipContext.SubmitChanges()
             End If
             ' The grid rows are entities tracked by the same context, so the copies take checkbox
             ' changes made in the grid, and any SubmitChanges also writes those changes back to
@@ -259,8 +259,8 @@ MsgLogBox.MsgBox(ex, False)
                     .SlicersCash = copy.SlicersCash
                     .Model = copy.Model
                 End With
-                ms.tblZipXlsDetails.InsertOnSubmit(newCopy)
-                ms.SubmitChanges()
+                zipContext.tblZipXlsDetails.InsertOnSubmit(newCopy)
+                zipContext.SubmitChanges()
             Next
             loadDAta()
             CmbGroup.SelectedValue = insertName
@@ -276,15 +276,15 @@ MsgLogBox.MsgBox(ex, False)
             Exit Sub
         End If
         Try
-            Dim ris = MsgLogBox.MsgBox("Are you sure?", vbOKCancel)
-            If ris = System.Windows.Forms.DialogResult.OK Then
+            Dim answer = MsgLogBox.MsgBox("Are you sure?", vbOKCancel)
+            If answer = System.Windows.Forms.DialogResult.OK Then
                 ' This removes every row of the set that has this file name, including duplicates
                 ' made by Copy file.
-                For Each d In (From p In ms.tblZipXlsDetails Where p.FileName = up.FileName AndAlso p.SetName = up.SetName).Select(Function(p) p)
-                    ms.tblZipXlsDetails.DeleteOnSubmit(d)
+                For Each d In (From p In zipContext.tblZipXlsDetails Where p.FileName = up.FileName AndAlso p.SetName = up.SetName).Select(Function(p) p)
+                    zipContext.tblZipXlsDetails.DeleteOnSubmit(d)
 
                 Next
-                ms.SubmitChanges()
+                zipContext.SubmitChanges()
                 updatelist()
             End If
         Catch ex As Exception
@@ -309,8 +309,8 @@ MsgLogBox.MsgBox(ex, False)
                 .SlicersCash = copy.SlicersCash
                 .Model = copy.Model
             End With
-            ms.tblZipXlsDetails.InsertOnSubmit(newCopy)
-            ms.SubmitChanges()
+            zipContext.tblZipXlsDetails.InsertOnSubmit(newCopy)
+            zipContext.SubmitChanges()
             updatelist()
         Catch ex As Exception
            MsgLogBox.MsgBox(ex, False)
