@@ -20,7 +20,7 @@ Partial Public Class frmExcelToPDFDetails
         InitializeComponent()
         ' One context serves the whole window, so the entities bound to the grid are tracked by it
         ' and their edits are written by any later SubmitChanges.
-        pdfDC = New DcExcelToPDF(Melvotix.Registration.ConnectionString(CType(0, Melvotix.Registration.TimeOut)))
+        pdfDC = New DcExcelToPDF(Melvotix.Registration.ConnectionString(Melvotix.Registration.TimeOut.Normal))
         iniTexts()
         loadDAta()
 
@@ -122,7 +122,7 @@ Partial Public Class frmExcelToPDFDetails
                 pdfDC.SubmitChanges()
                 ' A new context starts with an empty identity cache, so no object from the removed
                 ' set stays tracked.
-                pdfDC = New DcExcelToPDF(Melvotix.Registration.ConnectionString(CType(0, Melvotix.Registration.TimeOut)))
+                pdfDC = New DcExcelToPDF(Melvotix.Registration.ConnectionString(Melvotix.Registration.TimeOut.Normal))
                 loadDAta()
             End If
         Catch ex As Exception
