@@ -35,10 +35,10 @@ Partial Public Class frmExcelToPDFDetails
             ' a set is loaded.
             DataGridMailList.ItemsSource = ""
 
-            Dim myQuery1 = (From p In pdfDC.tblConvertToPDFHeaders Order By p.SetName Select p).ToList()
+            Dim headers = (From p In pdfDC.tblConvertToPDFHeaders Order By p.SetName Select p).ToList()
 
             CmbGroupPDF.ItemsSource = ""
-            CmbGroupPDF.ItemsSource = myQuery1
+            CmbGroupPDF.ItemsSource = headers
             CmbGroupPDF.DisplayMemberPath = "SetName"
             ' SelectedValue is the set name, which every other handler uses to filter detail rows.
             CmbGroupPDF.SelectedValuePath = "SetName"
@@ -85,11 +85,11 @@ Partial Public Class frmExcelToPDFDetails
                 ' adding the file fails.
                 pdfDC.tblConvertToPDFHeaders.InsertOnSubmit(r)
                 pdfDC.SubmitChanges()
-                Dim deatail = New tblConvertToPDFDetail
-                deatail.SetName = GroupName
+                Dim detail = New tblConvertToPDFDetail
+                detail.SetName = GroupName
                 ' If the dialog is cancelled, the row is saved with an empty file name.
-                deatail.FileName = selectFile()
-                pdfDC.tblConvertToPDFDetails.InsertOnSubmit(deatail)
+                detail.FileName = selectFile()
+                pdfDC.tblConvertToPDFDetails.InsertOnSubmit(detail)
                 pdfDC.SubmitChanges()
                 loadDAta()
                 CmbGroupPDF.SelectedValue = GroupName
@@ -115,8 +115,8 @@ Partial Public Class frmExcelToPDFDetails
                 For Each h As IXRERIA.XlsPivot.tblConvertToPDFDetail In dRecords
                     pdfDC.tblConvertToPDFDetails.DeleteOnSubmit(h)
                 Next
-                Dim h2 = (From q In pdfDC.tblConvertToPDFHeaders Where q.SetName = CmbGroupPDF.SelectedValue.ToString() Select q)
-                For Each h As IXRERIA.XlsPivot.tblConvertToPDFHeader In h2
+                Dim headers = (From q In pdfDC.tblConvertToPDFHeaders Where q.SetName = CmbGroupPDF.SelectedValue.ToString() Select q)
+                For Each h As IXRERIA.XlsPivot.tblConvertToPDFHeader In headers
                     pdfDC.tblConvertToPDFHeaders.DeleteOnSubmit(h)
                 Next
                 pdfDC.SubmitChanges()
@@ -141,10 +141,10 @@ Partial Public Class frmExcelToPDFDetails
 
             ' The rows come from pdfDC and are bound directly, so check box and text edits change
             ' these tracked entities until Save writes them.
-            Dim mytblMailList = (From m In pdfDC.tblConvertToPDFDetails Where m.SetName = CmbGroupPDF.SelectedValue.ToString() Select m).ToList
-            If mytblMailList.Count > 0 Then
+            Dim details = (From m In pdfDC.tblConvertToPDFDetails Where m.SetName = CmbGroupPDF.SelectedValue.ToString() Select m).ToList
+            If details.Count > 0 Then
                 DataGridMailList.BeginInit()
-                DataGridMailList.ItemsSource = mytblMailList
+                DataGridMailList.ItemsSource = details
                 DataGridMailList.EndInit()
                 DataGridMailList.IsEnabled = True
             Else
