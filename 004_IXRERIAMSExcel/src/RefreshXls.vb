@@ -408,7 +408,7 @@ Public Class RefreshXls
     End Function
 
     Public Function ListNames() As Array
-        Dim a0() As String = Nothing
+        Dim names() As String = Nothing
 
         ' Returns Nothing when the loaded table is empty, even if the database has rows, so
         ' LoadData must run first. Otherwise the names come from the database, not the dataset.
@@ -428,14 +428,14 @@ Public Class RefreshXls
                     reader = .ExecuteReader()
 
                     Do While reader.Read()
-                        If a0 Is Nothing Then
-                            ReDim a0(0)
+                        If names Is Nothing Then
+                            ReDim names(0)
                         Else
-                            ' The array grows by one element per row read, so three names give a0
+                            ' The array grows by one element per row read, so three names give it
                             ' bounds 0 to 2.
-                            ReDim Preserve a0(UBound(a0) + 1)
+                            ReDim Preserve names(UBound(names) + 1)
                         End If
-                        a0(UBound(a0)) = CStr(reader.GetValue(0))
+                        names(UBound(names)) = CStr(reader.GetValue(0))
                     Loop
 
                 End With
@@ -449,11 +449,11 @@ Public Class RefreshXls
 
         End If
 
-        Return a0
+        Return names
     End Function
 
     Public Function FileNamesInSet(ByVal name As String) As Array
-        Dim a0() As String = Nothing
+        Dim fileNames() As String = Nothing
         If DsRefreshXls1.tblRefreshXlWSheetDetails.Rows.Count > 0 Then
 
             Dim cmd As New SqlClient.SqlCommand
@@ -474,12 +474,12 @@ Public Class RefreshXls
                     reader = .ExecuteReader()
 
                     Do While reader.Read()
-                        If a0 Is Nothing Then
-                            ReDim a0(0)
+                        If fileNames Is Nothing Then
+                            ReDim fileNames(0)
                         Else
-                            ReDim Preserve a0(UBound(a0) + 1)
+                            ReDim Preserve fileNames(UBound(fileNames) + 1)
                         End If
-                        a0(UBound(a0)) = CStr(reader.GetValue(0))
+                        fileNames(UBound(fileNames)) = CStr(reader.GetValue(0))
                     Loop
 
                 End With
@@ -492,7 +492,7 @@ Public Class RefreshXls
             End Try
 
         End If
-        Return a0
+        Return fileNames
     End Function
 
 
@@ -616,7 +616,7 @@ Public Class RefreshXls
         Dim result As Boolean = True
         Dim resultList As New List(Of Boolean?)
         Dim fileName As String = ""
-        Dim Alarm As Object = LogSilent
+        Dim savedLogSilent As Object = LogSilent
         Try
             ' LogSilent is saved above and restored in Finally only under the same
             ' IsRecommendedAlarm condition.
@@ -625,9 +625,9 @@ Public Class RefreshXls
             ' Reloads from the database first, so the refresh uses the current stored settings
             ' rather than local edits.
             Me.LoadData()
-            Dim WSheet As Array = Me.FileNamesInSet(Name)
+            Dim fileNames As Array = Me.FileNamesInSet(Name)
 
-            If WSheet Is Nothing Then
+            If fileNames Is Nothing Then
                 result = False
                 ' This exception is caught below, shown, and rethrown, so the caller receives it
                 ' instead of a False return.
@@ -638,11 +638,11 @@ Public Class RefreshXls
                 Dim u As Integer
                 Dim strCriteria As String
                 Dim rows() As DataRow
-                For u = 0 To WSheet.Length - 1
-                    fileName = CStr(WSheet(u))
+                For u = 0 To fileNames.Length - 1
+                    fileName = CStr(fileNames(u))
                     Try
-                        If Not IO.File.Exists(CStr(WSheet(u))) Then
-                            Dim ex As New Exception(TXT("File: ") & WSheet(u) & TXT(" Not found"))
+                        If Not IO.File.Exists(CStr(fileNames(u))) Then
+                            Dim ex As New Exception(TXT("File: ") & fileNames(u) & TXT(" Not found"))
                             Throw ex
                         End If
                         strCriteria = .NameColumn.ColumnName & " = '" & Replace(Name, "'", "''") & "'"
@@ -676,7 +676,7 @@ Public Class RefreshXls
             MsgBox(ex, False)
             Throw ex
         Finally
-            If MsgLogBox.IsRecommendedAlarm Then LogSilent = Alarm
+            If MsgLogBox.IsRecommendedAlarm Then LogSilent = savedLogSilent
             RemoveHandler clExcel.StrInfo, AddressOf clExcel_StrInfo
             clExcel = Nothing
         End Try
