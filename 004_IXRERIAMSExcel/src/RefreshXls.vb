@@ -642,8 +642,7 @@ Public Class RefreshXls
                     fileName = CStr(fileNames(u))
                     Try
                         If Not IO.File.Exists(CStr(fileNames(u))) Then
-                            Dim ex As New Exception(TXT("File: ") & fileNames(u) & TXT(" Not found"))
-                            Throw ex
+                            Throw New Exception(TXT("File: ") & fileNames(u) & TXT(" Not found"))
                         End If
                         strCriteria = .NameColumn.ColumnName & " = '" & Replace(Name, "'", "''") & "'"
                         strCriteria += " AND " & .XlFileColumn.ColumnName & " = '" & Replace(fileName, "'", "''") & "'"
