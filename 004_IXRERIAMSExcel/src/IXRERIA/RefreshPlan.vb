@@ -187,9 +187,9 @@ Public Class RefreshPlan
                 .BeginInit()
                 ' Each element must convert to String. PageName is the table's primary key, so a
                 ' name repeated in Arr fails on insert, the error is shown and False is returned.
-                For Each column As String In Arr
+                For Each pageName As String In Arr
                     Row = DsRefreshPlan1.tblRefreshPlan.NewRow
-                    Row.PageName = column.ToString
+                    Row.PageName = pageName.ToString
                     DsRefreshPlan1.tblRefreshPlan.AddtblRefreshPlanRow(Row)
                 Next
                 .EndInit()
@@ -208,7 +208,7 @@ Public Class RefreshPlan
     ''' Reads names from the database, not the dataset, so unsaved rows are not listed.
     ''' </summary>
     Public Function ListNames() As Array
-        Dim tmp() As String = Nothing
+        Dim pageNames() As String = Nothing
         ' Returns Nothing without querying when the dataset holds no rows, and also when the query
         ' returns no rows.
         If DsRefreshPlan1.tblRefreshPlan.Rows.Count() > 0 Then
@@ -225,14 +225,14 @@ Public Class RefreshPlan
                     Reader = .ExecuteReader()
                 End With
                 Do While Reader.Read
-                    If tmp Is Nothing Then
-                        ReDim tmp(0)
+                    If pageNames Is Nothing Then
+                        ReDim pageNames(0)
                     Else
                         ' The array grows by one element for each row read; three rows give bounds
                         ' 0 to 2.
-                        ReDim Preserve tmp(UBound(tmp) + 1)
+                        ReDim Preserve pageNames(UBound(pageNames) + 1)
                     End If
-                    tmp(UBound(tmp)) = Reader.GetValue(0)
+                    pageNames(UBound(pageNames)) = Reader.GetValue(0)
                 Loop
 
             Catch ex As Exception
@@ -242,7 +242,7 @@ Public Class RefreshPlan
                 If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
             End Try
         End If
-        Return tmp
+        Return pageNames
     End Function
     Sub CleanRows()
         Dim Reader As SqlClient.SqlDataReader
