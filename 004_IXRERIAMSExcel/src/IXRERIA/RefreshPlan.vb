@@ -189,7 +189,7 @@ Public Class RefreshPlan
                 ' name repeated in Arr fails on insert, the error is shown and False is returned.
                 For Each pageName As String In Arr
                     Row = DsRefreshPlan1.tblRefreshPlan.NewRow
-                    Row.PageName = pageName.ToString
+                    Row.PageName = pageName
                     DsRefreshPlan1.tblRefreshPlan.AddtblRefreshPlanRow(Row)
                 Next
                 .EndInit()
@@ -236,7 +236,7 @@ Public Class RefreshPlan
                 Loop
 
             Catch ex As Exception
-                MsgLogBox.MsgBox(ex.Message.ToString)
+                MsgLogBox.MsgBox(ex.Message)
             Finally
                 cm.Dispose()
                 If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
@@ -261,7 +261,7 @@ Public Class RefreshPlan
             End With
 
         Catch ex As Exception
-            MsgLogBox.MsgBox(ex.Message.ToString)
+            MsgLogBox.MsgBox(ex.Message)
         Finally
             cm.Dispose()
             If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
@@ -342,7 +342,7 @@ Public Class RefreshPlan
             Reader.Read()
             Reader.Close()
         Catch ex As Exception
-            MsgLogBox.MsgBox(ex.Message.ToString)
+            MsgLogBox.MsgBox(ex.Message)
         Finally
             If Reader IsNot Nothing Then Reader.Close()
         End Try
