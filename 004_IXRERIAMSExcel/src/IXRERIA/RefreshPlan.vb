@@ -348,27 +348,19 @@ Public Class RefreshPlan
         End Try
     End Sub
     Private Function getScript2() As String
-        Dim Tmp As String = Nothing
         ' Runs only when the column is missing, so calling it on every load is harmless.
-        Tmp = " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'NotKey'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [NotKey] [bit] NULL DEFAULT ((0))  END "
-        Return Tmp
+        Return " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'NotKey'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [NotKey] [bit] NULL DEFAULT ((0))  END "
     End Function
     Private Function getScript3() As String
-        Dim Tmp As String = Nothing
-        Tmp = " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'GL2'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [GL2] [bit] NULL DEFAULT ((0))  END "
-        Return Tmp
+        Return " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'GL2'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [GL2] [bit] NULL DEFAULT ((0))  END "
     End Function
     Private Function getScript4() As String
-        Dim Tmp As String = Nothing
-        Tmp = " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'GroupingBy'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [GroupingBy] [bit] NULL DEFAULT ((0))  END "
-
-        Return Tmp
+        Return " IF not  EXISTS(  SELECT * FROM sys.columns   WHERE Name      = N'GroupingBy'   AND Object_ID = Object_ID(N'tblCrCDestination'))  BEGIN  ALTER TABLE [dbo].[tblCrCDestination]  ADD [GroupingBy] [bit] NULL DEFAULT ((0))  END "
     End Function
     Private Function getScript() As String
-        Dim Tmp As String
         ' Creates tblRefreshPlan only when it is missing; an existing table is left unchanged.
         ' Margin is tinyint, so only values from 0 to 255 fit.
-        Tmp = " SET ANSI_NULLS ON SET QUOTED_IDENTIFIER ON  IF not EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.TABLES  WHERE TABLE_TYPE='BASE TABLE'  AND TABLE_NAME='tblRefreshPlan')  " +
+        Return " SET ANSI_NULLS ON SET QUOTED_IDENTIFIER ON  IF not EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.TABLES  WHERE TABLE_TYPE='BASE TABLE'  AND TABLE_NAME='tblRefreshPlan')  " +
       " begin " +
      " CREATE TABLE [dbo].[tblRefreshPlan]( " + vbTab +
       "[PageName] [nvarchar](50) NOT NULL,  " + vbTab +
@@ -380,8 +372,6 @@ Public Class RefreshPlan
             " " + vbTab + "[PageName] ASC   )WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, IGNORE_DUP_KEY = OFF, ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON) ON [PRIMARY]   " +
            ") ON [PRIMARY] " +
            " End ;"
-
-        Return Tmp
     End Function
 End Class
 End Namespace
