@@ -184,11 +184,11 @@ Partial Public Class frmSelectPiv_Func
 					' loaded value back into the set while the check box is synced to the
 					' newly selected set.
 					isRefreshSQLCheckedChanging = True
-					Dim val1 As Object = RefXls.GetIsRefreshSQL(CmbNames.SelectedItem.Text)
+					Dim refreshSQL As Object = RefXls.GetIsRefreshSQL(CmbNames.SelectedItem.Text)
 					' The stored value may be Nothing or DBNull; AndAlso ensures the
 					' comparison with True only runs on a real value, and anything else shows
 					' as unchecked.
-					If (Not IsNothing(val1)) AndAlso (Not IsDBNull(val1)) AndAlso (val1 = True) Then
+					If (Not IsNothing(refreshSQL)) AndAlso (Not IsDBNull(refreshSQL)) AndAlso (refreshSQL = True) Then
 						IsRefreshSQLcheckItem.Checked = True
 					Else
 						IsRefreshSQLcheckItem.Checked = False
@@ -197,8 +197,8 @@ Partial Public Class frmSelectPiv_Func
 
 					' The same guard applies here, for IsSafeRefreshcheckItem_CheckedChanged.
 					isTrustedRefreshCheckedChanging = True
-					Dim val2 As Object = RefXls.GetIsTrustedRefresh(CmbNames.SelectedItem.Text)
-					If (Not IsNothing(val2)) AndAlso (Not IsDBNull(val2)) AndAlso (val2 = True) Then
+					Dim trustedRefresh As Object = RefXls.GetIsTrustedRefresh(CmbNames.SelectedItem.Text)
+					If (Not IsNothing(trustedRefresh)) AndAlso (Not IsDBNull(trustedRefresh)) AndAlso (trustedRefresh = True) Then
 						IsSafeRefreshcheckItem.Checked = True
 					Else
 						IsSafeRefreshcheckItem.Checked = False
@@ -321,24 +321,24 @@ Partial Public Class frmSelectPiv_Func
 	End Sub
 
 	Private Sub TaskAddName_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TaskAddName.Click
-		Dim value As String
+		Dim newName As String
 		Try
-			value = InputBox(TXT("Add New Name", Nothing))
+			newName = InputBox(TXT("Add New Name", Nothing))
 			' The InputBox returns an empty string on cancel; invalid characters are checked
 			' first, then emptiness.
-			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
+			If FindInvalidChars(newName).Length > 0 Then
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & newName, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
 
-			If value.Length = 0 Then
+			If newName.Length = 0 Then
 				MsgBox(TXT("Select Name for this Set", Nothing), MsgBoxStyle.Information)
 				Exit Sub
 			End If
 
 			' The new name exists only in the combo until a file is added; selecting it
 			' filters the grid to that name.
-			CmbNames.Items.Add(value)
+			CmbNames.Items.Add(newName)
 			CmbNames.SelectedItem = CmbNames.Items(CmbNames.Items.Count - 1)
 			'aggiunge un nuovo file
 
@@ -371,15 +371,15 @@ Partial Public Class frmSelectPiv_Func
 	Private Sub TaskRename_Click(ByVal sender As Object, ByVal e As Xceed.SmartUI.SmartItemClickEventArgs) Handles TaskRename.Click
 		Try
 			If CmbNames.Items.Count <= 0 Then Exit Sub
-			Dim value As String
-			value = InputBox(TXT("Add New Name", Nothing))
+			Dim newName As String
+			newName = InputBox(TXT("Add New Name", Nothing))
 
-			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
+			If FindInvalidChars(newName).Length > 0 Then
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & newName, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
 
-			If value.Length = 0 Then
+			If newName.Length = 0 Then
 				MsgBox(TXT("Select Name for this Set", Nothing), MsgBoxStyle.Information)
 				Exit Sub
 			End If
@@ -387,10 +387,10 @@ Partial Public Class frmSelectPiv_Func
 			If MsgBox(TXT("Are you Sure you want to delete this set?", Nothing), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = DialogResult.Yes Then
 				' The old entry leaves the combo only when ReName reports success; the new
 				' name is then added, saved and selected.
-				If RefXls.ReName(CmbNames.SelectedItem.Text, value) Then
+				If RefXls.ReName(CmbNames.SelectedItem.Text, newName) Then
 					CmbNames.Items.Remove(CmbNames.SelectedItem)
 
-					CmbNames.Items.Add(value)
+					CmbNames.Items.Add(newName)
 					RefXls.SaveSettings()
 					If CmbNames.Items.Count > 0 Then
 						CmbNames.SelectedItem = CmbNames.Items(CmbNames.Items.Count - 1)
@@ -417,9 +417,9 @@ Partial Public Class frmSelectPiv_Func
 	''' Rename and Delete act on the whole set, so they are shown only while the user works in
 	''' the combo and hidden when the grid takes focus.
 	''' </summary>
-	Public Sub HideButtons(ByVal val As Boolean)
-		TaskRename.Visible = val
-		TaskDelete.Visible = val
+	Public Sub HideButtons(ByVal isVisible As Boolean)
+		TaskRename.Visible = isVisible
+		TaskDelete.Visible = isVisible
 
 	End Sub
 
@@ -489,22 +489,22 @@ Partial Public Class frmSelectPiv_Func
 
 	Private Sub TaskCopySet_Click(sender As Object, e As SmartItemClickEventArgs) Handles TaskCopySet.Click
 		Try
-			Dim value As String
-			value = InputBox(TXT("Add New Name", Nothing))
-			If FindInvalidChars(value).Length > 0 Then
-				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & value, MsgBoxStyle.Critical)
+			Dim newName As String
+			newName = InputBox(TXT("Add New Name", Nothing))
+			If FindInvalidChars(newName).Length > 0 Then
+				MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & newName, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
 
-			If value.Length = 0 Then
+			If newName.Length = 0 Then
 				MsgBox(TXT("Select Name for this Set", Nothing), MsgBoxStyle.Information)
 				Exit Sub
 			End If
 
 			Dim sheets As System.Array = Nothing
 			' The new set name comes first, the source set second.
-			RefXls.copyRow(value, CmbNames.SelectedItem.Text)
-			CmbNames.Items.Add(value)
+			RefXls.copyRow(newName, CmbNames.SelectedItem.Text)
+			CmbNames.Items.Add(newName)
 			If CmbNames.Items.Count > 0 Then
 				CmbNames.SelectedItem = CmbNames.Items(CmbNames.Items.Count - 1)
 			End If
