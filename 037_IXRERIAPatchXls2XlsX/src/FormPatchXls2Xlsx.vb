@@ -46,12 +46,12 @@ Public Class FormPatchXls2Xlsx
 
         Try
 
-            Dim xmlfilepath As String = IXRERIA.Melvotix.Registration.WorkPath
+            Dim xmlFolder As String = IXRERIA.Melvotix.Registration.WorkPath
             Dim strFromMivibexTo As String = "http://tempuri.org/"
             Dim strFromIxreriaTo As String = "http://idx.example/"
             Dim contentxml As String()
 
-            contentxml = IO.File.ReadAllLines(xmlfilepath & "\MivibexSets.xml")
+            contentxml = IO.File.ReadAllLines(xmlFolder & "\MivibexSets.xml")
 
             For i As Integer = 0 To contentxml.Length - 1
 
@@ -61,7 +61,7 @@ Public Class FormPatchXls2Xlsx
 
             Next
 
-            IO.File.WriteAllLines(xmlfilepath & "\" & xmlDataSetFile, contentxml)
+            IO.File.WriteAllLines(xmlFolder & "\" & xmlDataSetFile, contentxml)
         Catch ex As Exception
             MsgBox(ex.ToString)
 
@@ -78,21 +78,21 @@ Public Class FormPatchXls2Xlsx
 
             Dim xmlDoc As XmlDocument = Nothing
             Dim rootNode As XmlNode = Nothing
-            Dim nodes As XmlNode = Nothing
+            Dim setNode As XmlNode = Nothing
             Dim node As XmlNode = Nothing
             Dim excelAppxlsx As Microsoft.Office.Interop.Excel.Application
             Dim workBookxlsx As Microsoft.Office.Interop.Excel.Workbook
-            Dim xmlfilepath As String
+            Dim xmlFolder As String
 
             Try
 
-                xmlfilepath = IXRERIA.Melvotix.Registration.WorkPath
+                xmlFolder = IXRERIA.Melvotix.Registration.WorkPath
 
                 ' The new file name takes priority. The old file is migrated only when the new one
                 ' is absent.
-                If Not File.Exists(xmlfilepath & "\" & xmlDataSetFile) Then
-                    If Not File.Exists(xmlfilepath & "\" & xmlDataSetFileOld) Then
-                        MsgBox("No Index\Meta data settings found at" & xmlfilepath & "\" & xmlDataSetFile & vbCrLf + vbCrLf & " Please Check your Settings")
+                If Not File.Exists(xmlFolder & "\" & xmlDataSetFile) Then
+                    If Not File.Exists(xmlFolder & "\" & xmlDataSetFileOld) Then
+                        MsgBox("No Index\Meta data settings found at" & xmlFolder & "\" & xmlDataSetFile & vbCrLf + vbCrLf & " Please Check your Settings")
                         Exit Sub
 
 
@@ -103,7 +103,7 @@ Public Class FormPatchXls2Xlsx
 
                 xmlDoc = New XmlDocument
 
-                xmlDoc.Load(xmlfilepath & "\" & xmlDataSetFile)
+                xmlDoc.Load(xmlFolder & "\" & xmlDataSetFile)
 
                 rootNode = xmlDoc.DocumentElement
 
@@ -112,9 +112,9 @@ Public Class FormPatchXls2Xlsx
 
                 ' Walks two levels, the root's children and then their children. Deeper nodes are
                 ' not visited.
-                For Each nodes In rootNode.ChildNodes
+                For Each setNode In rootNode.ChildNodes
 
-                    For Each node In nodes
+                    For Each node In setNode
 
 
                         Console.WriteLine(node.Name & "=" & node.InnerText)
@@ -211,7 +211,7 @@ Public Class FormPatchXls2Xlsx
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
             Finally
                 rootNode = Nothing
-                nodes = Nothing
+                setNode = Nothing
                 xmlDoc = Nothing
 
                 ' Two collect and finalize passes clean up leftover COM wrappers, such as the
