@@ -57,7 +57,7 @@ Public Class FormPatchXls2Xlsx
 
                 ' This is a plain text replace, so the URI is changed wherever it appears on a
                 ' line, not only in namespace declarations.
-                If contentxml(i).ToString.Contains(strFromMivibexTo) Then contentxml(i) = contentxml(i).ToString.Replace(strFromMivibexTo, strFromIxreriaTo)
+                If contentxml(i).Contains(strFromMivibexTo) Then contentxml(i) = contentxml(i).Replace(strFromMivibexTo, strFromIxreriaTo)
 
             Next
 
