@@ -1870,14 +1870,14 @@ Public Class OpenExcel
     ''' </summary>
     Private Function RefreshSQL(ByVal xlwb As Microsoft.Office.Interop.Excel.Workbook) As Boolean
         Dim sucess As Object = False
-        Dim pidRefreshSQLptr As IntPtr = Nothing 'we need a temporary pointer to the window handle
+        Dim windowHandle As IntPtr = Nothing 'we need a temporary pointer to the window handle
         Dim refreshXls As RefreshXls = Nothing
         Dim xlwindow As Excel.Window = Nothing
         Dim WBname As String = String.Empty
         Dim xlws As Microsoft.Office.Interop.Excel.Worksheet = Nothing
         Dim mdlSheet(,) As Object = Nothing
-        Dim xleScan As System.Windows.Automation.AutomationElement = Nothing
-        Dim iiWinPat As System.Windows.Automation.WindowPattern = Nothing
+        Dim windowElement As System.Windows.Automation.AutomationElement = Nothing
+        Dim winPattern As System.Windows.Automation.WindowPattern = Nothing
         Dim doRefresh As Object = False
 
         Try
@@ -1908,32 +1908,32 @@ Public Class OpenExcel
             ' 100 polls one second apart for the Power Pivot window.
             System.Threading.Thread.Sleep(3000)
 
-            pidRefreshSQLptr = xlwindow.Hwnd
+            windowHandle = xlwindow.Hwnd
             RaiseEvent StrInfo("Excel found for - " & xlwb.Name)
 
-            xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)
-            iiWinPat = xleScan.GetCurrentPattern(WindowPattern.Pattern)
-            General.SetForegroundWindow(pidRefreshSQLptr)
+            windowElement = AutomationElement.FromHandle(windowHandle)
+            winPattern = windowElement.GetCurrentPattern(WindowPattern.Pattern)
+            General.SetForegroundWindow(windowHandle)
 
             Try
-                iiWinPat.SetWindowVisualState(WindowVisualState.Maximized)
+                winPattern.SetWindowVisualState(WindowVisualState.Maximized)
             Catch ex As Exception
                 Debug.Print(ex.Message)
             End Try
-            iiWinPat.WaitForInputIdle(10000)
+            winPattern.WaitForInputIdle(10000)
 
             Dim xlMainMenu As mExcel.IAccessible = Nothing
             ' The Ribbon command bar is used only to get a window handle, whose automation tree is
             ' then searched for the Power Pivot tab.
             xlMainMenu = xlwb.Application.CommandBars("Ribbon")
-            Dim xlC As Object = Nothing
-            Dim xlMainI As IntPtr = Nothing
-            Helper.WindowFromAccessibleObject(xlMainMenu, xlMainI)
-            xlC = AutomationElement.FromHandle(xlMainI)
+            Dim ribbonElement As Object = Nothing
+            Dim hWndRibbon As IntPtr = Nothing
+            Helper.WindowFromAccessibleObject(xlMainMenu, hWndRibbon)
+            ribbonElement = AutomationElement.FromHandle(hWndRibbon)
             System.Runtime.InteropServices.Marshal.ReleaseComObject(xlMainMenu)
             Dim aeName As Object = New PropertyCondition(AutomationElement.NameProperty, "Power Pivot")
             Dim aeCondValue As Object = Nothing
-            Dim aeSrch As Object = xlC.FindFirst(TreeScope.Descendants, aeName)
+            Dim aeSrch As Object = ribbonElement.FindFirst(TreeScope.Descendants, aeName)
             Dim aeValue As Object = Nothing
 
             If Not IsNothing(aeSrch) Then
@@ -1952,7 +1952,7 @@ Public Class OpenExcel
             ' The Manage button is matched by name and control type text as returned by
             ' Helper.PP_TXT, anywhere in the Excel window. If it is not found, aeSrch is Nothing,
             ' the next call throws and the method returns False.
-            aeSrch = xleScan.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
+            aeSrch = windowElement.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
             RaiseEvent StrInfo("Power Pivot Manage button found")
             aeValue = aeSrch.GetCurrentPattern(InvokePattern.Pattern)
             aeValue.Invoke()
@@ -1960,17 +1960,17 @@ Public Class OpenExcel
             System.Threading.Thread.Sleep(14000)
             ' The window is found by its exact title: the PP_TXT text, then " - ", then the file
             ' name. For a workbook at C:\r\Sales.xlsx the title ends in " - Sales.xlsx".
-            pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
+            windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
             For i As Integer = 1 To 100
-                If IsNothing(pidRefreshSQLptr) OrElse pidRefreshSQLptr.Equals(IntPtr.Zero) Then
+                If IsNothing(windowHandle) OrElse windowHandle.Equals(IntPtr.Zero) Then
                     System.Threading.Thread.Sleep(1000)
-                    pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
+                    windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
                 Else
                     'PowerPivot Window opened
                     RaiseEvent StrInfo("Power Pivot window opened.")
-                    xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)
-                    iiWinPat = xleScan.GetCurrentPattern(WindowPattern.Pattern)
-                    iiWinPat.WaitForInputIdle(60000)
+                    windowElement = AutomationElement.FromHandle(windowHandle)
+                    winPattern = windowElement.GetCurrentPattern(WindowPattern.Pattern)
+                    winPattern.WaitForInputIdle(60000)
 
                     System.Threading.Thread.Sleep(1000)
                     Exit For
@@ -1981,23 +1981,23 @@ Public Class OpenExcel
             ' The model sheet is read again after the Power Pivot window has opened.
             mdlSheet = xlws.Range("A1:D1").CurrentRegion.Value2
 
-            If Not IsNothing(pidRefreshSQLptr) AndAlso Not pidRefreshSQLptr.Equals(IntPtr.Zero) Then
+            If Not IsNothing(windowHandle) AndAlso Not windowHandle.Equals(IntPtr.Zero) Then
                 For iR = 2 To mdlSheet.GetUpperBound(0)
 
                     If mdlSheet(iR, 2).ToString.Trim = "2" Then
                         'refresh sql
 
                         RaiseEvent StrInfo("Processing model table - " & mdlSheet(iR, 1))
-                        pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
-                        General.SetForegroundWindow(pidRefreshSQLptr)
+                        windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
+                        General.SetForegroundWindow(windowHandle)
 
-                        xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)
+                        windowElement = AutomationElement.FromHandle(windowHandle)
 
-                        iiWinPat = xleScan.GetCurrentPattern(WindowPattern.Pattern)
+                        winPattern = windowElement.GetCurrentPattern(WindowPattern.Pattern)
 
 
                         'focus to sheetwindow - tab
-                        Dim aeElementSheets As Object = xleScan.FindFirst(TreeScope.Descendants, New PropertyCondition(AutomationElement.AutomationIdProperty, "sheetTabsPanel"))
+                        Dim aeElementSheets As Object = windowElement.FindFirst(TreeScope.Descendants, New PropertyCondition(AutomationElement.AutomationIdProperty, "sheetTabsPanel"))
                         aeName = New PropertyCondition(AutomationElement.NameProperty, mdlSheet(iR, 1))
                         ' The table is chosen by clicking the tab in the sheet tab panel whose
                         ' name equals column A. A name not found there throws and ends the whole
@@ -2008,7 +2008,7 @@ Public Class OpenExcel
                         System.Threading.Thread.Sleep(1000) ' wait
                         'open edit window for the table - 
 
-                        General.SetForegroundWindow(pidRefreshSQLptr)
+                        General.SetForegroundWindow(windowHandle)
                         ' Alt+D and then P go to the active window. The loop below expects them to
                         ' open the Edit Table Properties dialog and polls for it up to 10 times, 5
                         ' s apart.
@@ -2016,35 +2016,35 @@ Public Class OpenExcel
                         SendKeys.SendWait("{P}")
 
 
-                        ' From here on, pidRefreshSQLptr holds the dialog handle, not the Power
+                        ' From here on, windowHandle holds the dialog handle, not the Power
                         ' Pivot window.
-                        pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
+                        windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
                         For i As Integer = 1 To 10
-                            If IsNothing(pidRefreshSQLptr) OrElse pidRefreshSQLptr.Equals(IntPtr.Zero) Then
+                            If IsNothing(windowHandle) OrElse windowHandle.Equals(IntPtr.Zero) Then
                                 System.Threading.Thread.Sleep(5000)
-                                pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
+                                windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
                             Else
                                 'edit table properties window opened - get SQL
 
                                 RaiseEvent StrInfo("Power Pivot Table Properties Window opened")
-                                xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)
-                                iiWinPat = xleScan.GetCurrentPattern(WindowPattern.Pattern)
-                                iiWinPat.WaitForInputIdle(10000)
+                                windowElement = AutomationElement.FromHandle(windowHandle)
+                                winPattern = windowElement.GetCurrentPattern(WindowPattern.Pattern)
+                                winPattern.WaitForInputIdle(10000)
                                 Exit For
                             End If
 
                         Next
                         'press the save button on editl table properties.
-                        If Not IsNothing(pidRefreshSQLptr) AndAlso Not pidRefreshSQLptr.Equals(IntPtr.Zero) Then
+                        If Not IsNothing(windowHandle) AndAlso Not windowHandle.Equals(IntPtr.Zero) Then
                             aeName = New PropertyCondition(AutomationElement.NameProperty, Helper.PP_TXT(xlwb.Application, "Validate"))
                             aeCondValue = New PropertyCondition(AutomationElement.LocalizedControlTypeProperty, "button")
-                            aeSrch = xleScan.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
+                            aeSrch = windowElement.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
                             ' Save is looked for only when a Validate button is present; otherwise
                             ' this table is left as it is, with no message.
                             If Not IsNothing(aeSrch) Then
                                 aeName = New PropertyCondition(AutomationElement.NameProperty, Helper.PP_TXT(xlwb.Application, "Save"))
                                 aeCondValue = New PropertyCondition(AutomationElement.LocalizedControlTypeProperty, "button")
-                                aeSrch = xleScan.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
+                                aeSrch = windowElement.FindFirst(TreeScope.Descendants, New AndCondition(aeName, aeCondValue))
 
                                 ' Save may start out disabled. It is polled up to 100 times, 5 s
                                 ' apart, which is about 8 minutes. After the click comes a 30 s
@@ -2061,12 +2061,12 @@ Public Class OpenExcel
                                         'check till Table edit window has closed.
 
 
-                                        pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
+                                        windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
                                         For j As Integer = 1 To 300
-                                            If Not IsNothing(pidRefreshSQLptr) AndAlso Not pidRefreshSQLptr.Equals(IntPtr.Zero) Then
+                                            If Not IsNothing(windowHandle) AndAlso Not windowHandle.Equals(IntPtr.Zero) Then
                                                 'edit table properties still open sleep 
                                                 System.Threading.Thread.Sleep(3000)
-                                                pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
+                                                windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Edit Table Properties"))
                                             Else
                                                 'edit table properties windows closed - 
                                                 RaiseEvent StrInfo("SQL Refreshed for " & mdlSheet(iR, 1))
@@ -2090,11 +2090,11 @@ Public Class OpenExcel
             End If
             ' The Power Pivot window is closed through its WindowPattern, followed by a fixed 10 s
             ' wait.
-            pidRefreshSQLptr = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
-            If Not IsNothing(pidRefreshSQLptr) Then
-                xleScan = AutomationElement.FromHandle(pidRefreshSQLptr)
-                iiWinPat = xleScan.GetCurrentPattern(WindowPattern.Pattern)
-                iiWinPat.Close()
+            windowHandle = Helper.FindWindow(IntPtr.Zero, Helper.PP_TXT(xlwb.Application, "Power Pivot for Excel") & " - " & IO.Path.GetFileName(WBname))
+            If Not IsNothing(windowHandle) Then
+                windowElement = AutomationElement.FromHandle(windowHandle)
+                winPattern = windowElement.GetCurrentPattern(WindowPattern.Pattern)
+                winPattern.Close()
             End If
             System.Threading.Thread.Sleep(10000)
 
