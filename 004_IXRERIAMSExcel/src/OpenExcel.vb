@@ -35,7 +35,7 @@ Public Class OpenExcel
             'these variable are out of scope unless early binding
             Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing   'Excel application
             Dim xlWin As Object = Nothing                        'Excel window
-            Dim Guid As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
+            Dim iidIDispatch As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
             Dim pXL As Object = Nothing             'Application object we need to assign
             Dim hWndXL As IntPtr            'hWnd of the Excel application
             Dim hWndDesk As IntPtr          'hWnd of the desktop window
@@ -60,7 +60,7 @@ Public Class OpenExcel
                 For i As Integer = 0 To _hWndList.Count - 1
                     ' The native object model request fails for windows that do not have one, and
                     ' xlWin is then left as it was.
-                    AccessibleObjectFromWindow(CType(_hWndList(i), Integer), OBJID_NATIVEOM, Guid, xlWin)
+                    AccessibleObjectFromWindow(CType(_hWndList(i), Integer), OBJID_NATIVEOM, iidIDispatch, xlWin)
                     If Not xlWin Is Nothing Then
                         Try
                             xlApp = xlWin.Application
@@ -99,7 +99,7 @@ Public Class OpenExcel
             'these variable are out of scope unless early binding
             Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing   'Excel application
             Dim xlWin As Object = Nothing                        'Excel window
-            Dim Guid As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
+            Dim iidIDispatch As New Guid("{00020400-0000-0000-C000-000000000046}") 'IDispatch's GUID, required for message call
             Dim pXL As Object = Nothing             'Application object we need to assign
             Dim hWndXL As IntPtr            'hWnd of the Excel application
             Dim hWndDesk As IntPtr          'hWnd of the desktop window
@@ -120,7 +120,7 @@ Public Class OpenExcel
             If _hWndList IsNot Nothing Then
                 'Loop through the worksheet application object in each window until we get one now for that window
                 For i As Integer = 0 To _hWndList.Count - 1
-                    AccessibleObjectFromWindow(CType(_hWndList(i), Integer), OBJID_NATIVEOM, Guid, xlWin)
+                    AccessibleObjectFromWindow(CType(_hWndList(i), Integer), OBJID_NATIVEOM, iidIDispatch, xlWin)
                     If Not xlWin Is Nothing Then
                         'We should expect this to fail for any windows that our Enum gives us that aren't
                         'really Excel App windows.  For example when Excel has multiple windows open with
