@@ -239,13 +239,13 @@ Public Class OpenExcel
         'This function doesn't actually list them, it just gets the list together for us.
         Dim WindowTitle As String
         Dim WindowTitleLength As Integer
-        Dim CName As String = Space(255)
+        Dim className As String = Space(255)
         ' GetClassName returns the number of characters copied, or 0 on failure. Substring cuts
         ' off the space padding, so a failure gives an empty name that never matches.
-        Dim L As Integer = GetClassName(hwnd, CName, 255)
+        Dim classNameLength As Integer = GetClassName(hwnd, className, 255)
 
-        CName = CName.Substring(0, L)
-        If CName = "EXCEL7" Then
+        className = className.Substring(0, classNameLength)
+        If className = "EXCEL7" Then
             'Manage the array for handles
             If _hWndList Is Nothing Then
                 'Start things off
