@@ -1213,13 +1213,13 @@ Public Class OpenExcel
 
             refreshXls = New RefreshXls()
             xlwb = GetExcelWorkbook(wbName)
-            ' tick may come back as Nothing or DBNull; both mean no SQL step.
-            Dim tick = refreshXls.GetIsRefreshSQL(drXls(0)("Name"))
+            ' isRefreshSQL may come back as Nothing or DBNull; both mean no SQL step.
+            Dim isRefreshSQL = refreshXls.GetIsRefreshSQL(drXls(0)("Name"))
             ' Pivot caches on the data model connection are switched off before RefreshSQL. They
             ' are set back to True later only by the non-trusted model step or by the trusted
             ' branch near the end. A cache without a connection throws inside its own Try and is
             ' skipped.
-            If Not IsNothing(tick) AndAlso Not IsDBNull(tick) AndAlso tick = True Then
+            If Not IsNothing(isRefreshSQL) AndAlso Not IsDBNull(isRefreshSQL) AndAlso isRefreshSQL = True Then
                 'for each pivot table, if connected to power pivot - set refresh to false
                 For Each pvc As Excel.PivotCache In xlwb.PivotCaches
                     Try
@@ -1244,7 +1244,7 @@ Public Class OpenExcel
             IXRERIA.Logs.Msg.MsgLogBox.LogWrite(ex)
         Finally
             GC.Collect()
-            ' sql becomes True only when RefreshSQL returned True; when the tick was not set, isOK
+            ' sql becomes True only when RefreshSQL returned True; when the flag was not set, isOK
             ' is still Nothing and sql stays False.
             If isOK Then
                 sql = True
@@ -1466,15 +1466,15 @@ Public Class OpenExcel
                                 refreshXls = Nothing
                             End Try
 
-                            Dim ss As String
+                            Dim tableName As String
                             listOfModelTablesRefreshed = New Generic.List(Of String)
                             'Refresh ModelTables
                             For Each model As Microsoft.Office.Interop.Excel.ModelTable In xlwb.Model.ModelTables
                                 Try
                                     System.Threading.Thread.SpinWait(10)
-                                    ss = model.Name
-                                    RaiseEvent StrInfo("Refresh ModelTable; " & ss)
-                                    rgWBCol.Offset(counter, 0).Formula = ss
+                                    tableName = model.Name
+                                    RaiseEvent StrInfo("Refresh ModelTable; " & tableName)
+                                    rgWBCol.Offset(counter, 0).Formula = tableName
                                     rgWBCol.Offset(counter, 1).Formula = "1"
                                     rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                                     found = False
@@ -1482,13 +1482,13 @@ Public Class OpenExcel
                                         For i As Integer = 1 To sInfo.GetUpperBound(0)
                                             If StrComp(sInfo(i, 1), model.Name, CompareMethod.Text) = 0 Then
                                                 found = True
-                                                Dim s As String = sInfo(i, 2)
+                                                Dim refreshFlag As String = sInfo(i, 2)
                                                 ' Model tables are refreshed for flag "1" or "2".
                                                 ' Any other value is skipped and keeps its old date
                                                 ' from column C. A table with no row in the saved
                                                 ' list is refreshed and marked New.
-                                                If s = "1" OrElse s = "2" Then
-                                                    rgWBCol.Offset(counter, 1).Formula = s
+                                                If refreshFlag = "1" OrElse refreshFlag = "2" Then
+                                                    rgWBCol.Offset(counter, 1).Formula = refreshFlag
                                                     rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                                                     ' The name is added before Refresh is called, so a
                                                     ' table whose refresh throws is still in the list
@@ -1497,10 +1497,10 @@ Public Class OpenExcel
                                                     If Not listOfModelTablesRefreshed.Contains(model.Name) Then listOfModelTablesRefreshed.Add(model.Name)
                                                     model.Refresh()
                                                     System.Threading.Thread.SpinWait(10)
-                                                    RaiseEvent StrInfo("Refresh ModelTable; " & ss & " finished.")
+                                                    RaiseEvent StrInfo("Refresh ModelTable; " & tableName & " finished.")
                                                     rgWBCol.Offset(counter, 3).Formula = "OK"
                                                 Else
-                                                    RaiseEvent StrInfo("Refresh ModelTable; " & ss & " skipped.")
+                                                    RaiseEvent StrInfo("Refresh ModelTable; " & tableName & " skipped.")
                                                     rgWBCol.Offset(counter, 1).Formula = "0"
                                                     rgWBCol.Offset(counter, 2).Formula = sInfo(i, 3)
                                                     rgWBCol.Offset(counter, 3).Formula = "Skipped"
@@ -1513,7 +1513,7 @@ Public Class OpenExcel
                                         If Not listOfModelTablesRefreshed.Contains(model.Name) Then listOfModelTablesRefreshed.Add(model.Name)
                                         model.Refresh()
                                         System.Threading.Thread.SpinWait(10)
-                                        RaiseEvent StrInfo("Refresh ModelTable; " & ss & " finished.")
+                                        RaiseEvent StrInfo("Refresh ModelTable; " & tableName & " finished.")
                                         rgWBCol.Offset(counter, 3).Formula = "New" 'Creates a column of model tables
                                     End If
                                 Catch ex As Exception
@@ -1589,7 +1589,7 @@ Public Class OpenExcel
             End Try
             Dim doClose As Boolean = False
             For Each drWb In drXls
-                Dim ss As String = drWb("WSheet")
+                Dim sheetName As String = drWb("WSheet")
                 Dim found As Boolean = False
                 Try
                     Threading.Thread.SpinWait(10)
@@ -1597,7 +1597,7 @@ Public Class OpenExcel
                     For i As Integer = 1 To count
                         xlWs = xlwb.Worksheets(i)
                         Dim name As String = xlWs.Name
-                        If ss = name Then
+                        If sheetName = name Then
                             found = True
 
                             If drWb("RefreshAllPivot") Then
@@ -1703,7 +1703,7 @@ Public Class OpenExcel
                 ' other rows.
                 If found = False Then
                     isOK = False
-                    RaiseEvent StrInfo("Worksheet :" & ss & " Not Found")
+                    RaiseEvent StrInfo("Worksheet :" & sheetName & " Not Found")
                 End If
             Next
             Threading.Thread.SpinWait(10)
