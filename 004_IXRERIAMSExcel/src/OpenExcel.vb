@@ -557,11 +557,11 @@ Public Class OpenExcel
                 Finally
                     counter += 1
                 End Try
-                Dim ss As String
+                Dim tableName As String
                 For Each model As Microsoft.Office.Interop.Excel.ModelTable In myWorkBook.Model.ModelTables
                     Try
-                        ss = model.Name
-                        rgWBCol.Offset(counter, 0).Formula = ss
+                        tableName = model.Name
+                        rgWBCol.Offset(counter, 0).Formula = tableName
                         rgWBCol.Offset(counter, 1).Formula = "1"
                         rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                         found = False
@@ -574,7 +574,7 @@ Public Class OpenExcel
                                         rgWBCol.Offset(counter, 2).Formula = Now.ToString("yyyy-MM-dd HH:mm:ss")
                                         rgWBCol.Offset(counter, 3).Formula = "Found"
                                     Else
-                                        RaiseEvent StrInfo("Refresh ModelTable; " & ss & " skipped.")
+                                        RaiseEvent StrInfo("Refresh ModelTable; " & tableName & " skipped.")
                                         rgWBCol.Offset(counter, 1).Formula = "0"
                                         rgWBCol.Offset(counter, 2).Formula = sInfo(i, 3)
                                         rgWBCol.Offset(counter, 3).Formula = "Found"
@@ -644,15 +644,15 @@ Public Class OpenExcel
             For Each mySheet In myWorkBook.Worksheets
                 Try
                     If mySheet.Visible = Microsoft.Office.Interop.Excel.XlSheetVisibility.xlSheetVisible Then
-                        Dim ss As String = mySheet.Name
+                        Dim sheetName As String = mySheet.Name
                         ReDim Preserve sSheetNames(counter2)
                         'Take the model sheet out of the first place in the array (if that's where it came in) so it looks pretty when displayed
-                        If sSheetNames.Length > 1 AndAlso ss = myWorkBook.Model.Name Then
-                            Dim itmp As Object = sSheetNames(0)
-                            sSheetNames.SetValue(ss, 0)
-                            sSheetNames.SetValue(itmp, counter2)
+                        If sSheetNames.Length > 1 AndAlso sheetName = myWorkBook.Model.Name Then
+                            Dim firstSheetName As Object = sSheetNames(0)
+                            sSheetNames.SetValue(sheetName, 0)
+                            sSheetNames.SetValue(firstSheetName, counter2)
                         Else
-                            sSheetNames.SetValue(ss, counter2)
+                            sSheetNames.SetValue(sheetName, counter2)
                         End If
                         counter2 += 1
                     End If
@@ -722,9 +722,9 @@ Public Class OpenExcel
             For Each mySheet In myWorkBook.Worksheets
                 Try
                     If mySheet.Visible = -1 Then
-                        Dim ss As String = mySheet.Name
+                        Dim sheetName As String = mySheet.Name
                         ReDim Preserve sSheetNames(counter2)
-                        sSheetNames.SetValue(ss, counter2)
+                        sSheetNames.SetValue(sheetName, counter2)
                         counter2 += 1
                     End If
                 Catch ex As Exception
@@ -922,9 +922,9 @@ Public Class OpenExcel
             For Each mySheet In myWorkBook.Worksheets
                 Try
                     If mySheet.Visible = Microsoft.Office.Interop.Excel.XlSheetVisibility.xlSheetVisible Then
-                        Dim ss As String = mySheet.Name
+                        Dim sheetName As String = mySheet.Name
                         ReDim Preserve sSheetNames(counter2)
-                        sSheetNames.SetValue(ss, counter2)
+                        sSheetNames.SetValue(sheetName, counter2)
                         counter2 += 1
                     End If
                 Catch ex As Exception
