@@ -567,7 +567,7 @@ Public Class OpenExcel
                         found = False
                         If ModelExists Then
                             For i As Integer = 1 To sInfo.GetUpperBound(0)
-                                If StrComp(sInfo(i, 1), CType(model, Global.Microsoft.Office.Interop.Excel.ModelTable).Name, CompareMethod.Text) = 0 Then
+                                If StrComp(sInfo(i, 1), model.Name, CompareMethod.Text) = 0 Then
                                     found = True
                                     If sInfo(i, 2) = "1" OrElse sInfo(i, 2) = "2" Then
                                         rgWBCol.Offset(counter, 1).Formula = sInfo(i, 2)
