@@ -27,7 +27,7 @@ Public Class frmRefreshPlan
         If Not sheetNames Is Nothing Then
             ListBoxPage.Items.Clear()
             For Each item As String In sheetNames
-                ListBoxPage.Items.Add(item.ToString())
+                ListBoxPage.Items.Add(item)
             Next
         End If
     End Sub
@@ -44,7 +44,7 @@ Public Class frmRefreshPlan
         If Not Sheets Is Nothing Then
             ListBoxPage.Items.Clear()
             For Each item As String In Sheets
-                ListBoxPage.Items.Add(item.ToString())
+                ListBoxPage.Items.Add(item)
             Next
             refreshPlanFlat.AddRows(Sheets)
             ' An empty workbook gives an empty list, and Items(-1) would throw.
