@@ -34,11 +34,11 @@ Public Class frmRefreshPlan
 
 
     Private Sub BtnRefreshFlatPlan_Click(sender As Object, e As EventArgs) Handles BtnRefreshFlatPlan.Click
-        Dim StrName As String = Nothing
+        Dim workbookPath As String = Nothing
         Dim Sheets As System.Array = Nothing
 
-        StrName = "c:\Melvotix5\Edemo\ExcelConsolodate.xlsX"
-        GetListSheets(StrName, Sheets)
+        workbookPath = "c:\Melvotix5\Edemo\ExcelConsolodate.xlsX"
+        GetListSheets(workbookPath, Sheets)
 
         ' On failure Sheets stays Nothing, so the list and the flat plan are left unchanged.
         If Not Sheets Is Nothing Then
