@@ -408,11 +408,11 @@ Public Class OpenExcel
                             Case 11
                                 myXLWb.SaveAs(WorkBookPath)
                             Case 12
-                                myXLWb.SaveAs(WorkBookPath, -4143)
+                                myXLWb.SaveAs(WorkBookPath, Microsoft.Office.Interop.Excel.XlFileFormat.xlWorkbookNormal)
                             Case Is > 13
-                                myXLWb.SaveAs(WorkBookPath, 51)
+                                myXLWb.SaveAs(WorkBookPath, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                             Case Else
-                                myXLWb.SaveAs(WorkBookPath, -4143)
+                                myXLWb.SaveAs(WorkBookPath, Microsoft.Office.Interop.Excel.XlFileFormat.xlWorkbookNormal)
                         End Select
 
                     End If
