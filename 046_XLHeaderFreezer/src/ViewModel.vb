@@ -275,8 +275,7 @@ Public Class ViewModel
             XLfd.InitialDirectory = Registration.WorkPath
             XLfd.Filter = "Excel files (*.xls?)|*.xls?"
 
-            Dim res = XLfd.ShowDialog
-            If res = Forms.DialogResult.OK Then
+            If XLfd.ShowDialog = Forms.DialogResult.OK Then
                 BookSet.Add(New Workbook With {.vm = Me,
                                                .BookPath = XLfd.FileName})
                 ' This row is stored only when SaveData runs.
