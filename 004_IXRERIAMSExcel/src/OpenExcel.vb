@@ -985,7 +985,7 @@ Public Class OpenExcel
     ''' loop goes on.
     ''' </summary>
     Friend Function GetPivotTAbles(ByVal FileName As String, ByVal WSheet As String) As ArrayList
-        Dim aStrList As ArrayList = Nothing
+        Dim pivots As ArrayList = Nothing
         Dim currenCulture As CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
 
         Try
@@ -1021,11 +1021,11 @@ Public Class OpenExcel
                         If mySheet.Visible = Microsoft.Office.Interop.Excel.XlSheetVisibility.xlSheetVisible Then
                             If WSheet = mySheet.Name Then
                                 If mySheet.PivotTables.count > 0 Then
-                                    aStrList = New ArrayList
+                                    pivots = New ArrayList
                                     For Each pc In CType(mySheet, Microsoft.Office.Interop.Excel._Worksheet).PivotTables()
                                         ' TableRange2 includes page fields, and AddressLocal gives
                                         ' its address in Excel's local reference style.
-                                        aStrList.Add(New PivotData(True, pc.TableRange2.AddressLocal, pc.name, pc.PivotCache.CommandText))
+                                        pivots.Add(New PivotData(True, pc.TableRange2.AddressLocal, pc.name, pc.PivotCache.CommandText))
                                     Next
                                 End If
                             End If
@@ -1071,7 +1071,7 @@ Public Class OpenExcel
             GC.Collect()
             GC.WaitForPendingFinalizers()
         End Try
-        Return aStrList
+        Return pivots
     End Function
 
 
@@ -1159,12 +1159,12 @@ Public Class OpenExcel
     ''' Returns Nothing when no cache holds it.
     ''' </summary>
     Friend Function GetSlicer(ByVal sName As String, ByVal xlApp As Microsoft.Office.Interop.Excel.Application) As Microsoft.Office.Interop.Excel.Slicer
-        Dim xlList As Microsoft.Office.Interop.Excel.Slicer = Nothing
+        Dim xlSlicer As Microsoft.Office.Interop.Excel.Slicer = Nothing
         Try
             For Each sCache As Microsoft.Office.Interop.Excel.SlicerCache In xlApp.ActiveWorkbook.SlicerCaches
                 Try
-                    xlList = sCache.Slicers(sName)
-                    If Not IsNothing(xlList) Then
+                    xlSlicer = sCache.Slicers(sName)
+                    If Not IsNothing(xlSlicer) Then
                         Exit For
 
                     End If
@@ -1176,7 +1176,7 @@ Public Class OpenExcel
         Catch ex As Exception
             Logs.Msg.MsgLogBox.LogWrite(ex)
         End Try
-        Return xlList
+        Return xlSlicer
     End Function
 
     ''' <summary>
