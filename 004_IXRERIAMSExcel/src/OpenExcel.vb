@@ -1587,7 +1587,7 @@ Public Class OpenExcel
                 IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
                 isOK = False
             End Try
-            Dim doClose As Boolean = False
+            Dim isRecalculated As Boolean = False
             For Each drWb In drXls
                 Dim sheetName As String = drWb("WSheet")
                 Dim found As Boolean = False
@@ -1637,10 +1637,10 @@ Public Class OpenExcel
                 'Progress with the function Calculate Full
                 If drWb("RefreshFunction") Then
                     Threading.Thread.SpinWait(10)
-                    ' doClose makes the add-in reload and the full recalculation run once per
+                    ' isRecalculated makes the add-in reload and the full recalculation run once per
                     ' call, for the first row with RefreshFunction set, even when several rows ask
                     ' for it.
-                    If doClose = False Then
+                    If isRecalculated = False Then
                         Dim y As Integer = 0
                         Dim ai As Microsoft.Office.Interop.Excel.AddIn
                         ' AddIns is 1-based; y is incremented before use, so the indices run from
@@ -1674,7 +1674,7 @@ Public Class OpenExcel
                         RaiseEvent StrInfo("Calculating; " & xlwb.FullName)
                         ' The calculation mode is saved here and put back after the full
                         ' recalculation.
-                        Dim calccmd As Integer = xlwb.Application.Calculation
+                        Dim savedCalculation As Integer = xlwb.Application.Calculation
                         xlwb.Application.Calculation = Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationSemiautomatic
                         Try
                             ' A full rebuild runs only when the workbook was last calculated by a
@@ -1691,10 +1691,10 @@ Public Class OpenExcel
                         '...Do not change xlapp.calculation = xlManual
                         '   otherwise the messages "there are too many cell formats.........",shows up.
                         '   trying with semiautomatic.
-                        xlwb.Application.Calculation = calccmd
+                        xlwb.Application.Calculation = savedCalculation
 
                         xlwb.Save
-                        doClose = True
+                        isRecalculated = True
                         RaiseEvent StrInfo("Saved; " & xlwb.FullName)
                     End If
                 End If
