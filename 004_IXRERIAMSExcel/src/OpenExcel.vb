@@ -1648,10 +1648,10 @@ Public Class OpenExcel
                         Do While y < xlwb.Application.AddIns.Count
                             y += 1
                             ai = xlwb.Application.AddIns(y)
-                            System.Diagnostics.Debug.WriteLine("ai.progID(" & y.ToString & ")=" & ai.progID.ToString)
+                            System.Diagnostics.Debug.WriteLine("ai.progID(" & y.ToString & ")=" & ai.progID)
                             With ai
-                                If ai.progID.ToString.Equals("MivibexFunctionTik4.MivibexTikFunction") Then
-                                    RaiseEvent StrInfo("Activating; " & ai.progID.ToString)
+                                If ai.progID.Equals("MivibexFunctionTik4.MivibexTikFunction") Then
+                                    RaiseEvent StrInfo("Activating; " & ai.progID)
                                     ' An installed add-in is uninstalled and installed again so
                                     ' that it loads afresh. The loop stops at the first add-in
                                     ' with this progID.
@@ -1663,7 +1663,7 @@ Public Class OpenExcel
                                         ai.Installed = True
                                     End If
                                     System.Threading.Thread.SpinWait(10)
-                                    RaiseEvent StrInfo("Activated; " & ai.progID.ToString)
+                                    RaiseEvent StrInfo("Activated; " & ai.progID)
                                     Exit Do
                                 End If
                             End With
