@@ -466,7 +466,7 @@ Public Class OpenExcel
                 Throw ex
             End Try
             ' Opens the file in a new hidden instance, since CreateObj is True.
-            myWorkBook = Me.OpenBook(FileName, -4143, True)
+            myWorkBook = Me.OpenBook(FileName, Microsoft.Office.Interop.Excel.XlWindowState.xlNormal, True)
             MainSheet = myWorkBook.ActiveSheet
 
             Dim ModelExists As Boolean = False
@@ -2148,7 +2148,7 @@ Public Class OpenExcel
             myWorkBook = myExcel.Workbooks.Open(FileName)
             mySheet = myWorkBook.Sheets("Reports")
 
-            rowCount = mySheet.Range("b" & mySheet.Rows.Count).End(-4162).Row()
+            rowCount = mySheet.Range("b" & mySheet.Rows.Count).End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Row()
 
             rgStartList = mySheet.Range("B7:B" & rowCount)
             ' When the range holds only one cell, Value is a single value rather than an array,
