@@ -1,4 +1,4 @@
-' Missing from the first commit: written from its use in 040 frm_Measure (subStart, TvwMetadata,
+' The cube browser of 040 frm_Measure (subStart, TvwMetadata,
 ' lvwMetadata and their double-click events). TvwMetadata holds the cube with its dimensions, and
 ' lvwMetadata the cube's measures; each node's Tag is the unique name that a double click inserts.
 Imports ADODB

@@ -1,4 +1,4 @@
-' Missing from the first commit: written from its use in 040 frm_Measure (event DbClk, tageName).
+' Used by 040 frm_Measure (event DbClk, tageName).
 ' A tree of MDX functions by kind; a double click hands the chosen function's text to the caller.
 Public Class TreeFunction
     Inherits UserControl

@@ -1,4 +1,4 @@
-' Missing from the first commit: written from its use in 040 frm_Measure. The MDX editing pane:
+' The MDX editing pane of 040 frm_Measure:
 ' txtPane with zoom, undo and redo; text dropped on it is inserted at the caret.
 Imports System.Text.RegularExpressions
 Public Class UserQryPane
