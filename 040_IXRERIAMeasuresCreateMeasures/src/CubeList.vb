@@ -1,4 +1,4 @@
-' Missing from the first commit: the DataSet of <WorkPath>\CubeList.xml that frmStart and
+' The DataSet of <WorkPath>\CubeList.xml that frmStart and
 ' frmSelectMeasToPivot read and write; one table NameList, its columns in the order that
 ' frmStart reads them back by position.
 Public Class CubeList

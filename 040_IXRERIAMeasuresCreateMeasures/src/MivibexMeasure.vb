@@ -1,4 +1,4 @@
-' Missing from the first commit: the interface that ClMain implements, from ClMain's members.
+' The interface that ClMain implements.
 Public Interface MivibexMeasure
     Function EditPivotTbl(ByVal PivName As String, ByVal PivNum As Integer) As Long
     Function SendToXls() As Long

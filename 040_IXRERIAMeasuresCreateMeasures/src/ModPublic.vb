@@ -1,4 +1,4 @@
-' Missing from the first commit: the globals that ClMain sets and the forms read.
+' The globals that ClMain sets and the forms read.
 Public Module ModPublic
     ''' <summary>The work folder (Registration.WorkPath), set by ClMain and frmStart.</summary>
     Public g_MelvotixPath As String

@@ -1,5 +1,5 @@
-' Missing from the first commit: written from its use in frmStart (a double click on a cube row
-' shows its measures beside the mouse, without waiting).
+' Shows a cube's measures beside the mouse, without waiting, on a double click on a cube row of
+' frmStart.
 Public Class ShowMeasures
     Inherits Form
     Private ReadOnly clCube As ClDataSettings

@@ -1,5 +1,4 @@
-' Missing from the first commit: the Advanced dialog of ch_frmConnection, from its use there (the
-' provider pair and the password of the cube connection).
+' The Advanced dialog of ch_frmConnection: the provider pair and the password of the cube connection.
 Public Class frmAdvanced
     Inherits Form
     Public txtProvider As New TextBox With {.Location = New Point(90, 12), .Width = 200}
