@@ -1,4 +1,4 @@
-' Missing from the first commit: written from its use in 040 frm_Measure.ChkSyntax. It asks the
+' The syntax check of 040 frm_Measure.ChkSyntax. It asks the
 ' cube for the calculated measure: 0 when the expression returns data, 1 when it is accepted but
 ' returns none, and the provider's message when the cube rejects it.
 Public Class ClsCheckSyntax
