@@ -1,6 +1,6 @@
-' Written back: the typed tables and rows of DsSettings, and the DataSet members that used them, were
-' lost with the designer output. Each table lists its columns as the adapters' mappings and the callers
-' name them, in their order, and the key that its FindBy method reads.
+' The typed tables and rows of DsSettings, and the DataSet members that use them. Each table lists
+' its columns as the adapters' mappings and the callers name them, in their order, and the key that
+' its FindBy method reads.
 Partial Public Class DsSettings
 
     Public ReadOnly Property tblIDXAccX() As tblIDXAccXDataTable

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Written back from the callers in 005 (RunCube, clsRunCube) and 013 (frmSelect): the cube types of
+''' For 005 (RunCube, clsRunCube) and 013 (frmSelect): the cube types of
 ''' tblCrCCubeType, the blank placeholder, and the date and merge codes that frmSelect lists.
 ''' </summary>
 ''' <remarks>
