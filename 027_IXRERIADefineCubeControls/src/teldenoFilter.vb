@@ -1,6 +1,6 @@
 ''' <summary>
-''' Written back from its callers (teldenoAccounts, TeldenoActivities and 013 frmSelect): the filter strip
-''' of the account and activity pages. Panel2 holds the level, member and prefix that the filter pickers
+''' The filter strip of the account and activity pages (teldenoAccounts, TeldenoActivities; also used by
+''' 013 frmSelect). Panel2 holds the level, member and prefix that the filter pickers
 ''' fill and the pages bind; BtnFilter shows by its image whether a filter is set. The prefix box shows
 ''' only with ShowPrefix.
 ''' </summary>
@@ -16,7 +16,7 @@ Public Class teldenoFilter
 End Class
 
 ''' <summary>
-''' Written back: the ValueChanging handler that the pages' addEvent attaches to their grids' template
+''' The ValueChanging handler that the pages' addEvent attaches to their grids' template
 ''' cells. As in the suite's other grids, an edited text is trimmed; other values pass unchanged.
 ''' </summary>
 Friend Module GridCells
