@@ -5,18 +5,18 @@ Public Module Helper
     Public Sub killExcell()
         Try
 
-            Dim prs As Process() = Process.GetProcesses()
-            Dim xx As Object = (From p In prs Where p.ProcessName.ToLower.StartsWith("microsoft excel") OrElse
+            Dim processes As Process() = Process.GetProcesses()
+            Dim excelProcesses As Object = (From p In processes Where p.ProcessName.ToLower.StartsWith("microsoft excel") OrElse
                         p.ProcessName.ToLower.EndsWith("excel")).ToList
-            For i As UInteger = 0 To xx.Count - 1
+            For i As UInteger = 0 To excelProcesses.Count - 1
                 ' A failure on one process is only written to debug output, so the remaining
                 ' processes are still checked.
                 Try
-                    Dim prSession As Integer = xx(i).SessionId
+                    Dim prSession As Integer = excelProcesses(i).SessionId
 
                     ' Only processes running in the current user's own session are matched.
                     If prSession = Process.GetCurrentProcess().SessionId Then
-                        Shell("taskkill /f /pid " & xx(i).Id, AppWinStyle.Hide, True)
+                        Shell("taskkill /f /pid " & excelProcesses(i).Id, AppWinStyle.Hide, True)
                     End If
                 Catch ex As Exception
                     Debug.Write(ex.Message)

@@ -125,16 +125,16 @@ Partial Public Class RunCube
                 .Sort = "Filter_AccX ASC"
                 AccXSettings.Clear()
                 For levelX = 0 To .Count - 1
-                    Dim IomSoBal As Boolean
+                    Dim bIncludeBalance As Boolean
 
                     ' A null balance flag counts as no balance.
                     If IsDBNull(.Item(levelX).Item(6)) Then
-                        IomSoBal = False
+                        bIncludeBalance = False
                     Else
-                        IomSoBal = .Item(levelX).Item(6)
+                        bIncludeBalance = .Item(levelX).Item(6)
                     End If
                     'Load settings (1AccX 2Lvl 3Pref 4Part 5Val 6Bil)
-                    AccXSettings.Add(New StructAccount(.Item(levelX).Item(0), .Item(levelX).Item(1), .Item(levelX).Item(2), .Item(levelX).Item(3), .Item(levelX).Item(5), IomSoBal))
+                    AccXSettings.Add(New StructAccount(.Item(levelX).Item(0), .Item(levelX).Item(1), .Item(levelX).Item(2), .Item(levelX).Item(3), .Item(levelX).Item(5), bIncludeBalance))
                 Next
                 ' The first setting sets the starting AccX, so it never counts as a change.
                 AccX = AccXSettings.Item(0).getFilter_AccX
