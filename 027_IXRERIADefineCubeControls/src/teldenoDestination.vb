@@ -168,16 +168,16 @@ Partial Public Class teldenoDestination : Inherits UI.UserControls.UserControlGr
     ''' </summary>
     Private Sub TxtCube_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCube.TextChanged
 
-        Dim Asrt As String()
+        Dim invalidChars As String()
 
         Dim i As Integer
 
-        Asrt = {"'", "-", "/", "?", "<", ">", "*", "%", "$"}
+        invalidChars = {"'", "-", "/", "?", "<", ">", "*", "%", "$"}
         Try
 
 
-            For i = 0 To UBound(Asrt)
-                If InStr(TxtCube.Text, Asrt(i), CompareMethod.Text) > 0 Then
+            For i = 0 To UBound(invalidChars)
+                If InStr(TxtCube.Text, invalidChars(i), CompareMethod.Text) > 0 Then
                     MsgBox(LANG.Language.ModLang.TXT("Invalid Character")) : TxtCube.Text = ""
                 End If
             Next
