@@ -74,12 +74,12 @@ Friend Class ch_frmConnection
 
     Public Overrides Sub On_CmbCatalog()
         If Len(TxtMode1.Text) > 0 Then
-            clCube.ConnectionsType = 1
+            clCube.ConnectionsType = SourceTypeCube.Server
         Else
             If Len(Mode2.Text) > 0 Then
-                clCube.ConnectionsType = 2
+                clCube.ConnectionsType = SourceTypeCube.XML
             Else
-                clCube.ConnectionsType = 3
+                clCube.ConnectionsType = SourceTypeCube.Http
             End If
         End If
         clCube.OpenConnection()
@@ -272,14 +272,14 @@ Friend Class ch_frmConnection
                 ' source and ConnectionsType.
                 If Trim(TxtMode2.Text).Length > 0 Then
                     .ConnectionSource = TxtMode2.Text
-                    .ConnectionsType = 2
+                    .ConnectionsType = SourceTypeCube.XML
                 Else
                     If Trim(TxtMode3.Text).Length > 0 Then
                         .ConnectionSource = TxtMode3.Text
-                        .ConnectionsType = 3
+                        .ConnectionsType = SourceTypeCube.Http
                     Else
                         .ConnectionSource = TxtMode1.Text
-                        .ConnectionsType = 1
+                        .ConnectionsType = SourceTypeCube.Server
                     End If
 
                 End If

@@ -124,7 +124,7 @@ Public Class frmSelectMeasToPivot
                 .ConnectionCube = clCubeSet.ConnectionCube
                 ' The same connection type 2 makes PopulateTemplateMeasures look for the template
                 ' file next to the source file.
-                .ConnectionsType = 2
+                .ConnectionsType = SourceTypeCube.XML
                 .OpenConnection()
             End With
         Catch ex As OleDb.OleDbException
@@ -144,7 +144,7 @@ Public Class frmSelectMeasToPivot
         Dim strXmlPath As String
         Dim itm As System.Windows.Forms.ListViewItem
         Dim objFileInfo As New System.IO.FileInfo(clCubeSet.ConnectionSource)
-        If clCubeSet.ConnectionsType = 2 Then
+        If clCubeSet.ConnectionsType = SourceTypeCube.XML Then
             strXmlPath = clCubeSet.ConnectionSource
             ' The last four characters of the source path are dropped. For example,
             ' "C:\Data\Sales.cub" with cube "Budget" gives "C:\Data\Sales\Budget.xml".

@@ -277,7 +277,7 @@ Public Class frmStart
             .ConnectionCatalog = CubeList1.Tables(0).Rows(curRow)(2)
             .ConnectionCube = CubeList1.Tables(0).Rows(curRow)(3)
             ' A row saved without ConnectionType reads back as DBNull and gets type 2.
-            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = 2 Else _
+            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = SourceTypeCube.XML Else _
             .ConnectionsType = CubeList1.Tables(0).Rows(curRow)(4)
 
         End With
@@ -357,7 +357,7 @@ Public Class frmStart
             .ConnectionSource = CubeList1.Tables(0).Rows(curRow)(1)
             .ConnectionCatalog = CubeList1.Tables(0).Rows(curRow)(2)
             .ConnectionCube = CubeList1.Tables(0).Rows(curRow)(3)
-            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = 2 Else _
+            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = SourceTypeCube.XML Else _
             .ConnectionsType = CubeList1.Tables(0).Rows(curRow)(4)
             ' True when the cube connection opens. Only CmdTskMeasure acts on the result, and the
             ' other callers go on either way.
@@ -463,7 +463,7 @@ Public Class frmStart
             .ConnectionSource = CubeList1.Tables(0).Rows(curRow)(1)
             .ConnectionCatalog = CubeList1.Tables(0).Rows(curRow)(2)
             .ConnectionCube = CubeList1.Tables(0).Rows(curRow)(3)
-            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = 2 Else _
+            If IsDBNull(CubeList1.Tables(0).Rows(curRow)(4)) Then .ConnectionsType = SourceTypeCube.XML Else _
             .ConnectionsType = CubeList1.Tables(0).Rows(curRow)(4)
 
         End With
