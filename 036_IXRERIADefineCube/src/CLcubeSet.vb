@@ -365,8 +365,7 @@ Public Class ClCubeSet
   End Function
   Public Property GetCubeSettings() As DataTable
     Get
-      Dim tblCubeSetts As DataTable = DsSetts.tblCrCCreateCube
-      Return tblCubeSetts
+      Return DsSetts.tblCrCCreateCube
     End Get
     Set(ByVal Value As DataTable)
     End Set
