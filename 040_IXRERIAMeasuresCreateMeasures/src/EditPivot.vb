@@ -137,7 +137,7 @@ Public Class EditPivot
         ListView1.Clear()
 
         Dim I As Integer
-        Dim ADOXCatalog As Object = Nothing
+        Dim PivCache As Object = Nothing
         Dim Source As String
         Dim Meas() As String = Nothing
         Dim Del As Boolean
@@ -168,12 +168,12 @@ Public Class EditPivot
             End Try
             ' MaintainConnection keeps the cache connection open, so ADOConnection stays usable
             ' for the property reads below.
-            ADOXCatalog = XlsApp.ActiveWorkbook.PivotCaches().Item(Piv.CacheIndex)
-            ADOXCatalog.MaintainConnection = True
-            If ADOXCatalog.IsConnected Then
+            PivCache = XlsApp.ActiveWorkbook.PivotCaches().Item(Piv.CacheIndex)
+            PivCache.MaintainConnection = True
+            If PivCache.IsConnected Then
 
             Else
-                ADOXCatalog.MakeConnection()
+                PivCache.MakeConnection()
             End If
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
@@ -181,16 +181,16 @@ Public Class EditPivot
         ' The empty loop only reads Properties.count as a probe. If that read throws, the
         ' connection is made again before the properties are searched below.
         Try
-            For I = 0 To (ADOXCatalog.ADOConnection.Properties.count - 1)
+            For I = 0 To (PivCache.ADOConnection.Properties.count - 1)
             Next
         Catch ex As Exception
-            ADOXCatalog.MakeConnection()
+            PivCache.MakeConnection()
         End Try
         Try
-            For I = 0 To (ADOXCatalog.ADOConnection.Properties.count - 1)
+            For I = 0 To (PivCache.ADOConnection.Properties.count - 1)
                 ' If no property has this name, ConnectionSource keeps its earlier value.
-                If ADOXCatalog.ADOConnection.Properties(I).Name = "Data Source Name" Then
-                    clSet.ConnectionSource = ADOXCatalog.ADOConnection.Properties(I).Value
+                If PivCache.ADOConnection.Properties(I).Name = "Data Source Name" Then
+                    clSet.ConnectionSource = PivCache.ADOConnection.Properties(I).Value
                 End If
             Next
         Catch ex As COMException
@@ -200,8 +200,8 @@ Public Class EditPivot
         End Try
 
         Source = clSet.ConnectionSource
-        clSet.ConnectionCatalog = ADOXCatalog.ADOConnection.defaultdatabase
-        clSet.ConnectionCube = ADOXCatalog.CommandText
+        clSet.ConnectionCatalog = PivCache.ADOConnection.defaultdatabase
+        clSet.ConnectionCube = PivCache.CommandText
 
 
         '===========================================gjen masat ne xml =============================
@@ -287,7 +287,7 @@ Public Class EditPivot
         Next
 
         GetAllSettings = 0
-        ADOXCatalog = Nothing
+        PivCache = Nothing
     End Function
     ''' <summary>
     ''' Fills ListView1 with the cube's measures. Returns False after a message when the connection
