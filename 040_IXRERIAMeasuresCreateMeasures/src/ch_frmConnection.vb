@@ -6,7 +6,7 @@ Imports IXRERIA.CubSettings
 
 Friend Class ch_frmConnection
 #Region "Variables"
-    Private sMdbPath As String
+    Private sWorkPath As String
 
 #End Region
 
@@ -57,14 +57,14 @@ Friend Class ch_frmConnection
         If IO.File.Exists(Application.StartupPath & "\" & HelpProv.HelpNamespace) = True Then HelpProv.HelpNamespace = Application.StartupPath & "\" & HelpProv.HelpNamespace
 
         Opacity = 1
-        sMdbPath = Melvotix.Registration.WorkPath
+        sWorkPath = Melvotix.Registration.WorkPath
         Me.WindowState = FormWindowState.Normal
     End Sub
 
     Public Overrides Sub On_BtnBrowse()
         With OpenFileDialog1
             .RestoreDirectory = False
-            .InitialDirectory = sMdbPath
+            .InitialDirectory = sWorkPath
             .Filter = "Cube Files|*.cub"
             If .ShowDialog() = DialogResult.OK Then
                 TxtMode2.Text = .FileName
