@@ -216,7 +216,7 @@ Public Class EditPivot
         '===========================================gjen masat e krijuara =============================
         If clSet.ConnectionCatalog = clSet.ConnectionCube Then
             clSet.ConnectionsType = SourceTypeCube.XML
-            XmlPath = ModPublic.g_MelvotixPath & "\" & fileInfo.Name.ToString.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
+            XmlPath = ModPublic.g_MelvotixPath & "\" & fileInfo.Name.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
             clSet.ConnectionsType = SourceTypeCube.Server
             XmlPath = ModPublic.g_MelvotixPath & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
@@ -360,7 +360,7 @@ Public Class EditPivot
         Dim XmlPath As String
 
         If clSet.ConnectionsType = SourceTypeCube.XML Then
-            XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & fileInfo.Name.ToString.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
+            XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & fileInfo.Name.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
             XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
         End If
@@ -436,9 +436,9 @@ Public Class EditPivot
         If listViewInfo Is Nothing OrElse listViewInfo.IndexOf("|"c) < 0 Then Exit Sub
         Dim arrSplit() As String = listViewInfo.Split(New Char() {"|"c})
         Dim lvi As New ListViewItem
-        lvi.SubItems.Add(arrSplit(0).ToString)
-        lvi.Text = arrSplit(0).ToString
-        lvi.Tag = arrSplit(1).ToString
+        lvi.SubItems.Add(arrSplit(0))
+        lvi.Text = arrSplit(0)
+        lvi.Tag = arrSplit(1)
         lvi.ImageIndex = 1
         ListMeasure.Items.Add(lvi)
     End Sub

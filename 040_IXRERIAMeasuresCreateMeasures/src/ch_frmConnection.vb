@@ -88,16 +88,16 @@ Friend Class ch_frmConnection
             Try
                 ' The connection is reopened below with Initial Catalog in the string, so the
                 ' cube schema is read from the chosen catalog.
-                clCube.adoCn.DefaultDatabase = CmbCatalog.Text.ToString
+                clCube.adoCn.DefaultDatabase = CmbCatalog.Text
                 CmbCube.Items.Clear()
                 clCube.adoCn.Close()
                 Select Case clCube.ConnectionsType
                     Case 1
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode1.Text & ";Initial Catalog=" & CmbCatalog.Text.ToString & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode1.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
                     Case 2
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode2.Text & ";Initial Catalog=" & CmbCatalog.Text.ToString & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode2.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
                     Case 3
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode3.Text & ";Initial Catalog=" & CmbCatalog.Text.ToString & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode3.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
                 End Select
 
 

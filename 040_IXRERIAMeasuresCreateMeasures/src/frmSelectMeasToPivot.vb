@@ -214,9 +214,9 @@ Public Class frmSelectMeasToPivot
         Dim sa As String() = myString.Split("|")
         If sa.Length < 2 Then Exit Sub
         Dim itm As New ListViewItem
-        itm.SubItems.Add(sa(0).ToString)
-        itm.Text = sa(0).ToString
-        itm.Tag = sa(1).ToString
+        itm.SubItems.Add(sa(0))
+        itm.Text = sa(0)
+        itm.Tag = sa(1)
         itm.ImageIndex = 1
         Me.ListMeasure.Items.Add(itm)
     End Sub
@@ -310,9 +310,9 @@ Public Class frmSelectMeasToPivot
         Dim myString As String = e.Data.GetData(DataFormats.Text)
         Dim sa As String() = myString.Split("|")
         Dim itm As New ListViewItem
-        itm.SubItems.Add(sa(0).ToString)
-        itm.Text = sa(0).ToString
-        itm.Tag = sa(1).ToString
+        itm.SubItems.Add(sa(0))
+        itm.Text = sa(0)
+        itm.Tag = sa(1)
         itm.ImageIndex = 1
         Me.ListView1.Items.Add(itm)
     End Sub
@@ -330,9 +330,9 @@ Public Class frmSelectMeasToPivot
         Dim sa As String() = myString.Split("|")
         If sa.Length < 2 Then Exit Sub
         Dim itm As New ListViewItem
-        itm.SubItems.Add(sa(0).ToString)
-        itm.Text = sa(0).ToString
-        itm.Tag = sa(1).ToString
+        itm.SubItems.Add(sa(0))
+        itm.Text = sa(0)
+        itm.Tag = sa(1)
         itm.ImageIndex = 1
         Me.ListView1.Items.Add(itm)
     End Sub

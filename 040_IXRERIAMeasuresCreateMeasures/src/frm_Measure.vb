@@ -147,7 +147,7 @@ Public Class frm_Measure
             If g_MelvotixPath Is Nothing Then
                 sXml = ClCubeDef.ConnectionSource.Substring(0, ClCubeDef.ConnectionSource.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             Else
-                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.ToString.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
+                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             End If
         Else
             ' Non-XML sources need g_MelvotixPath set. The folder is created here so the later
@@ -303,7 +303,7 @@ Public Class frm_Measure
             If g_MelvotixPath Is Nothing Then
                 sXml = ClCubeDef.ConnectionSource.Substring(0, ClCubeDef.ConnectionSource.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             Else
-                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.ToString.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
+                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             End If
         Else
             ' Non-XML sources write under a folder named after ConnectionSource, not the
@@ -338,7 +338,7 @@ Public Class frm_Measure
             If g_MelvotixPath Is Nothing Then
                 sXml = ClCubeDef.ConnectionSource.Substring(0, ClCubeDef.ConnectionSource.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             Else
-                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.ToString.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
+                sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             End If
         Else
             sXml = g_MelvotixPath.ToString() & "\OlapMeasures\" & ClCubeDef.ConnectionCube & ".xml"
@@ -461,10 +461,10 @@ Public Class frm_Measure
                 Me.TxtName.Text = Nod.Text
                 Dim st() As String
                 st = Nod.Tag.Split("|")
-                Me.TxtDescript.Text = st(0).ToString
-                Me.UserQryPane1.txtPane.Text = Me.UserQryPane1.txtPane.Text.Insert(Me.UserQryPane1.txtPane.SelectionStart, st(1).ToString)
+                Me.TxtDescript.Text = st(0)
+                Me.UserQryPane1.txtPane.Text = Me.UserQryPane1.txtPane.Text.Insert(Me.UserQryPane1.txtPane.SelectionStart, st(1))
                 If UBound(st) > 1 Then
-                    Me.UserQryPane1_ChangeFormat(st(2).ToString)
+                    Me.UserQryPane1_ChangeFormat(st(2))
                 End If
             Else
             End If
