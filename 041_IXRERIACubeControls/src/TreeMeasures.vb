@@ -233,8 +233,8 @@ Partial Public Class TreeMeasures
                         strArray = chkNode.Tag.Split("|")
                         ' Description is written before Format because AddNode reads attributes by
                         ' position: 0 Caption, 1 Description, 2 Format.
-                        .WriteAttributeString("Description", strArray(0).ToString)
-                        If UBound(strArray) > 1 Then .WriteAttributeString("Format", strArray(2).ToString)
+                        .WriteAttributeString("Description", strArray(0))
+                        If UBound(strArray) > 1 Then .WriteAttributeString("Format", strArray(2))
                         ' The query is stored as an XML comment, which AddNode reads back as the
                         ' element's first child. XmlTextWriter rejects comment text containing
                         ' "--" or ending in "-", and the handlers then leave the file on disk
