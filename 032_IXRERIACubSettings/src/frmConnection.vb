@@ -85,7 +85,7 @@ Public Class frmConnection
     Private Sub Mode_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Mode3.CheckedChanged, Mode2.CheckedChanged, Mode1.CheckedChanged
         Dim Rdb As RadioButton = sender
         ' Matches on control Name, so renaming a radio silently drops its branch.
-        Dim radioName As String = Rdb.Name.ToString
+        Dim radioName As String = Rdb.Name
         Select Case radioName
             Case "Mode1"
                 TxtMode1.Enabled = True
