@@ -389,7 +389,7 @@ Partial Public Class RunCube
                     Dim fi As New IO.FileInfo(LocalPath)
                     ' dname is the file name without its extension. For example, C:\c\Sales.cub
                     ' gives C:\c\Sales\Sales-tab.csv.
-                    Dim dname As String = fi.Name.Remove(fi.Name.ToString.Length - fi.Extension.ToString.Length)
+                    Dim dname As String = fi.Name.Remove(fi.Name.Length - fi.Extension.Length)
                     ' Each "--" becomes a line break plus a space, which activates the commented
                     ' columns in the CSV export.
                     Dim gSelect As String = strSelect.Replace("--", vbCrLf & " ")
