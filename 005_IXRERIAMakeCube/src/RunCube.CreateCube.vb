@@ -457,8 +457,7 @@ Partial Public Class RunCube
                         Throw tex
                     Catch ex As Exception
                         MsgLogBox.LogWrite(ex)
-                        Dim strSelectNew As String = Registration.SqlConstr(Registration.TimeOut.Fast)
-                        Using SqlConn As New SqlConnection(strSelectNew)
+                        Using SqlConn As New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Fast))
                             SqlConn.Open()
 
                             ' strSelect still contains " SELECT " after the line breaks were
