@@ -463,8 +463,8 @@ Partial Public Class RunCube
                             ' strSelect still contains " SELECT " after the line breaks were
                             ' added, so the check query becomes "SELECT TOP 1 ...". Any nested
                             ' SELECT also gets TOP 1.
-                            Dim stThree As String = strSelect.Replace(" SELECT ", " SELECT TOP 1 ")
-                            Dim sqlCheckQuery As New SqlCommand(stThree & " " & strFROM & strWhere, SqlConn)
+                            Dim strSelectTop1 As String = strSelect.Replace(" SELECT ", " SELECT TOP 1 ")
+                            Dim sqlCheckQuery As New SqlCommand(strSelectTop1 & " " & strFROM & strWhere, SqlConn)
 
 
                             ' Val returns 0 for non-numeric text, and a CommandTimeout of 0 means
