@@ -174,15 +174,15 @@ Public Class ClCubeSet
           End With
           With .tblCrcTypeMeasures
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"SUM", "COUNT", "MAX", "MIN"}
+              Dim arrNames() As String = {"SUM", "COUNT", "MAX", "MIN"}
               ' Column 0 takes the array position as id, and columns 1 and 2 the same text: SUM 0,
               ' COUNT 1, MAX 2, MIN 3.
-              For k As Integer = 0 To UBound(arr_mes)
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -197,13 +197,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCStrongName
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Strong Activity", "Strong Account"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Strong Activity", "Strong Account"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -218,13 +218,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCOrderBy
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Original"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Original"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -239,13 +239,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCMergeType
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Name", "Number", "Name Number", "Number Name"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Name", "Number", "Name Number", "Number Name"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -260,13 +260,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCIncomplete
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Break For new ", "Find and don't stop", "Don't find"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Break For new ", "Find and don't stop", "Don't find"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -281,13 +281,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCCubeType
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Pivot", "Function", "Reports", "Tabular"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Pivot", "Function", "Reports", "Tabular"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -302,13 +302,13 @@ Public Class ClCubeSet
           End With
           With .tblCrCConvertion
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Nominal", "Inflation Correct", "Local To Foreign M", "Local To Foreign D", "Foreign To Local"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Nominal", "Inflation Correct", "Local To Foreign M", "Local To Foreign D", "Foreign To Local"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
-                dr(2) = arr_mes(k)
+                dr(1) = arrNames(k)
+                dr(2) = arrNames(k)
                 .Rows.Add(dr.ItemArray)
               Next
 
@@ -323,12 +323,12 @@ Public Class ClCubeSet
           End With
           With .tblCrCSourceType
             If .DefaultView.Count = 0 Then
-              Dim arr_mes() As String = {"Local Cube", "TAB-File"}
-              For k As Integer = 0 To UBound(arr_mes)
+              Dim arrNames() As String = {"Local Cube", "TAB-File"}
+              For k As Integer = 0 To UBound(arrNames)
                 Dim dr As DataRow
                 dr = .NewRow
                 dr(0) = k
-                dr(1) = arr_mes(k)
+                dr(1) = arrNames(k)
                 dr(2) = dr(1)
                 .Rows.Add(dr)
               Next
