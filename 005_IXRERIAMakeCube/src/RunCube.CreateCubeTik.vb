@@ -469,7 +469,7 @@ Partial Public Class RunCube
             If CreateTabFile Then
                 ' Hyphens become underscores and "]" is doubled for bracket quoting; the OBJECT_ID
                 ' literal also doubles single quotes. e.g. "Q1-Report" becomes table Q1_Report.
-                Dim tbl As String = FileNm.ToString.Replace("-", "_").Replace("]", "]]")
+                Dim tbl As String = FileNm.Replace("-", "_").Replace("]", "]]")
 
                 RaiseEvent CubeReport(TXT("Writing Tabular Data to file..."))
                 SQLtoFile(strSelect & strFROM & strWhere, Path.Combine(pathcub, FileNm, FileNm & ".csv"), True)
