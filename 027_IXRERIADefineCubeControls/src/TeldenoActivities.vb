@@ -20,9 +20,7 @@ Partial Public Class TeldenoActivities
 
     Public Property ShowActBy() As Integer
         Get
-            Dim ifunc As Integer
-
-            Return ifunc
+            Return 0
 
         End Get
         Set(ByVal Value As Integer)
