@@ -93,11 +93,11 @@ Friend Class ch_frmConnection
                 clCube.adoCn.Close()
                 Select Case clCube.ConnectionsType
                     Case 1
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode1.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode1.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", ADODB.ConnectOptionEnum.adConnectUnspecified)
                     Case 2
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode2.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode2.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", ADODB.ConnectOptionEnum.adConnectUnspecified)
                     Case 3
-                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode3.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", -1)
+                        clCube.adoCn.Open("Provider=MSOLAP;Data Source=" & TxtMode3.Text & ";Initial Catalog=" & CmbCatalog.Text & ";Client Cache Size=25;Auto Synch Period=10000", "", "", ADODB.ConnectOptionEnum.adConnectUnspecified)
                 End Select
 
 
