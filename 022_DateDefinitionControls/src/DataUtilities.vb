@@ -25,7 +25,7 @@ Public Class DataUtilities
         Dim sqlStrD As String = "drop table tblDates"
         Dim sqlStrC As String = "create table {0} ({1})"
         Dim SQLParams As New List(Of String)
-        Dim sqlInsert As String
+        Dim sqlCreateTable As String
 
         Dim bcp As SqlClient.SqlBulkCopy = Nothing
 
@@ -76,8 +76,8 @@ Public Class DataUtilities
                 Next
                 ' Example: one DateTime column named Date gives "create table tblDates ([Date]
                 ' DateTime)".
-                sqlInsert = String.Format(sqlStrC, SQLTable, String.Join(",", SQLParams))
-                sqlcmd.CommandText = sqlInsert
+                sqlCreateTable = String.Format(sqlStrC, SQLTable, String.Join(",", SQLParams))
+                sqlcmd.CommandText = sqlCreateTable
                 sqlcmd.ExecuteNonQuery()
 
                 bcp.DestinationTableName = SQLTable
@@ -158,7 +158,7 @@ Public Class DataUtilities
         Dim lstDatesNames As New List(Of String)
         Dim dctLine As New Dictionary(Of String, DateResultInfo)
 
-        Dim strSQKEy As Object
+        Dim lineKey As Object
 
         Dim strDateExceptions = "select * From tblDateExceptions"
 
@@ -238,12 +238,12 @@ from @tExpn de inner Join dbo.tblCrCDateType dt
                     While dr.Read()
                         isTherException = True
                         If Not lstDatesNames.Contains(dr("DateName")) Then lstDatesNames.Add(dr("DateName"))
-                        strSQKEy = dr("Group") & strKeySeparator & dr("Firma") & strKeySeparator & dr("AccCode")
+                        lineKey = dr("Group") & strKeySeparator & dr("Firma") & strKeySeparator & dr("AccCode")
 
-                        If Not dctLine.Keys.Contains(strSQKEy) Then
-                            dctLine.Add(strSQKEy, New DateResultInfo())
+                        If Not dctLine.Keys.Contains(lineKey) Then
+                            dctLine.Add(lineKey, New DateResultInfo())
                         End If
-                        Dim dateInfo As DateResultInfo = dctLine(strSQKEy)
+                        Dim dateInfo As DateResultInfo = dctLine(lineKey)
                         With dateInfo
                             .Firma = dr("Firma")
                             .Group = dr("Group")
@@ -261,7 +261,7 @@ from @tExpn de inner Join dbo.tblCrCDateType dt
                                 .Date1 = dr("DateValue")
                             End If
                         End With
-                        dctLine(strSQKEy) = dateInfo
+                        dctLine(lineKey) = dateInfo
                     End While
                     ' The trailing headers follow the field order of each line: code, name, then
                     ' source.

@@ -205,9 +205,9 @@ Class frmDateDefinitionWpf
             myProcess.RedirectStandardOutput = True
             myProcess.CreateNoWindow = True
             myProcess.RedirectStandardError = True
-            Dim ss = String.Concat(myProcess.FileName, Chr(32), myProcess.Arguments)
+            Dim commandLine = String.Concat(myProcess.FileName, Chr(32), myProcess.Arguments)
             Dim batPath = String.Concat(IXRERIA.Melvotix.Registration.WorkPath, "\SetLinkedServersExcel.bat")
-            IO.File.WriteAllText(batPath, ss.Replace("%", "%%"))
+            IO.File.WriteAllText(batPath, commandLine.Replace("%", "%%"))
             Interaction.Shell(batPath, vbNormalFocus, False)
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
