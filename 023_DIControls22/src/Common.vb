@@ -42,12 +42,12 @@ Public Module Common
   ''' </summary>
   Public Sub UpdateSource(element As DependencyObject)
     If Not IsNothing(element) Then
-      Dim lveBulder As LocalValueEnumerator = element.GetLocalValueEnumerator()
-      While lveBulder.MoveNext()
-        Dim beBuilder As System.Windows.Data.BindingExpressionBase = System.Windows.Data.BindingOperations.GetBindingExpressionBase(element, lveBulder.Current.Property)
+      Dim localValues As LocalValueEnumerator = element.GetLocalValueEnumerator()
+      While localValues.MoveNext()
+        Dim expression As System.Windows.Data.BindingExpressionBase = System.Windows.Data.BindingOperations.GetBindingExpressionBase(element, localValues.Current.Property)
         ' Properties that are not bound return Nothing and are skipped.
-        If Not IsNothing(beBuilder) Then
-          beBuilder.UpdateSource()
+        If Not IsNothing(expression) Then
+          expression.UpdateSource()
         End If
       End While
     End If
