@@ -33,8 +33,7 @@ Public Module Common
     ' Any application name already in the SQL string is always replaced.
     sqlClientConnStrBldr.ApplicationName = "EntityFramework"
     Const templateMetadata As String = "metadata=res://*/{0}.csdl|res://*/{0}.ssdl|res://*/{0}.msl;provider=System.Data.SqlClient;provider connection string='{1}'"
-    Dim ret = String.Format(templateMetadata, modelFileName, sqlClientConnStrBldr.ConnectionString)
-    Return ret
+    Return String.Format(templateMetadata, modelFileName, sqlClientConnStrBldr.ConnectionString)
   End Function '(ToEntityConnectionString)
   ''' <summary>
   ''' Pushes pending values only for bindings set locally on this element, not on its children;
