@@ -83,13 +83,13 @@ Public Module TextFunctions
                         Result = inLine
                     End If
                 Else
-                    Dim dhmout As Integer = 0
+                    Dim delimiterCount As Integer = 0
                     Do 'haal de locatie nr TP.Location op
                         ' Walks to the TP.Location-th delimiter. If the line has fewer delimiters,
                         ' pLoc ends at -1 and the field is "".
                         pLoc = inLine.IndexOf(Del, pLoc + 1)
-                        dhmout += 1
-                        If TP.Location = dhmout Then Exit Do
+                        delimiterCount += 1
+                        If TP.Location = delimiterCount Then Exit Do
                     Loop Until pLoc < 0
                     If pLoc = -1 Then
                         Result = ""
@@ -788,7 +788,7 @@ functest:
         Try
             New2Line = New StringBuilder(Trim(newLine))
             Dim Mark As Boolean = False
-            Dim Trick As String = "&"
+            Dim runStopChar As String = "&"
             Dim TrimmedLine As String
             For teller As Integer = 0 To New2Line.Length - 1
                 ' Mark is False, so this console tracing does not run.
@@ -810,7 +810,7 @@ functest:
                                      UnicodeCategory.SpaceSeparator, UnicodeCategory.SpacingCombiningMark
                                     StillHeb = True
                             End Select
-                            If Trick = CStr(New2Line.Chars(teller)) Then StillHeb = False
+                            If runStopChar = CStr(New2Line.Chars(teller)) Then StillHeb = False
                             If Mark Then
                             End If
                         Loop While teller + 1 <= New2Line.Length - 1 And StillHeb
