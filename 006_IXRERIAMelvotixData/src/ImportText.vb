@@ -1702,8 +1702,8 @@ ReadNextDone:
                                 Dim Password As String = ""
                                 If objUNC.GetUniversalName(TempPath, UNCpath, UserName, Password) Then
                                     Try
-                                        Dim Wr As New StreamReader(UNCpath & "tblDataAttributes" & ".txt")
-                                        Wr.Close()
+                                        Dim probeReader As New StreamReader(UNCpath & "tblDataAttributes" & ".txt")
+                                        probeReader.Close()
                                         TempPath = UNCpath
                                     Catch ex As IO.IOException
                                         Beep()
@@ -3167,8 +3167,8 @@ ReadNextDone:
                                 Dim Password As String = ""
                                 If objUNC.GetUniversalName(TempPath, UNCpath, UserName, Password) Then
                                     Try
-                                        Dim Wr As New StreamReader(UNCpath & "tblDataAttributes" & ".txt")
-                                        Wr.Close()
+                                        Dim probeReader As New StreamReader(UNCpath & "tblDataAttributes" & ".txt")
+                                        probeReader.Close()
                                         TempPath = UNCpath
                                     Catch ex As IO.IOException
                                         Beep()
@@ -3601,15 +3601,15 @@ ReadNextDone:
         End Try
 
         Dim row As dstblDIFile.tblDIFileRow
-        Dim row1SR() As dstblDIFile.tblDIFileRow
+        Dim pathRows() As dstblDIFile.tblDIFileRow
 
         Try
 
 
             ' Quotes are doubled for the DataTable.Select expression, so a path containing
             ' "It's" matches as 'It''s'.
-            row1SR = dt.Select("Path = '" & Replace(Path, "'", "''") & "'", "FileDate ASC")
-            For Each row In row1SR
+            pathRows = dt.Select("Path = '" & Replace(Path, "'", "''") & "'", "FileDate ASC")
+            For Each row In pathRows
                 ' Newer is raised when the registered row carries a later date than this file,
                 ' and Older when it carries an earlier one. Rows come in date order, so events
                 ' fire from oldest to newest registration.
