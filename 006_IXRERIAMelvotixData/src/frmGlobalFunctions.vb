@@ -141,7 +141,7 @@ Public Class frmGlobalFunctions
         Dim strsql As String
         Dim mycmd As New SqlClient.SqlCommand
         Dim mycmdBuild As New SqlClient.SqlCommandBuilder
-        Dim mydatarea As SqlClient.SqlDataReader
+        Dim reader As SqlClient.SqlDataReader
 
 
 
@@ -170,25 +170,25 @@ Public Class frmGlobalFunctions
             CmbFunc13.Items.Clear()
             strsql = "SELECT DISTINCT FunctionUserName FROM tblDI_Functions"
             mycmd = New SqlClient.SqlCommand(strsql, SqlConnection1)
-            mydatarea = mycmd.ExecuteReader(CommandBehavior.CloseConnection)
-            Do While mydatarea.Read
+            reader = mycmd.ExecuteReader(CommandBehavior.CloseConnection)
+            Do While reader.Read
 
-                CmbFunc1.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc2.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc3.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc4.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc5.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc6.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc7.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc8.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc9.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc10.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc11.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc12.Items.Add(mydatarea("FunctionUserName"))
-                CmbFunc13.Items.Add(mydatarea("FunctionUserName"))
+                CmbFunc1.Items.Add(reader("FunctionUserName"))
+                CmbFunc2.Items.Add(reader("FunctionUserName"))
+                CmbFunc3.Items.Add(reader("FunctionUserName"))
+                CmbFunc4.Items.Add(reader("FunctionUserName"))
+                CmbFunc5.Items.Add(reader("FunctionUserName"))
+                CmbFunc6.Items.Add(reader("FunctionUserName"))
+                CmbFunc7.Items.Add(reader("FunctionUserName"))
+                CmbFunc8.Items.Add(reader("FunctionUserName"))
+                CmbFunc9.Items.Add(reader("FunctionUserName"))
+                CmbFunc10.Items.Add(reader("FunctionUserName"))
+                CmbFunc11.Items.Add(reader("FunctionUserName"))
+                CmbFunc12.Items.Add(reader("FunctionUserName"))
+                CmbFunc13.Items.Add(reader("FunctionUserName"))
 
             Loop
-            mydatarea.Close()
+            reader.Close()
             ' This must run after the lists are filled, because it selects by item text.
             UpdatePosition(CmbFunc1)
             UpdatePosition(CmbFunc2)
@@ -211,7 +211,7 @@ Public Class frmGlobalFunctions
             ' This closes a connection that an exception left open. Only SqlException is caught
             ' here.
             If SqlConnection1.State <> ConnectionState.Closed Then SqlConnection1.Close()
-            mydatarea = Nothing
+            reader = Nothing
 
 
             myDA = Nothing

@@ -493,9 +493,9 @@ Public Class frmImportIDXTik
     Private Sub LoadFastIDXSettings()
         If Me.m_TempSpeedSettings Then
             Try
-                Dim fio As New ExportIDX
+                Dim exporter As New ExportIDX
                 Try
-                    Me.DsLocalSettings1 = fio.XmlData(Registration.SQLDBName)
+                    Me.DsLocalSettings1 = exporter.XmlData(Registration.SQLDBName)
                     If Not DsLocalSettings1 Is Nothing Then
                         Me.TextBoxPath.DataBindings.Add(New Binding("Text", DsLocalSettings1.tblImExportIDX, "FilePath"))
                         Me.CheckBoxIncludeAccs.DataBindings.Add(New Binding("Checked", DsLocalSettings1.tblImExportIDX, "ExportAccs"))
@@ -528,7 +528,7 @@ Public Class frmImportIDXTik
                 Catch ex As Exception
                     IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
                 Finally
-                    fio = Nothing
+                    exporter = Nothing
                 End Try
             Catch ex As Exception
                 IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
