@@ -90,13 +90,13 @@ Public Class TeldenoOledb
                     Cn = CType(Cn, OleDb.OleDbConnection)
 
                     Dim dr As OleDb.OleDbDataReader
-                    Dim cmab As OleDb.OleDbCommand
+                    Dim cmd As OleDb.OleDbCommand
                     Dim tblLst As String
 
                     ' TAB lists the objects of the connected user.
                     tblLst = "SELECT TNAME FROM TAB"
-                    cmab = New OleDb.OleDbCommand(tblLst, Cn)
-                    dr = cmab.ExecuteReader
+                    cmd = New OleDb.OleDbCommand(tblLst, Cn)
+                    dr = cmd.ExecuteReader
                     CmbTbl.Visible = True
                     BtnTable.Visible = True
                     CmbTbl.Items.Clear()
@@ -109,11 +109,11 @@ Public Class TeldenoOledb
                     dr = Nothing
                 Case ("SQLOLEDB.1").ToLower, ("SQLNCLI11.1").ToLower    'sql
                     Dim dr As OleDb.OleDbDataReader
-                    Dim cmab As OleDb.OleDbCommand
+                    Dim cmd As OleDb.OleDbCommand
 
 
-                    cmab = New OleDb.OleDbCommand("EXEC sp_tables", Cn)
-                    dr = cmab.ExecuteReader
+                    cmd = New OleDb.OleDbCommand("EXEC sp_tables", Cn)
+                    dr = cmd.ExecuteReader
                     CmbTbl.Items.Clear()
                     Do While dr.Read
                         ' sp_tables returns the name in column 2 and the type in column 3; only
@@ -184,25 +184,25 @@ Public Class TeldenoOledb
         End Try
     End Sub
     Private Sub BtnSource_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnSource.Click
-        Dim ab As IXRERIA.Data.DataLink
-        Dim ff As String
+        Dim dataLink As IXRERIA.Data.DataLink
+        Dim connectionString As String
         Try
-            ab = New IXRERIA.Data.DataLink
+            dataLink = New IXRERIA.Data.DataLink
 
 
             ' An empty box or the "File" placeholder opens the link dialog with no starting
             ' string.
             If Len(TxtConnection.Text) = 0 Or TxtConnection.Text = "File" Then
-                ff = ab.ConnectionStringSettings("")
+                connectionString = dataLink.ConnectionStringSettings("")
             Else
-                ff = TxtConnection.Text
-                ff = ab.ConnectionStringSettings(ff)
+                connectionString = TxtConnection.Text
+                connectionString = dataLink.ConnectionStringSettings(connectionString)
             End If
 
             ' An empty result leaves the current connection and fields untouched.
-            If Len(ff) = 0 Then Return
+            If Len(connectionString) = 0 Then Return
 
-            ConnectSource(ff)
+            ConnectSource(connectionString)
 
             If Cn IsNot Nothing Then
                 Cn.Open()
@@ -210,7 +210,7 @@ Public Class TeldenoOledb
                 ' Cn is open here, and an open connection rejects a new ConnectionString, so the
                 ' TextChanged handler cannot alter Cn while these fields are rewritten.
                 ClearControls()
-                TxtConnection.Text = ff
+                TxtConnection.Text = connectionString
                 If Cn.DataSource IsNot Nothing Then TxrServer.Text = Cn.DataSource
                 If Cn.Database IsNot Nothing Then TxtDatabase.Text = Cn.Database
 
@@ -234,7 +234,7 @@ Public Class TeldenoOledb
                     Cn.Close()
                 End If
             End If
-            ab = Nothing
+            dataLink = Nothing
         End Try
 
     End Sub
