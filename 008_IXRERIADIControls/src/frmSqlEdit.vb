@@ -119,21 +119,21 @@ Public Class frmSqlEdit
                 ObjCmd = New OleDbCommand(Me.RichTextBox1.Text, ObjConn)
                 ObjConn.Open()
                 ObjRs = ObjCmd.ExecuteReader
-                Dim ss As System.Data.DataTable
+                Dim resultTable As System.Data.DataTable
 
                 Dim rowarra
                 Dim dr As System.Data.DataRow
                 Dim i, J, k As Integer
                 catDS = New System.Data.DataSet("Clients")
-                ss = New System.Data.DataTable("Data")
+                resultTable = New System.Data.DataTable("Data")
                 ' Add the columns to the table
                 For i = 0 To ObjRs.FieldCount - 1
                     Try
                         ' A duplicate column name throws, so that column falls back to its index
                         ' as the name; for example, a second "Id" at position 3 becomes "3".
-                        ss.Columns.Add(ObjRs.GetName(i))
+                        resultTable.Columns.Add(ObjRs.GetName(i))
                     Catch ex As Exception
-                        ss.Columns.Add(CStr(i))
+                        resultTable.Columns.Add(CStr(i))
                     End Try
 
                 Next
@@ -150,7 +150,7 @@ Public Class frmSqlEdit
                 If IsNumeric(TxtTop.Text) Then k = CInt(TxtTop.Text)
                 Do While ObjRs.Read
                     ObjRs.GetValues(rowarra)
-                    dr = ss.Rows.Add()
+                    dr = resultTable.Rows.Add()
                     For i = 0 To UBound(rowarra)
                         Dim re = rowarra(i)
                         ' Only non-empty strings are touched. DBNull and other types pass through,
@@ -200,7 +200,7 @@ Public Class frmSqlEdit
                     End If
                 Loop
                 ObjRs.Close()
-                catDS.Tables.Add(ss)
+                catDS.Tables.Add(resultTable)
                 With Me.GridControl1
                     .BeginInit()
                     .DataSource = catDS.Tables(0)
@@ -250,19 +250,19 @@ Public Class frmSqlEdit
                 ObjCmd = New Odbc.OdbcCommand(Me.RichTextBox1.Text, ObjConn)
 
                 ObjRs = ObjCmd.ExecuteReader
-                Dim ss As System.Data.DataTable
+                Dim resultTable As System.Data.DataTable
 
                 Dim rowarra
                 Dim dr As System.Data.DataRow
                 Dim i, J, k As Integer
                 catDS = New System.Data.DataSet("Clients")
-                ss = New System.Data.DataTable("Data")
+                resultTable = New System.Data.DataTable("Data")
                 ' Add the columns to the table
                 For i = 0 To ObjRs.FieldCount - 1
                     Try
-                        ss.Columns.Add(ObjRs.GetName(i))
+                        resultTable.Columns.Add(ObjRs.GetName(i))
                     Catch ex As Exception
-                        ss.Columns.Add(CStr(i))
+                        resultTable.Columns.Add(CStr(i))
                     End Try
 
                 Next
@@ -275,7 +275,7 @@ Public Class frmSqlEdit
                 If IsNumeric(TxtTop.Text) Then k = CInt(TxtTop.Text)
                 Do While ObjRs.Read
                     ObjRs.GetValues(rowarra)
-                    dr = ss.Rows.Add()
+                    dr = resultTable.Rows.Add()
                     ' Unlike ChkData, this path adds or removes no direction markers; values are
                     ' copied as read.
                     For i = 0 To UBound(rowarra)
@@ -291,7 +291,7 @@ Public Class frmSqlEdit
                     End If
                 Loop
                 ObjRs.Close()
-                catDS.Tables.Add(ss)
+                catDS.Tables.Add(resultTable)
                 With Me.GridControl1
                     .BeginInit()
                     .DataSource = catDS.Tables(0)
