@@ -167,7 +167,7 @@ Partial Public Class teldenoWizzard5
 
             Dim iAcc As Integer
 
-            Dim ssRecument As Boolean
+            Dim uiFieldFound As Boolean
             Dim AccItems() As String = {"AccCode", "AccName", "AccAtt", _
                                                                "ActCode", "ActName", "ActAtt", _
                                                                "Firma", "Extra", "GenAtt", _
@@ -233,14 +233,14 @@ Partial Public Class teldenoWizzard5
 
                         For ix = 0 To DvDataFields.Count - 1 Step 1
                             ssDatafield = DvDataFields(ix)("ID_UI_Fields")
-                            ssRecument = False
+                            uiFieldFound = False
                             If StrComp(NdData.Items(FieldCont).Tag, CStr(.Item(ix)("DataFieldName")), CompareMethod.Text) = 0 Then
                                 If NdData.Items(FieldCont).Items.Count = 0 Then
                                     NdData.Items(FieldCont).Items.Add(ssDatafield)
                                 Else
                                     For i = 0 To NdData.Items(FieldCont).Items.Count - 1 Step +1
                                         If StrComp(NdData.Items(FieldCont).Items.Item(i).Text, ssDatafield, CompareMethod.Text) = 0 Then
-                                            ssRecument = True
+                                            uiFieldFound = True
                                             ' Holds the index of the matching UI node for the
                                             ' merge branch below. The loop does not exit early, so
                                             ' the last case-insensitive match wins.
@@ -248,7 +248,7 @@ Partial Public Class teldenoWizzard5
                                         End If
                                     Next i
 
-                                    If ssRecument = False Then
+                                    If uiFieldFound = False Then
                                         NdData.Items(FieldCont).Items.Add(ssDatafield)
                                     Else
                                         If NdData.Items(FieldCont).Items(iAcc).Items.Count = 0 Then

@@ -24,7 +24,7 @@ Partial Public Class teldenoWizzard5
         Try
             DvUIFields.RowFilter = ""
             Dim Z As Integer
-            Dim eScond$
+            Dim keyColumn$
             Dim TempRowV As DataRowView
             If DvUIFields.Count > 0 Then
                 ' Walks backwards because deleting a row removes it from the view and shifts the
@@ -53,39 +53,39 @@ Partial Public Class teldenoWizzard5
                 saveSettings()
             End If
 
-            ' eScond$ names the key column filled in by the loop that follows. Each filter on
+            ' keyColumn$ names the key column filled in by the loop that follows. Each filter on
             ' ID_UI_Fields makes the add skip names already in the list, so running this twice
             ' adds no duplicates.
-            eScond$ = "ID_AccX"
+            keyColumn$ = "ID_AccX"
             For Z = 0 To DvAccX.Count - 1
                 DvUIFields.RowFilter = "ID_UI_Fields = '" & DvAccX(Z).Item("AccXName") & "'"
                 If DvUIFields.Count = 0 Then
                     TempRowV = DvUIFields.AddNew
                     TempRowV("ID_UI_Fields") = DvAccX(Z).Item("AccXName")
-                    TempRowV(eScond$) = DvAccX(Z).Item("ID_AccX")
+                    TempRowV(keyColumn$) = DvAccX(Z).Item("ID_AccX")
                     TempRowV.EndEdit()
                 End If
             Next
 
-            eScond$ = "ID_ActX"
+            keyColumn$ = "ID_ActX"
             For Z = 0 To DvActX.Count - 1
                 DvUIFields.RowFilter = "ID_UI_Fields = '" & DvActX(Z).Item("ActXName") & "'"
                 If DvUIFields.Count = 0 Then
                     TempRowV = DvUIFields.AddNew
                     TempRowV("ID_UI_Fields") = DvActX(Z).Item("ActXName")
-                    TempRowV(eScond$) = DvActX(Z).Item("ID_ActX")
+                    TempRowV(keyColumn$) = DvActX(Z).Item("ID_ActX")
                     TempRowV.EndEdit()
                 End If
             Next
 
             ' The nominal row is added at most once. It takes the first acredit, group and number
             ' type, and leaves that column unset when its view is empty.
-            eScond$ = "ID_Acredit"
+            keyColumn$ = "ID_Acredit"
             DvUIFields.RowFilter = "ID_UI_Fields = '" & TXT("Nominal") & "'"
             If DvUIFields.Count = 0 Then
                 TempRowV = DvUIFields.AddNew
                 TempRowV("ID_UI_Fields") = TXT("Nominal")
-                If DvNumAcredit.Count > 0 Then TempRowV(eScond$) = DvNumAcredit(0).Item("ID_Acredit")
+                If DvNumAcredit.Count > 0 Then TempRowV(keyColumn$) = DvNumAcredit(0).Item("ID_Acredit")
                 If DvGroupName.Count > 0 Then TempRowV("ID_Group") = DvGroupName(0).Item("ID_Group")
                 If DvNumType.Count > 0 Then TempRowV("ID_NumType") = DvNumType(0).Item("ID_NumType")
                 ' FromOADate(0) is the OLE Automation base date, 30 December 1899, used here with
@@ -95,14 +95,14 @@ Partial Public Class teldenoWizzard5
                 TempRowV.EndEdit()
             End If
 
-            eScond$ = "ID_Date"
+            keyColumn$ = "ID_Date"
             For Z = 0 To DvDateType.Count - 1
                 DvUIFields.RowFilter = "ID_UI_Fields = '" & DvDateType(Z).Item("DateName") & "'"
                 If DvUIFields.Count = 0 Then
                     TempRowV = DvUIFields.AddNew
                     TempRowV("ID_UI_Fields") = DvDateType(Z).Item("DateName")
                     ' The date row stores ID_DateName from the date type in the ID_Date column.
-                    TempRowV(eScond$) = DvDateType(Z).Item("ID_DateName")
+                    TempRowV(keyColumn$) = DvDateType(Z).Item("ID_DateName")
                     TempRowV.EndEdit()
 
                 End If
@@ -382,7 +382,7 @@ Partial Public Class teldenoWizzard5
             Dim J As Integer
             Dim SCompare As String
             Dim MergeFinded As Boolean
-            Dim ncrMer As Integer
+            Dim mergeIndex As Integer
             Dim dyDataFieldView As DataView
 
             DvDataFields.RowFilter = "GlobalName= '" & Replace(GlobalName, "'", "''") & "' AND " & _
@@ -412,7 +412,7 @@ Partial Public Class teldenoWizzard5
                                 For J = 0 To NodDatafields.Items.Count - 1
                                     If StrComp(NodDatafields.Items(J).Text, SCompare, CompareMethod.Text) = 0 Then
                                         MergeFinded = True
-                                        ncrMer = J
+                                        mergeIndex = J
                                     End If
                                 Next
                                 If MergeFinded = False Then
@@ -422,16 +422,16 @@ Partial Public Class teldenoWizzard5
                                     ' "1". A later row adds its MergeRank only when it exceeds the
                                     ' highest rank shown. Example: ranks 0, 1, 2 give a target
                                     ' node with children 0, 1, 2.
-                                    If NodDatafields.Items(ncrMer).Items.Count = 0 Then
+                                    If NodDatafields.Items(mergeIndex).Items.Count = 0 Then
 
-                                        NodDatafields.Items(ncrMer).Items.Add("0")
-                                        NodDatafields.Items(ncrMer).Items.Add("1")
+                                        NodDatafields.Items(mergeIndex).Items.Add("0")
+                                        NodDatafields.Items(mergeIndex).Items.Add("1")
 
                                     Else
 
-                                        If (NodDatafields.Items(ncrMer).Items.Count - 1) < dyDataFieldView(I).Item("MergeRank") Then
+                                        If (NodDatafields.Items(mergeIndex).Items.Count - 1) < dyDataFieldView(I).Item("MergeRank") Then
 
-                                            NodDatafields.Items(ncrMer).Items.Add(dyDataFieldView(I).Item("MergeRank"))
+                                            NodDatafields.Items(mergeIndex).Items.Add(dyDataFieldView(I).Item("MergeRank"))
 
                                         End If
                                     End If
