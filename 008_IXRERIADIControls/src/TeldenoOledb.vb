@@ -71,8 +71,7 @@ Public Class TeldenoOledb
     Public Function GetSchemaTable(connectionString As String) As DataTable
         Using connection As OleDbConnection = New OleDbConnection(connectionString)
             connection.Open()
-            Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
-            Return schemaTable
+            Return connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
         End Using
     End Function
 
