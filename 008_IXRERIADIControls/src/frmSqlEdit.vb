@@ -18,8 +18,8 @@ Public Class frmSqlEdit
 
             Return p_sqlStr
         End Get
-        Set(ByVal p1 As String)
-            p_sqlStr = p1
+        Set(ByVal value As String)
+            p_sqlStr = value
         End Set
     End Property
     Private p_sqlStr As String
