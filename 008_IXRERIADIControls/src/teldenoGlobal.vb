@@ -51,11 +51,11 @@ Public Class teldenoGlobal
         Dim vrDaGlobalName As SqlDataAdapter
         Dim cmd As New SqlCommand
         Dim cb As New SqlCommandBuilder
-        Dim bool As Boolean = True
+        Dim retry As Boolean = True
 
         ' Repeats until all three fills and the bindings succeed. Each failure shows the exception
         ' and the loop tries again.
-        Do While bool = True
+        Do While retry = True
             Try
                 SqlConnection1.Open()
                 DaGlobalName.Fill(DataSet11)
@@ -67,7 +67,7 @@ Public Class teldenoGlobal
                 DvCrcCreateCube = New DataView(DataSet11.tblCrCCreateCube)
 
 
-                bool = False
+                retry = False
                 With CmbGlobalName
                     .Items.Clear()
                     .DataSource = DvGlobalName
