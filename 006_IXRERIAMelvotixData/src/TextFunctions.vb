@@ -208,8 +208,8 @@ functest:
                                         ' LeftTest starts with "AB". A numeric Prop4 or Prop5 is
                                         ' read as a column, anything else as a quoted literal.
                                         If InStr(Tcc(DI_TextFunction.PropID.Prop3), "%") > 0 Then
-                                            Dim QuickTest As Integer = Len(Tcc(DI_TextFunction.PropID.Prop3)) - 1
-                                            If Left(LeftTest, QuickTest) = Left(Tcc(DI_TextFunction.PropID.Prop3), QuickTest) Then
+                                            Dim prefixLength As Integer = Len(Tcc(DI_TextFunction.PropID.Prop3)) - 1
+                                            If Left(LeftTest, prefixLength) = Left(Tcc(DI_TextFunction.PropID.Prop3), prefixLength) Then
                                                 If IsNumeric(Tcc(DI_TextFunction.PropID.Prop4)) Then
                                                     RightTest.Location = CType(Tcc(DI_TextFunction.PropID.Prop4), Short)
                                                     Txt = TextPart(inLine, RightTest, GlobalDelimiter, True)

@@ -226,16 +226,16 @@ Public Class frmAddNewUIFields
     ''' empty string returns False.
     ''' </summary>
     Function CheckNotValidChar(ByVal StrValid As String) As Boolean
-        Dim v_bool As Boolean = False
+        Dim invalidFound As Boolean = False
         Dim v As String() = {"'", """", "?", "+", "-", "*", ";", ",", "&", "%", "#"}
         Dim i As Integer
         For i = 0 To v.Length - 1
             If InStr(StrValid, v(i)) > 0 Then
-                v_bool = True
+                invalidFound = True
                 Exit For
             End If
         Next
-        Return v_bool
+        Return invalidFound
     End Function
 
 End Class
