@@ -739,7 +739,7 @@ functest:
         Txt = TextPart(inline, ln, GlobalDelimiter, True).Trim
         ' For a currency-formatted value, the group separator is removed so that Evaluate sees a
         ' plain number. Example: with ',' as separator, "1,234.50" becomes "1234.50".
-        If EvaluateFormula.reNumCurFormatted.IsMatch(Txt) Then Txt = Replace(Txt, CStr(System.Globalization.NumberFormatInfo.CurrentInfo.CurrencyGroupSeparator), "")
+        If EvaluateFormula.reNumCurFormatted.IsMatch(Txt) Then Txt = Replace(Txt, System.Globalization.NumberFormatInfo.CurrentInfo.CurrencyGroupSeparator, "")
         Return Txt
     End Function
 
