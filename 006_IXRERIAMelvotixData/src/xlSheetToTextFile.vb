@@ -690,9 +690,9 @@ Public Class xlSheetToTextFile
                     ' A tab follows every selected cell, the last one included, and an empty or
                     ' failing cell still gets its tab. Every line therefore has the same number of
                     ' fields and ends in a tab before CRLF.
-                    trow.Write(Chr(9))
+                    trow.Write(vbTab)
                 Next
-                trow.Write(Chr(13) & Chr(10))
+                trow.Write(vbCrLf)
                 ' Percent is rounded up. With rMax = 200, row 1 gives 1 and row 200 gives 100. The
                 ' event fires only when the value changes, so at most 100 times per file.
                 Percent = Math.Ceiling((rCount / rMax) * 100)
