@@ -206,7 +206,7 @@ Public Class ImportIDX
                                         With drTblDI_SourceName
                                             .GlobalName = pGlobal
                                             .SourceName = FileProp_SourceName
-                                            .ID_SourceType = 2
+                                            .ID_SourceType = ImportDataLinks.SourceType.ExcelFileIndexes
                                         End With
                                         DI_sets.DsDI_Settings1.tblDI_SourceName.AddtblDI_SourceNameRow(drTblDI_SourceName)
                                     Catch ex As Exception
@@ -215,7 +215,7 @@ Public Class ImportIDX
                                 Else
                                     'Uppdatera rad
                                     With drTblDI_SourceName
-                                        .ID_SourceType = 2
+                                        .ID_SourceType = ImportDataLinks.SourceType.ExcelFileIndexes
                                     End With
                                 End If
 
