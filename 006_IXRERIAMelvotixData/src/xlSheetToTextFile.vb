@@ -362,7 +362,7 @@ Public Class xlSheetToTextFile
                             Try
                                 ' Names shorter than three characters make Substring throw; the
                                 ' error is ignored and the sheet is not counted as OBS.
-                                If StrComp(nm.Substring(0, 3).ToString, "OBS", CompareMethod.Text) = 0 Then OBSexists = True
+                                If StrComp(nm.Substring(0, 3), "OBS", CompareMethod.Text) = 0 Then OBSexists = True
                             Catch ex As Exception
                             End Try
                     End Select
@@ -551,7 +551,7 @@ Public Class xlSheetToTextFile
                         Try
                             ' Sheet names shorter than three characters throw here; the outer
                             ' handler logs them and the sheet is skipped.
-                            If StrComp(SheetName.Substring(0, 3).ToString, "OBS", CompareMethod.Text) = 0 Then
+                            If StrComp(SheetName.Substring(0, 3), "OBS", CompareMethod.Text) = 0 Then
                                 Try
                                     xlWS = xlWB.Sheets(SheetName)
                                     Dim Col() As Short = {1, 2, 3, 4, 5, 6, 7, 8, 9, 10}
