@@ -272,7 +272,7 @@ Public Class xlSheetToTextFile
                     ' Export errors for a single sheet are ignored, and the loop moves on to the
                     ' next sheet.
                     Try
-                        If xlWS.Visible = -1 Then
+                        If xlWS.Visible = Microsoft.Office.Interop.Excel.XlSheetVisibility.xlSheetVisible Then
                             SaveXLWStoText(xlWB, xlWS)
                         End If
                     Catch
@@ -345,8 +345,8 @@ Public Class xlSheetToTextFile
         Dim xlWS = Nothing
         For Each xlWS In xlWb.Worksheets
             Try
-                ' -1 is xlSheetVisible; hidden and very hidden sheets are skipped.
-                If xlWS.Visible = -1 Then
+                ' Hidden and very hidden sheets are skipped.
+                If xlWS.Visible = Microsoft.Office.Interop.Excel.XlSheetVisibility.xlSheetVisible Then
                     Dim nm As String = xlWS.Name
                     nSheets += 1
                     Select Case nm
@@ -418,23 +418,23 @@ Public Class xlSheetToTextFile
             Dim Out As String
             If CType(xlWB, Microsoft.Office.Interop.Excel.Workbook).Application.Calculation <> Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationManual Then
                 Dim Changed As Boolean = False
-                If xlWB.Application.CalculationState <> 0 Then
+                If xlWB.Application.CalculationState <> Microsoft.Office.Interop.Excel.XlCalculationState.xlDone Then
                     RaiseEvent Statusbar(LANG.Language.ModLang.TXT("Waiting for Excel formula Calculations to finish..."))
                     Changed = True
                     xlWB.Application.Calculate()
                 End If
                 ' When calculation is automatic, values are read only after Excel reports
-                ' CalculationState 0, which is xlDone, so Value2 holds recalculated results.
-                Do While xlWB.Application.CalculationState <> 0
+                ' xlDone, so Value2 holds recalculated results.
+                Do While xlWB.Application.CalculationState <> Microsoft.Office.Interop.Excel.XlCalculationState.xlDone
                     Changed = True
                 Loop
                 If Changed = True Then RaiseEvent Statusbar(LANG.Language.ModLang.TXT("Excel formula Calculations finished..."))
             End If
             Out = System.IO.Path.GetDirectoryName(xlWB.FullName) & "\" & System.IO.Path.GetFileNameWithoutExtension(xlWB.FullName)
-            ' SpecialCells(11) is xlCellTypeLastCell, so the block always starts at A1 and keeps
+            ' The block runs to the last cell, so it always starts at A1 and keeps
             ' leading blank rows and columns. If A1 is also the last cell, Value2 is a single
             ' value, not an array, and ArrToText writes no file.
-            Dim rng As Object = xlWS.Range(xlWS.Range("a1"), xlWS.Cells.SpecialCells(11))
+            Dim rng As Object = xlWS.Range(xlWS.Range("a1"), xlWS.Cells.SpecialCells(Microsoft.Office.Interop.Excel.XlCellType.xlCellTypeLastCell))
             A = rng.Value2
             RaiseEvent Statusbar(LANG.Language.ModLang.TXT("Converting sheet data..."))
             ' For C:\d\Book.xlsx and sheet Data the output is C:\d\Book.Data.txt.
