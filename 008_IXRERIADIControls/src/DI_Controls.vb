@@ -55,7 +55,7 @@ Public Module ModPublics
 		Dim where As Integer
 
 		' The API writes a null after the value, so everything after the first null is dropped.
-		where = InStr(Buffer, Chr(0))
+		where = InStr(Buffer, vbNullChar)
 		If where > 0 Then
 			Return Left(Buffer, where - 1)
 		Else
