@@ -251,22 +251,22 @@ Public Class frmImportIDXTik
     End Sub
     Private Sub AddSSGLeftFunctions(ByRef DI_sets As IXRERIA.MelvoTix.Data.dcDI_settings)
         Static Done As Boolean = False
-        Dim Addtlb2 As Boolean
-        Dim AddtLb1 As Boolean
-        Dim Prop1 As String
+        Dim left2Done As Boolean
+        Dim left1Done As Boolean
+        Dim funcUserName As String
         Dim Row As dsDI_Settings.tblDI_FunctionsRow
 
         If Done Then Exit Sub
         Try
-            Prop1 = "Left(2)"
+            funcUserName = "Left(2)"
             ' Rows are looked up by user name plus nesting 0. An existing row is overwritten with
             ' the Left settings, so repeated calls never add a duplicate.
-            Row = DI_sets.DsDI_Settings1.tblDI_Functions.FindByFunctionUserNameFunctionNesting(Prop1, 0)
+            Row = DI_sets.DsDI_Settings1.tblDI_Functions.FindByFunctionUserNameFunctionNesting(funcUserName, 0)
             If IsNothing(Row) Then
                 Try
                     Row = DI_sets.DsDI_Settings1.tblDI_Functions.NewtblDI_FunctionsRow
                     With Row
-                        .FunctionUserName = Prop1
+                        .FunctionUserName = funcUserName
                         .FunctionNesting = 0
                         .FunctionName = "Left"
                         .Prop1 = "2"
@@ -274,7 +274,7 @@ Public Class frmImportIDXTik
                         .Prop3 = ""
                     End With
                     DI_sets.DsDI_Settings1.tblDI_Functions.AddtblDI_FunctionsRow(Row)
-                    Addtlb2 = True
+                    left2Done = True
                 Catch ex As Exception
                     IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
                 End Try
@@ -285,19 +285,19 @@ Public Class frmImportIDXTik
                     .Prop2 = ""
                     .Prop3 = ""
                 End With
-                Addtlb2 = True
+                left2Done = True
             End If
         Catch e As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(e, False)
         End Try
         Try
-            Prop1 = "Left(1)"
-            Row = DI_sets.DsDI_Settings1.tblDI_Functions.FindByFunctionUserNameFunctionNesting(Prop1, 0)
+            funcUserName = "Left(1)"
+            Row = DI_sets.DsDI_Settings1.tblDI_Functions.FindByFunctionUserNameFunctionNesting(funcUserName, 0)
             If IsNothing(Row) Then
                 Try
                     Row = DI_sets.DsDI_Settings1.tblDI_Functions.NewtblDI_FunctionsRow
                     With Row
-                        .FunctionUserName = Prop1
+                        .FunctionUserName = funcUserName
                         .FunctionNesting = 0
                         .FunctionName = "Left"
                         .Prop1 = "1"
@@ -305,7 +305,7 @@ Public Class frmImportIDXTik
                         .Prop3 = ""
                     End With
                     DI_sets.DsDI_Settings1.tblDI_Functions.AddtblDI_FunctionsRow(Row)
-                    AddtLb1 = True
+                    left1Done = True
                 Catch e As Exception
                     IXRERIA.Logs.Msg.MsgLogBox.MsgBox(e, False)
                 End Try
@@ -316,7 +316,7 @@ Public Class frmImportIDXTik
                     .Prop2 = ""
                     .Prop3 = ""
                 End With
-                AddtLb1 = True
+                left1Done = True
             End If
         Catch e As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(e, False)
@@ -324,7 +324,7 @@ Public Class frmImportIDXTik
         ' Done stays False unless both the Left(2) and Left(1) rows were added or updated, so a
         ' failure on either makes the next call retry both. As a Static local in an instance
         ' method, Done is kept per form instance.
-        Done = Addtlb2 And AddtLb1
+        Done = left2Done And left1Done
     End Sub
     Private Sub xlSh2Txt_ProgressBarPercent(ByVal Percent As Byte) Handles xlSh2Txt.ProgressBarPercent
         Try
