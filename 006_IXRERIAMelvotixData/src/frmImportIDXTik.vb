@@ -7,7 +7,7 @@ Imports IXRERIA.Logs
 Public Class frmImportIDXTik
     Private pGlobal As String
     Private WithEvents xlSh2Txt As xlSheetToTextFile
-    Private WithEvents climpTxt As ImportIDX
+    Private WithEvents idxImport As ImportIDX
     Private GlobalSettingsName As String
     Private IDXSheetArr As System.Collections.ArrayList
     Private DI_sets As IXRERIA.MelvoTix.Data.dcDI_settings
@@ -227,8 +227,8 @@ Public Class frmImportIDXTik
     End Sub
     Private Sub ButtonCreateSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCreateSettings.Click
         Try
-            climpTxt = New ImportIDX(Me.DI_sets)
-            With climpTxt
+            idxImport = New ImportIDX(Me.DI_sets)
+            With idxImport
                 .pGlobal = pGlobal
                 .CheckBoxIncludeAccsChecked = Me.CheckBoxIncludeAccs.Checked
                 .CheckBoxIncludeActsChecked = Me.CheckBoxIncludeActs.Checked
@@ -246,7 +246,7 @@ Public Class frmImportIDXTik
         Finally
             ' Releasing the WithEvents field also detaches the handlers from this ImportIDX
             ' instance.
-            climpTxt = Nothing
+            idxImport = Nothing
         End Try
     End Sub
     Private Sub AddSSGLeftFunctions(ByRef DI_sets As IXRERIA.MelvoTix.Data.dcDI_settings)
@@ -670,8 +670,8 @@ Public Class frmImportIDXTik
             End If
             ' RunImport runs synchronously on the UI thread, which is why the progress handler
             ' below refreshes the bar itself.
-            climpTxt = New ImportIDX()
-            climpTxt.RunImport(Me.TextBoxPath.Text)
+            idxImport = New ImportIDX()
+            idxImport.RunImport(Me.TextBoxPath.Text)
             RunImportNew = 0
             Me.StatusBar1.Text = IXRERIA.LANG.Language.ModLang.TXT("Finished", Nothing)
         Catch ex As Exception
@@ -679,7 +679,7 @@ Public Class frmImportIDXTik
         Finally
             ' Restores the progress bar and status bar on every path, including a cancelled
             ' prompt.
-            climpTxt = Nothing
+            idxImport = Nothing
             Me.Cursor = Cursors.Default
             With Me.ProgressBar1
                 .Minimum = 0
@@ -690,9 +690,9 @@ Public Class frmImportIDXTik
             Me.StatusBar1.Visible = False
         End Try
     End Function
-    Private Sub climpTxt_Msg(ByVal StrMsg As String) Handles climpTxt.Msg
+    Private Sub idxImport_Msg(ByVal StrMsg As String) Handles idxImport.Msg
     End Sub
-    Private Sub climpTxt_StatusBar(ByVal Percent As Byte) Handles climpTxt.StatusBar
+    Private Sub idxImport_StatusBar(ByVal Percent As Byte) Handles idxImport.StatusBar
         If Me.ScriptMode Then
             RaiseEvent StatusBar(Percent)
         Else
@@ -702,7 +702,7 @@ Public Class frmImportIDXTik
             Me.ProgressBar1.Refresh()
         End If
     End Sub
-    Private Sub climpTxt_WriteToStatus(ByVal strSatus As String) Handles climpTxt.WriteToStatus
+    Private Sub idxImport_WriteToStatus(ByVal strSatus As String) Handles idxImport.WriteToStatus
         If Me.ScriptMode Then
             RaiseEvent WriteToStatus(strSatus)
             ' In script mode the status is both raised to the caller and shown locally.
