@@ -484,15 +484,15 @@ Public Class TeldenoOledb
                         ' dot, so "orders.csv" becomes section "orders#csv"; FillList builds the
                         ' same name for the table list.
                         srcName = srcName + ("#" & varExt)
-                        Dim outbits
+                        Dim characterSet
                         ' CSVDelimited is only the default; the tab or custom choice below
                         ' overwrites the Format key of the same section.
                         ModPublics.IniSchemaWrite(varDir, srcName, "ColNameHeader", "True")
 
                         ModPublics.IniSchemaWrite(varDir, srcName, "Format", "CSVDelimited")
-                        outbits = "65001"
+                        characterSet = "65001"
 
-                        outbits = "28598"
+                        characterSet = "28598"
 
                         Try
                             Dim ByteOrderUtf8 = New UTF8Encoding(True, True)
@@ -504,13 +504,13 @@ Public Class TeldenoOledb
 
                             Using stream As New FileStream(fna, FileMode.Open, FileAccess.Read, FileShare.Read)
                                 Dim result = stream.Read(bytes, 0, 3)
-                                Dim ad As New CharsetDetector
-                                ad.Feed(CType(stream, Stream))
-                                ad.DataEnd()
+                                Dim detector As New CharsetDetector
+                                detector.Feed(CType(stream, Stream))
+                                detector.DataEnd()
                                 ' A missing or unknown charset name makes GetEncoding throw; the
                                 ' catch then keeps the encoding set before, Windows-1255 unless
                                 ' the detector already gave one.
-                                DetectedEncoding = System.Text.Encoding.GetEncoding(ad.Charset)
+                                DetectedEncoding = System.Text.Encoding.GetEncoding(detector.Charset)
                                 stream.Close()
                             End Using
                             ' A file that starts with the UTF-8 byte order mark is read as UTF-8,
@@ -526,7 +526,7 @@ Public Class TeldenoOledb
                         ' The FileNames section maps the written file name to the file the user
                         ' picked, e.g. "data.csv" to "data.dat".
                         ModPublics.IniSchemaWrite(varDir, "FileNames", Path.GetFileName(Varfname), Path.GetFileName(fna))
-                        ModPublics.IniSchemaWrite(varDir, srcName, "CharacterSet", outbits)
+                        ModPublics.IniSchemaWrite(varDir, srcName, "CharacterSet", characterSet)
                         If ComboBoxDelimiter.Text.ToLower.Contains("tab") Then
 
                             ModPublics.IniSchemaWrite(varDir, srcName, "Format", "TabDelimited")
