@@ -505,7 +505,7 @@ Public Class TeldenoOledb
                             Using stream As New FileStream(fna, FileMode.Open, FileAccess.Read, FileShare.Read)
                                 Dim result = stream.Read(bytes, 0, 3)
                                 Dim detector As New CharsetDetector
-                                detector.Feed(CType(stream, Stream))
+                                detector.Feed(stream)
                                 detector.DataEnd()
                                 ' A missing or unknown charset name makes GetEncoding throw; the
                                 ' catch then keeps the encoding set before, Windows-1255 unless
