@@ -32,9 +32,8 @@ Public Module Helper
 
     Public Function IniSchemaWrite(ByRef dir As String, ByRef IniSec As String, ByRef IniKey As String, ByRef sValue As String) As Integer
         ' The value is trimmed before writing, so leading and trailing spaces are never stored.
-        Dim Svalue1 As String = Trim(sValue)
         Dim ifilename As String = Path.Combine(dir, "Schema.ini")
-        Return WritePrivateProfileString((IniSec), (IniKey), Svalue1, ifilename)
+        Return WritePrivateProfileString((IniSec), (IniKey), Trim(sValue), ifilename)
     End Function
 #End Region
 
