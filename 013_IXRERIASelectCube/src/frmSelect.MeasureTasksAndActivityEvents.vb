@@ -274,7 +274,7 @@ Partial Public Class frmSelect
         End If
 
         ' Both combos must have a selection here. This line runs before the Try block.
-        Dim congr As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
+        Dim strFilter As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
 
         ' The data is loaded once on first use and reused afterwards. dvAccountsData is a separate
         ' view over the same table, so filters set on one do not affect the other.
@@ -294,7 +294,7 @@ Partial Public Class frmSelect
         End If
 
         Try
-            frmAccDefault = New frmIndexes(dvAccList, congr, True)
+            frmAccDefault = New frmIndexes(dvAccList, strFilter, True)
 
             frmAccDefault.Show()
         Catch ex As Exception
@@ -311,7 +311,7 @@ Partial Public Class frmSelect
 
             Exit Sub
         End If
-        Dim congr As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
+        Dim strFilter As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
         Try
             If dvActList Is Nothing Then
 
@@ -324,7 +324,7 @@ Partial Public Class frmSelect
                     SqlConnection1.Close()
                 End Try
             End If
-            frmActivities = New frmIndexes(dvActList, congr, True)
+            frmActivities = New frmIndexes(dvActList, strFilter, True)
 
             frmActivities.Show()
         Catch ex As Exception
@@ -341,7 +341,7 @@ Partial Public Class frmSelect
             Exit Sub
         End If
 
-        Dim congr As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
+        Dim strFilter As String = " ID_ActX =" & TeldenoActivities1.CmbActx.SelectedItem.ROW.itemarray(0) & " AND  ObsName =" & "'" & TeldenoActivities1.CmbOBS.SelectedItem.ROW.itemarray(1) & "'"
         Try
 
             If dvObs Is Nothing Then
@@ -355,7 +355,7 @@ Partial Public Class frmSelect
                 End Try
 
             End If
-            frmObs = New frmIndexes(dvObs, congr, True)
+            frmObs = New frmIndexes(dvObs, strFilter, True)
             frmObs.Show()
             ' This form is restored after the observation window opens.
             Me.WindowState = FormWindowState.Normal
@@ -406,7 +406,7 @@ Partial Public Class frmSelect
         End If
 
         ' The account window is filtered only by ID_AccX, with no observation name.
-        Dim congr As String = " ID_AccX =" & TeldenoAccounts1.CmbAccx.SelectedItem.ROW.itemarray(0)
+        Dim strFilter As String = " ID_AccX =" & TeldenoAccounts1.CmbAccx.SelectedItem.ROW.itemarray(0)
 
         If dvAccountsData Is Nothing Then
             Try
@@ -422,7 +422,7 @@ Partial Public Class frmSelect
         End If
 
         Try
-            frmAccounts = New frmIndexes(dvAccountsData, congr, False)
+            frmAccounts = New frmIndexes(dvAccountsData, strFilter, False)
             frmAccounts.Show()
         Catch ex As Exception
 
