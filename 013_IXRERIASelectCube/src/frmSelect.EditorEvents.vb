@@ -35,7 +35,7 @@ Partial Public Class frmSelect
                 End Try
             End If
             Try
-                frmSumGroups = New frmIndexes(CType(dvSumGroup, DataView), Filter, False)
+                frmSumGroups = New frmIndexes(dvSumGroup, Filter, False)
                 frmSumGroups.Show()
                 Me.WindowState = FormWindowState.Normal
             Catch ex As Exception
