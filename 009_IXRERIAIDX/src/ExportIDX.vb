@@ -353,7 +353,7 @@ Public Class ExportIDX
             End Try
             Try
                 dbf.Cells("DataBase") = strBase
-                If CBool(Settings.IncludeObs) Then
+                If Settings.IncludeObs Then
                     Dim Swhere As String
                     ' Cost centers with an empty CCname are left out. Rows are written in CCrank
                     ' order.
@@ -366,7 +366,7 @@ Public Class ExportIDX
                     dbf.Cells("OBSincluded") = False
                 End If
                 dbf.Cells("OBSname") = Settings.ObsName
-                If CBool(Settings.IncludeAct) Then
+                If Settings.IncludeAct Then
                     RaiseEvent Status(Language.ModLang.TXT("Writing Activity"))
                     mArr = Settings.IDX.DsIndexes1.tblIDXActivities.Select("[ID_ActX] = " & Settings.ActX & " AND [ObsName] = '" & Replace(Settings.ObsName, "'", "''") & "'", "[Firma] ASC, [ActCode] ASC").Clone
                     dbf.ActivitiestoTiK(mArr)
@@ -407,7 +407,7 @@ Public Class ExportIDX
                     ' Accounts are filtered on AccX, ActX and ObsName together, sorted by Firma
                     ' and then AccCode.
                     mArr = Settings.IDX.DsIndexes1.tblIDXAccounts.Select("[ID_AccX] = " & Settings.AccX & " AND [ID_ActX] = " & Settings.ActX & " AND [ObsName] = '" & Replace(Settings.ObsName, "'", "''") & "'", "[Firma] ASC, [AccCode] ASC").Clone
-                    dbf.AccountstoTiK(mArr, CBool(Settings.IncludeSSG))
+                    dbf.AccountstoTiK(mArr, Settings.IncludeSSG)
                     dbf.Cells("AccsIncluded") = True
                 Else
                     dbf.Cells("AccsIncluded") = False
