@@ -202,7 +202,7 @@ Partial Public Class DefIndexes
                     ' Firma is deleted last, after both groups, having been inserted first.
                     datblFirma.Update(dsIn.tblIDXFirma.Select("", "", DataViewRowState.Deleted))
 
-                    dscl = CType(Globals.dsIDXs.DsIndexes1.Clone, DataSet)
+                    dscl = Globals.dsIDXs.DsIndexes1.Clone
                 End With
 
             Catch Ex As SqlClient.SqlException
