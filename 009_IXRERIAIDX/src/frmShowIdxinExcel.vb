@@ -56,10 +56,10 @@ Public Class frmShowIdxinExcel
     Private Sub LoadDsLocalSettings1()
         Try
             Try
-                Dim Imi As New IXRERIA.IDX.ExportIDX
+                Dim idxExport As New IXRERIA.IDX.ExportIDX
                 ' Replaces the designer-created dataset with the one returned for SQLDBName; the
                 ' list box still points at the old instance, so it is rebound below.
-                DsLocalSettings1 = Imi.XmlData(SQLDBName)
+                DsLocalSettings1 = idxExport.XmlData(SQLDBName)
                 ' The list is bound to the table itself, here and in the designer: Mono's ListBox
                 ' doesn't resolve a "Table.Column" member of a DataSet source. The table must stay
                 ' tblImExportIDX, because ButtonShow_Click casts each selected item to that row type.
@@ -91,9 +91,9 @@ Public Class frmShowIdxinExcel
     ''' </remarks>
     Private Sub ButtonShow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonShow.Click
         Try
-            Dim Ope As OpenExcel
+            Dim xlOpener As OpenExcel
             Try
-                Ope = New OpenExcel
+                xlOpener = New OpenExcel
                 Dim objITem As Object
                 Dim FName As String
                 For Each objITem In ListBox1.SelectedItems
@@ -105,7 +105,7 @@ Public Class frmShowIdxinExcel
                     If File.Exists(FName) Then
                         ' Each book is activated as it opens, so the last existing selected file
                         ' ends up active.
-                        Dim wb As Object = Ope.OpenBook(FName, -4137, False)
+                        Dim wb As Object = xlOpener.OpenBook(FName, -4137, False)
                         wb.Activate()
                     Else
                         MsgBox(FName & vbCrLf & vbCrLf & TXT("Not found"), MsgBoxStyle.Information)
@@ -117,7 +117,7 @@ Public Class frmShowIdxinExcel
             Finally
                 ' Runs on success and failure alike, dropping the OpenExcel reference before
                 ' forcing a collection.
-                Ope = Nothing
+                xlOpener = Nothing
                 GC.Collect()
             End Try
         Catch ex2 As Exception
