@@ -209,11 +209,11 @@ Partial Public Class frmIndexes
 #Region "cell_EditLeftEventArgs"
     Public Sub cell_EditLeftEventArgs(ByVal sender As Object, ByVal e As Xceed.Grid.LeavingEditEventArgs)
         Try
-            Dim CG As Cell = CType(sender, DataCell)
+            Dim editedCell As Cell = CType(sender, DataCell)
 
             ' The cell's AccessibleName picks the column. Any exception ends here without a
             ' message.
-            Select Case CG.AccessibleName
+            Select Case editedCell.AccessibleName
                 Case "SumCode3"
                     ' The table is updated before SSG3_ValueChanged runs, so that handler sees the
                     ' new SumCode3.
