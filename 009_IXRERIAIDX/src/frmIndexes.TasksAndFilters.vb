@@ -184,17 +184,17 @@ Partial Public Class frmIndexes
         Panel1.Refresh()
         UpdateDataSetIDX()
         Try
-            Dim nwD As IXRERIA.MelvoTix.Data.NewIDXdata = Nothing
+            Dim metadataSync As IXRERIA.MelvoTix.Data.NewIDXdata = Nothing
             Try
-                nwD = New IXRERIA.MelvoTix.Data.NewIDXdata(New SqlConnection(SqlConstr()))
+                metadataSync = New IXRERIA.MelvoTix.Data.NewIDXdata(New SqlConnection(SqlConstr()))
                 ' Info messages from the sync are shown in the status panel while it runs.
-                AddHandler nwD.Info, AddressOf RaiseInfoEvent
-                nwD.SinchronizeMetadata("1111")
+                AddHandler metadataSync.Info, AddressOf RaiseInfoEvent
+                metadataSync.SinchronizeMetadata("1111")
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False) 'noverbose
             Finally
-                RemoveHandler nwD.Info, AddressOf RaiseInfoEvent
-                nwD = Nothing
+                RemoveHandler metadataSync.Info, AddressOf RaiseInfoEvent
+                metadataSync = Nothing
             End Try
 
         Catch ex As Exception
