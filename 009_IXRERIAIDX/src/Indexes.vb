@@ -297,10 +297,10 @@ Partial Public Class Indexes
                 ' Both branches rethrow with the SqlException as InnerException. The timeout
                 ' branch adds the current Medium timeout value to the message.
                 If sqlx.Message.IndexOf("Timeout expired") > -1 Then
-                    Dim mesG As String = Language.ModLang.TXT("Error updating Metadata") & vbNewLine _
+                    Dim message As String = Language.ModLang.TXT("Error updating Metadata") & vbNewLine _
                         & Language.ModLang.TXT("Medium TimeOut set too short (currently set to ") & Registration.TimeOut.Medium & ")" & vbNewLine _
                         & Language.ModLang.TXT("If the MetaData is huge then adjust the 'Medium Timeout' Value to a value above ") & Registration.TimeOut.Medium & "."
-                    Throw New Exception(mesG, sqlx)
+                    Throw New Exception(message, sqlx)
                 Else
 
                     Dim mesG As String = Language.ModLang.TXT("Error updating Metadata")
