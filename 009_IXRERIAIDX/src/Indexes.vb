@@ -303,8 +303,7 @@ Partial Public Class Indexes
                     Throw New Exception(message, sqlx)
                 Else
 
-                    Dim mesG As String = Language.ModLang.TXT("Error updating Metadata")
-                    Throw New Exception(mesG, sqlx)
+                    Throw New Exception(Language.ModLang.TXT("Error updating Metadata"), sqlx)
                 End If
             Catch DBCEx As DBConcurrencyException
                 If Not tx Is Nothing Then
