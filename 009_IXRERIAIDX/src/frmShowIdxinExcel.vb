@@ -105,7 +105,7 @@ Public Class frmShowIdxinExcel
                     If File.Exists(FName) Then
                         ' Each book is activated as it opens, so the last existing selected file
                         ' ends up active.
-                        Dim wb As Object = xlOpener.OpenBook(FName, -4137, False)
+                        Dim wb As Object = xlOpener.OpenBook(FName, Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized, False)
                         wb.Activate()
                     Else
                         MsgBox(FName & vbCrLf & vbCrLf & TXT("Not found"), MsgBoxStyle.Information)
