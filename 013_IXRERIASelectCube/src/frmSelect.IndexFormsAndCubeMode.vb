@@ -274,7 +274,7 @@ Partial Public Class frmSelect
                 ' loop.
                 Try
                     Select Case CInt(.Item(iItem).item(0))
-                        Case 0
+                        Case DefineCube.CubeType.Pivot
                             For i = 0 To SmTrViewCube.Items.Count - 1
                                 SmTrViewCube.Items.Item(i).Enabled = True
                             Next
@@ -298,7 +298,7 @@ Partial Public Class frmSelect
                             Next
                             TeldenoDimNames1.GridControl1.ReadOnly = False
 
-                        Case 1, 2
+                        Case DefineCube.CubeType.Function, DefineCube.CubeType.Reports
                             ' Restricted mode is chosen only when the first selected type is
                             ' non-zero. Otherwise bOnlyTik is cleared.
                             If .Item(0).item(0) <> 0 Then
