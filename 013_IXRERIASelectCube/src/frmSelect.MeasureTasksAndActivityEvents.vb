@@ -27,8 +27,8 @@ Partial Public Class frmSelect
             Dim str, folder As String
             Dim DRV_Set As DataRowView
             Dim EP As Measures.CreateMeasures.EditPivot
-            Dim an As Array
-            Dim add As Boolean
+            Dim measureNames As Array
+            Dim alreadyListed As Boolean
 
             Try
 
@@ -55,7 +55,7 @@ Partial Public Class frmSelect
                 EP = New Measures.CreateMeasures.EditPivot(str, dvDestination(0)("Server"), CStr(dvDestination(0)("CubeName")))
                 With EP
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        an = .ARRMEAS
+                        measureNames = .ARRMEAS
                     Else
                         EP.Dispose()
                         EP = Nothing
@@ -64,23 +64,23 @@ Partial Public Class frmSelect
                     End If
                 End With
 
-                If Not an Is Nothing Then
-                    For x As Integer = 0 To UBound(an)
-                        add = False
+                If Not measureNames Is Nothing Then
+                    For x As Integer = 0 To UBound(measureNames)
+                        alreadyListed = False
                         NodeCalcMeasures.Enabled = True
                         For i As Integer = 0 To NodeCalcMeasures.Items.Count - 1
 
                             ' The match ignores leading and trailing spaces, so " Margin" and
                             ' "Margin" count as the same measure.
-                            If Trim(NodeCalcMeasures.Items(i).Text) = Trim(an(x)) Then
-                                add = True
+                            If Trim(NodeCalcMeasures.Items(i).Text) = Trim(measureNames(x)) Then
+                                alreadyListed = True
                                 Exit For
                             End If
                         Next
-                        If add Then Continue For
+                        If alreadyListed Then Continue For
 
                         Dim reason As String = ""
-                        reason = FindDuplicates(an(x))
+                        reason = FindDuplicates(measureNames(x))
                         If reason <> "" Then
                             Msg.MsgBox(reason & " " & Language.ModLang.TXT("This name exists. Please Try again"))
                             ' Leaving here keeps any measures already added earlier in this loop.
@@ -91,14 +91,14 @@ Partial Public Class frmSelect
 
                         DRV_Set = dvCalcMeasures.AddNew()
                         DRV_Set("SetName") = SetName
-                        DRV_Set("CalcMeasName") = an(x)
+                        DRV_Set("CalcMeasName") = measureNames(x)
                         ' Order_ID is the index in the editor's array, not the position in the
-                        ' tree. If an(0) is skipped because it already exists, the new an(1) is
+                        ' tree. If measureNames(0) is skipped because it already exists, the new measureNames(1) is
                         ' stored with Order_ID 1.
                         DRV_Set("Order_ID") = x
                         DRV_Set.EndEdit()
 
-                        NodeCalcMeasures.Items.Add(an(x))
+                        NodeCalcMeasures.Items.Add(measureNames(x))
                     Next
                 End If
 
