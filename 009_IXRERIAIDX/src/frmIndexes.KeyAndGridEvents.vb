@@ -214,20 +214,20 @@ Partial Public Class frmIndexes
 
   Private Sub statusBackColor(ByVal GridCell As Cell, ByVal e As ValueChangingEventArgs)
     Try
-      Dim yy As Short
+      Dim status As Short
       Try
         ' A value that does not convert to Short, including an overflow such as 40000, counts as 0
         ' and leaves the row uncoloured.
-        yy = CShort(e.NewValue)
+        status = CShort(e.NewValue)
       Catch ex As Exception
         'Ignored
-        yy = 0
+        status = 0
       End Try
       ' Clearing the error first also removes an "Unassigned" description set by the cost-centre
       ' or sum-code handlers, whichever status value follows.
       GridCell.ParentRow.ErrorDescription = Nothing
 
-      Select Case yy
+      Select Case status
         Case 0
           GridCell.ParentRow.BackColor = Nothing
         Case 1
