@@ -302,9 +302,9 @@ Partial Public Class frmSelect
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
                     ' Only columns 0 and 1 of the first row with the old name are copied. If no
                     ' row matches, dv(0) throws and the error is logged.
-                    Dim tlb As Integer = 1
+                    Dim lastColumn As Integer = 1
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
 
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
@@ -316,10 +316,10 @@ Partial Public Class frmSelect
                     dv = Nothing
                     dv = dvDateType
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
-                    tlb = 5
+                    lastColumn = 5
 
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
                             dvRowview(i) = dv(0)(i)
@@ -350,9 +350,9 @@ Partial Public Class frmSelect
                 Case dAct
                     Dim dv As DataView = dvDimensions
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
-                    Dim tlb As Integer = 1
+                    Dim lastColumn As Integer = 1
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
 
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
@@ -364,10 +364,10 @@ Partial Public Class frmSelect
                     dv = Nothing
                     dv = dvActivites
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
-                    tlb = 9
+                    lastColumn = 9
 
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
                             dvRowview(i) = dv(0)(i)
@@ -394,9 +394,9 @@ Partial Public Class frmSelect
                 Case dAcc
                     Dim dv As DataView = dvDimensions
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
-                    Dim tlb As Integer = 1
+                    Dim lastColumn As Integer = 1
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
 
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
@@ -408,10 +408,10 @@ Partial Public Class frmSelect
                     dv = Nothing
                     dv = dvAccounts
                     dv.RowFilter = " SetName = '" & SetName & "' AND Dim_Name = '" & StrOldDim & "'"
-                    tlb = 6
+                    lastColumn = 6
 
                     dvRowview = dv.AddNew
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
                         If dv.Table.Columns(i).ColumnName = "Dim_Name" Then
                         Else
                             dvRowview(i) = dv(0)(i)
@@ -439,10 +439,10 @@ Partial Public Class frmSelect
                     Dim MoneySelected As String
                     Dim dv As DataView = dvMeasures
                     dv.RowFilter = " SetName = '" & SetName & "' AND Name = '" & StrOldDim & "'"
-                    Dim tlb As Integer = 14
+                    Dim lastColumn As Integer = 14
                     dvRowview = dv.AddNew
 
-                    For i = 0 To tlb
+                    For i = 0 To lastColumn
                         If dv.Table.Columns(i).ColumnName = "Name" Then
                         Else
                             dvRowview(i) = dvMeasures(0)(i)
