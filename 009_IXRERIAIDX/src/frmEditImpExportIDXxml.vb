@@ -197,7 +197,7 @@ Public Class frmEditImpExportIDXxml
                 .BeginInit()
                 'From size -1 to 0
                 For start = .DataRows.Count - 1 To 0 Step -1
-                    If CBool(.DataRows(start).IsSelected) Then
+                    If .DataRows(start).IsSelected Then
                         .DataRows(start).Remove()
                     End If
                 Next
@@ -227,7 +227,7 @@ Public Class frmEditImpExportIDXxml
         Try
             ' An empty list deletes the file instead of writing an empty one. File.Delete does not
             ' throw when the file is already absent.
-            If CBool(GridControl1.DataRows.Count = 0) Then
+            If GridControl1.DataRows.Count = 0 Then
                 File.Delete(fn)
                 Exit Sub
             End If
@@ -379,7 +379,7 @@ Public Class frmEditImpExportIDXxml
 
                 ' With no current row the dialog is not shown and nothing changes.
                 If Not row Is Nothing Then
-                    If CBool(.ShowDialog = Windows.Forms.DialogResult.OK) Then
+                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
 
                         row.Cells("FilePath").Value = .FileName
 
@@ -406,7 +406,7 @@ Public Class frmEditImpExportIDXxml
                 .ShowNewFolderButton = True
                 If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-                Folder = CStr(.SelectedPath)
+                Folder = .SelectedPath
 
                 Dim Msg As String = ""
                 For Each row As dataRow In GridControl1.DataRows
