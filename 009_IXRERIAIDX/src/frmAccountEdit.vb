@@ -185,12 +185,12 @@ Public Class frmAccountEdit
                             drv.Item("PL") = 1
                             drv.Item("Status") = 2
                         Else
-                            drv.Item("PL") = DirectCast(GridControl1.DataRows.Item(0), Xceed.Grid.CellRow).Cells("PL").Value
+                            drv.Item("PL") = GridControl1.DataRows.Item(0).Cells("PL").Value
                             ' PL always comes from the first grid row and Status from the grid row
                             ' with the same index as the observation name. The grid must hold at
                             ' least as many rows as the loop count, or this throws and the dialog
                             ' returns Cancel.
-                            drv.Item("Status") = DirectCast(GridControl1.DataRows.Item(i), Xceed.Grid.CellRow).Cells("Status").Value
+                            drv.Item("Status") = GridControl1.DataRows.Item(i).Cells("Status").Value
 
                         End If
 

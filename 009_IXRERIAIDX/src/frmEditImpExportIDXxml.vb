@@ -264,7 +264,7 @@ Public Class frmEditImpExportIDXxml
 
     Sub addEvent()
         Try
-            For Each cel As Cell In DirectCast(GridControl1.DataRowTemplate, CellRow).Cells
+            For Each cel As Cell In GridControl1.DataRowTemplate.Cells
                 AddHandler cel.ValueChanging, AddressOf cell_ValueChanging
             Next
         Catch ex As Exception

@@ -415,7 +415,7 @@ Partial Public Class frmIndexes
             .EndInit()
             ' Handlers go on the template cells, which the grid uses for its data rows. Each
             ' call adds another handler, so each iniGrid method should run only once per grid.
-            For Each c As Cell In CType(.DataRowTemplate, CellRow).Cells
+            For Each c As Cell In .DataRowTemplate.Cells
                 AddHandler c.ValueChanging, AddressOf cell_ValueChanging
             Next
         End With
@@ -435,7 +435,7 @@ Partial Public Class frmIndexes
                 c1.Title = IXRERIA.LANG.Language.ModLang.TXT(c1.Title)
             Next
             .EndInit()
-            For Each c As Cell In CType(.DataRowTemplate, CellRow).Cells
+            For Each c As Cell In .DataRowTemplate.Cells
                 AddHandler c.ValueChanging, AddressOf cell_ValueChanging
             Next
         End With
@@ -474,7 +474,7 @@ Partial Public Class frmIndexes
                 MsgBox(ex, False)
             End Try
             .EndInit()
-            For Each c As Cell In CType(.DataRowTemplate, CellRow).Cells
+            For Each c As Cell In .DataRowTemplate.Cells
                 AddHandler c.ValueChanging, AddressOf cell_ValueChanging
             Next
         End With
@@ -507,7 +507,7 @@ Partial Public Class frmIndexes
                 MsgBox(ex, False)
             End Try
             .EndInit()
-            For Each c As Cell In CType(.DataRowTemplate, CellRow).Cells
+            For Each c As Cell In .DataRowTemplate.Cells
                 AddHandler c.ValueChanging, AddressOf cell_ValueChanging
             Next
         End With
