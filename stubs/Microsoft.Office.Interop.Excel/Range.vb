@@ -334,7 +334,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Case XLDataType.Text : Return v.GetText()
                 Case XLDataType.DateTime : Return v.GetDateTime()
                 Case XLDataType.TimeSpan : Return v.GetTimeSpan().TotalDays
-                Case XLDataType.Error : Return CInt(-2146826281 + v.GetError())
+                Case XLDataType.Error : Return -2146826281 + v.GetError()
             End Select
             Return v.ToString()
         End Function
