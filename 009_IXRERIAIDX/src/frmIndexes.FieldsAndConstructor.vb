@@ -55,12 +55,12 @@ Partial Public Class frmIndexes
         TaskReturn.Text = LANG.Language.ModLang.TXT(TaskReturn.Text, Nothing)
         Me.Cursor = Cursors.WaitCursor
         ' The second line of the splash text names the loading step that is running.
-        frmSp.InfoText = LANG.Language.ModLang.TXT("Loading Indexes", Nothing) + Chr(13) + Chr(10) + "LoaddsIDX"
+        frmSp.InfoText = LANG.Language.ModLang.TXT("Loading Indexes", Nothing) + vbCrLf + "LoaddsIDX"
         ' Data is loaded before binding so the controls bind to filled tables.
         LoaddsIDX()
-        frmSp.InfoText = "Loading Indexes" + Chr(13) + Chr(10) + "BindDataToControls"
+        frmSp.InfoText = "Loading Indexes" + vbCrLf + "BindDataToControls"
         BindDataToControls()
-        frmSp.InfoText = "Loading Indexes" + Chr(13) + Chr(10) + "SetStatusColor"
+        frmSp.InfoText = "Loading Indexes" + vbCrLf + "SetStatusColor"
         ' Runs the tab's click handling as if the user had clicked it, while ViewsInitiated is
         ' still False.
         TabAccXs.DoClick()
