@@ -649,9 +649,7 @@ Public Class ViewModel
                                 SCurrent.Style = Context.Style
                                 SCurrent.ColumnWidth = Helper.ConvertCmToPoint(Context.ButtonWidth)
                                 SCurrent.NumberOfColumns = Context.Columns
-                                ' Shape.LockAspectRatio is an MsoTriState, so -1 is msoTrue
-                                ' and 0 is msoFalse.
-                                SCurrent.Shape.LockAspectRatio = If(Context.LockAspectRatio, -1, 0)
+                                SCurrent.Shape.LockAspectRatio = If(Context.LockAspectRatio, Mso.MsoTriState.msoTrue, Mso.MsoTriState.msoFalse)
                                 SCurrent.Locked = Context.IsLocked
                             End If
                         End If
