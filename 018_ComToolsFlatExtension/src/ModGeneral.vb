@@ -39,7 +39,7 @@ Public Module ModGeneral
             xlApp.ScreenUpdating = True
             If Not String.IsNullOrEmpty(Status_bar_txt) Then vm.UpdateOperationStatus(Status_bar_txt, False, xlApp)
             If xlApp.Workbooks.Count > 0 Then
-                If xlApp.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized Then wState = -4137
+                If xlApp.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized Then wState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized
             End If
             xlApp.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlNormal
             Calc_man(vm)
@@ -146,7 +146,7 @@ Public Module ModGeneral
         Dim xlApp As Microsoft.Office.Interop.Excel.Application
         xlApp = ViewModel.XLApp
         With xlApp
-            .Calculation = -4135 ' manual
+            .Calculation = Microsoft.Office.Interop.Excel.XlCalculation.xlCalculationManual
             .MultiThreadedCalculation.Enabled = False
 
         End With
