@@ -116,7 +116,7 @@ Public Module ModPublics
     ''' Substring(0, -1) throws and Nothing is returned.
     ''' </summary>
     Public Function IniGetSections(Optional ini As String = PLAN_INI) As List(Of String)
-        Dim nSiz As Integer = 32767
+        Dim nSiz As Integer = MAX_BUFFER
         Dim arrSections As List(Of String) = Nothing
         Try
             Dim cBuff As System.IntPtr = Marshal.AllocCoTaskMem(nSiz)
@@ -193,7 +193,7 @@ Public Module ModPublics
         ' Len of a Char is 2, so 65534 bytes are allocated for the 32767 ANSI characters
         ' requested.
         cBuff = Marshal.AllocCoTaskMem(CInt(NumOfBytes * Len(chrUnit)))                        'allocate buffer to store the result
-        lRetVal = GetPrivateProfileSection(IniSec, cBuff, 32767, strFileName)      'get the information
+        lRetVal = GetPrivateProfileSection(IniSec, cBuff, MAX_BUFFER, strFileName)      'get the information
         strBuffer = Marshal.PtrToStringAnsi(cBuff, CInt(lRetVal))                                      'convert result to string
         Marshal.FreeCoTaskMem(cBuff)                                                                    'Free the buffer.
         ' The API returns nSize - 2 (here 32765) when the section was truncated, so partial data
