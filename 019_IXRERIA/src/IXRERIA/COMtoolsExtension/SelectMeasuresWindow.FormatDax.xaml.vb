@@ -151,10 +151,10 @@ Partial Public Class SelectMeasuresWindow
                         ' single step added for a br node below.
                         cell.Value2 = rezultat.innerText.ToString.Replace(vbCrLf, vbLf)
                         Dim l As Integer = 0
-                        ' iii is the 1-based position in the written text where the next node
+                        ' textPosition is the 1-based position in the written text where the next node
                         ' starts. For example, a 3-character text node moves it from 1 to 4, and a
                         ' following br moves it to 5.
-                        Dim iii As Integer = 1
+                        Dim textPosition As Integer = 1
                         Dim run_color As Color = Color.DarkGray
                         For Each html_obj In rezultat.childNodes
                             If ListSaveBackgroundWorker.IsBusy AndAlso ListSaveBackgroundWorker.CancellationPending Then
@@ -169,7 +169,7 @@ Partial Public Class SelectMeasuresWindow
                                 Select Case html_obj.nodeName.ToString.ToLower
                                     Case "#text"
                                         l = html_obj.nodeValue.Length
-                                        iii = iii + l
+                                        textPosition = textPosition + l
                                     Case "span"
                                         l = html_obj.innerText.Length
                                         ' Whitespace-only spans are not coloured, but their length
@@ -177,11 +177,11 @@ Partial Public Class SelectMeasuresWindow
                                         If html_obj.innerText.ToString.Trim.Length > 0 Then
                                             showAnyway = True
                                         Else
-                                            iii = iii + l
+                                            textPosition = textPosition + l
 
                                         End If
                                     Case "br"
-                                        iii = iii + 1
+                                        textPosition = textPosition + 1
 
                                 End Select
                                 If showAnyway Then
@@ -203,8 +203,8 @@ Partial Public Class SelectMeasuresWindow
                                             run_color = ColorTranslator.FromHtml(styleColor)
                                         End If
 
-                                        cell.Characters(iii, l).Font.Color = ColorTranslator.ToOle(run_color)
-                                        iii = iii + l
+                                        cell.Characters(textPosition, l).Font.Color = ColorTranslator.ToOle(run_color)
+                                        textPosition = textPosition + l
                                     Catch
                                     End Try
                                 End If
