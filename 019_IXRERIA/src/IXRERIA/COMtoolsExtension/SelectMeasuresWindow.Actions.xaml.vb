@@ -31,9 +31,9 @@ Partial Public Class SelectMeasuresWindow
                 ' adjacent block moves first and frees the slot for the one above it.
                 For hh As Integer = mcol.Count - 1 To 0 Step -1
                     Dim ind = lst.IndexOf(mcol(hh))
-                    Dim tin As Integer = -1
+                    Dim targetIndex As Integer = -1
                     If obj.ToString = "source" Then
-                        tin = ind + 1
+                        targetIndex = ind + 1
                     ElseIf obj.ToString = "target" Then
                         Dim selectedMeasure As Measure = mcol(hh)
                         ' In target mode the neighbour is the next measure of the same table after
@@ -41,20 +41,20 @@ Partial Public Class SelectMeasuresWindow
                         ' the list.
                         Dim next_not_selected_after_selected = (From itm In lst Where itm.Table = SelectedTargetTable).SkipWhile(Function(itm) itm IsNot selectedMeasure).Skip(1).FirstOrDefault
                         If next_not_selected_after_selected IsNot Nothing AndAlso Not next_not_selected_after_selected.IsChoosen Then
-                            tin = lst.IndexOf(next_not_selected_after_selected)
+                            targetIndex = lst.IndexOf(next_not_selected_after_selected)
                         End If
                     End If
 
                     ' A selected measure never swaps with another selected one, so a block already
                     ' at the edge stays in place rather than reshuffling.
-                    If tin >= 0 AndAlso tin < lst.Count AndAlso Not lst(tin).IsChoosen Then
-                        ' Before the move, tin still holds the neighbour and ind the selected
+                    If targetIndex >= 0 AndAlso targetIndex < lst.Count AndAlso Not lst(targetIndex).IsChoosen Then
+                        ' Before the move, targetIndex still holds the neighbour and ind the selected
                         ' measure.
-                        If lst(tin).Status = MeasureActions.Unchanged Then lst(tin).Status = MeasureActions.Moved
-                        lst.Move(ind, tin)
-                        ' After Move, index tin holds the selected measure; an Added status is
+                        If lst(targetIndex).Status = MeasureActions.Unchanged Then lst(targetIndex).Status = MeasureActions.Moved
+                        lst.Move(ind, targetIndex)
+                        ' After Move, index targetIndex holds the selected measure; an Added status is
                         ' kept so new measures are not reported as moved.
-                        If lst(tin).Status <> MeasureActions.Added Then lst(tin).Status = MeasureActions.Moved
+                        If lst(targetIndex).Status <> MeasureActions.Added Then lst(targetIndex).Status = MeasureActions.Moved
                     End If
                 Next
 
@@ -92,25 +92,25 @@ Partial Public Class SelectMeasuresWindow
                 ' block moves first.
                 For hh As Integer = 0 To msl.Count - 1
                     Dim ind = lst.IndexOf(msl(hh))
-                    Dim tin As Integer = -1
+                    Dim targetIndex As Integer = -1
                     If obj.ToString = "source" Then
-                        ' For the first item this gives -1, which the tin >= 0 check skips.
-                        tin = ind - 1
+                        ' For the first item this gives -1, which the targetIndex >= 0 check skips.
+                        targetIndex = ind - 1
                     ElseIf obj.ToString = "target" Then
-                        Dim otherMeasure As Measure = msl(hh)
+                        Dim selectedMeasure As Measure = msl(hh)
                         ' Everything of the same table before the selected measure; its last
                         ' element is the previous one, or Nothing when the selected measure is
                         ' first in its table.
-                        Dim next_not_selected_after_selected = (From itm In lst Where itm.Table = SelectedTargetTable).TakeWhile(Function(itm) itm IsNot otherMeasure).LastOrDefault
-                        If next_not_selected_after_selected IsNot Nothing AndAlso Not next_not_selected_after_selected.IsChoosen Then
-                            tin = lst.IndexOf(next_not_selected_after_selected)
+                        Dim previous_before_selected = (From itm In lst Where itm.Table = SelectedTargetTable).TakeWhile(Function(itm) itm IsNot selectedMeasure).LastOrDefault
+                        If previous_before_selected IsNot Nothing AndAlso Not previous_before_selected.IsChoosen Then
+                            targetIndex = lst.IndexOf(previous_before_selected)
                         End If
                     End If
 
-                    If tin >= 0 AndAlso Not lst(tin).IsChoosen Then
-                        If lst(tin).Status = MeasureActions.Unchanged Then lst(ind).Status = MeasureActions.Moved
-                        lst.Move(ind, tin)
-                        If lst(tin).Status <> MeasureActions.Added Then lst(tin).Status = MeasureActions.Moved
+                    If targetIndex >= 0 AndAlso Not lst(targetIndex).IsChoosen Then
+                        If lst(targetIndex).Status = MeasureActions.Unchanged Then lst(ind).Status = MeasureActions.Moved
+                        lst.Move(ind, targetIndex)
+                        If lst(targetIndex).Status <> MeasureActions.Added Then lst(targetIndex).Status = MeasureActions.Moved
                     End If
                 Next
 
