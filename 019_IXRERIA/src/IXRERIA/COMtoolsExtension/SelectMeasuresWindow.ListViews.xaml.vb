@@ -19,9 +19,9 @@ Partial Public Class SelectMeasuresWindow
 #Region "RefreshBehavior"
   Private Shared Sub OnRefreshStatusChanged(d As DependencyObject, e As DependencyPropertyChangedEventArgs)
     Try
-      Dim ca = CType(d, SelectMeasuresWindow)
-      ca.ChangeModelRefreshBehavior(Nothing, Nothing)
-      ca.Activate()
+      Dim win = CType(d, SelectMeasuresWindow)
+      win.ChangeModelRefreshBehavior(Nothing, Nothing)
+      win.Activate()
     Catch ex As Exception
       Debug.Print(ex.Message)
     End Try
