@@ -319,7 +319,7 @@ Friend Class frmMsgBox
                 ' This replaces the designer's RestoreDirectory setting so the dialog opens in the
                 ' Log folder beside the executable each time.
                 .RestoreDirectory = False
-                .InitialDirectory = System.IO.Path.GetDirectoryName(System.Environment.GetCommandLineArgs(0).ToString) & "\Log"
+                .InitialDirectory = System.IO.Path.GetDirectoryName(System.Environment.GetCommandLineArgs(0)) & "\Log"
                 If .ShowDialog = DialogResult.OK Then
                     sFileName = .FileName
                 End If

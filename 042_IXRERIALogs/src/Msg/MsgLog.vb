@@ -151,7 +151,7 @@ Public Class LogFile
                         If TempStream IsNot Nothing Then TempStream.Close()
                         ' The fallback is a folder under the user's application data. Both message
                         ' boxes appear only when that fallback succeeds.
-                        LogPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString() & "\IXRERIA\Melvotix17\ 'm2007-3-5"
+                        LogPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\ 'm2007-3-5"
                         CreateLogPath(LogPath)
                         TempStream = New System.IO.StreamWriter(LogPath & "\delme.txt", False, UnicodeEncoding, 512)
                         TempStream.Close()

@@ -154,15 +154,15 @@ Namespace Msg
                 If oKey IsNot Nothing Then
                     sPath = CStr(oKey.GetValue("LogPath"))
                     If String.IsNullOrEmpty(sPath) Then
-                        sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
+                        sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Log"
                     End If
                 Else
-                    sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
+                    sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Log"
                 End If
                 End Using
             Catch eError As Exception
                 Try
-                    sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
+                    sPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Log"
                 Catch exc As Exception
                     ' This is the only branch that creates the folder; the other paths are
                     ' returned as they are.
