@@ -117,7 +117,7 @@ namespace IXRERIA.LANG.Language
         /// </summary>
         public static string TXT(string strTxt, string cLang = default)
         {
-            string arrText;
+            string resultText;
             string LangUsed = cLang;
             if (string.IsNullOrEmpty(LangUsed))
             {
@@ -146,7 +146,7 @@ namespace IXRERIA.LANG.Language
                     if (My.MySettingsProperty.Settings.WriteNewTXT2File)
                         if (strTxt is object)
                             WriteDataset(strTxt);
-                    arrText = strTxt;
+                    resultText = strTxt;
                 }
                 else
                 {
@@ -155,20 +155,20 @@ namespace IXRERIA.LANG.Language
                         // Hebrew results are prefixed with U+200F, the right-to-left mark, so the
                         // text starts right-to-left even when it begins with Latin characters or
                         // digits.
-                        arrText = '‏' + Conversions.ToString(NewLateBinding.LateGet(LangDataSet.Tables[0].DefaultView[0], null, "Item", new object[] { LangUsed }, null, null, null));
+                        resultText = '‏' + Conversions.ToString(NewLateBinding.LateGet(LangDataSet.Tables[0].DefaultView[0], null, "Item", new object[] { LangUsed }, null, null, null));
                     }
                     else
                     {
-                        arrText = Conversions.ToString(NewLateBinding.LateGet(LangDataSet.Tables[0].DefaultView[0], null, "Item", new object[] { LangUsed }, null, null, null));
+                        resultText = Conversions.ToString(NewLateBinding.LateGet(LangDataSet.Tables[0].DefaultView[0], null, "Item", new object[] { LangUsed }, null, null, null));
                     }
                 }
             }
             catch (Exception ex)
             {
-                arrText = strTxt;
+                resultText = strTxt;
             }
 
-            return arrText;
+            return resultText;
         }
 
         public static void iniLanguage()
