@@ -80,8 +80,7 @@ Partial Public Class SelectMeasuresWindow
     End Function
 
     Private Function HasChosenTargetMeasures() As Boolean
-        Dim result = Not IsNothing(Me.TargetMeasures.Where(Function(m) m.IsChoosen).FirstOrDefault)
-        Return result
+        Return Not IsNothing(Me.TargetMeasures.Where(Function(m) m.IsChoosen).FirstOrDefault)
     End Function
 
 #End Region
