@@ -105,9 +105,9 @@ Public Class DriveCombo
                     e.Graphics.FillRectangle(SystemBrushes.Window, e.Bounds)
                 End If
                 'Draw image
-                Dim imageCnt As Integer = CInt(sDrives(e.Index))
+                Dim imageIndex As Integer = CInt(sDrives(e.Index))
                 ' The icon is drawn at x 5, not inside rectangle2.
-                ImageList1.Draw(e.Graphics, New Point(5, e.Bounds.Top), imageCnt)
+                ImageList1.Draw(e.Graphics, New Point(5, e.Bounds.Top), imageIndex)
                 'Draw Font
                 e.Graphics.DrawString(curText, Font, fontBrush, rectangle3.Left, rectangle3.Top)
                 fontBrush.Dispose()
