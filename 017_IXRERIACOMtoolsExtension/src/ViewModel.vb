@@ -1496,13 +1496,13 @@ Public Class ViewModel
                 _vm.PeriodSets.Add(e.NewValue.ToString)
                 Try
                     Dim per As CubToTikDataSet.PeriodsRow = (From r In _vm.mdbDataSet.Periods Where r.SetName = e.OldValue).FirstOrDefault
-                    Dim pea As DataRow = _vm.mdbDataSet.Periods.NewRow
+                    Dim newPeriodRow As DataRow = _vm.mdbDataSet.Periods.NewRow
                     If Not IsNothing(per) Then
-                        pea.ItemArray = DirectCast(per.ItemArray.Clone, Object())
+                        newPeriodRow.ItemArray = DirectCast(per.ItemArray.Clone, Object())
                     End If
                     ' Column 0 must be SetName.
-                    pea.SetField(Of Object)(0, e.NewValue)
-                    _vm.mdbDataSet.Periods.Rows.Add(pea)
+                    newPeriodRow.SetField(Of Object)(0, e.NewValue)
+                    _vm.mdbDataSet.Periods.Rows.Add(newPeriodRow)
                 Catch
                 End Try
 
