@@ -34,12 +34,12 @@ Partial Public Class frmPeriods
 
     Private Sub cmdCancel_Click(sender As Object, e As RoutedEventArgs) Handles cmdCancel.Click
         Try
-            Dim vmode = CType(Me.DataContext, ViewModel)
+            Dim vm = CType(Me.DataContext, ViewModel)
 
-            If Not IsNothing(vmode) Then
-                If vmode.mdbAdapter.Connection IsNot Nothing Then vmode.mdbAdapter.Connection.Close()
+            If Not IsNothing(vm) Then
+                If vm.mdbAdapter.Connection IsNot Nothing Then vm.mdbAdapter.Connection.Close()
                 BindingOperations.ClearAllBindings(Me)
-                vmode = Nothing
+                vm = Nothing
             End If
             ' This only works when the window is shown with ShowDialog.
             Me.DialogResult = False
