@@ -59,7 +59,7 @@ Partial Public Class frmPeriods
         ' until then.
         ' Then the data source and the period set of the last query are chosen again.
         Dispatcher.BeginInvoke(Sub()
-                                   Dim vm As New ViewModel(DirectCast(Me, Window))
+                                   Dim vm As New ViewModel(Me)
                                    Me.DataContext = vm
                                    vm.GetLastDataSource()
                                    vm.GetLastPeriodSet()
