@@ -27,8 +27,7 @@ Public Class SlicerOptions
 
             ' Loads from the install path only when the toolkit is not a compile-time reference.
             If IsNothing(refassembly) Then
-                Dim str = IO.Path.Combine(Melvotix.Registration.GetInstallPath, "Xceed.Wpf.Toolkit.dll")
-                Reflection.Assembly.LoadFile(str)
+                Reflection.Assembly.LoadFile(IO.Path.Combine(Melvotix.Registration.GetInstallPath, "Xceed.Wpf.Toolkit.dll"))
             End If
         Catch ex As Exception
             Msg.MsgLogBox.LogWrite(ex)
