@@ -229,15 +229,15 @@ Public Class ViewModel
     End Sub
 
     Friend Sub ReloadDatePath()
-        Dim conAC As SqlConnection = Nothing
+        Dim sqlCon As SqlConnection = Nothing
         ' min(xlfile) returns a single value, the lowest path in the table. An empty table gives
         ' NULL, and DatePath is then kept.
         Dim strSQL = "select min(xlfile) from tblDateDefenitions"
         Try
-            conAC = New SqlConnection()
-            conAC.ConnectionString = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.longTimeout)
-            conAC.Open()
-            Using cmd As New SqlCommand(strSQL, conAC)
+            sqlCon = New SqlConnection()
+            sqlCon.ConnectionString = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.longTimeout)
+            sqlCon.Open()
+            Using cmd As New SqlCommand(strSQL, sqlCon)
                 Dim res As Object = cmd.ExecuteScalar()
                 If Not IsNothing(res) AndAlso Not IsDBNull(res) Then
                     DatePath = res
@@ -247,7 +247,7 @@ Public Class ViewModel
             ' Failures go only to the debug output, and DatePath stays unchanged.
             Debug.Print(ex.Message)
         Finally
-            If Not IsNothing(conAC) Then conAC.Dispose()
+            If Not IsNothing(sqlCon) Then sqlCon.Dispose()
         End Try
     End Sub
 
