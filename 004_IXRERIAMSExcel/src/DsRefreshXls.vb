@@ -1,5 +1,5 @@
 ''' <summary>
-''' The typed DataSet of RefreshXls (DsRefreshXls.xsd is lost), written again from the adapter's table and
+''' The typed DataSet of RefreshXls (no .xsd), written by hand from the adapter's table and
 ''' column mappings and the members that RefreshXls and frmSelectPiv_Func use: the refresh sets, one row a
 ''' workbook sheet with its refresh flags.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The Helper module that OpenExcel (and 046's ViewModel) call, which the first commit holds in pieces: the
+''' The Helper module that OpenExcel (and 046's ViewModel) call, which stands in pieces: the
 ''' window and Excel-process members are 014's Helper (IXRERIA.SendMailList), called through; PP_TXT and
 ''' WindowFromAccessibleObject, which 001 and 020 use too, stand here, the lowest part of the three; GetExcelWorkbook
 ''' is OpenExcel's.

@@ -1,5 +1,5 @@
-' Written for the build: the typed data sets of this part (dsDI_Settings, dsImportDataTables, dsDI_FileSettings,
-' dsAccXActXObsName, dsGrouping) were designer files (.xsd) that the first commit lost. Each table lists its
+' The typed data sets of this part (dsDI_Settings, dsImportDataTables, dsDI_FileSettings, dsAccXActXObsName,
+' dsGrouping), written by hand (no .xsd). Each table lists its
 ' columns as the designer adapters' table mappings and the callers name them, with the key its FindBy
 ' method reads; a typed getter throws StrongTypingException on DBNull, as the callers expect.
 

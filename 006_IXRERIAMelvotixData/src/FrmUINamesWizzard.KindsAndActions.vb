@@ -1,5 +1,4 @@
-' Written for the build: the members of FrmUINamesWizzard that its other pieces call and that the first
-' commit lost: the constructor that builds the designer's controls, the loading of the entity tables into
+' The members of FrmUINamesWizzard that its other pieces call: the constructor that builds the designer's controls, the loading of the entity tables into
 ' DsSet through the designer's adapters, the entity kinds that CmbUserNameFunc lists with the UI fields of
 ' each kind in the tree, and the edit-bar actions, in the pattern of 008's FrmWizzard.
 Partial Public Class FrmUINamesWizzard

@@ -1,5 +1,5 @@
-' Written for the build: the typed data set dsImportDataTables (its .xsd was lost) that clBuildImportDataTables
-' fills, with the four table adapters and the TableAdapterManager that the lost designer file held beside
+' The typed data set dsImportDataTables (written by hand, no .xsd) that clBuildImportDataTables fills, with
+' the four table adapters and the TableAdapterManager, beside
 ' dsImportDataTablesTableAdapters/tblDataNumericTableAdapter.Designer.vb. The columns are the entity
 ' properties of ModelImportData.Designer.vb and tblDataNumeric.Designer.vb.
 

@@ -2,8 +2,7 @@ Imports IXRERIA.LANG.Language
 Imports IXRERIA.Logs.Msg
 
 ''' <summary>
-''' Import > Import Settings (written from its callers, 003's frmPopupImport and DI_DataLinks, whose designer
-''' was lost with the first commit): the import sets (tblDI_Global), the text-file sources of the chosen set
+''' Import > Import Settings (opened by 003's frmPopupImport and DI_DataLinks): the import sets (tblDI_Global), the text-file sources of the chosen set
 ''' with their file properties (tblDI_FileProps), and the data fields of the chosen source (tblDI_DataFields,
 ''' by data link). Save writes the settings (dcDI_settings); Import saves and runs ImportText on the chosen
 ''' source. Add Source, Add Link (frmSelectDataLink) and Add Field add the rows that the grids then edit;

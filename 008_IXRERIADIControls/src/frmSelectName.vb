@@ -1,5 +1,4 @@
-' frmSelectName is missing from the first commit; written from its callers (FrmWizzard here, 006's
-' FrmUINamesWizzard and frmFunctionWizzard): a dialog that asks for a new name through teldenoInputBox and
+' frmSelectName, used by FrmWizzard here and 006's FrmUINamesWizzard and frmFunctionWizzard: a dialog that asks for a new name through teldenoInputBox and
 ' returns it in strText with DialogResult OK.
 Public Class frmSelectName
     Inherits IXRERIA.UI.Forms.frmGradient

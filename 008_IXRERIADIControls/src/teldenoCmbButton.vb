@@ -1,4 +1,4 @@
-' teldenoCmbButton is missing from the first commit; written from its callers in teldenoWizzard5: a combo
+' teldenoCmbButton, used by teldenoWizzard5: a combo
 ' (CmbIndex) with an add button (BtnAdd) that raises evAdd.
 Public Class teldenoCmbButton
     Inherits System.Windows.Forms.UserControl

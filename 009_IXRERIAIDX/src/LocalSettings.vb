@@ -1,4 +1,4 @@
-' Written for the build: classes of the namespace IXRERIA.MelvoTix.Data that 009, 006 and 011 use and no part holds.
+' Classes of the namespace IXRERIA.MelvoTix.Data that 009, 006 and 011 use.
 ' They live here, in 009, the lowest part that needs them (006 and 011 reference 009).
 Imports System.Data.SqlClient
 

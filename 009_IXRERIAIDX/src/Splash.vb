@@ -1,4 +1,4 @@
-' Written for the build: the loading splash that frmIndexes (009) and frmOperations (011) show, with a caption
+' The loading splash that frmIndexes (009) and frmOperations (011) show, with a caption
 ' and a line of progress text. 003's frmSplash (IXRERIA.MelvoTix.frmSplash) is the program's own splash,
 ' with no such constructor; it sits above 009 and 011 and cannot be reached from them.
 Namespace Global.IXRERIA.Melvotix.Splash

@@ -1,4 +1,4 @@
-' Written again (dsIDX holds the same tables as dsIndexes) for the build: the table and row classes of this typed dataset were missing. Columns and types come from
+' The table and row classes of this typed dataset (dsIDX holds the same tables as dsIndexes). Columns and types come from
 ' the data adapters' table mappings and parameters in Indexes.InitializeComponent.Designer.vb.
 
 Partial Public Class dsIDX

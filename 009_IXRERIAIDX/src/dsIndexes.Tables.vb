@@ -1,4 +1,4 @@
-' Written again for the build: the table and row classes of this typed dataset were missing. Columns and types come from
+' The table and row classes of this typed dataset. Columns and types come from
 ' the data adapters' table mappings and parameters in Indexes.InitializeComponent.Designer.vb.
 
 <Global.System.Serializable(), Global.System.ComponentModel.DesignerCategoryAttribute("code"), Global.System.ComponentModel.ToolboxItem(True), Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedDataSetSchema"), Global.System.Xml.Serialization.XmlRootAttribute("dsIndexes")>

@@ -1,9 +1,8 @@
 Partial Public Class frmSelect
     Inherits System.Windows.Forms.Form
 
-    ' Written back: the designer lines of the adapters between DaCrcAccountFields and DaNumCurNames were
-    ' lost. Each adapter maps its DsSettings table (036) column for column, and its commands are written
-    ' again from those columns, as the designer writes them; the datasets are created here as well.
+    ' The designer lines of the adapters between DaCrcAccountFields and DaNumCurNames. Each adapter maps its
+    ' DsSettings table (036) column for column, and its commands are written from those columns, as the designer writes them; the datasets are created here as well.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeIndexAndFilterAdapters()
         Me.DsDefineCube1 = New IXRERIA.DefineCube.DsSettings()

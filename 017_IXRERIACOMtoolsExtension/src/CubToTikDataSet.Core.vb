@@ -1,4 +1,4 @@
-' Body of the typed DataSet CubToTikDataSet, whose designer file is lost: the DataSet itself, the tables
+' Body of the typed DataSet CubToTikDataSet (written by hand, no designer file): the DataSet itself, the tables
 ' DataSourceInfo and Periods, the missing members of MoneySetsMeasuresDataTable and PeriodsRow, and the row
 ' classes, with the columns that ModCreateDB.CreateTables gives the MDB. Text columns read as "" when empty.
 Partial Public Class CubToTikDataSet

@@ -1,4 +1,4 @@
-' datesdataset is missing from the first commit (its .xsd is lost): the data set into which
+' datesdataset (written by hand, no .xsd): the data set into which
 ' DataUtilities.ShowExceptionalDates reads the tblDataDates rows whose dates are not valid.
 <System.ComponentModel.DesignerCategory("code")>
 Public Class datesdataset

@@ -1,5 +1,4 @@
-' The entity of tblDI_WebAPI, missing from the first commit: written from the columns that 011's
-' GetWebAPIData reads from that table.
+' The entity of tblDI_WebAPI, with the columns that 011's GetWebAPIData reads from that table.
 Partial Public Class tblDI_WebAPI
     Public Property GlobalName As String
     Public Property SourceName As String

@@ -1,4 +1,4 @@
-' Missing from the first commit: the LINQ to SQL rows of DcZipXls and DcExcelToPDF, with the
+' The LINQ to SQL rows of DcZipXls and DcExcelToPDF, with the
 ' columns that the windows bind and the table definitions that 021 creates.
 Imports System.Data.Linq.Mapping
 

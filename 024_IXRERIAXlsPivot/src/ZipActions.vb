@@ -1,4 +1,4 @@
-' Missing from the first commit: written from its callers, 011 RunOperationThread (runZip and
+' The zip and PDF sets' actions, called by 011 RunOperationThread (runZip and
 ' runPDfToXLs with a set name), frmExcelToPDFDetails (ExportXlsToPD) and the sets' windows. The sets are the
 ' rows of tblZipXlsDetails and tblConvertToPDFDetails. A zip set's row names the Power Pivot features to remove
 ' from its workbook (003's "Remove Power Pivot DB and Slicers", 021's "Remove PP Feature"); the workbook is an

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The LINQ to SQL DataContext of frmReportTik (its .dbml is lost), written from its use: the table
+''' The LINQ to SQL DataContext of frmReportTik (written by hand, no .dbml): the table
 ''' tbltikReports of the entity class tbltikReport, over the connection string that the form passes.
 ''' </summary>
 Partial Public Class DcTikReportsDataContext

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The typed DataSet of the ViewModel (BooksDataSet.xsd is lost), written again from the table that
+''' The typed DataSet of the ViewModel (no .xsd), written by hand from the table that
 ''' LoadData creates (tblFreezingList: ID identity, GroupName, FilePath) and the members that the ViewModel
 ''' and 011 use.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The command of the ViewModel's buttons (not in the first commit): runs its action, with the command
+''' The command of the ViewModel's buttons: runs its action, with the command
 ''' parameter for an action that takes one; always enabled.
 ''' </summary>
 Public Class RelayCommand

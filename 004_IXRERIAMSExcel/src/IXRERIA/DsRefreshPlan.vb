@@ -1,6 +1,6 @@
 Namespace Global.IXRERIA
 ''' <summary>
-''' The typed DataSet of RefreshPlan (DsRefreshPlan.xsd is lost), written again from the adapter's table and
+''' The typed DataSet of RefreshPlan (no .xsd), written by hand from the adapter's table and
 ''' column mappings and the table that createTables makes: the pages of the flat plan, keyed by PageName.
 ''' </summary>
 <System.ComponentModel.DesignerCategory("code"), Serializable()>

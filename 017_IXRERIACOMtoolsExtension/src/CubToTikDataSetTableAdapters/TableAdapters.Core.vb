@@ -1,4 +1,4 @@
-' Core of the table adapters of CubToTikDataSet (their designer code is lost): the OleDb adapter of each
+' Core of the table adapters of CubToTikDataSet (written by hand, no designer code): the OleDb adapter of each
 ' table with the commands the designer writes for an Access table, Fill and Update, and the
 ' TableAdapterManager that ViewModel shares one MDB connection through. MoneySetsMeasuresTableAdapter's
 ' Insert and Update overloads are in its own files and use the parameter order built here.

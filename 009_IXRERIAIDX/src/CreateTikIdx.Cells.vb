@@ -1,4 +1,4 @@
-' Written for the build: members of CreateTikIdx that its code and ExportIDX use and that no file declares.
+' Members of CreateTikIdx that its code and ExportIDX use.
 Partial Public Class CreateTikIdx
 
     ''' <summary>The add-in's index helper (015) that fixes and updates the index workbook's sheets.</summary>

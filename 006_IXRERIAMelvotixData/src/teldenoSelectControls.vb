@@ -1,6 +1,5 @@
-' Written for the build: two controls of the DI_Controls kit that only this part's wizards use and that no
-' part of the repository holds. They are written from their callers (frmNewGlobalFuncWizzard,
-' frmSelectFunction, frmFunctionWizzard, frmAddNewUIFields), with only the members that these call.
+' Two controls of the DI_Controls kit that only this part's wizards use (frmNewGlobalFuncWizzard,
+' frmSelectFunction, frmFunctionWizzard, frmAddNewUIFields).
 Namespace Global.IXRERIA.DI_Controls
 
     ''' <summary>

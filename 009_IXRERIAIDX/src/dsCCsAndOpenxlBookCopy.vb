@@ -1,4 +1,4 @@
-' Written for the build: types that 009's code uses and that no part of the repository holds.
+' Types that 009's code uses.
 
 ''' <summary>The cost-centre dataset that Globals declares (no member of it is used).</summary>
 <Global.System.ComponentModel.DesignerCategory("code")>

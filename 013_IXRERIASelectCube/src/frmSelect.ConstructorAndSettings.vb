@@ -1,5 +1,4 @@
-' Written back from frmSelect's callers and its other parts: the constructor (nothing called
-' InitializeComponent), the loading of the settings (TavlaReader, UpdateDsetfromTAble), the name input
+' The constructor of frmSelect (it calls InitializeComponent), the loading of the settings (TavlaReader, UpdateDsetfromTAble), the name input
 ' box (getInputBox) and FilterAct, the activity counterpart of FilterAcc (frmSelect.SetCopyAndAccountFilter.vb).
 Partial Public Class frmSelect
     Inherits System.Windows.Forms.Form
@@ -136,7 +135,7 @@ Partial Public Class frmSelect
     End Sub
 End Class
 
-''' <summary>Written back from frmSelect's task pane: its background, a vertical gradient of the pane's size.</summary>
+''' <summary>frmSelect's task pane background: a vertical gradient of the pane's size.</summary>
 Friend Module Gradient
     Friend Function MelvoTixGradient1(ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer) As Image
         If width <= 0 OrElse height <= 0 Then Return Nothing

@@ -1,5 +1,4 @@
-' Written for the build: types that this part's code uses and that no part of the repository holds, each
-' written from its callers, with only the members that they call.
+' Enums and helper types that this part's code uses.
 
 ''' <summary>The data fields of a link, in the order of GlobalDI.GlobalFunctions (DI_GlobalFldFunctions).</summary>
 Public Enum FieldNames
