@@ -23,14 +23,13 @@ Namespace Data.SqlServer
 
                 ' An empty server name becomes the local SqlExpress instance before the settings
                 ' are saved.
-                If Registration.SQLServerName.ToString.Length = 0 Then
+                If Registration.SQLServerName.Length = 0 Then
                     Registration.SQLServerName = ".\SqlExpress"
                 End If
                 Registration.WriteSqlConnection()
-                Dim sqlcon1 As String = Registration.SqlConstr()
                 ' Constructing the connection parses the string without opening it; a malformed
                 ' string throws and sends control to the MDAC retry below.
-                Dim sqlCon As New SqlClient.SqlConnection(sqlcon1)
+                Dim sqlCon As New SqlClient.SqlConnection(Registration.SqlConstr())
                 sqlCon.Dispose()
 
             Catch ex As Exception
@@ -40,8 +39,7 @@ Namespace Data.SqlServer
                         DBCon = New Connections()
                         DBCon.LoginMDAC()
                         Registration.WriteSqlConnection()
-                        Dim sqlcon1 As String = Registration.SqlConstr()
-                        Dim sqlCon As New SqlClient.SqlConnection(sqlcon1)
+                        Dim sqlCon As New SqlClient.SqlConnection(Registration.SqlConstr())
                     Catch ex2 As Exception
                         Msg.MsgLogBox.MsgBox(ex2.ToString)
                     End Try
