@@ -90,16 +90,16 @@ Public Partial Class frmPopupDataBase
 
     Private Sub ButtonShowTables_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonShowTables.Click
         Try
-            Dim FrmGrid As Data.frmGrid
+            Dim gridForm As Data.frmGrid
             Try
                 Me.Visible = False
-                FrmGrid = New Data.frmGrid()
-                FrmGrid.ShowDialog()
+                gridForm = New Data.frmGrid()
+                gridForm.ShowDialog()
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
-                If FrmGrid IsNot Nothing Then FrmGrid.Dispose()
-                FrmGrid = Nothing
+                If gridForm IsNot Nothing Then gridForm.Dispose()
+                gridForm = Nothing
             End Try
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
@@ -109,15 +109,15 @@ Public Partial Class frmPopupDataBase
     Private Sub ButtonTimeOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTimeOut.Click
         Try
             Me.Visible = False
-            Dim use As IXRERIA.Data.frmConnectionSetting
+            Dim connectionSettingForm As IXRERIA.Data.frmConnectionSetting
             Try
-                use = New IXRERIA.Data.frmConnectionSetting()
-                use.ShowDialog()
+                connectionSettingForm = New IXRERIA.Data.frmConnectionSetting()
+                connectionSettingForm.ShowDialog()
             Catch ex As Exception
                 MsgLogBox.MsgBox(ex, False)
             Finally
-                If use IsNot Nothing Then use.Dispose()
-                use = Nothing
+                If connectionSettingForm IsNot Nothing Then connectionSettingForm.Dispose()
+                connectionSettingForm = Nothing
             End Try
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
@@ -137,18 +137,18 @@ Public Partial Class frmPopupDataBase
     End Sub
 
     Private Sub ButtonBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBackup.Click
-        Dim FrmBackup As IXRERIA.Data.frmBackup
+        Dim backupForm As IXRERIA.Data.frmBackup
         Try
             Me.Visible = False
-            FrmBackup = New IXRERIA.Data.frmBackup()
-            If FrmBackup.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            backupForm = New IXRERIA.Data.frmBackup()
+            If backupForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
             End If
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            If FrmBackup IsNot Nothing Then FrmBackup.Dispose()
-            FrmBackup = Nothing
+            If backupForm IsNot Nothing Then backupForm.Dispose()
+            backupForm = Nothing
         End Try
     End Sub
 
@@ -175,15 +175,15 @@ Public Partial Class frmPopupDataBase
     Private Sub ButtonCheckScripts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCheckScripts.Click
 
         Me.Visible = False
-        Dim u As FrmChecScript = Nothing
+        Dim checkScriptForm As FrmChecScript = Nothing
         Try
-            u = New FrmChecScript()
-            u.ShowDialog()
+            checkScriptForm = New FrmChecScript()
+            checkScriptForm.ShowDialog()
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            If u IsNot Nothing Then u.Dispose()
-            u = Nothing
+            If checkScriptForm IsNot Nothing Then checkScriptForm.Dispose()
+            checkScriptForm = Nothing
         End Try
 
     End Sub
@@ -199,11 +199,11 @@ Public Partial Class frmPopupDataBase
     End Sub
 
     Private Sub BtnStartMelvotix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnStartMelvotix.Click
-        Dim u As IXRERIA.Data.frmStartMelvotix
+        Dim startForm As IXRERIA.Data.frmStartMelvotix
         Try
             Me.Visible = False
-            u = New IXRERIA.Data.frmStartMelvotix()
-            With u
+            startForm = New IXRERIA.Data.frmStartMelvotix()
+            With startForm
                 .ShowDialog()
                 If .DialogResult = System.Windows.Forms.DialogResult.OK Then
                 Else
@@ -214,22 +214,22 @@ Public Partial Class frmPopupDataBase
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            If u IsNot Nothing Then u.Dispose()
-            u = Nothing
+            If startForm IsNot Nothing Then startForm.Dispose()
+            startForm = Nothing
         End Try
     End Sub
 
     Private Sub BtnRecovery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRecovery.Click
         Me.Visible = False
-        Dim u As IXRERIA.Data.frmAdvDbSettings = Nothing
+        Dim advancedSettingsForm As IXRERIA.Data.frmAdvDbSettings = Nothing
         Try
-            u = New IXRERIA.Data.frmAdvDbSettings
-            u.ShowDialog()
+            advancedSettingsForm = New IXRERIA.Data.frmAdvDbSettings
+            advancedSettingsForm.ShowDialog()
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
         Finally
-            If u IsNot Nothing Then u.Dispose()
-            u = Nothing
+            If advancedSettingsForm IsNot Nothing Then advancedSettingsForm.Dispose()
+            advancedSettingsForm = Nothing
         End Try
 
     End Sub

@@ -10,17 +10,17 @@ Public Class FrmXls
     End Sub
 
     Private Sub BtnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRefresh.Click
-        Dim frmXls As IXRERIA.MSExcel.frmSelectPiv_Func
+        Dim selectPivotForm As IXRERIA.MSExcel.frmSelectPiv_Func
         Try
             ' The menu hides before the modal dialog opens and is not shown again afterwards.
             Me.Visible = False
-            frmXls = New IXRERIA.MSExcel.frmSelectPiv_Func
-            frmXls.ShowDialog()
+            selectPivotForm = New IXRERIA.MSExcel.frmSelectPiv_Func
+            selectPivotForm.ShowDialog()
         Catch ex As Exception
             IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
         Finally
-            If frmXls IsNot Nothing Then frmXls.Dispose()
-            frmXls = Nothing
+            If selectPivotForm IsNot Nothing Then selectPivotForm.Dispose()
+            selectPivotForm = Nothing
         End Try
     End Sub
 

@@ -36,15 +36,15 @@ Public Class frmMain1
 
     End Sub
     Private Sub SetInfoText()
-        Dim bAdmin As String = ""
+        Dim adminFlag As String = ""
         Try
-            ' The cast throws when the current principal is not a WindowsPrincipal. bAdmin then
+            ' The cast throws when the current principal is not a WindowsPrincipal. adminFlag then
             ' stays empty and the info panel shows no admin flag.
             Dim principal As System.Security.Principal.WindowsPrincipal = CType(System.Threading.Thread.CurrentPrincipal, System.Security.Principal.WindowsPrincipal)
             If principal.IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator) Then
-                bAdmin = " admin=on"
+                adminFlag = " admin=on"
             Else
-                bAdmin = " admin=off"
+                adminFlag = " admin=off"
             End If
         Catch ex As Exception
 
@@ -66,7 +66,7 @@ Public Class frmMain1
             ' Rebuilt every time the form becomes visible, so values changed in the settings or
             ' operations dialogs appear when the form comes back. The "Produced" line is the
             ' executable's last write time, with the month abbreviated in the current culture.
-            Me.Info.Text = "Settings ; " & bAdmin & vbCrLf &
+            Me.Info.Text = "Settings ; " & adminFlag & vbCrLf &
                 "DB=" & Registration.SQLDBName & vbCrLf &
                 "SVR=" & Registration.SQLServerName & vbCrLf &
                 "Files=" & Registration.WorkPath & vbCrLf &

@@ -181,16 +181,16 @@ Public Class frmPopupExtras
     Private Sub ButtonShowTables_Click(sender As Object, e As EventArgs) Handles ButtonShowTables.Click
         Try
             Me.Visible = False
-            Dim frmconn As IXRERIA.Melvotix.Data.frmGrid
+            Dim gridForm As IXRERIA.Melvotix.Data.frmGrid
             Try
                 Me.Visible = False
-                frmconn = New IXRERIA.Melvotix.Data.frmGrid
-                frmconn.ShowDialog()
+                gridForm = New IXRERIA.Melvotix.Data.frmGrid
+                gridForm.ShowDialog()
             Catch ex As Exception
                 Msg.MsgLogBox.MsgBox(ex, False)
             Finally
-                If frmconn IsNot Nothing Then frmconn.Dispose()
-                frmconn = Nothing
+                If gridForm IsNot Nothing Then gridForm.Dispose()
+                gridForm = Nothing
             End Try
         Catch ex As Exception
             Msg.MsgLogBox.MsgBox(ex, False)
