@@ -1058,7 +1058,7 @@ Public Class Registration
             Try
                 dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "TemplatePath")
                 If String.IsNullOrEmpty(CStr(dwPath)) Then
-                    dwPath = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString, "\IXRERIA\Melvotix17\Templates")
+                    dwPath = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "\IXRERIA\Melvotix17\Templates")
                 End If
 
             Catch ex As Exception
@@ -1070,7 +1070,7 @@ Public Class Registration
             Try
                 ' An empty value resets to the default folder. The folder is created before
                 ' the path is stored, so a path that cannot be created is never saved.
-                If String.IsNullOrEmpty(Value) Then Value = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString, "\IXRERIA\Melvotix17\Templates")
+                If String.IsNullOrEmpty(Value) Then Value = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "\IXRERIA\Melvotix17\Templates")
                 If Not System.IO.Directory.Exists(Value) Then
                     System.IO.Directory.CreateDirectory(Value)
                 End If
@@ -1098,7 +1098,7 @@ Public Class Registration
             Try
                 dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LogPath")
                 If String.IsNullOrEmpty(CStr(dwPath)) Then
-                    dwPath = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString, "\IXRERIA\Melvotix17\Log")
+                    dwPath = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "\IXRERIA\Melvotix17\Log")
                 End If
                 Try
                     If Not System.IO.Directory.Exists(CStr(dwPath)) Then
@@ -1121,7 +1121,7 @@ Public Class Registration
             Try
                 ' An empty value resets to the default. The folder is created before the path
                 ' is stored.
-                If String.IsNullOrEmpty(Value) Then Value = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString, "\IXRERIA\Melvotix17\Log")
+                If String.IsNullOrEmpty(Value) Then Value = String.Concat(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "\IXRERIA\Melvotix17\Log")
                 If Not System.IO.Directory.Exists(Value) Then
                     System.IO.Directory.CreateDirectory(Value)
                 End If
@@ -1150,7 +1150,7 @@ Public Class Registration
 
                 dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "TempPath")
                 If String.IsNullOrEmpty(CStr(dwPath)) Then
-                    dwPath = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Temp"
+                    dwPath = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Temp"
                 End If
 
                 Try
@@ -1172,7 +1172,7 @@ Public Class Registration
         End Get
         Set(ByVal Value As String)
             Try
-                If String.IsNullOrEmpty(Value) Then Value = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Temp"
+                If String.IsNullOrEmpty(Value) Then Value = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Temp"
                 If Not System.IO.Directory.Exists(Value) Then
                     System.IO.Directory.CreateDirectory(Value)
                 End If

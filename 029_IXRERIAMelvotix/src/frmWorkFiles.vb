@@ -270,8 +270,8 @@ Public Class frmWorkFiles
             ' Defaults keep the currently registered work directory. Logs and temp move under
             ' ApplicationData\IXRERIA\Melvotix17.
             TextBoxWorkDir.Text = Registration.WorkPath
-            TextBoxLogs.Text = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Log"
-            TextBoxTemps.Text = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\IXRERIA\Melvotix17\Temp"
+            TextBoxLogs.Text = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Log"
+            TextBoxTemps.Text = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\IXRERIA\Melvotix17\Temp"
             TextBoxTempServer.Text = ""
             TextBoxPathseenfromServer.Text = ""
             CheckBoxUseBulkInsert.Checked = True
