@@ -118,12 +118,12 @@ Public Class Registration
     Public Shared Property SQLServerName() As String
         Get
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultServer")
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultServer")
 
-                If String.IsNullOrEmpty(CStr(dwPath)) Then
+                If String.IsNullOrEmpty(CStr(storedValue)) Then
                     Return ""
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
                 Return ""
@@ -146,7 +146,7 @@ Public Class Registration
             ' Starting from "" means every failure path below returns an empty name.
             SQLServerNameSettings = ""
             Try
-                Dim dwPath As Object
+                Dim storedValue As Object
                 Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSqlServer, True)
                 If aKey Is Nothing Then
                     Dim newKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSqlServer)
@@ -155,8 +155,8 @@ Public Class Registration
                 Else
                     aKey.Close()
                 End If
-                dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultServer")
-                SQLServerNameSettings = CStr(dwPath)
+                storedValue = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultServer")
+                SQLServerNameSettings = CStr(storedValue)
             Catch ex As Exception
 
                 Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSqlServer, True)
@@ -220,9 +220,9 @@ Public Class Registration
         Get
             Try
                 If NTAuthentication Then Return True
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPIMode")
-                If (dwPath Is Nothing) Then Return True
-                Return CBool(dwPath)
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPIMode")
+                If (storedValue Is Nothing) Then Return True
+                Return CBool(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -254,25 +254,25 @@ Public Class Registration
             ' Starting from "" means the catch below returns an empty password.
             SQLPwd = ""
             Try
-                Dim dwPath As Object
+                Dim storedValue As Object
                 Dim val As String
-                dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd")
+                storedValue = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd")
 
-                If dwPath Is Nothing Then
+                If storedValue Is Nothing Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = ""
                     Return ""
                 End If
-                If dwPath.ToString.Length > 0 Then
+                If storedValue.ToString.Length > 0 Then
                     Dim AppCript As New Simple3Des(stdKEY)
-                    val = AppCript.DecryptData(CStr(dwPath))
+                    val = AppCript.DecryptData(CStr(storedValue))
                     If val.Length = 0 Then
-                        Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = AppCript.EncryptData(dwPath.ToString)
+                        Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPwd") = AppCript.EncryptData(storedValue.ToString)
                     Else
-                        dwPath = val
+                        storedValue = val
                     End If
                     AppCript = Nothing
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -301,24 +301,24 @@ Public Class Registration
         Get
             SQLUser = ""
             Try
-                Dim dwPath As Object
+                Dim storedValue As Object
                 Dim val As String
-                dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User")
-                If dwPath Is Nothing Then
+                storedValue = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User")
+                If storedValue Is Nothing Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = ""
                     Return ""
                 End If
-                If dwPath.ToString.Length > 0 Then
+                If storedValue.ToString.Length > 0 Then
                     Dim AppCript As New Simple3Des(stdKEY)
-                    val = AppCript.DecryptData(CStr(dwPath))
+                    val = AppCript.DecryptData(CStr(storedValue))
                     If val.Length = 0 Then
-                        Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = AppCript.EncryptData(dwPath.ToString)
+                        Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "User") = AppCript.EncryptData(storedValue.ToString)
                     Else
-                        dwPath = val
+                        storedValue = val
                     End If
                     AppCript = Nothing
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -346,14 +346,14 @@ Public Class Registration
         Get
             SQLPersistSecurity = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity")
-                If dwPath Is Nothing Then
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity")
+                If storedValue Is Nothing Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "PersistSecurity") = "False"
-                    dwPath = "False"
+                    storedValue = "False"
                 Else
 
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -374,12 +374,12 @@ Public Class Registration
         Get
             SQLComandPooling = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling")
-                If dwPath Is Nothing Then
-                    dwPath = "True"
-                    Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling") = dwPath
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling")
+                If storedValue Is Nothing Then
+                    storedValue = "True"
+                    Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLComandPooling") = storedValue
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -402,12 +402,12 @@ Public Class Registration
         Get
             SQLPooling = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling")
-                If dwPath Is Nothing Then
-                    dwPath = "True"
-                    Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling") = dwPath
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling")
+                If storedValue Is Nothing Then
+                    storedValue = "True"
+                    Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SQLPooling") = storedValue
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -428,8 +428,8 @@ Public Class Registration
         Get
             SQLSSPI = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPI")
-                Return CStr(dwPath)
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SSPI")
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -450,11 +450,11 @@ Public Class Registration
         Get
             SQLDBName = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultDB")
-                If String.IsNullOrEmpty(CStr(dwPath)) Then
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultDB")
+                If String.IsNullOrEmpty(CStr(storedValue)) Then
                     Return ""
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -488,8 +488,8 @@ Public Class Registration
                 Catch ex As Exception
 
                 End Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultDB")
-                SQLDBNameSettings = CStr(dwPath)
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "DefaultDB")
+                SQLDBNameSettings = CStr(storedValue)
             Catch ex As Exception
                 Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sSqlServer, True)
                 Try
@@ -533,11 +533,11 @@ Public Class Registration
         Get
             SQLCubeDb = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "CubeDb")
-                If String.IsNullOrEmpty(CStr(dwPath)) Then
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "CubeDb")
+                If String.IsNullOrEmpty(CStr(storedValue)) Then
                     Return ""
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -554,11 +554,11 @@ Public Class Registration
         Get
             SQLCubeServer = ""
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "CubeServer")
-                If String.IsNullOrEmpty(CStr(dwPath)) Then
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "CubeServer")
+                If String.IsNullOrEmpty(CStr(storedValue)) Then
                     Return ""
                 End If
-                Return CStr(dwPath)
+                Return CStr(storedValue)
             Catch ex As Exception
                 MsgBox(ex, False)
             End Try
@@ -637,26 +637,26 @@ Public Class Registration
     Private Shared ReadOnly Property conStringDB() As String
         Get
             Try
-                Dim dwPath As Object
+                Dim storedValue As Object
                 Dim Constr As String = ""
 
-                dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString")
+                storedValue = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionString")
 
-                If dwPath.ToString.Length > 0 Then
+                If storedValue.ToString.Length > 0 Then
                     Dim AppCript As New Simple3Des(stdKEY)
-                    Constr = AppCript.DecryptData(CStr(dwPath))
+                    Constr = AppCript.DecryptData(CStr(storedValue))
                     AppCript = Nothing
                 Else
                     ' An empty stored value leaves Constr empty, so the branch below returns
                     ' "" and nothing is rewritten.
-                    conStringDB = CStr(dwPath)
+                    conStringDB = CStr(storedValue)
                 End If
                 If Constr.Length = 0 Then
                     conStringDB = ""
 
-                    If dwPath.ToString.Length > 0 Then
+                    If storedValue.ToString.Length > 0 Then
                         WriteSqlConnection()
-                        conStringDB = CStr(dwPath)
+                        conStringDB = CStr(storedValue)
                     End If
                 Else
                     conStringDB = Constr
@@ -777,14 +777,14 @@ Public Class Registration
         Get
             TimeOutLong = "0"
             Try
-                Dim dwPath As String
-                dwPath = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutLong"))
-                If String.IsNullOrEmpty(dwPath) OrElse Not (IsNumeric(dwPath)) Then
+                Dim storedValue As String
+                storedValue = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutLong"))
+                If String.IsNullOrEmpty(storedValue) OrElse Not (IsNumeric(storedValue)) Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutLong") = "0"
                     TimeOutLong = "0"
                     Exit Property
                 End If
-                TimeOutLong = dwPath
+                TimeOutLong = storedValue
             Catch ex As Exception
                 Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutLong") = "0"
                 TimeOutLong = "0"
@@ -805,15 +805,15 @@ Public Class Registration
         Get
             TimeOutMedium = "1200"
             Try
-                Dim dwPath As String
+                Dim storedValue As String
 
-                dwPath = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutMedium"))
-                If String.IsNullOrEmpty(dwPath) OrElse Not (IsNumeric(dwPath)) Then
+                storedValue = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutMedium"))
+                If String.IsNullOrEmpty(storedValue) OrElse Not (IsNumeric(storedValue)) Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutMedium") = "1200"
                     TimeOutMedium = "1200"
                     Exit Property
                 End If
-                TimeOutMedium = dwPath
+                TimeOutMedium = storedValue
             Catch ex As Exception
                 Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutMedium") = "1200"
                 TimeOutMedium = "1200"
@@ -832,13 +832,13 @@ Public Class Registration
         Get
             TimeOutShort = "60"
             Try
-                Dim dwPath As String = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutShort"))
-                If String.IsNullOrEmpty(dwPath) OrElse Not (IsNumeric(dwPath)) Then
+                Dim storedValue As String = CStr(Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutShort"))
+                If String.IsNullOrEmpty(storedValue) OrElse Not (IsNumeric(storedValue)) Then
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutShort") = "15"
                     TimeOutShort = "15"
                     Exit Property
                 End If
-                TimeOutShort = dwPath
+                TimeOutShort = storedValue
             Catch ex As Exception
 
                 Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "TimeOutShort") = "15"
@@ -856,14 +856,14 @@ Public Class Registration
     Public Shared Property conStringDBSettings() As String
         Get
             Try
-                Dim dwPath As Object
-                dwPath = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionStringSettings")
-                If IsNothing(dwPath) Then
+                Dim storedValue As Object
+                storedValue = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionStringSettings")
+                If IsNothing(storedValue) Then
                     conStringDBSettings = ""
                     Registration.WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "ConnectionStringSettings") = conStringDBSettings
                     Exit Property
                 End If
-                conStringDBSettings = CStr(dwPath)
+                conStringDBSettings = CStr(storedValue)
             Catch ex As Exception
                 conStringDBSettings = ""
                 MsgBox(ex, False)
@@ -1021,8 +1021,8 @@ Public Class Registration
     Public Shared Property NTAuthentication() As Boolean
         Get
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "NTAuthentication")
-                Return CBool(dwPath)
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "NTAuthentication")
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
@@ -1037,8 +1037,8 @@ Public Class Registration
     Public Shared Property LimitedUser() As Boolean
         Get
             Try
-                Dim dwPath As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LimitedUser")
-                Return CBool(dwPath)
+                Dim storedValue As Object = Registration.ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LimitedUser")
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
@@ -1383,13 +1383,13 @@ Public Class Registration
     Public Shared Property SyncroniseDB() As Boolean
         Get
             Try
-                Dim dwPath As Object
-                dwPath = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SyncroniseDB")
-                If IsNothing(dwPath) Then
+                Dim storedValue As Object
+                storedValue = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SyncroniseDB")
+                If IsNothing(storedValue) Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sSqlServer, "SyncroniseDB") = True
                     Return True
                 End If
-                Return CBool(dwPath)
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
@@ -1404,13 +1404,13 @@ Public Class Registration
     Public Shared Property LastOperationFinished() As Boolean
         Get
             Try
-                Dim dwPath As Object
-                dwPath = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LastOperationFinished")
-                If IsNothing(dwPath) Then
+                Dim storedValue As Object
+                storedValue = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LastOperationFinished")
+                If IsNothing(storedValue) Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "LastOperationFinished") = True
                     Return True
                 End If
-                Return CBool(dwPath)
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
@@ -1425,13 +1425,13 @@ Public Class Registration
     Public Shared Property ShrinkAlwaysWhenOperationFinished() As Boolean
         Get
             Try
-                Dim dwPath As Object
-                dwPath = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "ShrinkAlwaysWhenOperationFinished")
-                If IsNothing(dwPath) Then
+                Dim storedValue As Object
+                storedValue = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "ShrinkAlwaysWhenOperationFinished")
+                If IsNothing(storedValue) Then
                     WriteRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "ShrinkAlwaysWhenOperationFinished") = True
                     Return True
                 End If
-                Return CBool(dwPath)
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
@@ -1599,12 +1599,12 @@ Public Class Registration
     Public Shared Property UseBulkInsert() As Boolean
         Get
             Try
-                Dim dwPath As Object
-                dwPath = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "UseBulkInsert")
-                If IsNothing(dwPath) Then
+                Dim storedValue As Object
+                storedValue = ReadRegistry(Microsoft.Win32.Registry.CurrentUser, sMelvoTixKey, "UseBulkInsert")
+                If IsNothing(storedValue) Then
                     Return True
                 End If
-                Return CBool(dwPath)
+                Return CBool(storedValue)
             Catch ex As Exception
                 Return True
             End Try
