@@ -79,7 +79,7 @@ Public Class frmRates
                 Dim dtFormat As New System.Globalization.DateTimeFormatInfo
                 ' Format "d" uses this ShortDatePattern, so dates always show as dd/MM/yyyy.
                 dtFormat.ShortDatePattern = "dd/MM/yyyy"
-                Dim longDatePattern As String = dtFormat.LongDatePattern.ToString
+                Dim longDatePattern As String = dtFormat.LongDatePattern
 
                 ' apply the format to the column
                 .Columns("RateDate").FormatSpecifier = "d"
