@@ -207,32 +207,32 @@ Public Class frmRates
                     ' The new row copies its ids from the newest row rather than reading the
                     ' combos.
                     Dim Row = DvRates.AddNew
-                    Dim dd As Date = DvRates(0)("RateDate")
+                    Dim newRateDate As Date = DvRates(0)("RateDate")
                     Row("ID_Cur") = DvRates(0)("ID_Cur")
                     Row("ID_Acredit") = DvRates(0)("ID_Acredit")
 
                     ' Moves to the first day of the following month. A row dated the 15th of
                     ' December yields the 1st of January of the next year. A row dated the 20th of
                     ' May yields the 1st of June of the same year.
-                    If dd.Month = 12 Then
-                        dd = DateSerial(Year(dd.AddYears(1)), Month(dd.AddMonths(1)), 1)
+                    If newRateDate.Month = 12 Then
+                        newRateDate = DateSerial(Year(newRateDate.AddYears(1)), Month(newRateDate.AddMonths(1)), 1)
                     Else
-                        dd = DateSerial(Year(dd), Month(dd.AddMonths(1)), 1)
+                        newRateDate = DateSerial(Year(newRateDate), Month(newRateDate.AddMonths(1)), 1)
                     End If
 
-                    Row("RateDate") = dd
+                    Row("RateDate") = newRateDate
                     Row("Rate") = 1
                     Row.EndEdit()
                 Else
                     ' With no rates for this filter, the first row is dated the 1st of January of
                     ' the current year. Only this branch saves straight away.
-                    Dim dteNow = Now
-                    dteNow = DateSerial(Year(Now), 1, 1)
+                    Dim firstOfYear = Now
+                    firstOfYear = DateSerial(Year(Now), 1, 1)
 
                     Dim Row = DvRates.AddNew
                     Row("ID_Cur") = CmbIdCurrent.SelectedItem.Tag
                     Row("ID_Acredit") = DvAcredit(CmbAcredit.SelectedItem.Index)("ID_Acredit")
-                    Row("RateDate") = Format(dteNow.Date, "1/MM/yyyy")
+                    Row("RateDate") = Format(firstOfYear.Date, "1/MM/yyyy")
                     Row("Rate") = 1
 
 
