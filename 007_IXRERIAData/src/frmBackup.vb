@@ -65,7 +65,7 @@ Public Class frmBackup
 
     End Sub
 
-    Private Sub GradientButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPath.Click
+    Private Sub ButtonPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPath.Click
         With FolderBrowserDialog1
             .SelectedPath = IXRERIA.Melvotix.Registration.BackUPPath
             .RootFolder = System.Environment.SpecialFolder.MyComputer
