@@ -177,8 +177,7 @@ Public Class frmBackup
 
     Private Sub BtnSelREstore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelREstore.Click
         Dim filepath_file As String
-        Dim Constr As String = IXRERIA.Melvotix.Registration.SqlMasterConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal)
-        Dim Con As New SqlClient.SqlConnection(Constr)
+        Dim Con As New SqlClient.SqlConnection(IXRERIA.Melvotix.Registration.SqlMasterConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal))
         Dim dr As SqlDataReader
         Dim cmd As New SqlCommand
         Try
@@ -258,8 +257,7 @@ Public Class frmBackup
 
     Private Sub BtnWorkFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnWorkFolder.Click
         Try
-            Dim Constr As String = IXRERIA.Melvotix.Registration.SqlMasterConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal)
-            Dim Con As New SqlClient.SqlConnection(Constr)
+            Dim Con As New SqlClient.SqlConnection(IXRERIA.Melvotix.Registration.SqlMasterConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal))
             Dim dr As SqlDataReader
             Dim cmd As New SqlCommand
 
