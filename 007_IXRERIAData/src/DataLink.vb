@@ -38,7 +38,7 @@ Public Class DataLink
         End Get
     End Property
     Private Sub ChooseConnection()
-        Dim d As New DataLinks
+        Dim linkDialog As New DataLinks
         Dim oComobject As Object
         Dim strConToDataBase As String
         Try
@@ -48,8 +48,8 @@ Public Class DataLink
             'connstring= -- SQLNCLI10; On SQL Sever 2008
             '              SQLNCLI; sql(2000-2005)
             oConn.ConnectionString = "Provider=SQLOLEDB.1;Integrated Security=SSPI;Persist Security Info=False;"
-            If Not d.PromptEdit(oConn) OrElse oConn Is Nothing Then
-                d = Nothing
+            If Not linkDialog.PromptEdit(oConn) OrElse oConn Is Nothing Then
+                linkDialog = Nothing
                 oConn = Nothing
                 Exit Sub
             End If
@@ -101,7 +101,7 @@ Public Class DataLink
             MsgLogBox.MsgBox(ex, False)
         Finally
             oComobject = Nothing
-            d = Nothing
+            linkDialog = Nothing
             ' Only an open connection is closed and released.
             If Not IsNothing(oConn) Then
                 If oConn.State = ConnectionState.Open Then
@@ -113,7 +113,7 @@ Public Class DataLink
 
     End Sub
     Private Sub ChooseConnectionSettings(Optional ByVal strCon As String = "")
-        Dim d As New DataLinks
+        Dim linkDialog As New DataLinks
         Dim oComobject As Object
         Dim keyPair As New OleDb.OleDbConnectionStringBuilder
         Dim extProp As String
@@ -122,7 +122,7 @@ Public Class DataLink
             ' Strings shorter than 10 characters are not treated as a usable connection, so a
             ' blank dialog is shown instead.
             If Len(strCon) < 10 Then
-                oConn = d.PromptNew
+                oConn = linkDialog.PromptNew
             Else
                 ' This is added only when the caller has not set it, so an explicit value is kept.
                 If strCon.Contains("SQLNCLI11") AndAlso Not strCon.Contains("DataTypeCompatibility") Then
@@ -135,7 +135,7 @@ Public Class DataLink
                 Try
                     ' A False result means the user cancelled. The string passed in is then kept
                     ' unchanged.
-                    boolPromt = d.PromptEdit(oConn)
+                    boolPromt = linkDialog.PromptEdit(oConn)
                     If boolPromt = True Then
                     Else
                         strConToSQLDb = strCon
@@ -145,14 +145,14 @@ Public Class DataLink
                     MsgLogBox.MsgBox(exp, False)
                     ' If the dialog cannot edit the given string, fall back to an empty
                     ' new-connection dialog.
-                    oConn = d.PromptNew
+                    oConn = linkDialog.PromptNew
                 End Try
             End If
 
             ' A cancelled PromptNew leaves Nothing here, and all stored values keep their earlier
             ' contents.
             If oConn Is Nothing Then
-                d = Nothing
+                linkDialog = Nothing
                 oConn = Nothing
                 Exit Sub
             End If
@@ -206,7 +206,7 @@ Public Class DataLink
             MsgLogBox.MsgBox(ex2, False)
         Finally
             oComobject = Nothing
-            d = Nothing
+            linkDialog = Nothing
             If Not IsNothing(oConn) Then
                 If oConn.State = ConnectionState.Open Then
                     oConn.Close()
