@@ -155,9 +155,9 @@ Namespace SqlServer
 				' The form stays in loading mode while the server list is rebuilt, so
 				' SelectedIndex = 0 below cannot trigger a connect.
 				Loading = True
-				Dim lstDBs(0) As String
+				Dim instanceNames(0) As String
 				Try
-					lstDBs = IXRERIA.Win32.Registration.ReadRegistry(Microsoft.Win32.Registry.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server", "InstalledInstances")
+					instanceNames = IXRERIA.Win32.Registration.ReadRegistry(Microsoft.Win32.Registry.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server", "InstalledInstances")
 				Catch ex As Exception
 					' A failed registry read is only logged. The list is still built from the
 					' current server and the browse entry.
@@ -167,17 +167,17 @@ Namespace SqlServer
 				With txtServer
 					.BeginUpdate()
 					.Items.Clear()
-					Dim sCurSqlDBName As String = SQLServerName
+					Dim currentServer As String = SQLServerName
 					' The current server always sits at index 0.
-					.Items.Add(sCurSqlDBName)
+					.Items.Add(currentServer)
 					Dim seqI As Short
-					If Not IsNothing(lstDBs) Then
-						For seqI = 0 To lstDBs.GetUpperBound(0)
+					If Not IsNothing(instanceNames) Then
+						For seqI = 0 To instanceNames.GetUpperBound(0)
 							' StrComp returns nonzero when the strings differ and ignores case.
 							' For example, ".\SQLEXPRESS" and instance "sqlexpress" count as
 							' equal, so the current server is never listed twice.
-							If StrComp(sCurSqlDBName, ".\" & lstDBs.GetValue(seqI), CompareMethod.Text) Then
-								.Items.Add(".\" & lstDBs.GetValue(seqI))
+							If StrComp(currentServer, ".\" & instanceNames.GetValue(seqI), CompareMethod.Text) Then
+								.Items.Add(".\" & instanceNames.GetValue(seqI))
 							End If
 						Next seqI
 					End If
@@ -206,7 +206,7 @@ Namespace SqlServer
 		Private Sub cmdSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelect.Click
 			MsgLogBox.LogWrite("Executing List db Query")
 
-			Dim sSelServer As String
+			Dim previousServer As String
 			' Empty database text always exits. The prompt is shown only when the list is empty.
 			If txtDataBases.Items.Count = 0 Then
 				If txtDataBases.Text.Length = 0 Then
@@ -224,8 +224,8 @@ Namespace SqlServer
 			' The previous server and database are captured here so they can be restored if the
 			' new database is not compatible.
 			Dim SaveConnection As String = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal)
-			Dim dbname As String = SQLDBName
-			sSelServer = SQLServerName
+			Dim previousDBName As String = SQLDBName
+			previousServer = SQLServerName
 			If chkAuthentication.Checked Then
 				NTAuthentication = True
 				SSPIMode = True
@@ -274,17 +274,17 @@ Namespace SqlServer
 						' has been set.
 						Dim HasError As Boolean = Scr.CheckScript(True)
 						Try
-							Dim os As SelectFolder
+							Dim folderSelection As SelectFolder
 							Try
-								os = New SelectFolder
+								folderSelection = New SelectFolder
 								' Only the first work folder is used. A failure is shown but does
 								' not stop the remaining checks.
-								WorkPath = os.WorkFolders(0)
+								WorkPath = folderSelection.WorkFolders(0)
 								MsgLogBox.LogWrite("Work Folder changed to: " & WorkPath)
 							Catch ex As Exception
 								MsgLogBox.MsgBox(ex)
 							Finally
-								os = Nothing
+								folderSelection = Nothing
 							End Try
 
 						Catch ex As Exception
@@ -302,8 +302,8 @@ Namespace SqlServer
 						MsgLogBox.MsgBox(ModLang.TXT("No compatible database") & vbCrLf & vbCrLf & ModLang.TXT("Please Select another database"), MsgBoxStyle.Exclamation)
 						' The previous server and database are written back, so the saved
 						' connection points to the old database again.
-						SQLDBName = dbname
-						SQLServerName = sSelServer
+						SQLDBName = previousDBName
+						SQLServerName = previousServer
 						IXRERIA.Melvotix.Registration.WriteSqlConnection()
 					End If
 					MsgLogBox.LogWrite("Connection to Database Succesfull")
@@ -327,7 +327,7 @@ Namespace SqlServer
 #Region "Cambios de Objeto"
 #Region "sServer"
 		Private Sub txtServer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtServer.SelectedIndexChanged
-			Dim MyEnum As SqlServerEnumerator = Nothing
+			Dim serverBrowser As SqlServerEnumerator = Nothing
 			Try
 
 				Cursor = Cursors.WaitCursor
@@ -338,10 +338,10 @@ Namespace SqlServer
 					Cursor = Cursors.WaitCursor
 					Refresh()
 
-					MyEnum = New SqlServerEnumerator
+					serverBrowser = New SqlServerEnumerator
 
 					Dim ServerList As Collection = Nothing
-					MyEnum.GetListOfServers(ServerList)
+					serverBrowser.GetListOfServers(ServerList)
 
 					With txtServer
 						.BeginUpdate()
@@ -369,7 +369,7 @@ Namespace SqlServer
 			Finally
 				Cursor = Cursors.Default
 				Refresh()
-				MyEnum = Nothing
+				serverBrowser = Nothing
 				SetInfo("")
 			End Try
 		End Sub
@@ -405,16 +405,16 @@ Namespace SqlServer
 	''' The connection text is reloaded whether the dialog succeeds or fails.
 	''' </summary>
 	Private Sub BtnAdvanced_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnAdvanced.Click
-		Dim fr As frmConnectionSetting = Nothing
+		Dim connectionSettingForm As frmConnectionSetting = Nothing
 		Try
-			fr = New frmConnectionSetting
-			fr.ShowDialog()
+			connectionSettingForm = New frmConnectionSetting
+			connectionSettingForm.ShowDialog()
 
 		Catch ex As Exception
 			MsgLogBox.MsgBox(ex)
 		Finally
-			If fr IsNot Nothing Then fr.Dispose()
-			fr = Nothing
+			If connectionSettingForm IsNot Nothing Then connectionSettingForm.Dispose()
+			connectionSettingForm = Nothing
 			TxtConnection.ReadOnly = False
 			TxtConnection.Text = IXRERIA.Melvotix.Registration.SqlConstr(IXRERIA.Melvotix.Registration.TimeOut.Normal)
 			TxtConnection.ReadOnly = True
