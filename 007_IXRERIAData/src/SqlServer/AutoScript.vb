@@ -167,7 +167,7 @@ Public Class AutoScript
 
                             ' The database is selected by name with each "]" doubled, so the row
                             ' lands there even if a batch switched the current database.
-                            sLine = " USE [" & CStr(Registration.SQLDBName).Replace("]", "]]") & "]"
+                            sLine = " USE [" & Registration.SQLDBName.Replace("]", "]]") & "]"
                             ' The INSERT lists no columns, so tblScriptHistory1 must take exactly
                             ' name, run time and file date, in this order.
                             sLine = sLine & " INSERT INTO tblScriptHistory1 VALUES (@ScriptName,getdate(),CONVERT(DATETIME,'"
@@ -384,8 +384,7 @@ Public Class AutoScript
             Dim strsql As String
 
             Try
-                Dim TS As String = Registration.SqlConstr(Registration.TimeOut.Extended)
-                mycn = New SqlConnection(TS)
+                mycn = New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Extended))
                 If mycn.State <> ConnectionState.Open Then mycn.Open()
                 ' The newest row by DateFile whose name begins with a digit becomes FileProp. With
                 ' no such row, Read returns False, reading the field throws, and the method
@@ -516,7 +515,7 @@ Public Class AutoScript
             SQLcon = New SqlConnection(Registration.SqlConstr(Registration.TimeOut.Normal))
 
             Sqlcmd = New SqlCommand("SELECT DATABASEPROPERTYEX(@DbName, 'IsArithmeticAbortEnabled') AS [ARITHABORT]", SQLcon)
-            Sqlcmd.Parameters.AddWithValue("@DbName", CStr(Registration.SQLDBName))
+            Sqlcmd.Parameters.AddWithValue("@DbName", Registration.SQLDBName)
             SQLcon.Open()
             ' DATABASEPROPERTYEX gives 1 when ARITHABORT is on and 0 when it is off. A NULL for an
             ' unknown database fails the conversion and ends in the Catch.
@@ -525,7 +524,7 @@ Public Class AutoScript
                 Msg.LogWrite(ModLang.TXT("ALTER DATABASE [" & Registration.SQLDBName & "] SET ARITHABORT ON", Nothing))
                 ' ALTER DATABASE cannot take the name as a parameter, so it is bracketed with each
                 ' "]" doubled.
-                Sqlcmd = New SqlCommand("ALTER DATABASE [" & CStr(Registration.SQLDBName).Replace("]", "]]") & "] SET ARITHABORT ON", SQLcon)
+                Sqlcmd = New SqlCommand("ALTER DATABASE [" & Registration.SQLDBName.Replace("]", "]]") & "] SET ARITHABORT ON", SQLcon)
                 Sqlcmd.ExecuteNonQuery()
             End If
         Catch ex As Exception
