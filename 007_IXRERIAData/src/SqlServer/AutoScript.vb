@@ -89,8 +89,8 @@ Public Class AutoScript
             End If
 
             SQLcmd.CommandText = ""
-            Dim sngScriptNum As Double
-            sngScriptNum = returnScriptnumber(strScriptName)
+            Dim lastScriptNum As Double
+            lastScriptNum = returnScriptnumber(strScriptName)
             For iX = 0 To fl.Length - 1
                 fInfo = New System.IO.FileInfo(fl(iX).FileName)
 
@@ -99,7 +99,7 @@ Public Class AutoScript
 
                 If strScriptName <> fInfo.Name Then
                     dblScriptNum = returnScriptnumber(fInfo.Name)
-                    If dblScriptNum > sngScriptNum Then
+                    If dblScriptNum > lastScriptNum Then
                         SQLcmd.CommandText = ""
                         strToInsert = ""
                         strToInsert = strToInsert & " SELECT COUNT(* )  "
@@ -465,7 +465,7 @@ Public Class AutoScript
     Public Function checkNotUpdatedScripts(ByVal fl() As FilesList) As String
         Dim strReturn As String = ""
         Dim dblLastScriptIndb As Double
-        Dim dblScrDB As Integer
+        Dim historyIndex As Integer
         If Not GetLastScript() Then
             strReturn = ""
         Else
@@ -490,8 +490,8 @@ Public Class AutoScript
                     If dblLastScriptIndb < returnScriptnumber(fInfo.Name) Then
                         ' LastIndexOf matches exactly and case-sensitively against the names with
                         ' ".sql" added above.
-                        dblScrDB = ArrScriptIndb.LastIndexOf(fInfo.Name)
-                        If dblScrDB < 0 Then
+                        historyIndex = ArrScriptIndb.LastIndexOf(fInfo.Name)
+                        If historyIndex < 0 Then
                             strReturn = strReturn & "----------------------------------------------" & vbCrLf
                             strReturn = strReturn & "Server :" & vbTab & vbTab & Registration.SQLServerName & vbCrLf
                             strReturn = strReturn & "Database : " & vbTab & vbTab & Registration.SQLDBName & vbCrLf
