@@ -20,8 +20,7 @@ Public Class frmRecovery
             cl = New ClDbUtilities(IXRERIA.Melvotix.Registration.SQLServerName, IXRERIA.Melvotix.Registration.SQLDBName)
             ' Load decides from Label2, so it must be filled here; the constructor always runs
             ' before Load.
-            Dim _recoveryModel As String = cl.RecoveryModel
-            Label2.Text = _recoveryModel
+            Label2.Text = cl.RecoveryModel
         Catch ex As Exception
             MsgBox(ex, False)
 
