@@ -71,9 +71,9 @@ Public Class FrmCreateDb
         Try
             Cursor = Cursors.WaitCursor
             Dim scriptPath As String = Registration.GetInstallPath & "\Scripts\CreateDB"
-            Dim mfullPath As String = SqlServer.CreateDB.SelectScript(scriptPath)
+            Dim scriptFile As String = SqlServer.CreateDB.SelectScript(scriptPath)
             ' A path shorter than 3 characters counts as no script chosen.
-            If mfullPath.Length < 3 Then
+            If scriptFile.Length < 3 Then
                 MsgLogBox.MsgBox(Language.ModLang.TXT("Please Select a script", Nothing))
                 Exit Sub
             End If
@@ -83,7 +83,7 @@ Public Class FrmCreateDb
             Panel3.Text = Language.ModLang.TXT("Creating Database", Nothing)
             ' On False the dialog stays open and the default connection is left unchanged; Finally
             ' still clears the panels and restores the cursor.
-            If SqlServer.CreateDB.CreateNewDb(Server, Db, mfullPath, 120) = False Then Exit Sub
+            If SqlServer.CreateDB.CreateNewDb(Server, Db, scriptFile, 120) = False Then Exit Sub
             ' The default is written only after a successful creation.
             If SetDefault Then
                 Registration.SQLServerName = Server
