@@ -938,15 +938,15 @@ Public Class Registration
         End Get
         Set(ByVal Value As String)
             Try
-                Dim key2005 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey, True)
-                key2005.SetValue(sINSTALL, System.AppDomain.CurrentDomain.BaseDirectory)
-                key2005.Close()
+                Dim settingsKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey, True)
+                settingsKey.SetValue(sINSTALL, System.AppDomain.CurrentDomain.BaseDirectory)
+                settingsKey.Close()
             Catch ex As Exception
                 Try
                     Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sMelvoTixKey).Close()
-                    Dim keyNet2005 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey, True)
-                    keyNet2005.SetValue(sINSTALL, System.AppDomain.CurrentDomain.BaseDirectory)
-                    keyNet2005.Close()
+                    Dim createdKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sMelvoTixKey, True)
+                    createdKey.SetValue(sINSTALL, System.AppDomain.CurrentDomain.BaseDirectory)
+                    createdKey.Close()
                 Catch ex2 As Exception
                     Try
                         MsgBox(ex2, False)

@@ -96,17 +96,17 @@ Public Class frmWorkFiles
                     TextBoxTempServer.Text = .SelectedPath
                     ' This comparison ignores case, like the one in IniForm.
                     If String.Compare(TextBoxTemps.Text, TextBoxTempServer.Text, True) <> 0 Then
-                        Dim UNC1 As New UNC
+                        Dim uncResolver As New UNC
                         Dim sUniversalName As String = ""
                         Dim sUser As String = ""
                         Dim sPassword As String = ""
                         ' Only when GetUniversalName succeeds does its result replace both server
                         ' path boxes. Otherwise the folder as picked stays in TextBoxTempServer.
-                        If UNC1.GetUniversalName(TextBoxTempServer.Text, sUniversalName, sUser, sPassword) Then
+                        If uncResolver.GetUniversalName(TextBoxTempServer.Text, sUniversalName, sUser, sPassword) Then
                             TextBoxTempServer.Text = sUniversalName
                             TextBoxPathseenfromServer.Text = sUniversalName
                         End If
-                        UNC1 = Nothing
+                        uncResolver = Nothing
                     Else
 
                         MsgLogBox.MsgBox(Language.ModLang.TXT("Same directory as Temporary File location"), MsgBoxStyle.Information)
