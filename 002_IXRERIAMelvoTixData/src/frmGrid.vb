@@ -51,29 +51,29 @@ Public Class frmGrid
     End Sub
 
     Private Sub ViewDb_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewDb.Click
-        Dim sFill As String = cmbDatabases.Text
+        Dim tableName As String = cmbDatabases.Text
         Try
-            If sFill.Length = 0 Then Return
+            If tableName.Length = 0 Then Return
             Con = New System.Data.SqlClient.SqlConnection(registration.SqlConstr(registration.TimeOut.[Short]))
             ' Closing brackets are doubled so the name stays one quoted identifier; for example,
             ' a]b becomes [a]]b].
-            Da = New System.Data.SqlClient.SqlDataAdapter("SELECT * FROM [" & sFill.Replace("]", "]]") & "]", Con)
+            Da = New System.Data.SqlClient.SqlDataAdapter("SELECT * FROM [" & tableName.Replace("]", "]]") & "]", Con)
             ' The builder writes the UPDATE, INSERT and DELETE that cmdUpdate sends.
             Dim Cb As New System.Data.SqlClient.SqlCommandBuilder(Da)
             ' Ds keeps each filled table under its own name, so cmdUpdate can find it again by the
             ' name in txtLocation.
-            If Ds.Tables.Contains(sFill) Then Ds.Tables(sFill).Clear()
-            Da.Fill(Ds, sFill)
+            If Ds.Tables.Contains(tableName) Then Ds.Tables(tableName).Clear()
+            Da.Fill(Ds, tableName)
             With GridControl1
-                .DataSource = Ds.Tables(sFill)
+                .DataSource = Ds.Tables(tableName)
             End With
             ' The count is read from the grid after binding, so it shows the rows now in the grid.
             txtRowCnt.Text = (GridControl1.DataRows.Count & " " & txt("rows", Nothing))
-            txtLocation.Text = sFill
+            txtLocation.Text = tableName
         Catch ex As Exception
             MsgBox(ex, False)
             If Con IsNot Nothing Then Con.Close()
-            If Ds.Tables.Contains(sFill) Then Ds.Tables(sFill).Clear()
+            If Ds.Tables.Contains(tableName) Then Ds.Tables(tableName).Clear()
         Finally
         End Try
         Refresh()
