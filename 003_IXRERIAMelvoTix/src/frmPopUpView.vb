@@ -55,8 +55,8 @@ Public Class frmPopUpView
             End If
             ' Only an exact "he" gets the Hebrew right-to-left message; a missing or other value
             ' uses the TXT lookup.
-            Dim s = LANG.Language.ModLang.ReadRegistry(Registry.CurrentUser, "Software\IXRERIA\MelvoTix 17", "CodeLanguage")
-            Select Case s
+            Dim codeLanguage = LANG.Language.ModLang.ReadRegistry(Registry.CurrentUser, "Software\IXRERIA\MelvoTix 17", "CodeLanguage")
+            Select Case codeLanguage
                 Case "he"
                     Dim r1 As MsgBoxResult = Logs.Msg.MsgLogBox.MsgBox("ממשק משתמש להפעלה הבא: " & Registration.GUIType.ToString, MsgBoxStyle.Information Or MsgBoxStyle.MsgBoxRtlReading, "הגדרת ממשק משתמש")
                 Case Else
