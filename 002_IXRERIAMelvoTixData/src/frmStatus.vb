@@ -76,38 +76,38 @@ Public Class frmStatus
                         ' it and the file stops at that row.
                         Select Case CInt(tmpdataRow.Cells("Status").Value)
                             Case 1
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Unassigned!!!(Data Import)"
+                                tmpdataRow.Cells("StatusText").Value = "New Unassigned!!!(Data Import)"
                                 tmpdataRow.BackColor = System.Drawing.Color.LightPink
                             Case 2
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Auto Assigned (Data Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.MistyRose
+                                tmpdataRow.Cells("StatusText").Value = "New Auto Assigned (Data Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.MistyRose
                             Case 3
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Assigned (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.PowderBlue
+                                tmpdataRow.Cells("StatusText").Value = "New Assigned (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.PowderBlue
                             Case 4
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Assigned (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.SkyBlue
+                                tmpdataRow.Cells("StatusText").Value = "Changed Assigned (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.SkyBlue
                             Case 5
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Unassigned!!!(Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Thistle
+                                tmpdataRow.Cells("StatusText").Value = "New Unassigned!!!(Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.Thistle
                             Case 6
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Unassigned!!! (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Plum
+                                tmpdataRow.Cells("StatusText").Value = "Changed Unassigned!!! (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.Plum
                             Case 7
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Assigned + defCC (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.SeaShell
+                                tmpdataRow.Cells("StatusText").Value = "Changed Assigned + defCC (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.SeaShell
                             Case 8
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed defCC!!!(Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.AntiqueWhite
+                                tmpdataRow.Cells("StatusText").Value = "Changed defCC!!!(Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.AntiqueWhite
                             Case 9
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Unassigned and defCC!!! (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.NavajoWhite
+                                tmpdataRow.Cells("StatusText").Value = "Changed Unassigned and defCC!!! (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.NavajoWhite
                             Case 10
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Custom Assigned"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Honeydew
+                                tmpdataRow.Cells("StatusText").Value = "Custom Assigned"
+                                tmpdataRow.BackColor = System.Drawing.Color.Honeydew
                             ' Any status outside 1 to 10 gets no label and no row colour.
                             Case Else
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = ""
+                                tmpdataRow.Cells("StatusText").Value = ""
                                 tmpdataRow.BackColor = Nothing
                         End Select
 
@@ -139,37 +139,37 @@ Public Class frmStatus
                         ' activities. Statuses 5 to 10 read the same in both lists.
                         Select Case CInt(tmpdataRow.Cells("Status").Value)
                             Case 1
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Unassigned!!!(by Data Import)"
+                                tmpdataRow.Cells("StatusText").Value = "New Unassigned!!!(by Data Import)"
                                 tmpdataRow.BackColor = System.Drawing.Color.LightPink
                             Case 2
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Auto Assigned (by Data Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.MistyRose
+                                tmpdataRow.Cells("StatusText").Value = "New Auto Assigned (by Data Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.MistyRose
                             Case 3
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New (by Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.PowderBlue
+                                tmpdataRow.Cells("StatusText").Value = "New (by Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.PowderBlue
                             Case 4
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed (by Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.SkyBlue
+                                tmpdataRow.Cells("StatusText").Value = "Changed (by Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.SkyBlue
                             Case 5
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "New Unassigned!!!(Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Thistle
+                                tmpdataRow.Cells("StatusText").Value = "New Unassigned!!!(Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.Thistle
                             Case 6
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Unassigned!!! (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Plum
+                                tmpdataRow.Cells("StatusText").Value = "Changed Unassigned!!! (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.Plum
                             Case 7
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Assigned + defCC (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.SeaShell
+                                tmpdataRow.Cells("StatusText").Value = "Changed Assigned + defCC (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.SeaShell
                             Case 8
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed defCC!!!(Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.AntiqueWhite
+                                tmpdataRow.Cells("StatusText").Value = "Changed defCC!!!(Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.AntiqueWhite
                             Case 9
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Changed Unassigned and defCC!!! (Index Import)"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.NavajoWhite
+                                tmpdataRow.Cells("StatusText").Value = "Changed Unassigned and defCC!!! (Index Import)"
+                                tmpdataRow.BackColor = System.Drawing.Color.NavajoWhite
                             Case 10
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = "Custom Assigned"
-                                CType(tmpdataRow, CellRow).BackColor = System.Drawing.Color.Honeydew
+                                tmpdataRow.Cells("StatusText").Value = "Custom Assigned"
+                                tmpdataRow.BackColor = System.Drawing.Color.Honeydew
                             Case Else
-                                CType(tmpdataRow, CellRow).Cells("StatusText").Value = ""
+                                tmpdataRow.Cells("StatusText").Value = ""
                                 tmpdataRow.BackColor = Nothing
                         End Select
 
