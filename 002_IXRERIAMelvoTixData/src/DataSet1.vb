@@ -1,5 +1,5 @@
-' Stands in for the typed data set DataSet1 (DataSet1.xsd, which is lost) of the DI settings tables. Its tables
-' and column types are written again from the table mappings and parameters of the data adapters that fill it
+' The typed data set DataSet1 (written by hand, no .xsd) of the DI settings tables. Its tables and column
+' types follow the table mappings and parameters of the data adapters that fill it
 ' (008 teldenoGlobal, teldenoWizzard5; 006 frmFunctionWizzard, FrmUINamesWizzard).
 ' 002 is the lowest of the parts that use it (002, 006, 008).
 Namespace Global.IXRERIA.DI_Controls

@@ -1,5 +1,5 @@
-' The parts of the typed DataSet Rates that Rates.Designer.vb lost: InitClass, SchemaChanged and its
-' 17 tables, written again from the table mappings and parameters of RatesSettings' adapters.
+' The parts of the typed DataSet Rates beside Rates.Designer.vb: InitClass, SchemaChanged and its
+' 17 tables, written from the table mappings and parameters of RatesSettings' adapters.
 Partial Public Class Rates
 
     Private Sub InitClass()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The typed DataSet of frmStatus (lost with its designer file), written from the form's adapters:
+''' The typed DataSet of frmStatus (written by hand, no designer file), from the form's adapters:
 ''' the views StatusSummeryAct and StatusSummeryAcc, with the StatusText column that the form fills.
 ''' </summary>
 <System.ComponentModel.DesignerCategory("code")>

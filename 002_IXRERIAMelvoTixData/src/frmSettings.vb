@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports IXRERIA.LANG.Language
 ''' <summary>
-''' The lookup-table editor (written from its callers: frmRates and 003's Entities menu): shows the
+''' The lookup-table editor (opened by frmRates and 003's Entities menu): shows the
 ''' rows that the select text gives of one table of RatesSettings' Rates, sorted by the field, and
 ''' saves the edits with RatesSettings.SaveSettings. A new row takes the next number as its key.
 ''' </summary>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' ChangeCubeTemplate, which the language menu calls after a change of language (written from its
-''' caller and from the template copy that 010 and 040 make at their start): the chosen language's
+''' ChangeCubeTemplate, which the language menu calls after a change of language (as the
+''' template copy that 010 and 040 make at their start): the chosen language's
 ''' CubeTemplate.xml becomes the user's copy. A missing template leaves the copy as it is.
 ''' </summary>
 Friend Module CubeTemplates

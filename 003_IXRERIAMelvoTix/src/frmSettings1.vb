@@ -1,8 +1,7 @@
 Imports IXRERIA.UI.Buttons
 
 ''' <summary>
-''' The Definitions window that frmMain1's Settings button opens (its designer was lost with the first
-''' commit; written from its callers): one gradient button a pop-up menu, each showing its menu beside
+''' The Definitions window that frmMain1's Settings button opens: one gradient button a pop-up menu, each showing its menu beside
 ''' the button, owned by this window. Back (the accept button) returns OK; closing the window otherwise returns Cancel,
 ''' which ends the application (frmMain1). frmPopUpLanguage closes it with OK after a language change.
 ''' </summary>

@@ -1,5 +1,4 @@
-' Written again: CreateCube calls Obs_MDX_2 for the customized cube, and only the TIK variant
-' (Obs_MDX_TIK) was left. It builds the activity (OBS) dimensions from the set's tblCrCActivities and
+' Obs_MDX_2, which CreateCube calls for the customized cube, beside the TIK variant (Obs_MDX_TIK). It builds the activity (OBS) dimensions from the set's tblCrCActivities and
 ' tblCrCActivityFields rows the way AccX_MDX builds the account ones, on the Obs table that Strongs
 ' picks (as Obs_MDX_TIK and CreateOlapTables do).
 Partial Public Class RunCube

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports IXRERIA.Melvotix
 ''' <summary>
-''' Maintenance of one database on one server (written from its callers: frmBackup, frmRecovery,
+''' Maintenance of one database on one server (for frmBackup, frmRecovery,
 ''' 006 ImportText, 011 RunOperationThread): backup, shrink, restore, recovery model and column
 ''' sizes. The methods return 0 on success and 1 on failure, and report progress through Info.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports IXRERIA.Melvotix
 Imports IXRERIA.Logs.Msg
 ''' <summary>
-''' The named "delete data" rule sets (written from its callers: frmDeleteSettings and 011's
+''' The named "delete data" rule sets (of frmDeleteSettings and 011's
 ''' operations). A set is a row of tblDeleteData; its conditions are rows of tblDeleteDataDetails,
 ''' each naming a value (ID_Data1, with an optional second bound ID_Data2) of column ColumName of
 ''' TblName and the data column (tblNameDestination.ColumNameDestination) it selects.

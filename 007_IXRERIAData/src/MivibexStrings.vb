@@ -1,6 +1,6 @@
 Namespace Global
     ''' <summary>
-    ''' Name checks shared by the suite's dialogs (written from its callers in 004, 006, 007, 008 and 013).
+    ''' Name checks shared by the suite's dialogs (in 004, 006, 007, 008 and 013).
     ''' </summary>
     Public Module MivibexStrings
         ''' <summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The user interface that Melvotix starts with (Registration.GUIType; written from its callers in 003).
+''' The user interface that Melvotix starts with (Registration.GUIType, read in 003).
 ''' </summary>
 Public Enum GUITypes
     Standard

@@ -5,7 +5,7 @@ Imports IXRERIA.LANG.Language
 
 Namespace SqlServer
     ''' <summary>
-    ''' Database creation and listing (written from its callers: FrmCreateDb, frmSQLServersLogin and
+    ''' Database creation and listing (for FrmCreateDb, frmSQLServersLogin and
     ''' 003's Create Database button).
     ''' </summary>
     Public Module CreateDB

@@ -1,6 +1,6 @@
 Namespace Global.IXRERIA.Win32
     ''' <summary>
-    ''' Base of the settings classes (written from its callers: 029 Registration, 031 SQLSERVER, 007):
+    ''' Base of the settings classes (029 Registration, 031 SQLSERVER, 007):
     ''' one registry value read or written per call. The read is the one in ModLang (026), so a
     ''' missing value or key gives Nothing; the write creates the key when it is missing.
     ''' </summary>
