@@ -544,20 +544,20 @@ Partial Public Class frmOperations
     ''' stored, it shows 00:00, disabled, days and 1 unit.
     ''' </summary>
     Private Sub UpdateScheduler()
-        Dim dphXX As dsOperationSchedules.tblOperationsMainRow
+        Dim taskRow As dsOperationSchedules.tblOperationsMainRow
         Dim RepeatTimes, RepeatTypeUnits As Short
         Dim RepeatType As String
         Dim CurHour, CurMinutes As Short
         Try
-            dphXX = Operations.DsOperationSchedules1.tblOperationsMain.FindByRunIDGlobalName(-1, ComboBoxTaskName.Text)
-            If Not dphXX Is Nothing Then
+            taskRow = Operations.DsOperationSchedules1.tblOperationsMain.FindByRunIDGlobalName(-1, ComboBoxTaskName.Text)
+            If Not taskRow Is Nothing Then
                 ' Only the hour and minute of StartDateTime are shown. The date part is not used
                 ' on this screen.
-                CurHour = dphXX.StartDateTime.Hour
-                CurMinutes = dphXX.StartDateTime.Minute
-                RepeatTimes = dphXX.RepeatTimes
-                RepeatTypeUnits = dphXX.RepeatTypeUnits
-                RepeatType = dphXX.RepeatType
+                CurHour = taskRow.StartDateTime.Hour
+                CurMinutes = taskRow.StartDateTime.Minute
+                RepeatTimes = taskRow.RepeatTimes
+                RepeatTypeUnits = taskRow.RepeatTypeUnits
+                RepeatType = taskRow.RepeatType
                 ComboBoxHour.Text = CurHour.ToString.PadLeft(2, "0")
                 ComboBoxMinutes.Text = CurMinutes.ToString.PadLeft(2, "0")
                 ComboBoxRepeatTimes.SelectedValue = RepeatTimes
