@@ -1008,11 +1008,11 @@ Public Class RunOperationThread
                             s.Dispose()
                         End If
                         Try
-                            Dim imF As New FileInfo(CubePathName)
-                            Dim iLen As Long = imF.Length
-                            Dim mGBMsg As String = LANG.Language.ModLang.TXT("FileSize") & " " & CubePathName & " = " & iLen.ToString("#,###,##0")
-                            mGBMsg = mGBMsg & vbCrLf & LANG.Language.ModLang.TXT("LastWriteTime") & " = " & CStr(imF.LastWriteTime)
-                            RaiseEvent Info(mGBMsg)
+                            Dim cubeFile As New FileInfo(CubePathName)
+                            Dim iLen As Long = cubeFile.Length
+                            Dim cubeFileMsg As String = LANG.Language.ModLang.TXT("FileSize") & " " & CubePathName & " = " & iLen.ToString("#,###,##0")
+                            cubeFileMsg = cubeFileMsg & vbCrLf & LANG.Language.ModLang.TXT("LastWriteTime") & " = " & CStr(cubeFile.LastWriteTime)
+                            RaiseEvent Info(cubeFileMsg)
                         Catch ex As Exception
                             Debug.Print(ex.Message)
                         End Try
