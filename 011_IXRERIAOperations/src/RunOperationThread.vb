@@ -1222,11 +1222,11 @@ rightName = "Fnc.cub" Then
             ' The first column of tblDI_SourceName holds the global name compared here.
             Dim rdc As dsRunSettings.tblDI_SourceNameRow = (From r As dsRunSettings.tblDI_SourceNameRow In Operations.DsRunSettings1.tblDI_SourceName Where r(0) = GlobalName).FirstOrDefault
             If rdc IsNot Nothing Then ID_SourceType = rdc.ID_SourceType
-            If (ID_SourceType = 1 OrElse
-                ID_SourceType = 5) AndAlso
+            If (ID_SourceType = ImportDataLinks.SourceType.ExcelFileSort OrElse
+                ID_SourceType = ImportDataLinks.SourceType.TAPI) AndAlso
     MSExcel.Helper.DetectExcel() Then
                 MSExcel.Helper.KillExcel()
-            ElseIf ID_SourceType = 3 Then
+            ElseIf ID_SourceType = ImportDataLinks.SourceType.OLEDB_ Then
 
             End If
             Operations.DsRunSettings1.tblDI_SourceName.Clear()
@@ -1235,7 +1235,7 @@ rightName = "Fnc.cub" Then
             Debug.Print(ex.Message)
         End Try
 
-        If ID_SourceType = 5 Then
+        If ID_SourceType = ImportDataLinks.SourceType.TAPI Then
             RaiseEvent Info(LANG.Language.ModLang.TXT("Starting download Web API Data."))
             GetWebAPIData(GlobalName, SubSetName)
             MSExcel.Helper.KillExcel()
