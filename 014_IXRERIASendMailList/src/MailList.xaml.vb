@@ -563,12 +563,12 @@ Public Class MailList
                 If Not IsNothing(xlsSs) Then
                     ' Takes the Application reference before Close, because after Close and
                     ' release the workbook can no longer be asked for it.
-                    Dim ozlsXL = xlsSs.Application
+                    Dim xlApp = xlsSs.Application
                     xlsSs.Close()
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsSs)
-                    If Not IsNothing(ozlsXL) Then
-                        ozlsXL.Quit()
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(ozlsXL)
+                    If Not IsNothing(xlApp) Then
+                        xlApp.Quit()
+                        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
                     End If
                 End If
             Catch
@@ -646,15 +646,15 @@ Public Class MailList
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsWs)
                 End If
                 If Not IsNothing(xlsSs) Then
-                    Dim ozlsXL = xlsSs.Application
+                    Dim xlApp = xlsSs.Application
                     ' Turns off alerts before Close so Excel does not ask to save the workbook it
                     ' only read.
-                    ozlsXL.DisplayAlerts = False
+                    xlApp.DisplayAlerts = False
                     xlsSs.Close()
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsSs)
-                    If Not IsNothing(ozlsXL) Then
-                        ozlsXL.Quit()
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(ozlsXL)
+                    If Not IsNothing(xlApp) Then
+                        xlApp.Quit()
+                        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
                     End If
                 End If
             Catch
