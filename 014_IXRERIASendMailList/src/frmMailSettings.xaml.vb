@@ -96,13 +96,13 @@ Partial Public Class frmMailSettings
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As RoutedEventArgs) Handles Button1.Click
-        Dim udclass As New SendMail
+        Dim mailSender As New SendMail
         Try
-            udclass.testmail()
+            mailSender.testmail()
         Catch ex As Exception
             MsgLogBox.MsgBox(ex)
         Finally
-            udclass = Nothing
+            mailSender = Nothing
         End Try
     End Sub
 
