@@ -23,7 +23,7 @@ Partial Public Class RichNavigationContainer
     ''' records the page and closes the pop-ups of the previous page.
     ''' </summary>
     Private Sub frmNavigationBase_LoadCompleted(sender As Object, e As NavigationEventArgs)
-        Dim xVieModel As ViewModel = Nothing
+        Dim xViewModel As ViewModel = Nothing
         Try
             Dim xFrame As Frame = CType(sender, Frame)
             ' Content that is not a Page makes this cast throw, so the outer handler logs it and
@@ -47,21 +47,21 @@ Partial Public Class RichNavigationContainer
                 ' model and resources.
                 xPage.DataContext = Me.DataContext
                 xPage.Resources = Me.Resources
-                xVieModel = CType(xPage.DataContext, ViewModel)
+                xViewModel = CType(xPage.DataContext, ViewModel)
                 ' Revisiting the same page instance must not add it to the history twice.
-                If Not xVieModel.PageHistory.Contains(xPage) Then
-                    xVieModel.PageHistory.Add(xPage)
+                If Not xViewModel.PageHistory.Contains(xPage) Then
+                    xViewModel.PageHistory.Add(xPage)
                 End If
             End If
             ' A failure in closing the pop-ups is only printed and does not reach the log below.
             Try
-                If IsNothing(xVieModel) Then
-                    xVieModel = CType(Me.DataContext, ViewModel)
+                If IsNothing(xViewModel) Then
+                    xViewModel = CType(Me.DataContext, ViewModel)
                 End If
-                For Each xWindow As Window In xVieModel.PopUpWindows
+                For Each xWindow As Window In xViewModel.PopUpWindows
                     xWindow.Close()
                 Next
-                xVieModel.PopUpWindows.Clear()
+                xViewModel.PopUpWindows.Clear()
             Catch ex As Exception
                 Debug.Print(ex.Message)
             End Try
