@@ -17,10 +17,9 @@ Public Class Entities
 
     ''' <summary>
     ''' The caller's connection string is converted for "Model1" by Common.ToEntityConnectionString.
-    ''' CStr passes the result to the base constructor as a String.
     ''' </summary>
     Public Sub New(ByVal avrConnectionString As String)
-        MyBase.New(CStr(Common.ToEntityConnectionString(avrConnectionString, "Model1", True)))
+        MyBase.New(Common.ToEntityConnectionString(avrConnectionString, "Model1", True))
     End Sub
 
     ''' <summary>
