@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The form's MsgBox calls. An exception goes to the suite's error box, 042's Msg.MsgLogBox.MsgBox(Exception),
 ''' reached by name at run time: 042 builds on this part (its IXRERIA.Logs.frmFileTransferor is this form),
-''' so this part can't reference it. Text goes to VB's MsgBox, as before.
+''' so this part can't reference it. Text goes to VB's MsgBox.
 ''' </summary>
 Friend Module SuiteMsgBox
     Friend Function MsgBox(ByVal Ex As Exception) As DialogResult
