@@ -15,12 +15,12 @@ Partial Public Class frmOperations
     Dim Msg As String = ""
     For Each tn As TreeNode In TreeViewSummary.Nodes
       Select Case tn.ImageIndex
-        Case 0
+        Case RunOperationThread.TaskTypeID.Import
           Dim dr As dsRunSettings.tblDI_GlobalRow = Operations.DsRunSettings1.tblDI_Global.FindByGlobalName(tn.Text)
           If dr Is Nothing Then Msg &= "Item in Import :" & tn.Text & vbCrLf & vbCrLf
           dr = Nothing
 
-        Case 4, 5
+        Case RunOperationThread.TaskTypeID.ImportIDX, RunOperationThread.TaskTypeID.ExportIDX
           If Not Operations.dsIMPEXPIDX1 Is Nothing Then
             ' DataView.Find searches the sort column, so the sort must be FilePath before the
             ' lookup; Find returns -1 when no row matches.
@@ -31,12 +31,12 @@ Partial Public Class frmOperations
             Msg &= "Operations.dsImpExpIDX1 Is Nothing :" & tn.Text & vbCrLf & vbCrLf
           End If
 
-        Case 1
+        Case RunOperationThread.TaskTypeID.CreateCube
           Dim dr3 As dsRunSettings.tblCrCCreateCubeRow = Operations.DsRunSettings1.tblCrCCreateCube.FindBySetName(tn.Text)
           If dr3 Is Nothing Then Msg &= "Item in Cube :" & tn.Text & vbCrLf & vbCrLf
           dr3 = Nothing
 
-        Case 7
+        Case RunOperationThread.TaskTypeID.DeleteData
           Dim res As dsRunSettings.tblDeleteDataRow = Operations.DsRunSettings1.tblDeleteData.FindByName(tn.Text)
           If res Is Nothing Then
             Msg &= "Item in Delete :" & tn.Text & vbCrLf & vbCrLf
