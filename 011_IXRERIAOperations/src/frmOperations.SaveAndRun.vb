@@ -523,7 +523,7 @@ SaveSubTasks:
                     .RunID = -1
                     .GlobalName = "RunNow"
                     .OperationOrder = OperationOrder
-                    .OperationType = 0 'As tasktype DataFile
+                    .OperationType = RunOperationThread.TaskTypeID.Import 'As tasktype DataFile
                     .OperationName = item1.Text
                     .OperationDetail1 = item2.Text
                     .OperationDetail2 = ""
