@@ -407,8 +407,8 @@ Partial Public Class frmOperations
                         ' For account and action nodes the Tag holds the row ID, not the name.
                         .Tag = rowAccX.ID_AccX
                         .Text = rowAccX.AccXName
-                        .ImageIndex = 8
-                        .SelectedImageIndex = 8
+                        .ImageIndex = RunOperationThread.TaskTypeID.NewAcc
+                        .SelectedImageIndex = RunOperationThread.TaskTypeID.NewAcc
                         .Checked = True
                     End With
                     Me.TreeViewCheckAccAct.Nodes.Add(nodeAccX)
@@ -418,8 +418,8 @@ Partial Public Class frmOperations
                     With nodeActX
                         .Tag = rowActX.ID_ActX
                         .Text = rowActX.ActXName
-                        .ImageIndex = 9
-                        .SelectedImageIndex = 9
+                        .ImageIndex = RunOperationThread.TaskTypeID.NewAct
+                        .SelectedImageIndex = RunOperationThread.TaskTypeID.NewAct
                     End With
 
                     Me.TreeViewCheckAccAct.Nodes.Add(nodeActX)
@@ -436,8 +436,8 @@ Partial Public Class frmOperations
                             ' The friendly name replaces the text only when it is not null, so
                             ' unnamed observations show their raw name.
                             If Not rowObs.IsObsFriendlyNameNull Then .Text = rowObs.ObsFriendlyName
-                            .ImageIndex = 9
-                            .SelectedImageIndex = 9
+                            .ImageIndex = RunOperationThread.TaskTypeID.NewAct
+                            .SelectedImageIndex = RunOperationThread.TaskTypeID.NewAct
                             .Checked = True
                         End With
                         nodeActX.Nodes.Add(nodeObs)
