@@ -135,21 +135,21 @@ Partial Public Class frmOperations
                 Me.ListViewUtilities.BeginUpdate()
                 Me.ListViewUtilities.Clear()
                 Dim _lvItem As ListViewItem
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("BackUp"), 10)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("BackUp"), RunOperationThread.TaskTypeID.BackUp)
                 ' The Tag is copied from the Text after TXT has run, so it holds the translated
                 ' caption. Any code matching on this Tag sees the current language's wording.
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Shrink Database"), 11)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Shrink Database"), RunOperationThread.TaskTypeID.ShrinkDB)
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Syncronize Data with IDX"), 12)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Syncronize Data with IDX"), RunOperationThread.TaskTypeID.SyncDatawithIDX)
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Kill Excel"), 20)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Kill Excel"), RunOperationThread.TaskTypeID.KillExcel)
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Slow failed to refresh"), 22)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Slow failed to refresh"), RunOperationThread.TaskTypeID.ReportFailed)
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Show problematic dates"), 23)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Show problematic dates"), RunOperationThread.TaskTypeID.ReportProblematicDates)
                 _lvItem.Tag = _lvItem.Text
-                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Restore Excel Add-Ins"), 24)
+                _lvItem = Me.ListViewUtilities.Items.Add(TXT("Restore Excel Add-Ins"), RunOperationThread.TaskTypeID.RestoreAddins)
                 _lvItem.Tag = _lvItem.Text
             Catch ex As Exception
                 IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, False)
@@ -161,7 +161,7 @@ Partial Public Class frmOperations
                 Me.ListViewCubes.Clear()
                 For Each row As dsRunSettings.tblCrCCreateCubeRow In Me.Operations.DsRunSettings1.tblCrCCreateCube.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewCubes.Items.Add(row.SetName, 1)
+                    _lvItem = Me.ListViewCubes.Items.Add(row.SetName, RunOperationThread.TaskTypeID.CreateCube)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public Class frmOperations
                 Me.ListViewRefreshXls.Clear()
                 For Each row As dsRunSettings.VwRefreshxlsNameListRow In Me.Operations.DsRunSettings1.VwRefreshxlsNameList.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewRefreshXls.Items.Add(row.Name, 13)
+                    _lvItem = Me.ListViewRefreshXls.Items.Add(row.Name, RunOperationThread.TaskTypeID.RefreshXls)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -188,7 +188,7 @@ Partial Public Class frmOperations
                 Me.ListViewImportGlobal.BeginUpdate()
                 For Each rowIDX As dsRunSettings.tblDI_GlobalRow In Me.Operations.DsRunSettings1.tblDI_Global.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewImportGlobal.Items.Add(rowIDX.GlobalName, 0)
+                    _lvItem = Me.ListViewImportGlobal.Items.Add(rowIDX.GlobalName, RunOperationThread.TaskTypeID.Import)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -207,7 +207,7 @@ Partial Public Class frmOperations
                 _lvItem = Me.ListViewDelete.Items.Add(TXT("Empty All Dimensions"), 3)
                 _lvItem.Tag = _lvItem.Text
                 For Each row As dsRunSettings.tblDeleteDataRow In Me.Operations.DsRunSettings1.tblDeleteData.Rows
-                    _lvItem = Me.ListViewDelete.Items.Add(row.Name, 7)
+                    _lvItem = Me.ListViewDelete.Items.Add(row.Name, RunOperationThread.TaskTypeID.DeleteData)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -232,8 +232,8 @@ Partial Public Class frmOperations
                         ' checked only at fill time.
                         Dim FullPath As String = Trim(row.FilePath)
                         If IO.File.Exists(FullPath) Then
-                            liExport = Me.ListViewExportIDX.Items.Add(FullPath, 5)
-                            liImport = Me.ListViewImportIDX.Items.Add(FullPath, 4)
+                            liExport = Me.ListViewExportIDX.Items.Add(FullPath, RunOperationThread.TaskTypeID.ExportIDX)
+                            liImport = Me.ListViewImportIDX.Items.Add(FullPath, RunOperationThread.TaskTypeID.ImportIDX)
                             liImport.Tag = liImport.Text
                             liExport.Tag = liExport.Text
                         Else
@@ -241,8 +241,8 @@ Partial Public Class frmOperations
                             ' lists always get one item each per settings row, in the same order.
                             ' The "!Not found!;" prefix becomes part of both Text and Tag, so code
                             ' reading the Tag gets the prefixed value, not a usable path.
-                            liExport = Me.ListViewExportIDX.Items.Add("!Not found!;" & FullPath, 5)
-                            liImport = Me.ListViewImportIDX.Items.Add("!Not found!;" & FullPath, 4)
+                            liExport = Me.ListViewExportIDX.Items.Add("!Not found!;" & FullPath, RunOperationThread.TaskTypeID.ExportIDX)
+                            liImport = Me.ListViewImportIDX.Items.Add("!Not found!;" & FullPath, RunOperationThread.TaskTypeID.ImportIDX)
                             liImport.Tag = liImport.Text
                             liExport.Tag = liExport.Text
                         End If
@@ -263,7 +263,7 @@ Partial Public Class frmOperations
                 Me.ListViewRunCommand.BeginUpdate()
                 For Each row As dsRunSettings.tblRunBatchHeaderRow In Me.Operations.DsRunSettings1.tblRunBatchHeader.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewRunCommand.Items.Add(row.Name, 14)
+                    _lvItem = Me.ListViewRunCommand.Items.Add(row.Name, RunOperationThread.TaskTypeID.RunBatch)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -277,7 +277,7 @@ Partial Public Class frmOperations
                 Me.ListViewFlatPlan.BeginUpdate()
                 For Each row As dsRunSettings.tblRefreshPlanRow In Me.Operations.DsRunSettings1.tblRefreshPlan.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewFlatPlan.Items.Add(row.PageName, 15)
+                    _lvItem = Me.ListViewFlatPlan.Items.Add(row.PageName, RunOperationThread.TaskTypeID.FlatPlan)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -291,7 +291,7 @@ Partial Public Class frmOperations
                 Me.ListViewSendMail.BeginUpdate()
                 For Each row As dsRunSettings.tblMailGroupRow In Me.Operations.DsRunSettings1.tblMailGroup.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewSendMail.Items.Add(row.GroupName, 16)
+                    _lvItem = Me.ListViewSendMail.Items.Add(row.GroupName, RunOperationThread.TaskTypeID.SendMail)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -305,7 +305,7 @@ Partial Public Class frmOperations
                 Me.ListViewZipExcel.BeginUpdate()
                 For Each row As dsRunSettings.tblZipXlsHeaderRow In Me.Operations.DsRunSettings1.tblZipXlsHeader.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewZipExcel.Items.Add(row.SetName, 17)
+                    _lvItem = Me.ListViewZipExcel.Items.Add(row.SetName, RunOperationThread.TaskTypeID.ZipXls)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -336,7 +336,7 @@ Partial Public Class frmOperations
                         Continue For
                     End If
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewExcelHeaders.Items.Add(row.GroupName, 21)
+                    _lvItem = Me.ListViewExcelHeaders.Items.Add(row.GroupName, RunOperationThread.TaskTypeID.ExcelHeaders)
                     _lvItem.Tag = _lvItem.Text
                     ListNames.Add(row.GroupName)
                 Next
@@ -355,7 +355,7 @@ Partial Public Class frmOperations
                 Me.ListViewPDFToExcel.BeginUpdate()
                 For Each row As dsRunSettings.tblConvertToPDFHeaderRow In Me.Operations.DsRunSettings1.tblConvertToPDFHeader.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewPDFToExcel.Items.Add(row.SetName, 18)
+                    _lvItem = Me.ListViewPDFToExcel.Items.Add(row.SetName, RunOperationThread.TaskTypeID.PDFToXls)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception
@@ -369,7 +369,7 @@ Partial Public Class frmOperations
                 Me.ListViewTikReports.BeginUpdate()
                 For Each row As dsRunSettings.tbltikReportsRow In Me.Operations.DsRunSettings1.tbltikReports.Rows
                     Dim _lvItem As ListViewItem
-                    _lvItem = Me.ListViewTikReports.Items.Add(row.WorkSheet, 19)
+                    _lvItem = Me.ListViewTikReports.Items.Add(row.WorkSheet, RunOperationThread.TaskTypeID.TikReports)
                     _lvItem.Tag = _lvItem.Text
                 Next
             Catch ex As Exception

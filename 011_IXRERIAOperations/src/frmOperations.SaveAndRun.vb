@@ -58,7 +58,7 @@ Partial Public Class frmOperations
                 For Each r In Operations.DsRunSettings1.tblDI_SourceName.Rows
                     Dim GlobalName As String = CType(sender, ListView).FocusedItem.Text
                     If StrComp(r.GlobalName, GlobalName, CompareMethod.Text) = 0 Then
-                        Dim li As ListViewItem = ListViewImportSubSet.Items.Add(r.SourceName, 0)
+                        Dim li As ListViewItem = ListViewImportSubSet.Items.Add(r.SourceName, RunOperationThread.TaskTypeID.Import)
                         li.Tag = li.Text
                         li.Checked = True
                     End If
