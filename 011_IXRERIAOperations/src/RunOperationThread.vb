@@ -1220,8 +1220,8 @@ rightName = "Fnc.cub" Then
             Operations.DsRunSettings1.EnforceConstraints = False
             Operations.daDI_DL.Fill(Operations.DsRunSettings1.tblDI_SourceName)
             ' The first column of tblDI_SourceName holds the global name compared here.
-            Dim rdc As dsRunSettings.tblDI_SourceNameRow = (From r As dsRunSettings.tblDI_SourceNameRow In Operations.DsRunSettings1.tblDI_SourceName Where r(0) = GlobalName).FirstOrDefault
-            If rdc IsNot Nothing Then ID_SourceType = rdc.ID_SourceType
+            Dim sourceRow As dsRunSettings.tblDI_SourceNameRow = (From r As dsRunSettings.tblDI_SourceNameRow In Operations.DsRunSettings1.tblDI_SourceName Where r(0) = GlobalName).FirstOrDefault
+            If sourceRow IsNot Nothing Then ID_SourceType = sourceRow.ID_SourceType
             If (ID_SourceType = ImportDataLinks.SourceType.ExcelFileSort OrElse
                 ID_SourceType = ImportDataLinks.SourceType.TAPI) AndAlso
     MSExcel.Helper.DetectExcel() Then
