@@ -1642,15 +1642,15 @@ Partial Public Class ViewModel
             Dim csvxlsrow = csvxls.XmlData
             If IsNothing(csvxlsrow) = False Then
                 For Each xlfile In csvxlsrow.tblImExportIDX
-                    Dim cfl = Trim(xlfile.FilePath)
+                    Dim xlFilePath = Trim(xlfile.FilePath)
                     ' A missing file keeps the "!Not found!;" prefix in both Tag and Name, so the
                     ' user can see it in the list.
-                    If Not File.Exists(cfl) Then cfl = "!Not found!;" & cfl
+                    If Not File.Exists(xlFilePath) Then xlFilePath = "!Not found!;" & xlFilePath
                     ' Every file listed by ExportIDX appears in both the export group and the
                     ' import group.
                     With existingExportExcelGroup
                         mi = New OperationMenuItem With {
-                        .Tag = cfl,
+                        .Tag = xlFilePath,
                         .Name = .Tag,
                         .OperationType = RunOperationThread.TaskTypeID.ExportIDX,
                         .Group = ActionGroup.ExportIDX
@@ -1662,7 +1662,7 @@ Partial Public Class ViewModel
 
                     With existingImportExcelGroup
                         mi = New OperationMenuItem With {
-                        .Tag = cfl,
+                        .Tag = xlFilePath,
                         .Name = .Tag,
                         .OperationType = RunOperationThread.TaskTypeID.ImportIDX,
                         .Group = ActionGroup.ImportIDX
