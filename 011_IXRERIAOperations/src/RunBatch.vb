@@ -1,6 +1,5 @@
-' Written for the build: IXRERIA.RunBatch (the batch-command sets of the RunBatch task) is defined in no
-' part. Written from its callers (comOperations, RunOperationThread) and its tables as 021's model holds
-' them: tblRunBatchHeader (Name) and tblRunBatchDetail (Name, Path, Delay).
+' IXRERIA.RunBatch: the batch-command sets of the RunBatch task, for comOperations and RunOperationThread,
+' on the tables as 021's model holds them: tblRunBatchHeader (Name) and tblRunBatchDetail (Name, Path, Delay).
 Imports System.Data.SqlClient
 
 Namespace Global.IXRERIA.RunBatch

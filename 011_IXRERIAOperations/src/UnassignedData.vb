@@ -1,5 +1,4 @@
-' Written for the build: IXRERIA.MelvoTix.Data.UnassignedData (the NewAcc/NewAct checks) is defined in no
-' part and only 011 calls it. It counts the index rows the data import added without assignment, by the
+' IXRERIA.MelvoTix.Data.UnassignedData: the NewAcc/NewAct checks, which only 011 calls. It counts the index rows the data import added without assignment, by the
 ' rules frmIndexes shows them with: an account whose SumCode3 is "000", an activity without a cost centre.
 Imports System.Data.SqlClient
 

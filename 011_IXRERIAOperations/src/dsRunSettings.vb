@@ -1,5 +1,5 @@
-' Written for the build: the typed DataSets dsRunSettings and dsAccXActXObsNames that comOperations
-' fills are missing from the first commit. Tables, columns and keys come from comOperations' adapter
+' The typed DataSets dsRunSettings and dsAccXActXObsNames that comOperations fills (written by hand, no
+' .xsd). Tables, columns and keys come from comOperations' adapter
 ' mappings and commands, with only the members that the part calls; the tables are 006's TypedTable.
 
 ''' <summary>

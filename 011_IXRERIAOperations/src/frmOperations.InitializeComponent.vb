@@ -1,5 +1,5 @@
-' Written for the build: frmOperations' InitializeComponent is missing from the first commit (its fields
-' are in frmOperations.Designer.vb and frmOperations.Controls.Designer.vb). The plainest layout that places the
+' frmOperations' InitializeComponent (its fields are in frmOperations.Designer.vb and
+' frmOperations.Controls.Designer.vb), the plainest layout that places the
 ' controls its code uses: task name and schedule on top, the action groups with their lists on the left,
 ' the Add/Remove/Up/Down buttons, the task tree on the right and the run buttons at the bottom.
 ' Controls that no code reads (the image lists of the lists and trees, Panel1, the other splitters,

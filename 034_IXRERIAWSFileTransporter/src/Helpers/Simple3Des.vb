@@ -1,4 +1,4 @@
-' Triple DES for short texts, written from its callers (029 Registration, 031, 033, 034's WSFileClient): the key
+' Triple DES for short texts, for 029 Registration, 031, 033 and 034's WSFileClient: the key
 ' text is hashed (SHA1) into the key, the empty string's SHA1 into the IV. EncryptData gives Base64; DecryptData
 ' gives "" for text it cannot decrypt, which 029 and 031 take as plain text; DecryptText gives such text back
 ' unchanged (WSFileClient's plain user name). Built once, here in the lowest part that uses it (029 uses 034
