@@ -49,15 +49,18 @@ Public Class FormsTests
                                     Next
                                 End Sub
         closer.Start()
+        Dim context As New TestThreadContext
         Try
             Using f As New IXRERIA.Logs.frmFileTransferor
                 f.Show()
                 Application.DoEvents()
+                SynchronizationContext.SetSynchronizationContext(context)
                 CType(f.Controls.Find("ButtonQuikSendAllLogs", True)(0), Button).PerformClick()
                 Dim zipName As String = Path.GetFileName(CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\IXRERIA\ZipManager").GetValue("LastZipfile")))
                 Dim arrived As String = Path.Combine(dir, zipName)
                 Dim until As Date = Now.AddSeconds(30)
                 While Now < until AndAlso f.Text <> "Uploaded"
+                    context.Run()
                     Application.DoEvents()
                     Thread.Sleep(50)
                 End While

@@ -41,3 +41,24 @@ End Class
 Public Class LogsCollection
     Implements ICollectionFixture(Of LogFolder)
 End Class
+
+''' <summary>
+''' The upload's completions, run on the test's thread when it calls Run, as a window's message loop runs
+''' them on its own thread. Under Mono, WinForms posts them to the thread that first made a control, which
+''' may be another test's thread, where nothing runs them.
+''' </summary>
+Public Class TestThreadContext
+    Inherits Threading.SynchronizationContext
+    Private ReadOnly Posted As New Concurrent.ConcurrentQueue(Of Action)
+
+    Public Overrides Sub Post(ByVal d As Threading.SendOrPostCallback, ByVal state As Object)
+        Posted.Enqueue(Sub() d(state))
+    End Sub
+
+    Public Sub Run()
+        Dim callback As Action = Nothing
+        While Posted.TryDequeue(callback)
+            callback()
+        End While
+    End Sub
+End Class

@@ -13,11 +13,14 @@ Public Class SendLogsTests
 
     ''' <summary>Clicks Quick "Send Logs" and waits for the upload, if one starts, to end.</summary>
     Private Shared Sub QuickSend()
+        Dim context As New TestThreadContext
         Using f As New IXRERIA.Logs.frmFileTransferor
             f.Show()
+            SynchronizationContext.SetSynchronizationContext(context)
             CType(f.Controls.Find("ButtonQuikSendAllLogs", True)(0), Button).PerformClick()
             Dim until As Date = Now.AddSeconds(30)
             While Now < until AndAlso f.Controls.Find("btnStop", True)(0).Enabled
+                context.Run()
                 Application.DoEvents()
                 Thread.Sleep(50)
             End While
