@@ -82,6 +82,14 @@ Public Class CubeBuildTests
         Assert.Equal(0L, CLng(Rows(query)(0)("N")))
     End Sub
 
+    ''' <summary>A view made while the set's connection string can't be used: the error is logged, and the cleanup throws none of its own.</summary>
+    <Fact>
+    Public Sub CreateViewFromSql_WithAConnectionStringThatCantBeUsed_Returns()
+        Dim rc As New RunCube("Sales", True)
+        GetType(RunCube).GetField("ClSetCube", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(rc, New IXRERIA.DefineCube.ClCubeSet With {.ConnectionString = "Server"})
+        Assert.Null(Record.Exception(Sub() rc.Create_View_From_SQL("_v_Sales", "SELECT 1 AS N")))
+    End Sub
+
     ''' <summary>013's Run task builds the set chosen in the Cube Builder's list by the same path, up to SQL Server's error shown for that procedure.</summary>
     <Fact>
     Public Sub CubeBuildersRunTask_BuildsTheChosenSetUpToTheMissingObsNumberProcedure()
