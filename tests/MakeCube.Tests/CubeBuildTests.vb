@@ -90,6 +90,27 @@ Public Class CubeBuildTests
         Assert.Null(Record.Exception(Sub() rc.Create_View_From_SQL("_v_Sales", "SELECT 1 AS N")))
     End Sub
 
+    ''' <summary>The date dimension's part of the cube query (Dates_MDX) with a year and a month level: a select column for each insert column.</summary>
+    <Fact>
+    Public Sub DatesQuery_WithAMonthLevel_SelectsAColumnForEachInsertColumn()
+        DefineSet()
+        Insert("tblCrCDimensions", "Dim_Name, SetName", {"Period", "Sales"})
+        Insert("tblCrCDateType", "SetName, Dim_Name, Id_DateType, chkDates, LimitSlicers", {"Sales", "Period", 1, False, False})
+        Insert("tblCrCDatesFields", "Include, Name, Caption, Dim_Name, SetName, Order_ID, LevelFormat", {True, "YEAR", "Year", "Period", "Sales", 1, "yyyy"}, {True, "MonthName", "Month", "Period", "Sales", 2, "mm/yyyy"})
+        Dim settings As New IXRERIA.DefineCube.ClCubeSet With {.ConnectionString = Registration.SqlConstr(Registration.TimeOut.Fast)}
+        settings.CreateDataSet()
+        Dim rc As New RunCube("Sales", True)
+        Dim field = Function(name As String) GetType(RunCube).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        field("ClSetCube").SetValue(rc, settings)
+        For Each part As String In {"strCubeStruc", "strInsertInto", "strSelect", "strFROM", "strWhere"}
+            field(part).SetValue(rc, "")
+        Next
+        Assert.Equal(0L, CLng(GetType(RunCube).GetMethod("Dates_MDX", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rc, Nothing)))
+        Dim inserted As String = CStr(field("strInsertInto").GetValue(rc)), selected As String = CStr(field("strSelect").GetValue(rc))
+        Assert.Contains("[Period].[Month].NAME", inserted)
+        Assert.Equal(inserted.Split(","c).Count(Function(c) c.Trim <> ""), Text.RegularExpressions.Regex.Matches(selected, " AS '").Count)
+    End Sub
+
     ''' <summary>013's Run task builds the set chosen in the Cube Builder's list by the same path, up to SQL Server's error shown for that procedure.</summary>
     <Fact>
     Public Sub CubeBuildersRunTask_BuildsTheChosenSetUpToTheMissingObsNumberProcedure()
