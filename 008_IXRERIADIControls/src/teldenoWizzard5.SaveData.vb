@@ -346,9 +346,9 @@ Partial Public Class teldenoWizzard5
             MsgBox(" DUPLICATE KEY IN UI_FIELDS" & vbCrLf & vbCrLf & "DETAILS :" & vbCrLf & vbCrLf & ex.ToString, MsgBoxStyle.Critical)
             If rFields IsNot Nothing Then
                 rFields.CancelEdit()
-                DsSettings.RejectChanges()
 
             End If
+            DsSettings.RejectChanges()
             rFields = Nothing
             EnableButtons(False)
             Me.Cursor = Cursors.Default
