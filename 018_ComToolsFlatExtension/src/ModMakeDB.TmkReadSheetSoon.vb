@@ -143,7 +143,7 @@ Partial Public Module ModMakeDB
                                         If Not String.IsNullOrEmpty(dicMagain(Row)(iCol)) AndAlso Not String.IsNullOrEmpty(dicData(col)(iCol)) Then
                                             ret = False
                                             lstWrongMarginForCellAddresses.Add(ColumnLetter(col) & Row)
-                                            Continue For
+                                            Exit For
                                         ElseIf Not String.IsNullOrEmpty(sourceValue) Then
                                             Margin.Add(sourceValue)
                                         ElseIf Not String.IsNullOrEmpty(targetValue) OrElse
@@ -159,7 +159,7 @@ Partial Public Module ModMakeDB
                                         Else
                                             ret = False
                                             lstWrongMarginForCellAddresses.Add(ColumnLetter(col) & Row)
-                                            Continue For ' no values and there is not default setting in Template
+                                            Exit For ' no values and there is not default setting in Template
                                         End If
                                         If vm.TargetMarginFields(iCol).ToString = TXTA("Month") Then
                                             Try
@@ -179,10 +179,12 @@ Partial Public Module ModMakeDB
                                             Catch ex As Exception
                                                 ret = False
                                                 lstWrongMarginForCellAddresses.Add(ColumnLetter(col) & Row)
-                                                Continue For
+                                                Exit For
                                             End Try
                                         End If
                                     Next
+                                    ' A rejected field leaves Margin short: the cell is skipped.
+                                    If Margin.Count < vm.TargetMarginFields.Count Then Continue For
 
                                     If IsNothing(CellPeriodType) Then
                                         ret = False

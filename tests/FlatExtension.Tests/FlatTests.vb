@@ -94,6 +94,28 @@ Public Class FlatTests
         Assert.False(File.Exists(Path.Combine(dir, sFlatOutput)))
     End Sub
 
+    ''' <summary>
+    ''' I9 with its firm in both headers (I1), with no year (I6), or with a month that no period has
+    ''' (I7): the cell is marked and stores nothing, so only J9's twelve months remain.
+    ''' </summary>
+    <Theory>
+    <InlineData(1, "F2")>
+    <InlineData(6, Nothing)>
+    <InlineData(7, 99)>
+    Public Sub RunSoonTransformToFlat_ACellWithAWrongMargin_StoresNothing(row As Integer, header As Object)
+        Dim src = WriteSource(50)
+        Dim wb As Excel.Workbook = xl.Workbooks.Open(src)
+        wb.Worksheets("Budget").Cells(row, 9).Value2 = header
+        wb.Save()
+        wb.Close(False)
+        vm.RunSoonTransformToFlat(False)
+        Assert.False(vm.IsRunSucceed)
+        Assert.Equal({"I9"}, vm.dicWrongMarginForCellAddresses.Values.Single())
+        Assert.Equal(12, vm.dicFlatResult.Count)
+        Assert.True(vm.dicFlatResult.Keys.All(Function(k) k.StartsWith("F1_D_100_D_Sales_D_7_D_Act_D_2024_D_")))
+        Assert.Equal(0.0, vm.dicFlatResult.Values.Sum())
+    End Sub
+
     <Fact>
     Public Sub RunSoonTransformToFlat_ASheetWithoutMargins_Fails()
         WriteSource(50, "Other")
