@@ -162,8 +162,8 @@ Partial Public Class AssembleForecastBudget
 
         Catch ex As Exception
             Debug.Print(ex.Message)
+            Me.SetDataContext()
         End Try
-        Me.SetDataContext()
 
     End Sub
 End Class
