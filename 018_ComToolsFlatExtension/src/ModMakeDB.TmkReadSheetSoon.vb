@@ -126,7 +126,7 @@ Partial Public Module ModMakeDB
                                 lstWrongDataAddresses.Add(ColumnLetter(col) & Row)
                                 ret = False
                             Else
-                                Dim value = Val(SourceArrayValueRagment(Row, col))
+                                Dim value = CDbl(SourceArrayValueRagment(Row, col))
                                 ' Zero amounts create no key at all.
                                 If value <> 0 Then
                                     Dim Margin As New List(Of Object)

@@ -84,6 +84,14 @@ Public Class FlatTests
     End Sub
 
     <Fact>
+    Public Sub RunSoonTransformToFlat_ReadsANumberHeldAsTextWithItsGroupSeparator()
+        WriteSource(1000.ToString("N0"))
+        vm.RunSoonTransformToFlat(False)
+        Assert.True(vm.IsRunSucceed, vm.OperationStatus)
+        Assert.Equal(1000.0, vm.dicFlatResult("F1_D_100_D_Sales_D_7_D_Act_D_2024_D_1"))
+    End Sub
+
+    <Fact>
     Public Sub RunSoonTransformToFlat_ColorsTextInADataCellAndWritesNothing()
         Dim src = WriteSource("fifty")
         vm.RunSoonTransformToFlat(False)
