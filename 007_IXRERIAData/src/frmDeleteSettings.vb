@@ -107,7 +107,7 @@ Public Class frmDeleteSettings
 
 
     Private Sub BtnSelectFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelectFiles.Click
-        UpdateList(dvFile, ListBoxFiles, txtFileWch, "ID_File", "tblDIFile", "Path", "tblDataAttributes", "ID_File", 0)
+        UpdateList(dvFile, ListBoxFiles, txtFileWch, "File", "tblDIFile", "Path", "tblDataAttributes", "ID_File", 0)
     End Sub
 
     ''' <summary>

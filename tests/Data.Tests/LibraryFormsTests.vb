@@ -78,6 +78,26 @@ Public Class LibraryFormsTests
     End Sub
 
     <Fact>
+    Public Sub DeleteSettingsPicksFilesWithoutTouchingTheOtherRules()
+        InsertSets()
+        Insert("tblDIFile", "ID_File, Path", {1, "/in/a.txt"})
+        Insert("tblDeleteDataDetails", "Name, TblName, ColumName, tblNameDestination, ColumNameDestination, TypeData, ID_Data1, Prefix1",
+               {"Dated", "tblDataAttributes", "OpenBalance", "tblDataAttributes", "OpenBalance", 1, "0", "="})
+        Dim before = Rules()
+        Using f As New frmDeleteSettings
+            f.Show()
+            AnswerDialogs(Sub() Handle(f, "BtnSelectFiles_Click"),
+                          fill:=Sub(d)
+                                    Find(Of Xceed.Grid.GridControl)(d, "GridControl1").DataRows(0).IsSelected = True
+                                    Click(d, "BtnSelect_Click")
+                                End Sub)
+            Assert.Equal({"/in/a.txt"}, Find(Of ListBox)(f, "ListBoxFiles").Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Handle(f, "TaskSave_Click")
+        End Using
+        Assert.Equal(before.Concat({"Dated|tblDIFile|Path|0|/in/a.txt|=|'|"}).OrderBy(Function(r) r, StringComparer.Ordinal), Rules().OrderBy(Function(r) r, StringComparer.Ordinal))
+    End Sub
+
+    <Fact>
     Public Sub DeleteSettingsRenamesTheRulesSavedBefore()
         InsertSets()
         Using f As New frmDeleteSettings
