@@ -195,9 +195,9 @@ Public Class frmDeleteSettings
                 End With
                 If Trim(TxtLine1.Text).Length > 0 Then
                     Select Case CmbPrefixLine1.SelectedIndex
-                        ' With "=" each line of TxtLine1 becomes its own row, so lines "12" and
-                        ' "15" give two rows, both with Prefix1 "=".
-                        Case 0
+                        ' With "=" or "<>" each line of TxtLine1 becomes its own row, so lines
+                        ' "12" and "15" give two rows, both with that Prefix1.
+                        Case 0, 5
                             Dim ArrLines() As String = TxtLine1.Lines
                             For x = 0 To UBound(ArrLines)
                                 dr = dvDelDetail.AddNew
@@ -210,12 +210,12 @@ Public Class frmDeleteSettings
                                 ' The line text is stored unconverted, even though TypeData is
                                 ' marked numeric.
                                 dr.Item("ID_Data1") = ArrLines(x)
-                                dr.Item("Prefix1") = "="
+                                dr.Item("Prefix1") = CmbPrefixLine1.SelectedItem
                                 dr.EndEdit()
                             Next
                         ' These indices store a single row holding the whole text. The second
                         ' bound is added only when TxtLine2 has non-blank text.
-                        Case 1, 2, 3, 4, 5
+                        Case 1, 2, 3, 4
                             dr = dvDelDetail.AddNew
                             dr.Item("Name") = DelName
                             dr.Item("TblName") = "tblDataAttributes"

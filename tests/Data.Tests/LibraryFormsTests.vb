@@ -65,6 +65,20 @@ Public Class LibraryFormsTests
     End Sub
 
     <Fact>
+    Public Sub DeleteSettingsSavesALineListOfNotEqualAsOneRuleALine()
+        Insert("tblDeleteData", "Name", {"Except"})
+        Insert("tblDeleteDataDetails", "Name, TblName, ColumName, tblNameDestination, ColumNameDestination, TypeData, ID_Data1, Prefix1",
+               {"Except", "tblDataAttributes", "ID_Data", "tblDataAttributes", "ID_Data", 1, "12", "<>"},
+               {"Except", "tblDataAttributes", "ID_Data", "tblDataAttributes", "ID_Data", 1, "15", "<>"})
+        Dim before = Rules()
+        Using f As New frmDeleteSettings
+            f.Show()
+            Handle(f, "TaskSave_Click")
+        End Using
+        Assert.Equal(before, Rules())
+    End Sub
+
+    <Fact>
     Public Sub DeleteSettingsAppliesTheTabShown()
         InsertSets()
         Using f As New frmDeleteSettings
