@@ -2273,8 +2273,8 @@ Partial Public Class ViewModel
                     .OperationType = RunOperationThread.TaskTypeID.NewAct
                 }
 
-                cmi.ParentCollection = mi.ChildItems
-                mi.ChildItems.Add(cmi)
+                cmi.ParentCollection = existingStopUnAssignedGroup.MenuItems
+                existingStopUnAssignedGroup.MenuItems.Add(cmi)
                 'Add Observations
 
                 For Each child In Context.tblIDXObsNames.Where(Function(obs) obs.ID_ActX = ids.ID_ActX).ToList
