@@ -18,12 +18,11 @@ Public Class frmSelectCell
     End Sub
 
     Private Sub frmSelectCell_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Read before the row check, so the box keeps the original address even when the selection
-        ' moves to A3.
-        TxtCell.Text = xlApp.ActiveCell.Address(Type.Missing, Type.Missing, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1, Type.Missing, Type.Missing)
         If xlApp.ActiveCell.Row < 3 Then
             xlApp.Range("a3", Type.Missing).Select()
         End If
+        ' Read after the row check, so the box offers A3 when the selection moved there.
+        TxtCell.Text = xlApp.ActiveCell.Address(Type.Missing, Type.Missing, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1, Type.Missing, Type.Missing)
     End Sub
 
     Private Sub BtnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnOk.Click

@@ -29,4 +29,26 @@ Public Class CellChoiceTests
             Registration.LocaleXlApp = If(old, "")
         End Try
     End Sub
+
+    ''' <summary>A selected cell in row 1 or 2 moves to A3 when the dialog opens: the box offers A3, so OK
+    ''' without editing keeps the pivot there.</summary>
+    <Fact> Public Sub ACellInTheFirstTwoRowsMovesToA3()
+        Dim old As String = Registration.LocaleXlApp
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        Registration.LocaleXlApp = "en-US"
+        Try
+            Dim offered As String = Nothing
+            Dim book As String = IO.Path.Combine(TempDir(), "Top.xlsx")
+            SeenExcel.Last = Nothing
+            WhileModal(Sub() Call New IXRERIA.XlsPivot.XlsToPivot().SendToPivot("provider=Msolap", "/data/Sales.cub", "Sales", "Sales", book, "Pivot", "B1", False, {}, {}),
+                       Sub(f)
+                           offered = CType(Member(f, "TxtCell"), TextBox).Text
+                           Click(f, DialogResult.OK)
+                       End Sub)
+            Assert.Equal("$A$3", offered)
+            Assert.Equal("$A$3", SeenExcel.Last.ActiveCell.Address)
+        Finally
+            Registration.LocaleXlApp = If(old, "")
+        End Try
+    End Sub
 End Class
