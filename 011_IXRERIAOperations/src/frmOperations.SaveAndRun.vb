@@ -467,6 +467,7 @@ SaveSubTasks:
 
                 If Not SaveTreeView(TreeViewAddNow, "RunNow") Then
                     SaveRunNow1 = False
+                    Exit Function
                 End If
 
             Catch ex As Exception

@@ -95,6 +95,19 @@ Public Class OperationsTests
         End Using
     End Sub
 
+    <Fact> Public Sub RunningACheckedAccountWhoseSetIsNotSavedRunsNothing()
+        Using f As New frmOperations
+            f.Show()
+            ' "<New>" selected: SaveTreeView refuses to store the temporary tree under RunNow.
+            Field(Of ComboBox)(f, "ComboBoxTaskName").SelectedIndex = 0
+            Field(Of TreeView)(f, "TreeViewCheckAccAct").Nodes.Add("1000").Checked = True
+            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
+            group.SetValue(f, [Enum].Parse(group.FieldType, "StopIfUnassigned"))
+            Assert.False(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            f.Close()
+        End Using
+    End Sub
+
     <Fact> Public Sub TheScheduleRunsEachDueOccurrenceInStartOrder()
         Using ops As New comOperations
             Dim now = Date.Now
