@@ -24,6 +24,7 @@ Partial Public Class FrmUINamesWizzard
     Private Function SaveSettings() As Long
         Dim dTable As New DataTable
         Dim m_cnn As SqlConnection = Nothing
+        Dim tr As SqlTransaction = Nothing
         Try
             m_cnn = New SqlConnection(SqlConstr())
             If Not m_cnn.State = ConnectionState.Open Then
@@ -43,6 +44,13 @@ Partial Public Class FrmUINamesWizzard
                 DaData.DeleteCommand = cmdB.GetDeleteCommand()
                 DaData.InsertCommand = cmdB.GetInsertCommand()
                 DaData.UpdateCommand = cmdB.GetUpdateCommand()
+                ' All the steps below run in one transaction on m_cnn, and the rows are accepted only
+                ' after its commit: a failing step leaves the database and DsSet as they were.
+                tr = m_cnn.BeginTransaction()
+                For Each c As SqlCommand In {DaData.InsertCommand, DaData.UpdateCommand, DaData.DeleteCommand, SqlDataDataFields.InsertCommand, SqlDataDataFields.UpdateCommand, SqlDataDataFields.DeleteCommand}
+                    c.Connection = m_cnn : c.Transaction = tr
+                Next
+                DaData.AcceptChangesDuringUpdate = False : SqlDataDataFields.AcceptChangesDuringUpdate = False
                 ' Added rows go to StrTbl before tblDI_DataFields, and deleted rows are sent the
                 ' other way round. If tblDI_DataFields rows refer to StrTbl rows, this order keeps
                 ' each reference valid at every step.
@@ -53,21 +61,21 @@ Partial Public Class FrmUINamesWizzard
                 SqlDataDataFields.Update(DsSet.tblDI_DataFields.Select("", "", DataViewRowState.ModifiedCurrent))
                 SqlDataDataFields.Update(DsSet.tblDI_DataFields.Select("", "", DataViewRowState.Deleted))
                 DaData.Update(DsSet.Tables(dTable.TableName).Select("", "", DataViewRowState.Deleted))
+                tr.Commit()
+                DsSet.AcceptChanges()
 
                 Return 0
             End If
         Catch ex2 As System.Data.ConstraintException
             MsgBox(ex2.ToString)
-            DsSet.RejectChanges()
+            If tr IsNot Nothing Then tr.Rollback()
             Return 1
         Catch ex As Exception
             MsgBox(ex.ToString)
-            DsSet.RejectChanges()
+            If tr IsNot Nothing Then tr.Rollback()
             Return 1
         Finally
-            ' This runs on success and after RejectChanges alike, so a failed save still leaves
-            ' DsSet with no pending changes.
-            DsSet.AcceptChanges()
+            ' A failed save keeps the user's edits pending in DsSet, for another Save or Cancel.
             If m_cnn IsNot Nothing Then
                 If m_cnn.State <> ConnectionState.Closed Then m_cnn.Close()
                 m_cnn.Dispose()

@@ -74,6 +74,25 @@ Public Class ImportSettingsTests
         Assert.Equal(2, Convert.ToInt32(Assert.Single(Rows("SELECT ID_ActX FROM tblDI_UIFields WHERE ID_UI_Fields = 'Sales accounts'"))(0)))
     End Sub
 
+    <Fact> Public Sub ImportLinksSaveThatFailsOnALaterStepWritesNothingAndKeepsTheEdits()
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX, ID_ActX, ID_Date", {"Acc", 0, Nothing, Nothing}, {"Sales accounts", 0, 1, Nothing})
+        Insert("tblIDXAccX", "ID_AccX, AccXName", {0, "Accounts"})
+        Insert("tblIDXActX", "ID_ActX, ActXName", {1, "Activities"}, {2, "Projects"})
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using f As New FrmUINamesWizzard
+            f.Show()
+            Dim view = Field(Of Xceed.SmartUI.Controls.TreeView.SmartTreeView)(f, "SmartTreeView1")
+            AnswerDialogs(Sub() f.GetType.GetMethod("On_Add", flags).Invoke(f, Nothing), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Net accounts")
+            view.SelectedItem = view.Items(1)
+            f.GetType.GetMethod("On_Delete", flags).Invoke(f, Nothing)
+            ' Meanwhile another user changes the deleted UI field: its delete, after the insert of the new one, fails.
+            Rows("UPDATE tblDI_UIFields SET ID_ActX = 2 WHERE ID_UI_Fields = 'Sales accounts'")
+            AnswerDialogs(Sub() f.GetType.GetMethod("On_Save", flags).Invoke(f, Nothing))
+            Assert.True(CType(f.GetType.GetField("DsSet", flags).GetValue(f), DataSet).HasChanges)
+        End Using
+        Assert.Equal({"Acc", "Sales accounts"}, Rows("SELECT ID_UI_Fields FROM tblDI_UIFields ORDER BY ID_UI_Fields").Select(Function(r) CStr(r(0))))
+    End Sub
+
     <Fact> Public Sub AddNewUIFieldsOpensOnTheUIFieldOfTheIndexItIsGiven()
         Insert("tblDI_UIFields", "ID_UI_Fields", {"Acc"}, {"Act"})
         Using f As New frmAddNewUIFields(1, "Net")
