@@ -1330,6 +1330,7 @@ Public Class frmFunctionWizzard
         Dim strSQL As String
         Dim objCommand As SqlCommand
         Dim cn As SqlConnection
+        Dim tr As SqlTransaction = Nothing
         ' This local table shadows the StrTbl field. The field's value is only copied into its
         ' TableName.
         Dim StrTbl As New DataTable
@@ -1354,6 +1355,13 @@ Public Class frmFunctionWizzard
                 DaData.DeleteCommand = cbFunctions.GetDeleteCommand
                 DaData.InsertCommand = cbFunctions.GetInsertCommand
                 DaData.UpdateCommand = cbFunctions.GetUpdateCommand
+                ' All the steps below run in one transaction on cn, and no row is accepted during them:
+                ' a failing step is rolled back, and RejectChanges sets DsSet back to the database.
+                tr = cn.BeginTransaction()
+                For Each c As SqlCommand In {DaData.InsertCommand, DaData.UpdateCommand, DaData.DeleteCommand, DaDataIFields.InsertCommand, DaDataIFields.UpdateCommand, DaDataIFields.DeleteCommand, DaFldFunction.InsertCommand, DaFldFunction.UpdateCommand, DaFldFunction.DeleteCommand}
+                    c.Connection = cn : c.Transaction = tr
+                Next
+                DaData.AcceptChangesDuringUpdate = False : DaDataIFields.AcceptChangesDuringUpdate = False : DaFldFunction.AcceptChangesDuringUpdate = False
 
                 DsSet.Tables(StrTbl.TableName).BeginInit()
                 ' All inserts of the three tables run first, then all updates, then all deletes.
@@ -1370,14 +1378,17 @@ Public Class frmFunctionWizzard
                 DaFldFunction.Update(Me.DsSet.tblDI_FldFunction.Select("", "", DataViewRowState.Deleted))
 
                 DsSet.Tables(StrTbl.TableName).EndInit()
+                tr.Commit()
                 Return 0
             End If
         Catch exc As ConstraintException
             MsgLogBox.MsgBox(exc, False)
+            If tr IsNot Nothing Then tr.Rollback()
             Me.DsSet.RejectChanges()
             Return 1
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            If tr IsNot Nothing Then tr.Rollback()
             Me.DsSet.RejectChanges()
             Return 1
         Finally

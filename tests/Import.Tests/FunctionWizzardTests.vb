@@ -28,6 +28,25 @@ Public Class FunctionWizzardTests
     End Sub
 
     <Fact>
+    Public Sub ARenameWhoseSaveFailsOnALaterStepRenamesNothing()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", "1"})
+        Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, FunctionUserName", {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, "Chain"})
+        Using f As New frmFunctionWizzard
+            f.Show()
+            ' Meanwhile another user removes the data field that uses the chain: its update, after the chain's, fails.
+            Rows("DELETE FROM tblDI_DataFields")
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evRename"), True, Sub(d) Find(Of TextBox)(d, "TxtName").Text = "Renamed")
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+            Try
+                AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evSaveClose"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+            Finally
+                IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            End Try
+        End Using
+        Assert.Equal({"Chain"}, Rows("SELECT FunctionUserName FROM tblDI_Functions").Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
     Public Sub AFunctionMovedUpStaysMovedAndCanBeDeleted()
         Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""}, {"Chain", 1, "*", "2"}, {"Chain", 2, "RevHeb", ""})
         Using f As New frmFunctionWizzard
