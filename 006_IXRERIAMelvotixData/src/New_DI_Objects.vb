@@ -316,11 +316,13 @@ Friend Class DI_DataLinks
 
                 Dim rows As dsDI_Settings.tblDI_DataFieldsRow()
                 ' Each row is one merge part. DataFieldName descending sets the order in which
-                ' fields are added to DI_DataFields.
+                ' fields are added to DI_DataFields; a field is added once, at its first part, with
+                ' all its parts.
                 rows = DirectCast(DI_Settings.tblDI_DataFields.Select(SQLFilter, "[DataFieldName] DESC, [MergeRank] ASC"), dsDI_Settings.tblDI_DataFieldsRow())
                 For Each Row2 As dsDI_Settings.tblDI_DataFieldsRow In rows
                     Dim DataFieldName As String
                     DataFieldName = Row2.DataFieldName
+                    If DI_DataFields(DataFieldName) IsNot Nothing Then Continue For
                     Dim DI_TextFields_Properties As New DI_TextFields_Properties
                     DI_DataFields.Add(DataFieldName, DI_TextFields_Properties)
 

@@ -69,6 +69,21 @@ Public Class ImportTextFileTests
         IO.Directory.Delete(dir, True)
     End Sub
 
+    <Fact> Public Sub AFieldOfTwoMergePartsIsReadOnceWithBothParts()
+        Insert("tblDI_SourceName", "GlobalName, SourceName, ID_SourceType", {"Demo", "Sales", 0})
+        Insert("tblDI_FileProps", "GlobalName, SourceName, Path, Encoding, CodePage, GlobalDelimiter, FirstLine, IncludeZer0, CheckLen, TimeOut", {"Demo", "Sales", "sales.txt", 3, 0, ";", 0, False, False, 30})
+        Insert("tblDI_DataLinks", "GlobalName, SourceName, DataLinkName, IncludeIndex", {"Demo", "Sales", "Link", 0})
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX", {"Acc", 1})
+        Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, Mandatory",
+               {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, True}, {"Demo", "Sales", "Link", "Acc", "AccCode", 1, 2, True})
+        ' The settings tree that ImportText builds for the source (a Friend class).
+        Dim t As Type = GetType(ImportText).Assembly.GetType("IXRERIA.Melvotix.Data.DI_DataLinks")
+        Dim links As Object = Activator.CreateInstance(t, New SqlClient.SqlConnection(Registration.SqlConstr(Registration.TimeOut.Normal)), "Demo", "Sales")
+        Dim fields As DI_DataFields = CType(t.GetProperty("Item", {GetType(String)}).GetValue(links, {"Link"}), DI_UI_Fields)("Acc").DI_DataFields
+        Assert.Equal(1, fields.Count)
+        Assert.Equal(2, fields("AccCode").Count)
+    End Sub
+
     <Fact> Public Sub ImportTextOfAMissingFileInScriptModeReturnsOneAndRegistersNothing()
         Dim dir As String = TempDir()
         Assert.Equal(1L, Import(IO.Path.Combine(dir, "none.txt"), dir))
