@@ -814,7 +814,8 @@ functest:
                             If Mark Then
                             End If
                         Loop While teller + 1 <= New2Line.Length - 1 And StillHeb
-                        Dim ending As Integer = teller + 1
+                        ' The character that ended the run is not part of it.
+                        Dim ending As Integer = If(StillHeb, teller + 1, teller)
                         TrimmedLine = New2Line.ToString(Start, ending - Start).Trim
                     Else
                         Dim ending As Integer = teller

@@ -119,6 +119,12 @@ Public Class TextPartsTests
         Assert.Equal("AB-HI", TextParts("AB  EFGHIJ", Parts(Part(0, 3), Part(0, -1, "", "-"), Part(7, 2)), ""))
     End Sub
 
+    <Fact> Public Sub RevHebReversesANonLatinRunAndLeavesWhatEndsIt()
+        Assert.Equal("םולש world", RevNonLatinOnly("שלום world"))
+        Assert.Equal("בא 12", RevNonLatinOnly("אב 12"))
+        Assert.Equal("x םולש", RevNonLatinOnly("x שלום"))
+    End Sub
+
     <Fact> Public Sub AddCharsPadsToTheLengthOnTheSideAsked()
         Assert.Equal("0042", AddChars("42", "0"c, 4, SideLR.Left))
         Assert.Equal("xx", TrimAdv("--xx--", "-"c, SideLR.LeftAndRight))
