@@ -1432,7 +1432,8 @@ Public Class frmFunctionWizzard
         Else
             Select Case e.KeyCode
                 Case Keys.F12, Keys.Delete
-                    DeleteData()
+                    ' As the Delete button: evDelete sets what DeleteData deletes and checks its uses.
+                    TeldenoEditBar1.BtnDelete.PerformClick()
                 Case Keys.F6
                     On_Add()
                 Case Keys.F2

@@ -47,6 +47,25 @@ Public Class FunctionWizzardTests
     End Sub
 
     <Fact>
+    Public Sub TheDeleteKeyInTheTreeDeletesTheSelectedFunctionOfTheChosenName()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""}, {"Chain", 1, "RevHeb", ""}, {"Other", 0, "Trim", ""}, {"Other", 1, "RevHeb", ""})
+        Using f As New frmFunctionWizzard With {.SetIsUsername = True}
+            f.Show()
+            Dim tree As Xceed.SmartUI.Controls.TreeView.SmartTreeView = Find(Of Control)(f, "SmartTreeView1")
+            Find(Of ComboBox)(f, "CmbUserNameFunc").SelectedItem = "Other"
+            tree.SelectedItem = tree.Items(1)
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+            Try
+                AnswerDialogs(Sub() f.GetType.GetMethod("SmartTreeView1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {tree, New KeyEventArgs(Keys.Delete)}), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+                AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evSaveClose"), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+            Finally
+                IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+            End Try
+        End Using
+        Assert.Equal({"Chain 0 Trim", "Chain 1 RevHeb", "Other 0 Trim"}, Rows("SELECT FunctionUserName, FunctionNesting, FunctionName FROM tblDI_Functions ORDER BY FunctionUserName, FunctionNesting").Select(Function(r) r(0) & " " & r(1) & " " & r(2)))
+    End Sub
+
+    <Fact>
     Public Sub AFunctionMovedUpStaysMovedAndCanBeDeleted()
         Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""}, {"Chain", 1, "*", "2"}, {"Chain", 2, "RevHeb", ""})
         Using f As New frmFunctionWizzard
