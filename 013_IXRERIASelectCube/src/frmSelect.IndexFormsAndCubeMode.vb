@@ -26,7 +26,7 @@ Partial Public Class frmSelect
             Case 0
                 If Not frmObs Is Nothing Then
                     frmObs.Close()
-                    frmObs.Dispose()
+                    frmObs = Nothing
                 End If
                 If Not frmActivities Is Nothing Then
                     frmActivities.Close()
@@ -34,26 +34,26 @@ Partial Public Class frmSelect
                 End If
                 If Not frmAccounts Is Nothing Then
                     frmAccounts.Close()
-                    frmAccounts.Dispose()
+                    frmAccounts = Nothing
                 End If
                 If Not frmSumGroups Is Nothing Then
                     frmSumGroups.Close()
-                    frmSumGroups.Dispose()
+                    frmSumGroups = Nothing
                 End If
                 If Not frmAccDefault Is Nothing Then
                     frmAccDefault.Close()
-                    frmAccDefault.Dispose()
+                    frmAccDefault = Nothing
                 End If
             ' Mode 1 is used when the Dimensions node is opened. It closes only the accounts and
             ' sum-group pickers.
             Case 1
                 If Not frmAccounts Is Nothing Then
                     frmAccounts.Close()
-                    frmAccounts.Dispose()
+                    frmAccounts = Nothing
                 End If
                 If Not frmSumGroups Is Nothing Then
                     frmSumGroups.Close()
-                    frmSumGroups.Dispose()
+                    frmSumGroups = Nothing
                 End If
             ' Mode 2 is used when the General Ledger Dimensions node is opened. It closes the
             ' other three pickers and keeps the accounts and sum-group pickers open.

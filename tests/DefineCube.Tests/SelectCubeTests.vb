@@ -123,6 +123,22 @@ Public Class SelectCubeTests
     End Sub
 
     <Fact>
+    Public Sub TreeClick_WithTheAccountsPickerOpen_ClosesThePicker()
+        Dim f As frmSelect = BuilderWithSales()
+        f.Show()
+        Dim t As New DataTable("tblIDXAccounts")
+        For Each c In {"ID_AccX", "AccCode", "AccName"} : t.Columns.Add(c) : Next
+        ' The accounts picker, made and shown as the General Ledger editor's Show Account does.
+        Dim picker As New frmIndexes(New DataView(t), "", False)
+        GetType(frmSelect).GetProperty("frmAccounts", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, picker)
+        picker.Show()
+        Dim tree As Xceed.SmartUI.SmartControl = Find(Of Xceed.SmartUI.SmartControl)(f, "SmTrViewCube")
+        ' Dates asks for the empty fields of the new set: the message is answered.
+        AnswerDialogs(Sub() tree.SelectedItem = tree.Items(1))
+        Assert.True(picker.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub DeleteKeyOnTheSetList_DropsTheSetsViews()
         Dim f As frmSelect = BuilderWithSales()
         Rows("CREATE VIEW [_v_Sales] AS SELECT SetName FROM tblCrCCreateCube")
