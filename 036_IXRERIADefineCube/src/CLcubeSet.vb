@@ -134,6 +134,9 @@ Public Class ClCubeSet
         ' Fill the dataset.
         dsCubSet = New DataSet()
 
+        ' A child table can come before its parent (tblCrCAccountFields before tblCrcAccount), so
+        ' the relations are checked once every table is filled.
+        DsSetts.EnforceConstraints = False
         For Each myTbl As DataTable In DsSetts.Tables
           ' The names are compared upper-cased, so tbllistformat is skipped in any casing.
           Select Case myTbl.TableName.ToUpper
@@ -150,6 +153,7 @@ Public Class ClCubeSet
           End Select
 
         Next
+        DsSetts.EnforceConstraints = True
         With DsSetts
 
           With .tblCrcGlobalSettings

@@ -24,6 +24,19 @@ Public Class CubeSetLoadTests
     End Sub
 
     <Fact>
+    Public Sub CreateDataSet_SetWithAnAccountDimension_LoadsEachLevelOnce()
+        Insert("tblCrCCreateCube", "SetName", {"Sales"})
+        Insert("tblCrCDimensions", "Dim_Name, SetName", {"GL", "Sales"}, {"Dates", "Sales"})
+        Insert("tblCrcAccount", "Filter_AccX, Filter_Level, Filter_Member, Dim_Name, SetName, Prefix, IncludeBalance", {1, 0, "", "GL", "Sales", "", False})
+        Insert("tblCrCAccountFields", "Level_Name, Include, Level_Caption, Dim_Name, SetName, Order_ID, Merge_ID", {"AccCode", True, "Account", "GL", "Sales", 1, 0})
+        Insert("tblCrCDatesFields", "Include, Name, Caption, Dim_Name, SetName, Order_ID", {True, "YEAR", "Year", "Dates", "Sales", 1})
+        With Loaded().DsSetts
+            Assert.Equal(1, .tblCrCDatesFields.Rows.Count)
+            Assert.Equal(1, .tblCrCAccountFields.Rows.Count)
+        End With
+    End Sub
+
+    <Fact>
     Public Sub UpdateTable_SavesTheAddedChangedAndDeletedRows()
         Insert("tblIDXTikXlFileName", "ID_ActX, ActXName, ObsName, TikXlFileName", {1, "Sales", "Main", "/tmp/a.xlsx"}, {2, "Admin", "Main", "/tmp/x.xlsx"})
         Dim cs As ClCubeSet = Loaded()
