@@ -357,7 +357,8 @@ Public Class ClCubeSet
 
 
       Catch ex As Exception
-
+        RaiseEvent ConnectionFailure(ex.Message)
+        Throw
       End Try
 
     End While

@@ -6,14 +6,30 @@ Imports Xunit
 Public Class CubeSetLoadTests
     Inherits StandInTest
 
-    ''' <summary>CreateDataSet retries for ever while a SELECT fails, so it runs on a thread that the test can leave.</summary>
     Private Shared Function Loaded() As ClCubeSet
         Dim cs As New ClCubeSet(Registration.SqlConstr(Registration.TimeOut.Normal))
-        Dim worker As New Threading.Thread(Sub() cs.CreateDataSet()) With {.IsBackground = True}
-        worker.Start()
-        Assert.True(worker.Join(60000), "CreateDataSet did not end")
+        cs.CreateDataSet()
         Return cs
     End Function
+
+    ''' <summary>CreateDataSet runs on a thread that the test can leave, should it keep trying.</summary>
+    <Fact>
+    Public Sub CreateDataSet_WhenTheServerCannotBeReached_RaisesTheFailure()
+        Dim cs As New ClCubeSet("Data Source=127.0.0.1,1;User ID=sa;Password=stand-in;Connect Timeout=2")
+        Dim reason As String = Nothing, thrown As Exception = Nothing
+        AddHandler cs.ConnectionFailure, Sub(r) reason = r
+        Dim worker As New Threading.Thread(Sub()
+                                               Try
+                                                   cs.CreateDataSet()
+                                               Catch ex As Exception
+                                                   thrown = ex
+                                               End Try
+                                           End Sub) With {.IsBackground = True}
+        worker.Start()
+        Assert.True(worker.Join(30000), "CreateDataSet did not end")
+        Assert.NotNull(reason)
+        Assert.Equal(reason, thrown.Message)
+    End Sub
 
     <Fact>
     Public Sub CreateDataSet_LoadsTheSetsAndSeedsTheEmptyListsInTheDatabase()

@@ -49,7 +49,7 @@ Public Class CubeBuildTests
         Dim rc As New RunCube("Sales", True)
         Dim finished As Boolean?, result As Long = -1
         AddHandler rc.Finish, Sub(ok) finished = ok
-        ' CreateDataSet retries for ever while a SELECT fails, so the build runs on a thread that the test can leave.
+        ' The build runs on a thread that the test can leave, should it not end.
         Dim worker As New Threading.Thread(Sub() result = rc.CreateCube()) With {.IsBackground = True}
         worker.Start()
         Assert.True(worker.Join(60000), "CreateCube did not end")
