@@ -53,7 +53,7 @@ Partial Public Class RunCube
                             Case "Firma"
                                 ' Only "Firma" rows become cube dimensions. The money rows
                                 ' only set captions.
-                                GeneralDims.Add(New StructGeneral(.Item(field).Item(3), .Item(field).Item(1), .Item(field).Item(2), .Item(field).Item(4), .Item(field).Item(5), 0))
+                                GeneralDims.Add(New StructGeneral(.Item(field).Item("Include"), .Item(field).Item(1), .Item(field).Item(2), .Item(field).Item("IncFilter"), .Item(field).Item("FilterField"), 0))
                         End Select
                     End If
                 Next

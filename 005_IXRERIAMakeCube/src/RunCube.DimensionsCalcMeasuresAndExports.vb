@@ -44,9 +44,9 @@ Partial Public Class RunCube
                                     MergeId = CInt(.Item(k).Item("Merge_ID"))
                                 End If
 
-                                ' The constructor reads columns by position 3, 1, 2, 4, 5.
-                                ' Reordering the table's columns changes what each argument gets.
-                                GeneralDims.Add(New StructGeneral(.Item(k).Item(3), .Item(k).Item(1), .Item(k).Item(2), .Item(k).Item(4), .Item(k).Item(5), MergeId))
+                                ' Include, IncFilter and FilterField are read by name; Dim_Name and
+                                ' Caption by position 1 and 2.
+                                GeneralDims.Add(New StructGeneral(.Item(k).Item("Include"), .Item(k).Item(1), .Item(k).Item(2), .Item(k).Item("IncFilter"), .Item(k).Item("FilterField"), MergeId))
 
                         End Select
 

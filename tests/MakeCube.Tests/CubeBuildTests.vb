@@ -82,6 +82,30 @@ Public Class CubeBuildTests
         Assert.Equal(0L, CLng(Rows(query)(0)("N")))
     End Sub
 
+    ''' <summary>
+    ''' The accounts' part of the cube query with the company dimension (Firma) included, its filter field empty as 036's
+    ''' FindDimensions leaves it, in Gl2 mode: the general dimension is read, and the query joins the account table's alias.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountQuery_WithTheCompanyDimensionInGl2Mode_Runs()
+        DefineSet()
+        Insert("tblCrCDimensions", "Dim_Name, SetName", {"Firma", "Sales"})
+        Insert("tblCrCGeneralDimensionsCaptions", "Include, Dim_Name, Caption, IncFilter, FilterField, SetName", {True, "Firma", "Company", False, "", "Sales"})
+        Dim settings As New IXRERIA.DefineCube.ClCubeSet With {.ConnectionString = Registration.SqlConstr(Registration.TimeOut.Fast)}
+        settings.CreateDataSet()
+        Dim rc As New RunCube("Sales", True)
+        Dim field = Function(name As String) GetType(RunCube).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        field("ClSetCube").SetValue(rc, settings)
+        field("UseGl2Mode").SetValue(rc, True)
+        For Each part As String In {"strCubeStruc", "strInsertInto", "strSelect", "strFROM", "strWhere"}
+            field(part).SetValue(rc, "")
+        Next
+        Assert.Equal(0L, CLng(GetType(RunCube).GetMethod("AccX_MDX", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rc, Nothing)))
+        Dim query As String = "SELECT " & CStr(field("strSelect").GetValue(rc)).TrimEnd(" "c, ","c) & CStr(field("strFROM").GetValue(rc)) & CStr(field("strWhere").GetValue(rc))
+        Assert.Contains("AS 'Company'", query)
+        Assert.Empty(Rows(query))
+    End Sub
+
     ''' <summary>A view made while the set's connection string can't be used: the error is logged, and the cleanup throws none of its own.</summary>
     <Fact>
     Public Sub CreateViewFromSql_WithAConnectionStringThatCantBeUsed_Returns()
