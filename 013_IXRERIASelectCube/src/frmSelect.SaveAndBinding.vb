@@ -172,6 +172,7 @@ Partial Public Class frmSelect
                     ' RejectChanges drops every pending edit in the form's dataset, not only the
                     ' rows of the table that failed.
                     DsDefineCube1.RejectChanges()
+                    SaveSettings = 1
                 Catch ex As Exception
                     If Not MyTran Is Nothing Then
                         MyTran.Rollback()
@@ -180,6 +181,7 @@ Partial Public Class frmSelect
                     End If
                     Msg.MsgLogBox.MsgBox(ex, False)
                     DsDefineCube1.RejectChanges()
+                    SaveSettings = 1
                 Finally
                     ' This commits only when no Catch ran, because both handlers set MyTran to
                     ' Nothing after rolling back. DsDefineCube1 is marked as saved only after the

@@ -79,6 +79,14 @@ Public Class SelectCubeTests
     End Sub
 
     <Fact>
+    Public Sub CopySet_WhenTheSaveFails_StaysOnTheSet()
+        Dim f As frmSelect = BuilderWithSales()
+        Rows("DROP TABLE tblCrCActivities")
+        Task(f, "tskCopySet_Click", "Forecast")
+        Assert.Equal("Sales", f.SetName)
+    End Sub
+
+    <Fact>
     Public Sub RenameSet_UpdatesTheSetAndItsRowsToTheNewName()
         Dim f As frmSelect = BuilderWithSales()
         Task(f, "TskRenameSet_Click", "Budget")
