@@ -26,10 +26,13 @@ Partial Public Class frmSelect
             ' VWSumGroup is filled on the first request only, and the same view is reused
             ' afterwards. The connection is open just for that fill.
             If dvSumGroup Is Nothing Then
-                SqlConnection1.Open()
                 Try
+                    SqlConnection1.Open()
                     DaSumGroup.Fill(DsDefineCube1)
                     dvSumGroup = New DataView(DsDefineCube1.VWSumGroup)
+                Catch ex As Exception
+                    MsgLogBox.MsgBox(ex.ToString, MsgBoxStyle.Critical, "Show Indexes")
+                    Exit Sub
                 Finally
                     SqlConnection1.Close()
                 End Try

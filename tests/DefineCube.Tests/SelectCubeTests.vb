@@ -131,6 +131,17 @@ Public Class SelectCubeTests
     End Sub
 
     <Fact>
+    Public Sub ShowIndex_WhenTheIndexesCannotBeRead_DoesNotThrow()
+        Dim f As frmSelect = BuilderWithSales()
+        f.Show()
+        Dim t As New DataTable
+        t.Columns.Add("ID_AccX", GetType(Integer)) : t.Rows.Add(1)
+        Find(Of ComboBox)(Find(Of Control)(f, "TeldenoAccounts1"), "CmbAccx").DataSource = New DataView(t)
+        Rows("DROP VIEW VWSumGroup")
+        AnswerDialogs(Sub() GetType(frmSelect).GetMethod("TeldenoAccounts1_evShowIndex", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+    End Sub
+
+    <Fact>
     Public Sub TreeClick_WithTheAccountsPickerOpen_ClosesThePicker()
         Dim f As frmSelect = BuilderWithSales()
         f.Show()
