@@ -205,6 +205,11 @@ Partial Public Class frmSelect
         strsetName = InputBox("Write Cube Set  Name ", "Set Name", SetName)
         ' InputBox returns an empty string on Cancel or a blank entry, which ends the copy.
         If strsetName = "" Then Exit Sub
+        Dim ErrCarac As String = Trim(FindInvalidChars(strsetName))
+        If Len(ErrCarac) > 0 Then
+            MsgLogBox.MsgBox("Invalid Characters in Name : " & vbCrLf & vbCrLf & ErrCarac, MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         ' A name that FindDuplicates finds among the set's dimensions and measures ends the copy.
         If FindDuplicates(strsetName) <> "" Then Exit Sub
         ' The current set's values of a column, once each; Nothing when the set has no rows there.

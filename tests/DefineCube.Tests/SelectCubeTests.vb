@@ -87,6 +87,14 @@ Public Class SelectCubeTests
     End Sub
 
     <Fact>
+    Public Sub CopySet_RefusesANameWithAnApostrophe()
+        Dim f As frmSelect = BuilderWithSales()
+        Task(f, "tskCopySet_Click", "O'Neil")
+        Assert.Equal({"Sales"}, Values("SELECT SetName FROM tblCrCCreateCube"))
+        Assert.Equal("Sales", f.SetName)
+    End Sub
+
+    <Fact>
     Public Sub RenameSet_UpdatesTheSetAndItsRowsToTheNewName()
         Dim f As frmSelect = BuilderWithSales()
         Task(f, "TskRenameSet_Click", "Budget")
