@@ -197,7 +197,7 @@ functest:
                                         Dim RightTest As DI_TextField_Properties
 
                                         RightTest = New DI_TextField_Properties
-                                        RightTest.Location = CShort(Tcc(DI_TextFunction.PropID.Prop1))
+                                        RightTest.Location = CShort(Val(Tcc(DI_TextFunction.PropID.Prop1)))
                                         RightTest.FunctionUserName = ""
                                         RightTest.Delimiter = GlobalDelimiter
                                         RightTest.Length = TP.Length

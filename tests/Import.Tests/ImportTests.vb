@@ -21,6 +21,14 @@ Public Class ImportTextTests
             Assert.Empty(Rows("SELECT * FROM " & table))
         Next
     End Sub
+
+    <Fact> Public Sub AnIfStepWithEqualsComparesAQuotedFirstPropertyAsText()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1, Prop2, Prop3, Prop4, Prop5", {"IfA", 0, "IF", "'A'", "=", "A", "yes", "no"})
+        GetType(ImportText).Assembly.GetType("IXRERIA.Melvotix.Data.GlobalDI").GetField("TUFsTbl").SetValue(Nothing, New DI_TextFunctionsTable)
+        Dim tps As New DI_TextFields_Properties
+        tps.Add("0", New DI_TextField_Properties With {.Location = 0, .Length = -1, .Delimiter = "", .Text = "", .FunctionUserName = "IfA", .Mandatory = True})
+        Assert.Equal("yes", TextParts("x;y", tps, ";"))
+    End Sub
 End Class
 
 ''' <summary>ImportText of a text file through a data link that the database's tblDI_* rows define.</summary>
