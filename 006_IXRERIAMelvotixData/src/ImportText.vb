@@ -1525,6 +1525,7 @@ ReadNextDone:
                             cClBuildImportDataTables = Nothing
                         Catch ex As Exception
                             Msg.MsgLogBox.MsgBox(ex, False)
+                            Throw
                         End Try
                     End With
                 End If
@@ -3003,6 +3004,7 @@ ReadNextDone:
                             cClBuildImportDataTables = Nothing
                         Catch ex As Exception
                             Msg.MsgLogBox.MsgBox(ex, False)
+                            Throw
                         End Try
                     End With
                 End If

@@ -191,6 +191,7 @@ Friend Class clBuildImportDataTables
             tam.UpdateAll(dsDataImportTables)
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            Throw
         End Try
     End Sub
     Sub WriteToDBBulkAsinc()
@@ -222,6 +223,7 @@ Friend Class clBuildImportDataTables
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
             Debug.Print(ex.Message)
+            Throw
         Finally
             For Each c As SqlConnection In cons
                 c.Close()
@@ -233,8 +235,8 @@ Friend Class clBuildImportDataTables
     ''' </summary>
     ''' <remarks></remarks>
     Sub MoveDataSetToDBAsync()
-        ' Clear runs after the write returns, whether or not the write succeeded, because errors
-        ' are logged inside and not rethrown.
+        ' Clear runs only after the write succeeded: a failed write is logged and rethrown, so the
+        ' rows stay for the caller.
         WriteToDBBulkAsinc()
         Clear()
     End Sub

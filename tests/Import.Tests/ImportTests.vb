@@ -37,7 +37,7 @@ Public Class ImportTextFileTests
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
     ''' firma;account;activity;day;month;year;value; returns its result.</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String) As Long
+    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing) As Long
         Dim oldTemp As String = Registration.TempPath
         Registration.TempPath = dir
         Try
@@ -53,7 +53,9 @@ Public Class ImportTextFileTests
                    {"Demo", "Sales", "Link", "Act", "ActCode", 0, 2, True}, {"Demo", "Sales", "Link", "Date", "Day", 0, 3, True},
                    {"Demo", "Sales", "Link", "Date", "Month", 0, 4, True}, {"Demo", "Sales", "Link", "Date", "Year", 0, 5, True},
                    {"Demo", "Sales", "Link", "Value", "Value", 0, 6, True})
-            Return New ImportText().ImportText("Demo", "Sales", True)
+            Dim imp As New ImportText
+            If onRow IsNot Nothing Then AddHandler imp.ProgressRow, Sub(n) onRow()
+            Return imp.ImportText("Demo", "Sales", True)
         Finally
             Registration.TempPath = oldTemp
         End Try
@@ -74,6 +76,23 @@ Public Class ImportTextFileTests
         Assert.Equal(src, Assert.Single(Rows("SELECT Path FROM tblDIFile"))(0))
         ' ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value
         Assert.Equal({"1 0 3 4 2 5 125.5", "2 0 3 4 2 5 -40"}, Rows("SELECT * FROM tblDataNumeric ORDER BY ID_Data").Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToDecimal(v).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))))
+        IO.Directory.Delete(dir, True)
+    End Sub
+
+    <Fact> Public Sub ImportTextWithoutBulkInsertReturnsOneWhenTheServerIsGoneAtTheWrite()
+        Dim dir As String = TempDir()
+        Dim src As String = IO.Path.Combine(dir, "sales.txt")
+        IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5" & vbCrLf)
+        Registration.UseBulkInsert = False
+        Try
+            ' After the line is read the server can no longer be reached, so the cached rows can't be written.
+            Assert.Equal(1L, Import(src, dir, Sub()
+                                                  Registration.SQLServerName = "127.0.0.1,1"
+                                                  Registration.WriteSqlConnection()
+                                              End Sub))
+        Finally
+            Registration.UseBulkInsert = True
+        End Try
         IO.Directory.Delete(dir, True)
     End Sub
 
