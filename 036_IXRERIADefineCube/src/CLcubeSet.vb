@@ -987,11 +987,10 @@ Public Class ClCubeSet
         DsView.Item(0).Item(0) = strnew
         DsView.EndInit()
 
-        DsSetts.TblCrCDimensions.AcceptChanges()
-
       End If
 
       UpdateDimesion()
+      DsSetts.TblCrCDimensions.AcceptChanges()
     Catch ex As Exception
     End Try
     DsView = Nothing

@@ -64,4 +64,14 @@ Public Class CubeSetLoadTests
         Assert.Equal(0L, cs.UpdateTable("tblIDXTikXlFileName"))
         Assert.Equal({"1 /tmp/b.xlsx", "3 /tmp/c.xlsx"}, Rows("SELECT ID_ActX, TikXlFileName FROM tblIDXTikXlFileName ORDER BY ID_ActX").Select(Function(r) r(0).ToString & " " & CStr(r(1))))
     End Sub
+
+    <Fact>
+    Public Sub RenameDimension_SavesTheNewNameInTheDatabase()
+        Insert("tblCrCCreateCube", "SetName", {"Sales"})
+        Insert("tblCrCDimensions", "Dim_Name, SetName", {"Region", "Sales"})
+        Dim cs As ClCubeSet = Loaded()
+        ClCubeSet.SetName = "Sales"
+        cs.RenameDimension("Region", "Area")
+        Assert.Equal({"Area"}, Rows("SELECT Dim_Name FROM tblCrCDimensions WHERE SetName = 'Sales'").Select(Function(r) CStr(r(0))))
+    End Sub
 End Class
