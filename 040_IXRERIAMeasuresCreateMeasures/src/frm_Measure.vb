@@ -432,7 +432,7 @@ Public Class frm_Measure
         Nod = Nothing
         Me.TxtName.Focus()
     End Sub
-    Private Sub List_Tree1_DbClk_TvwMetadata() Handles List_Tree1.DbClk_TvwMetadata
+    Private Sub List_Tree1_DbClk_TvwMetadata()
         Dim Nod As TreeNode = Me.List_Tree1.TvwMetadata.SelectedNode
         If Nod.Parent Is Nothing Then Exit Sub
         Me.UserQryPane1.txtPane.Text = Me.UserQryPane1.txtPane.Text.Insert(Me.UserQryPane1.txtPane.SelectionStart, CStr(Nod.Tag))

@@ -107,6 +107,29 @@ Public Class LocalCubeBrowseTests
         End Try
     End Sub
 
+    <Fact> Public Sub ADoubleClickOnADimensionInsertsItsNameOnce()
+        Dim old As String = Registration.WorkPath
+        Registration.WorkPath = TempDir()
+        Try
+            ListLocalCube(Registration.WorkPath)
+            Dim text As String = Nothing
+            Using f As New frmStart
+                f.Show()
+                WhileModal(Sub() Raise(f, "CmdTskMeasure_Click", EventArgs.Empty),
+                           Sub(m)
+                               Dim tree As TreeView = CType(Member(m, "List_Tree1"), List_Tree).TvwMetadata
+                               tree.SelectedNode = tree.Nodes(0).Nodes(0)
+                               GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {EventArgs.Empty})
+                               text = CType(Member(m, "UserQryPane1"), UserQryPane).txtPane.Text
+                               m.Close()
+                           End Sub)
+            End Using
+            Assert.Equal("[GL]", text)
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
+
     <Fact> Public Sub ASourceThatIsNoLocalCubeListsNoCatalogs()
         MsgLogBox.LogSilent = True
         Using cl As New ClDataSettings With {.ConnectionSource = IO.Path.Combine(TempDir(), "none.cub")}
