@@ -219,7 +219,7 @@ Public Class EditPivot
             XmlPath = ModPublic.g_MelvotixPath & "\" & fileInfo.Name.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
             clSet.ConnectionsType = SourceTypeCube.Server
-            XmlPath = ModPublic.g_MelvotixPath & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
+            XmlPath = ModPublic.g_MelvotixPath & "\OlapMeasures\" & clSet.ConnectionCube & ".xml"
         End If
 
         If System.IO.File.Exists(XmlPath) Then
@@ -362,7 +362,7 @@ Public Class EditPivot
         If clSet.ConnectionsType = SourceTypeCube.XML Then
             XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & fileInfo.Name.Substring(0, fileInfo.Name.Length - 4) & "\" & clSet.ConnectionCube & ".xml"
         Else
-            XmlPath = ModPublic.g_MelvotixPath.ToString & "\" & clSet.ConnectionSource & "\" & clSet.ConnectionCube & ".xml"
+            XmlPath = ModPublic.g_MelvotixPath.ToString & "\OlapMeasures\" & clSet.ConnectionCube & ".xml"
         End If
         Dim fi As New FileInfo(XmlPath)
         If Not fi.Exists Then

@@ -294,7 +294,7 @@ Public Class frm_Measure
                 Me.TreeMeasures1.SaveMeasures(Me.TxtName.Text, Me.UserQryPane1.txtPane.Text, Me.TxtDescript.Text, "")
             End If
         End If
-        ' XML sources use the same path FrmMeasure_Load reads. Example: ConnectionSource
+        ' The same path FrmMeasure_Load reads. Example: an XML ConnectionSource
         ' "C:\Data\Sales.cub" and cube "Sales" give "C:\Data\Sales\Sales.xml" when g_MelvotixPath
         ' is Nothing, and "D:\Work\Sales\Sales.xml" when it is "D:\Work".
         Dim sXml As String
@@ -306,9 +306,7 @@ Public Class frm_Measure
                 sXml = g_MelvotixPath.ToString() & "\" & fiFile.Name.Substring(0, fiFile.Name.Length - 4) & "\" & ClCubeDef.ConnectionCube & ".xml"
             End If
         Else
-            ' Non-XML sources write under a folder named after ConnectionSource, not the
-            ' \OlapMeasures\ folder that FrmMeasure_Load reads and tskClose_Click writes.
-            sXml = g_MelvotixPath.ToString() & "\" & ClCubeDef.ConnectionSource & "\" & ClCubeDef.ConnectionCube & ".xml"
+            sXml = g_MelvotixPath.ToString() & "\OlapMeasures\" & ClCubeDef.ConnectionCube & ".xml"
 
         End If
         Try

@@ -130,6 +130,34 @@ Public Class LocalCubeBrowseTests
         End Try
     End Sub
 
+    <Fact> Public Sub SaveWritesAServerCubesTemplatesWhereTheEditorReadsThem()
+        Dim old As String = Registration.WorkPath
+        Registration.WorkPath = TempDir()
+        Try
+            ListLocalCube(Registration.WorkPath)
+            Using f As New frmStart
+                f.Show()
+                WhileModal(Sub() Raise(f, "CmdTskMeasure_Click", EventArgs.Empty),
+                           Sub(m)
+                               If Member(m, "TxtName") Is Nothing Then Click(m, DialogResult.Yes) : Return ' a question of Save
+                               ' The same cube as a server's, which this machine has none of.
+                               Dim cube = CType(Member(m, "ClCubeDef"), ClDataSettings)
+                               cube.ConnectionsType = SourceTypeCube.Server : cube.ConnectionSource = "srv"
+                               CType(Member(m, "TxtName"), TextBox).Text = "Triple"
+                               CType(Member(m, "UserQryPane1"), UserQryPane).txtPane.Text = "[Measures].[Amount]*3"
+                               ' Posted, so that the timer answers the questions of Save.
+                               m.BeginInvoke(Sub()
+                                                 Raise(m, "tskSave_Click", Nothing)
+                                                 m.Close()
+                                             End Sub)
+                           End Sub)
+            End Using
+            Assert.Contains("Triple", IO.File.ReadAllText(IO.Path.Combine(Registration.WorkPath, "OlapMeasures", "Sales.xml")))
+        Finally
+            Registration.WorkPath = If(old, "")
+        End Try
+    End Sub
+
     <Fact> Public Sub ASourceThatIsNoLocalCubeListsNoCatalogs()
         MsgLogBox.LogSilent = True
         Using cl As New ClDataSettings With {.ConnectionSource = IO.Path.Combine(TempDir(), "none.cub")}
