@@ -13,8 +13,7 @@ Partial Public Module ModMakeDB
 
     ''' <summary>
     ''' Fills the empty months of two twelve-month series from their quarter or year totals. Errors
-    ''' are logged and swallowed. Result is only ever set to 0, so the return value is 0 on success
-    ''' and on failure.
+    ''' are logged, not thrown. Returns 0 on success and 99999 after any caught error.
     ''' </summary>
     Public Function TmkMonthQuatreYearNew(vm As ViewModel, StatusbarProgressText As String, TmkFileName As String, TmkSheetName As String) As Int64
         Dim RowCount As Integer
@@ -255,6 +254,7 @@ Partial Public Module ModMakeDB
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
             Debug.Print(ex.Message)
+            Result = 99999
         Finally
             ' Releasing each COM reference lets Excel free the objects instead of waiting for
             ' garbage collection.

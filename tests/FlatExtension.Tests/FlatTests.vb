@@ -130,4 +130,10 @@ Public Class FlatTests
         vm.RunSoonTransformToFlat(False)
         Assert.False(vm.IsRunSucceed)
     End Sub
+
+    <Fact>
+    Public Sub TmkMonthQuatreYearNew_ABookThatCannotBeSaved_ReturnsAnError()
+        xl.Workbooks.Add()
+        Assert.Equal(99999L, TmkMonthQuatreYearNew(vm, "", Path.Combine(dir, "missing", "tmk.xlsx"), "Tmk"))
+    End Sub
 End Class
