@@ -142,6 +142,7 @@ Class frmDateDefinitionWpf
             context.SaveChanges()
         Catch ex As Exception
             Debug.Print(ex.Message)
+            IXRERIA.Logs.Msg.MsgLogBox.MsgBox(ex, True)
         End Try
     End Sub
 
