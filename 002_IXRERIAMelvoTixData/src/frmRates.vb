@@ -292,8 +292,9 @@ Public Class frmRates
         End Select
     End Sub
     Private Sub frmRates_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Runs on every close, including after Cancel, so pending changes always reach
-        ' dsData.SaveSettings.
+        ' Runs on every close. After Cancel the pending changes are discarded first, so that
+        ' dsData.SaveSettings finds none to save.
+        If DialogResult = Windows.Forms.DialogResult.Cancel Then dsData.DsRates1.RejectChanges()
         dsData.SaveSettings()
     End Sub
 

@@ -33,6 +33,25 @@ Public Class LibraryFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RatesCancelDiscardsTheEditedRate()
+        Insert("tblNumAcredit", "ID_Acredit, AcreditName", {1, "Bank"})
+        Insert("tblNumCurNames", "ID_Cur, CurName", {1, "USD"})
+        Insert("tblNumRates", "ID_Cur, ID_Acredit, RateDate, Rate", {1, 1, #1/1/2020#, 1.5D})
+        IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
+        Try
+            Using f As New frmRates
+                f.Show()
+                Find(Of Xceed.Grid.GridControl)(f, "GridControl1").DataRows(0).Cells("Rate").Value = 9D
+                Handle(f, "BtnCancel_Click")
+                AnswerDialogs(Sub() f.Close(), fill:=Sub(d) d.DialogResult = DialogResult.Yes)
+            End Using
+        Finally
+            IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
+        End Try
+        Assert.Equal(1.5D, CDec(Assert.Single(Rows("SELECT Rate FROM tblNumRates"))(0)))
+    End Sub
+
     ''' <summary>The rules of the delete sets as rows of text, without their IDs.</summary>
     Private Shared Function Rules() As String()
         Return Rows("SELECT Name, TblName, ColumName, TypeData, ID_Data1, Prefix1, ID_Data2, Prefix2 FROM tblDeleteDataDetails ORDER BY Name, TblName, ID_Data1").Select(Function(r) String.Join("|", r.ItemArray)).ToArray
