@@ -120,10 +120,10 @@ Partial Public Class frmOperations
         Try
             ' SaveRunNow returns False when nothing is checked, so nothing runs.
             If Not SaveRunNow() Then Exit Sub 'if no task is added 
-            RunTask(TXT("RunNow", Nothing))
+            RunTask("RunNow")
             ' RunTask shows the run dialog modally, so the set is deleted only after that dialog
             ' closes.
-            Operations.DeleteSet(TXT("RunNow", Nothing)) 'removes run now set. 
+            Operations.DeleteSet("RunNow") 'removes run now set. 
         Catch ex As Exception
         End Try
     End Sub

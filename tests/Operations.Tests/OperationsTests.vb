@@ -108,6 +108,51 @@ Public Class OperationsTests
         End Using
     End Sub
 
+    <Fact> Public Sub RunSelectionRunsAndRemovesItsSetWhenTheLanguageTranslatesItsName()
+        Dim lang = GetType(IXRERIA.LANG.Language.ModLang), flags = BindingFlags.NonPublic Or BindingFlags.Static
+        Dim oldSet = lang.GetField("LangDataSet", flags).GetValue(Nothing), oldCode = lang.GetField("CodeLang", flags).GetValue(Nothing)
+        Dim phrases As New DataSet, info As New Text.StringBuilder, runs As String = IXRERIA.Melvotix.Registration.OpenCntToken
+        phrases.Tables.Add().Columns.AddRange({New DataColumn("Code_ID"), New DataColumn("en"), New DataColumn("he")})
+        phrases.Tables(0).Rows.Add("RunNow", "Run now", "Run now")
+        Dim onInfo As RunOperationThread.InfoEventHandler = Sub(s) info.AppendLine(s)
+        AddHandler RunOperationThread.Info, onInfo
+        Try
+            lang.GetField("LangDataSet", flags).SetValue(Nothing, phrases)
+            lang.GetField("CodeLang", flags).SetValue(Nothing, "en")
+            Using f As New frmOperations, t As New Timer With {.Interval = 300}
+                f.Show()
+                Field(Of RadioButton)(f, "RadioButtonUtilities").Checked = True
+                Field(Of ListView)(f, "ListViewUtilities").Items(3).Checked = True   ' Kill Excel
+                ' "Finished, return to Operations?": Yes closes the run window; 033's genuine-check warning is closed,
+                ' and a run window that Mono kept open behind it is ended after 12 s.
+                Dim ticks As Integer
+                AddHandler t.Tick, Sub()
+                                       ticks += 1
+                                       For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal).ToArray
+                                           If box.GetType.Name = "frmMsgBox" Then
+                                               box.BeginInvoke(New MethodInvoker(Sub() box.DialogResult = DialogResult.Yes))
+                                           ElseIf box.GetType.Name <> "frmRunOperations" Then
+                                               box.BeginInvoke(New MethodInvoker(AddressOf box.Close))
+                                           ElseIf ticks > 40 Then
+                                               box.DialogResult = DialogResult.Cancel
+                                           End If
+                                       Next
+                                   End Sub
+                t.Start()
+                Click(f, "ButtonRunSelection_Click")
+                f.Close()
+            End Using
+        Finally
+            RemoveHandler RunOperationThread.Info, onInfo
+            lang.GetField("LangDataSet", flags).SetValue(Nothing, oldSet)
+            lang.GetField("CodeLang", flags).SetValue(Nothing, oldCode)
+            ' The run's genuine check counts the runs: the count is put back, as for the run window's tests.
+            IXRERIA.Melvotix.Registration.OpenCntToken = runs
+        End Try
+        Assert.Contains("OperationName = Kill Excel", info.ToString)
+        Assert.Empty(Rows("SELECT GlobalName FROM tblOperationsMain"))
+    End Sub
+
     <Fact> Public Sub TheScheduleRunsEachDueOccurrenceInStartOrder()
         Using ops As New comOperations
             Dim now = Date.Now
