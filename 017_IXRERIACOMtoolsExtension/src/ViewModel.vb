@@ -2007,6 +2007,7 @@ Public Class ViewModel
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
             Debug.Print(ex.Message)
+            Throw
         Finally
         End Try
     End Sub
@@ -2110,6 +2111,7 @@ Public Class ViewModel
             appExcel.DisplayAlerts = DisplayAlerts
         Catch ex As Exception
             MsgLogBox.LogWrite(ex)
+            Throw
         Finally
             If appExcel IsNot Nothing Then
                 appExcel.Quit()
