@@ -13,16 +13,16 @@ Public Class FrmWizzard
     Protected isFuncUserName As Boolean
     Protected rField As DataRowView
     ''' <summary>
-    ''' These filter, field and table names are Shared as well, so a subclass must set them for its
+    ''' These filter, field and table names are Shared, so a subclass must set them for its
     ''' own table before calling the helpers below.
     ''' </summary>
     Protected Shared strDel, strDelete, strFunc, StrFilter, StrField, StrTbl As String
     Protected Shared DaData As SqlDataAdapter
     ''' <summary>
-    ''' DsSet is Shared, so every FrmWizzard instance works on one data set and each new form
-    ''' replaces it for all open instances.
+    ''' Each FrmWizzard instance works on its own data set, so a new form leaves the pending
+    ''' changes of the forms already open.
     ''' </summary>
-    Protected Shared WithEvents DsSet As New DataSet1
+    Protected WithEvents DsSet As New DataSet1
 #End Region
 
 #Region "Public Methods"
