@@ -64,8 +64,8 @@ Public Class MailList
             If GroupName.Length = 0 Then Exit Sub
 
             Dim qw = (From p In ms.tblMailGroups Where p.GroupName = GroupName Select p).ToList
-            ' If the name already exists, Yes deletes only the tblMailGroups rows with that name
-            ' and exits without creating a group. Lines in tblMailLists are not touched here.
+            ' If the name already exists, Yes deletes the group (ON DELETE CASCADE takes its lines
+            ' with it) and goes on to create it anew below; No exits.
             If qw.Count > 0 Then
                 Dim ret = MessageBox.Show("You cannot select the same File twice in the same group. Overwrite?", "Existing name", MessageBoxButton.YesNo)
                 If ret = MessageBoxResult.Yes Then
@@ -75,8 +75,9 @@ Public Class MailList
                     Next
                     ms.SubmitChanges()
                     loadDAta()
+                Else
+                    Exit Sub
                 End If
-                Exit Sub
             End If
 
             Dim mg As New tblMailGroup
