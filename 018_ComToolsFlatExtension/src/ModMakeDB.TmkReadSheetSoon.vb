@@ -206,7 +206,7 @@ Partial Public Module ModMakeDB
                                         Last.Last <> TXTA("-Yth") AndAlso
                                         Last.Last <> TXTA("-Y") AndAlso
                                         Last.Last <> TXTA("-Th") Then
-                                        If Last.Last.ToString.Contains("-") Then
+                                        If Not IsNothing(Last.Last) AndAlso Last.Last.ToString.Contains("-") Then
                                             Dim codeWithoutDashes = Last.Last.ToString.Replace("-", "")
                                             If Not codeWithoutDashes = TXTA("M") AndAlso
                                         Not codeWithoutDashes = TXTA("Yth") AndAlso

@@ -103,13 +103,15 @@ Public Class FlatTests
     End Sub
 
     ''' <summary>
-    ''' I9 with its firm in both headers (I1), with no year (I6), or with a month that no period has
-    ''' (I7): the cell is marked and stores nothing, so only J9's twelve months remain.
+    ''' I9 with its firm in both headers (I1), with no year (I6), with a month that no period has
+    ''' (I7), or with no unit (I8): the cell is marked and stores nothing, so only J9's twelve months
+    ''' remain.
     ''' </summary>
     <Theory>
     <InlineData(1, "F2")>
     <InlineData(6, Nothing)>
     <InlineData(7, 99)>
+    <InlineData(8, Nothing)>
     Public Sub RunSoonTransformToFlat_ACellWithAWrongMargin_StoresNothing(row As Integer, header As Object)
         Dim src = WriteSource(50)
         Dim wb As Excel.Workbook = xl.Workbooks.Open(src)
