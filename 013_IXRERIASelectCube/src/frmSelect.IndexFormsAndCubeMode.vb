@@ -184,11 +184,13 @@ Partial Public Class frmSelect
                 End If
             Catch ex As Exception
             Finally
-                ' This block runs on every path through the Try, so the dataset field is Nothing
-                ' afterwards.
-                DsDefineCube1.Dispose()
-                DsDefineCube1 = Nothing
-                SqlConnection1.Dispose()
+                ' This block runs on every path through the Try; unless Cancel keeps the form open, the
+                ' dataset field is Nothing afterwards.
+                If Not e.Cancel Then
+                    DsDefineCube1.Dispose()
+                    DsDefineCube1 = Nothing
+                    SqlConnection1.Dispose()
+                End If
             End Try
         Catch ex As Exception
         End Try
