@@ -1232,14 +1232,13 @@ Public Class frmFunctionWizzard
     End Function
 
     ''' <summary>
-    ''' Undoes the pending edit of rField. OriginalRows makes the view show unchanged rows and the
-    ''' original version of modified and deleted rows. Rows added since the last AcceptChanges drop
-    ''' out of it.
+    ''' Undoes the pending edit of rField. CurrentRows makes the view show the rows as they now
+    ''' stand, so rows added later (On_Add, BtnAdd_Click) stay in it.
     ''' </summary>
     Protected Function CancelData() As Long
         Try
             If Not rField Is Nothing Then rField.CancelEdit()
-            dvdata.RowStateFilter = DataViewRowState.OriginalRows
+            dvdata.RowStateFilter = DataViewRowState.CurrentRows
             CancelData = 0
             SmartTreeView1.Enabled = True
         Catch ex As Exception

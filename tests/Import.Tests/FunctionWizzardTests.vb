@@ -103,4 +103,24 @@ Public Class FunctionWizzardTests
         End Using
         Assert.Equal({"0 *", "1 RevHeb"}, Rows("SELECT FunctionNesting, FunctionName FROM tblDI_Functions WHERE FunctionUserName = 'Chain' ORDER BY FunctionNesting").Select(Function(r) r(0) & " " & r(1)))
     End Sub
+
+    <Fact>
+    Public Sub AFunctionAddedAfterACancelIsShownAndSavesItsEdit()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1", {"Chain", 0, "Trim", ""})
+        Using f As New frmFunctionWizzard
+            f.Show()
+            Handle(f, "TeldenoEditBar1_evCancel")
+            AnswerDialogs(Sub() Handle(f, "TeldenoEditBar1_evAdd"), fill:=Sub(d)
+                                                                            Dim s As IXRERIA.DI_Controls.teldenoSelectFunction = Find(Of Control)(d, "TeldenoSelectFunction1")
+                                                                            s.cmbFuncList.SelectedItem = "Left"
+                                                                            s.Controls.OfType(Of FlowLayoutPanel).First.Controls(0).Text = "3"
+                                                                            s.BtnSelect.PerformClick()
+                                                                        End Sub)
+            Assert.Equal("3", Find(Of TextBox)(f, "TxtProp1").Text)
+            Handle(f, "TeldenoEditBar1_evEdit")
+            Find(Of TextBox)(f, "TxtProp1").Text = "5"
+            Handle(f, "TeldenoEditBar1_evSave")
+        End Using
+        Assert.Equal({"0 Trim ", "1 Left 5"}, Rows("SELECT FunctionNesting, FunctionName, Prop1 FROM tblDI_Functions ORDER BY FunctionNesting").Select(Function(r) r(0) & " " & r(1) & " " & r(2)))
+    End Sub
 End Class
