@@ -32,7 +32,7 @@ Partial Public Class frmSelect
                     DaCalcMeasures, DaCrcBalance, DaCrCGEneralDimensions, DaGeneralFilter, DaCrcGlobalSettings,
                     DaCrcMergeType, DaCrcStrongName, DaCrcTypeMeasures, DaCrcSourceType, DaCrcConvertion, DaCrcCubeType,
                     DaCrCOrderBy, DaDateType, AccXAdapter, DaActX, DaObsName, DaFirma, DaExtra, DaGenAtt, DaOpenBalance,
-                    DaNumRAtes, DaNumCurNames, DaNumGroupNames, DaNumAcredit, DaVWAcredit_Rate}
+                    DaNumRAtes, DaNumCurNames, DaNumGroupNames, DaNumAcredit, DaVWAcredit_Rate, DaTblSoumGroup1}
                 da.Fill(DsDefineCube1)
             Next
             DsDefineCube1.EnforceConstraints = True

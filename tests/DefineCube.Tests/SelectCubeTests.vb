@@ -212,4 +212,13 @@ Public Class SelectCubeTests
         Assert.NotNull(Settings(f))
         Assert.Single(Settings(f).tblCrCActivities.Select("SetName = 'Sales' AND Dim_Name = 'Store'"))
     End Sub
+    <Fact>
+    Public Sub SetBalance_AddsTheBalancesOfTheAccountsSumGroups()
+        Dim f As frmSelect = BuilderWithSales()
+        Insert("tblIDXSumGroup1", "ID_AccX, SumCode1, SumName1, BalanceName", {1, "100", "Assets", "Opening"})
+        AnswerDialogs(Sub() f = New frmSelect())
+        f.SetName = "Sales"
+        AnswerDialogs(Sub() f.SetBalance(1))
+        Assert.Equal({"Opening Sales"}, Values("SELECT Dim_Name, SetName FROM tblCrCBalances"))
+    End Sub
 End Class
