@@ -1277,7 +1277,7 @@ ReadNext:
 
                             ' Firma has a single carry-forward slot per link, at column 0. A
                             ' valid non-mandatory firma is kept, and an invalid non-mandatory
-                            ' one is replaced by the kept value. The row is skipped if the
+                            ' one is replaced by the kept value, if any. The row is skipped if the
                             ' result is still not valid, so a mandatory firma has to be valid
                             ' on every row.
                             If Not txtAccXActXTable Is Nothing Then
@@ -1287,7 +1287,7 @@ ReadNext:
                                         txtAccXActXTables(Cnt, 0) = txtAccXActXTable
                                     End If
                                 Else
-                                    If txtAccXActXTable.IsMandatory = False Then
+                                    If txtAccXActXTable.IsMandatory = False AndAlso Not IsNothing(txtAccXActXTables(Cnt, 0)) Then
                                         txtAccXActXTable = txtAccXActXTables(Cnt, 0)
                                     End If
 

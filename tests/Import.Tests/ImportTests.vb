@@ -36,8 +36,8 @@ Public Class ImportTextFileTests
     Inherits StandInTest
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
-    ''' firma;account;activity;day;month;year;value; returns its result.</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing) As Long
+    ''' firma;account;activity;day;month;year;value (the firma optional unless firmaMandatory); returns its result.</summary>
+    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing, Optional ByVal firmaMandatory As Boolean = True) As Long
         Dim oldTemp As String = Registration.TempPath
         Registration.TempPath = dir
         Try
@@ -49,7 +49,7 @@ Public Class ImportTextFileTests
                    {"Act", Nothing, 1, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Date", Nothing, Nothing, Nothing, 1, Nothing, Nothing, Nothing},
                    {"Value", Nothing, Nothing, 2, Nothing, 3, 4, 5})
             Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, Mandatory",
-                   {"Demo", "Sales", "Link", "Firma", "Firma", 0, 0, True}, {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, True},
+                   {"Demo", "Sales", "Link", "Firma", "Firma", 0, 0, firmaMandatory}, {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, True},
                    {"Demo", "Sales", "Link", "Act", "ActCode", 0, 2, True}, {"Demo", "Sales", "Link", "Date", "Day", 0, 3, True},
                    {"Demo", "Sales", "Link", "Date", "Month", 0, 4, True}, {"Demo", "Sales", "Link", "Date", "Year", 0, 5, True},
                    {"Demo", "Sales", "Link", "Value", "Value", 0, 6, True})
@@ -76,6 +76,15 @@ Public Class ImportTextFileTests
         Assert.Equal(src, Assert.Single(Rows("SELECT Path FROM tblDIFile"))(0))
         ' ID_Data, ID_File, ID_Group, ID_NumType, ID_Acredit, ID_Cur, Value
         Assert.Equal({"1 0 3 4 2 5 125.5", "2 0 3 4 2 5 -40"}, Rows("SELECT * FROM tblDataNumeric ORDER BY ID_Data").Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToDecimal(v).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))))
+        IO.Directory.Delete(dir, True)
+    End Sub
+
+    <Fact> Public Sub ARowWithAnEmptyOptionalFirmaBeforeAnyFirmaIsSkipped()
+        Dim dir As String = TempDir()
+        Dim src As String = IO.Path.Combine(dir, "sales.txt")
+        IO.File.WriteAllText(src, ";A100;C7;31;1;2020;125.5" & vbCrLf & "F2;A100;C7;15;3;2020;-40" & vbCrLf)
+        Assert.Equal(0L, Import(src, dir, firmaMandatory:=False))
+        Assert.Equal(-40D, Convert.ToDecimal(Assert.Single(Rows("SELECT Value FROM tblDataNumeric"))(0)))
         IO.Directory.Delete(dir, True)
     End Sub
 
