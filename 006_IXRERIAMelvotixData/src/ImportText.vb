@@ -2801,7 +2801,7 @@ ReadNext:
                                         txtAccXActXTables(Cnt, 0) = txtAccXActXTable
                                     End If
                                 Else
-                                    If txtAccXActXTable.IsMandatory = False Then
+                                    If txtAccXActXTable.IsMandatory = False AndAlso Not IsNothing(txtAccXActXTables(Cnt, 0)) Then
                                         txtAccXActXTable = txtAccXActXTables(Cnt, 0)
                                     End If
 

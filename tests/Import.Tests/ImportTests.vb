@@ -36,8 +36,9 @@ Public Class ImportTextFileTests
     Inherits StandInTest
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
-    ''' firma;account;activity;day;month;year;value (the firma optional unless firmaMandatory); returns its result.</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing, Optional ByVal firmaMandatory As Boolean = True) As Long
+    ''' firma;account;activity;day;month;year;value (the firma optional unless firmaMandatory); returns its result
+    ''' (of ImportTextNew when useNew).</summary>
+    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing, Optional ByVal firmaMandatory As Boolean = True, Optional ByVal useNew As Boolean = False) As Long
         Dim oldTemp As String = Registration.TempPath
         Registration.TempPath = dir
         Try
@@ -55,7 +56,7 @@ Public Class ImportTextFileTests
                    {"Demo", "Sales", "Link", "Value", "Value", 0, 6, True})
             Dim imp As New ImportText
             If onRow IsNot Nothing Then AddHandler imp.ProgressRow, Sub(n) onRow()
-            Return imp.ImportText("Demo", "Sales", True)
+            Return If(useNew, imp.ImportTextNew("Demo", "Sales", True), imp.ImportText("Demo", "Sales", True))
         Finally
             Registration.TempPath = oldTemp
         End Try
@@ -79,11 +80,11 @@ Public Class ImportTextFileTests
         IO.Directory.Delete(dir, True)
     End Sub
 
-    <Fact> Public Sub ARowWithAnEmptyOptionalFirmaBeforeAnyFirmaIsSkipped()
+    <Theory, InlineData(False), InlineData(True)> Public Sub ARowWithAnEmptyOptionalFirmaBeforeAnyFirmaIsSkipped(ByVal useNew As Boolean)
         Dim dir As String = TempDir()
         Dim src As String = IO.Path.Combine(dir, "sales.txt")
         IO.File.WriteAllText(src, ";A100;C7;31;1;2020;125.5" & vbCrLf & "F2;A100;C7;15;3;2020;-40" & vbCrLf)
-        Assert.Equal(0L, Import(src, dir, firmaMandatory:=False))
+        Assert.Equal(0L, Import(src, dir, firmaMandatory:=False, useNew:=useNew))
         Assert.Equal(-40D, Convert.ToDecimal(Assert.Single(Rows("SELECT Value FROM tblDataNumeric"))(0)))
         IO.Directory.Delete(dir, True)
     End Sub
