@@ -1226,7 +1226,7 @@ ReadNext:
                                             Exit For
                                         End If
                                     Else
-                                        If importtxtAccXTables(cntAccX).IsMandatory = False Then
+                                        If importtxtAccXTables(cntAccX).IsMandatory = False AndAlso Not IsNothing(txtAccXTables(Cnt, cntAccX)) Then
                                             importtxtAccXTables(cntAccX) = txtAccXTables(Cnt, cntAccX)
                                         End If
                                     End If
@@ -2748,7 +2748,7 @@ ReadNext:
                                             Exit For
                                         End If
                                     Else
-                                        If importtxtAccXTables(cntAccX).IsMandatory = False Then
+                                        If importtxtAccXTables(cntAccX).IsMandatory = False AndAlso Not IsNothing(txtAccXTables(Cnt, cntAccX)) Then
                                             importtxtAccXTables(cntAccX) = txtAccXTables(Cnt, cntAccX)
                                         End If
                                     End If

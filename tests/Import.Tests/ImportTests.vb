@@ -36,9 +36,9 @@ Public Class ImportTextFileTests
     Inherits StandInTest
 
     ''' <summary>ImportText("Demo", "Sales") of the file src with the temp folder dir, through a link whose fields are
-    ''' firma;account;activity;day;month;year;value (the firma optional unless firmaMandatory); returns its result
+    ''' firma;account;activity;day;month;year;value (firma and account optional unless mandatory); returns its result
     ''' (of ImportTextNew when useNew).</summary>
-    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing, Optional ByVal firmaMandatory As Boolean = True, Optional ByVal useNew As Boolean = False) As Long
+    Private Shared Function Import(ByVal src As String, ByVal dir As String, Optional ByVal onRow As Action = Nothing, Optional ByVal mandatory As Boolean = True, Optional ByVal useNew As Boolean = False) As Long
         Dim oldTemp As String = Registration.TempPath
         Registration.TempPath = dir
         Try
@@ -50,7 +50,7 @@ Public Class ImportTextFileTests
                    {"Act", Nothing, 1, Nothing, Nothing, Nothing, Nothing, Nothing}, {"Date", Nothing, Nothing, Nothing, 1, Nothing, Nothing, Nothing},
                    {"Value", Nothing, Nothing, 2, Nothing, 3, 4, 5})
             Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, Mandatory",
-                   {"Demo", "Sales", "Link", "Firma", "Firma", 0, 0, firmaMandatory}, {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, True},
+                   {"Demo", "Sales", "Link", "Firma", "Firma", 0, 0, mandatory}, {"Demo", "Sales", "Link", "Acc", "AccCode", 0, 1, mandatory},
                    {"Demo", "Sales", "Link", "Act", "ActCode", 0, 2, True}, {"Demo", "Sales", "Link", "Date", "Day", 0, 3, True},
                    {"Demo", "Sales", "Link", "Date", "Month", 0, 4, True}, {"Demo", "Sales", "Link", "Date", "Year", 0, 5, True},
                    {"Demo", "Sales", "Link", "Value", "Value", 0, 6, True})
@@ -84,8 +84,20 @@ Public Class ImportTextFileTests
         Dim dir As String = TempDir()
         Dim src As String = IO.Path.Combine(dir, "sales.txt")
         IO.File.WriteAllText(src, ";A100;C7;31;1;2020;125.5" & vbCrLf & "F2;A100;C7;15;3;2020;-40" & vbCrLf)
-        Assert.Equal(0L, Import(src, dir, firmaMandatory:=False, useNew:=useNew))
+        Assert.Equal(0L, Import(src, dir, mandatory:=False, useNew:=useNew))
         Assert.Equal(-40D, Convert.ToDecimal(Assert.Single(Rows("SELECT Value FROM tblDataNumeric"))(0)))
+        IO.Directory.Delete(dir, True)
+    End Sub
+
+    <Theory, InlineData(False), InlineData(True)> Public Sub AnEmptyOptionalAccountBeforeAnyValueOfItIsLeftOut(ByVal useNew As Boolean)
+        Dim dir As String = TempDir()
+        Dim src As String = IO.Path.Combine(dir, "sales.txt")
+        IO.File.WriteAllText(src, "F1;A100;C7;31;1;2020;125.5;" & vbCrLf & "F1;A100;C7;15;3;2020;-40;B2" & vbCrLf)
+        ' A second optional account, in the last column.
+        Insert("tblDI_UIFields", "ID_UI_Fields, ID_AccX", {"Acc2", 2})
+        Insert("tblDI_DataFields", "GlobalName, SourceName, DataLinkName, ID_UI_Fields, DataFieldName, MergeRank, Location, Mandatory", {"Demo", "Sales", "Link", "Acc2", "AccCode", 0, 7, False})
+        Assert.Equal(0L, Import(src, dir, mandatory:=False, useNew:=useNew))
+        Assert.Equal({"1 A100", "2 A100", "2 B2"}, Rows("SELECT ID_Data, AccCode FROM tblDataImportAccX ORDER BY ID_Data, AccCode").Select(Function(r) r(0).ToString & " " & r(1).ToString))
         IO.Directory.Delete(dir, True)
     End Sub
 
