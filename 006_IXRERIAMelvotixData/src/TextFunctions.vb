@@ -385,8 +385,9 @@ functest:
                                 End If
                                 If IsNumeric(Tcc(DI_TextFunction.PropID.Prop4)) Then
                                     ' When the current field reads the same column as the test,
-                                    ' the value already read is reused.
-                                    If wLocation = CDbl(Tcc(DI_TextFunction.PropID.Prop1)) Then
+                                    ' and the result column is that column, the value already
+                                    ' read is reused.
+                                    If wLocation = CDbl(Tcc(DI_TextFunction.PropID.Prop1)) AndAlso CDbl(Tcc(DI_TextFunction.PropID.Prop4)) = wLocation Then
                                         'de lees positie is gelijk aan de test positie dan gebruiken wij waarde uit test positie ipv lees positie.
                                         TestResultTrue = Testval
                                     Else
@@ -397,7 +398,7 @@ functest:
                                     TestResultTrue = TrimAdv(Tcc(DI_TextFunction.PropID.Prop4), "'"c, SideLR.LeftAndRight)
                                 End If
                                 If IsNumeric(Tcc(DI_TextFunction.PropID.Prop5)) Then
-                                    If wLocation = CDbl(Tcc(DI_TextFunction.PropID.Prop1)) Then
+                                    If wLocation = CDbl(Tcc(DI_TextFunction.PropID.Prop1)) AndAlso CDbl(Tcc(DI_TextFunction.PropID.Prop5)) = wLocation Then
                                         'de lees positie is gelijk aan de test positie dan gebruiken wij waarde uit test positie ipv lees positie.
                                         TestResultFalse = Testval
                                     Else

@@ -29,6 +29,15 @@ Public Class ImportTextTests
         tps.Add("0", New DI_TextField_Properties With {.Location = 0, .Length = -1, .Delimiter = "", .Text = "", .FunctionUserName = "IfA", .Mandatory = True})
         Assert.Equal("yes", TextParts("x;y", tps, ";"))
     End Sub
+
+    <Fact> Public Sub AnIfColumnStepOnTheTestedColumnsFieldGivesTheResultColumns()
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1, Prop2, Prop3, Prop4, Prop5", {"IfC", 0, "If Column", "0", "=", "'x'", "1", "2"})
+        GetType(ImportText).Assembly.GetType("IXRERIA.Melvotix.Data.GlobalDI").GetField("TUFsTbl").SetValue(Nothing, New DI_TextFunctionsTable)
+        Dim tps As New DI_TextFields_Properties
+        tps.Add("0", New DI_TextField_Properties With {.Location = 0, .Length = -1, .Delimiter = "", .Text = "", .FunctionUserName = "IfC", .Mandatory = True})
+        Assert.Equal("y", TextParts("x;y;z", tps, ";"))
+        Assert.Equal("z", TextParts("w;y;z", tps, ";"))
+    End Sub
 End Class
 
 ''' <summary>ImportText of a text file through a data link that the database's tblDI_* rows define.</summary>
