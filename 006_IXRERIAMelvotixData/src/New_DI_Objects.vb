@@ -510,6 +510,7 @@ Public Class DI_TextFunctionsTable
     Default Public ReadOnly Property UserFunctionName(ByVal FunctionUserName As String) As DI_TextFunctions
         Get
             Try
+                If m_DI_TextUserFunctions(FunctionUserName) Is Nothing Then Throw New Collections.Generic.KeyNotFoundException(FunctionUserName)
                 Return m_DI_TextUserFunctions(FunctionUserName)
             Catch ex As Threading.ThreadAbortException
                 Throw ex

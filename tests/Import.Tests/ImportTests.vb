@@ -38,6 +38,14 @@ Public Class ImportTextTests
         Assert.Equal("y", TextParts("x;y;z", tps, ";"))
         Assert.Equal("z", TextParts("w;y;z", tps, ";"))
     End Sub
+
+    <Fact> Public Sub AUserFunctionNameThatIsNotThereGivesTheUnnamedFunctions()
+        ' The row that the function wizard seeds an empty table with.
+        Insert("tblDI_Functions", "FunctionUserName, FunctionNesting, FunctionName, Prop1, Prop2, Prop3, Prop4, Prop5, Prop6", {"", 0, "", "", "", "", "", "", ""})
+        Dim tbl As New DI_TextFunctionsTable
+        Assert.NotNull(tbl(""))
+        Assert.Same(tbl(""), tbl("Gone"))
+    End Sub
 End Class
 
 ''' <summary>ImportText of a text file through a data link that the database's tblDI_* rows define.</summary>
