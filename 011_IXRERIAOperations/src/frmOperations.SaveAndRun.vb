@@ -430,6 +430,7 @@ SaveSubTasks:
 
         Catch ex As Exception
             MsgLogBox.MsgBox(ex, False)
+            SaveRunNow = False
         Finally
             
         End Try

@@ -108,6 +108,17 @@ Public Class OperationsTests
         End Using
     End Sub
 
+    <Fact> Public Sub RunningAGroupWithoutARunNowListRunsNothing()
+        Using f As New frmOperations
+            f.Show()
+            ' RefreshPlan has no list of its own: building the RunNow set throws.
+            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
+            group.SetValue(f, [Enum].Parse(group.FieldType, "RefreshPlan"))
+            Assert.False(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            f.Close()
+        End Using
+    End Sub
+
     <Fact> Public Sub RunSelectionRunsAndRemovesItsSetWhenTheLanguageTranslatesItsName()
         Dim lang = GetType(IXRERIA.LANG.Language.ModLang), flags = BindingFlags.NonPublic Or BindingFlags.Static
         Dim oldSet = lang.GetField("LangDataSet", flags).GetValue(Nothing), oldCode = lang.GetField("CodeLang", flags).GetValue(Nothing)
