@@ -163,12 +163,12 @@ Partial Public Class frmOperations
 
     ''' <summary>
     ''' Stores the tree under TaskName, replacing any set with that name. Returns False when no name
-    ''' is given, when the first combo entry is selected, or when any step throws.
+    ''' is given, when the name is the combo's and its first entry is selected, or when any step throws.
     ''' </summary>
     Private Function SaveTreeView(ByVal tv As TreeView, ByVal TaskName As String) As Boolean
         Dim _SaveTreeView As Boolean = False
         'Exit if taskname not defined
-        If TaskName = "" OrElse TaskName = TXT("<New>", Nothing) OrElse ComboBoxTaskName.SelectedIndex = 0 Then
+        If TaskName = "" OrElse TaskName = TXT("<New>", Nothing) OrElse (TaskName = ComboBoxTaskName.Text AndAlso ComboBoxTaskName.SelectedIndex = 0) Then
             ComboBoxTaskName.Focus()
             MsgLogBox.MsgBox(TXT("No TaskName defined", Nothing))
             Exit Function

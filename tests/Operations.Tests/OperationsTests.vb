@@ -98,12 +98,27 @@ Public Class OperationsTests
     <Fact> Public Sub RunningACheckedAccountWhoseSetIsNotSavedRunsNothing()
         Using f As New frmOperations
             f.Show()
-            ' "<New>" selected: SaveTreeView refuses to store the temporary tree under RunNow.
-            Field(Of ComboBox)(f, "ComboBoxTaskName").SelectedIndex = 0
+            ' No start hour: SaveTreeView can't store the temporary tree under RunNow.
+            Field(Of ComboBox)(f, "ComboBoxHour").Text = ""
             Field(Of TreeView)(f, "TreeViewCheckAccAct").Nodes.Add("1000").Checked = True
             Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
             group.SetValue(f, [Enum].Parse(group.FieldType, "StopIfUnassigned"))
             Assert.False(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact> Public Sub RunningACheckedAccountRightAfterLoadingSavesItsSet()
+        Using f As New frmOperations
+            f.Show()
+            ' "<New>" selected, as after loading: the RunNow set has its own name.
+            Field(Of ComboBox)(f, "ComboBoxTaskName").SelectedIndex = 0
+            Dim account = Field(Of TreeView)(f, "TreeViewCheckAccAct").Nodes.Add("Sales")
+            account.Tag = "1" : account.ImageIndex = TaskType.NewAcc : account.Checked = True
+            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
+            group.SetValue(f, [Enum].Parse(group.FieldType, "StopIfUnassigned"))
+            Assert.True(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            Assert.Equal("1", Assert.Single(Rows("SELECT OperationName FROM tblOperationDetails WHERE GlobalName = 'RunNow'"))(0))
             f.Close()
         End Using
     End Sub
