@@ -162,7 +162,7 @@ Partial Public Class frmSelect
     ''' On close, open pickers are shut first. Then, if the dataset holds unsaved changes, the user
     ''' chooses Yes (save), No (discard) or Cancel (keep the form open).
     ''' </summary>
-    Private Sub frmSelect_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmSelect_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             Try
                 ' When RunMode is True there is no prompt and no picker cleanup.

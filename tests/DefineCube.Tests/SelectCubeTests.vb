@@ -200,15 +200,14 @@ Public Class SelectCubeTests
     Public Sub Closing_CancelAtTheSavePrompt_KeepsTheSettings()
         Dim f As frmSelect = BuilderWithSales()
         f.FilterAct("Sales", "Store")
-        Dim e As New System.ComponentModel.CancelEventArgs()
+        f.Show()
         IXRERIA.Logs.Msg.MsgLogBox.LogSilent = False
         Try
-            AnswerDialogs(Sub() GetType(frmSelect).GetMethod("frmSelect_Closing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, e}),
-                          fill:=Sub(d) d.DialogResult = DialogResult.Cancel)
+            AnswerDialogs(Sub() f.Close(), fill:=Sub(d) d.DialogResult = DialogResult.Cancel)
         Finally
             IXRERIA.Logs.Msg.MsgLogBox.LogSilent = True
         End Try
-        Assert.True(e.Cancel)
+        Assert.False(f.IsDisposed)
         Assert.NotNull(Settings(f))
         Assert.Single(Settings(f).tblCrCActivities.Select("SetName = 'Sales' AND Dim_Name = 'Store'"))
     End Sub
