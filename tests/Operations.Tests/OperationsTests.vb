@@ -37,6 +37,13 @@ Public Class OperationsTests
         Return info.ToString
     End Function
 
+    ''' <summary>Runs frmOperations.SaveRunNow with the given action group active.</summary>
+    Private Shared Function SaveRunNow(ByVal f As frmOperations, ByVal actionGroup As String) As Boolean
+        Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
+        group.SetValue(f, [Enum].Parse(group.FieldType, actionGroup))
+        Return CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+    End Function
+
     Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
         Return CType(target.GetType.GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
     End Function
@@ -101,9 +108,7 @@ Public Class OperationsTests
             ' No start hour: SaveTreeView can't store the temporary tree under RunNow.
             Field(Of ComboBox)(f, "ComboBoxHour").Text = ""
             Field(Of TreeView)(f, "TreeViewCheckAccAct").Nodes.Add("1000").Checked = True
-            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
-            group.SetValue(f, [Enum].Parse(group.FieldType, "StopIfUnassigned"))
-            Assert.False(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            Assert.False(SaveRunNow(f, "StopIfUnassigned"))
             f.Close()
         End Using
     End Sub
@@ -115,9 +120,7 @@ Public Class OperationsTests
             Field(Of ComboBox)(f, "ComboBoxTaskName").SelectedIndex = 0
             Dim account = Field(Of TreeView)(f, "TreeViewCheckAccAct").Nodes.Add("Sales")
             account.Tag = "1" : account.ImageIndex = TaskType.NewAcc : account.Checked = True
-            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
-            group.SetValue(f, [Enum].Parse(group.FieldType, "StopIfUnassigned"))
-            Assert.True(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            Assert.True(SaveRunNow(f, "StopIfUnassigned"))
             Assert.Equal("1", Assert.Single(Rows("SELECT OperationName FROM tblOperationDetails WHERE GlobalName = 'RunNow'"))(0))
             f.Close()
         End Using
@@ -127,9 +130,7 @@ Public Class OperationsTests
         Using f As New frmOperations
             f.Show()
             ' RefreshPlan has no list of its own: building the RunNow set throws.
-            Dim group = GetType(frmOperations).GetField("_ActiveActionGroup", BindingFlags.NonPublic Or BindingFlags.Instance)
-            group.SetValue(f, [Enum].Parse(group.FieldType, "RefreshPlan"))
-            Assert.False(CBool(GetType(frmOperations).GetMethod("SaveRunNow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            Assert.False(SaveRunNow(f, "RefreshPlan"))
             f.Close()
         End Using
     End Sub
