@@ -66,6 +66,8 @@ Public Class StandIn
             reply = Result("UploadChunk", SaveChunk(chunk, nsm))
         End If
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(reply)
+        ' Each answer closes its connection, so no client keeps one to a stand-in that a test has stopped.
+        ctx.Response.KeepAlive = False
         ctx.Response.ContentType = "text/xml; charset=utf-8"
         ctx.Response.ContentLength64 = bytes.Length
         ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
